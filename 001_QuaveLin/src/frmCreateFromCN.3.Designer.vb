@@ -1,0 +1,4 @@
+Partial Class frmCreateFromCN
+    Inherits System.Windows.Forms.Form
+
+End Class

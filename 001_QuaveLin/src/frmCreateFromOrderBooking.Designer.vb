@@ -1,0 +1,1093 @@
+Partial Class frmCreateFromOrderBooking
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCreateFromOrderBooking))
+        Me.XpCaption1 = New SteepValley.Windows.Forms.XPCaption
+        Me.gbxDocument = New System.Windows.Forms.GroupBox
+        Me.pnlSales = New System.Windows.Forms.Panel
+        Me.lblCustTax = New System.Windows.Forms.Label
+        Me.lblCustAddress = New System.Windows.Forms.Label
+        Me.lblCustName = New System.Windows.Forms.Label
+        Me.lblCustNo = New System.Windows.Forms.Label
+        Me.btnLookupSales = New System.Windows.Forms.Button
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.txtSalesNo = New System.Windows.Forms.TextBox
+        Me.lblSalesDesc = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.txtShipTo = New System.Windows.Forms.TextBox
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.lblExportStatus = New System.Windows.Forms.Label
+        Me.lbShipDate = New System.Windows.Forms.Label
+        Me.pnlRef = New System.Windows.Forms.Panel
+        Me.dtDocDate = New System.Windows.Forms.DateTimePicker
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.dtRefDocDate = New System.Windows.Forms.DateTimePicker
+        Me.lblDocNo = New System.Windows.Forms.Label
+        Me.txtRefDocNo = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.btnLookupRefDocNo = New System.Windows.Forms.Button
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblDocStatus = New System.Windows.Forms.Label
+        Me.txtNote = New System.Windows.Forms.TextBox
+        Me.Label27 = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.pnlWarehouse = New System.Windows.Forms.Panel
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.txtWarehouse = New System.Windows.Forms.TextBox
+        Me.btnLookupWarehouse = New System.Windows.Forms.Button
+        Me.lblWarehouse = New System.Windows.Forms.Label
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.btnChangeStatus = New System.Windows.Forms.Button
+        Me.DetailGrid = New C1.Win.C1FlexGrid.C1FlexGrid
+        Me.lblLastModified = New System.Windows.Forms.Label
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.lbTotalVolume = New System.Windows.Forms.Label
+        Me.lbTotalCurrentVolume = New System.Windows.Forms.Label
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.lbTotalRequisVolume = New System.Windows.Forms.Label
+        Me.lbTotalRequisWeight = New System.Windows.Forms.Label
+        Me.lbTotalWeight = New System.Windows.Forms.Label
+        Me.Label24 = New System.Windows.Forms.Label
+        Me.lbTotalCurrentWeight = New System.Windows.Forms.Label
+        Me.Label22 = New System.Windows.Forms.Label
+        Me.Label21 = New System.Windows.Forms.Label
+        Me.Label26 = New System.Windows.Forms.Label
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.Label29 = New System.Windows.Forms.Label
+        Me.Label28 = New System.Windows.Forms.Label
+        Me.lblBillDisc = New System.Windows.Forms.Label
+        Me.lblSubTotal = New System.Windows.Forms.Label
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.lblNetTotal = New System.Windows.Forms.Label
+        Me.lblManualDisc = New System.Windows.Forms.Label
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.gbProduct = New System.Windows.Forms.GroupBox
+        Me.chbIsFree = New System.Windows.Forms.CheckBox
+        Me.lblPendingQty = New System.Windows.Forms.Label
+        Me.Label18 = New System.Windows.Forms.Label
+        Me.lblDeliveredQty = New System.Windows.Forms.Label
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.lblRequestAll = New System.Windows.Forms.Label
+        Me.Label31 = New System.Windows.Forms.Label
+        Me.lblBookedQty = New System.Windows.Forms.Label
+        Me.lblSeq = New System.Windows.Forms.Label
+        Me.txtItemCode = New System.Windows.Forms.TextBox
+        Me.btnLookupItem = New System.Windows.Forms.Button
+        Me.lbItemDesc = New System.Windows.Forms.Label
+        Me.lblWHStock = New System.Windows.Forms.Label
+        Me.txtQty = New System.Windows.Forms.TextBox
+        Me.lbPrice = New System.Windows.Forms.Label
+        Me.ComboUnit = New System.Windows.Forms.ComboBox
+        Me.btnAddItem = New System.Windows.Forms.Button
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label32 = New System.Windows.Forms.Label
+        Me.btnDeleteItem = New System.Windows.Forms.Button
+        Me.btnEditItem = New System.Windows.Forms.Button
+        Me.Button_OB_View = New System.Windows.Forms.Button
+        Me.btnApproved = New System.Windows.Forms.Button
+        Me.chkIR_Approved = New System.Windows.Forms.CheckBox
+        Me.chbTemporaryBill = New System.Windows.Forms.CheckBox
+        Me.pnlDirectShip = New System.Windows.Forms.Panel
+        Me.chbShipByCustomer = New System.Windows.Forms.CheckBox
+        Me.gbxDocument.SuspendLayout()
+        Me.pnlSales.SuspendLayout()
+        Me.pnlRef.SuspendLayout()
+        Me.pnlWarehouse.SuspendLayout()
+        CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.gbProduct.SuspendLayout()
+        Me.pnlDirectShip.SuspendLayout()
+        Me.SuspendLayout()
+        'XpCaption1
+        Me.XpCaption1.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.XpCaption1.Location = New System.Drawing.Point(12, 12)
+        Me.XpCaption1.Name = "XpCaption1"
+        Me.XpCaption1.Size = New System.Drawing.Size(300, 30)
+        Me.XpCaption1.TabIndex = 2
+        Me.XpCaption1.Text = "Maintain Invoice From Order Booking"
+        'gbxDocument
+        Me.gbxDocument.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.gbxDocument.Controls.Add(Me.pnlSales)
+        Me.gbxDocument.Controls.Add(Me.txtShipTo)
+        Me.gbxDocument.Controls.Add(Me.Label17)
+        Me.gbxDocument.Controls.Add(Me.lblExportStatus)
+        Me.gbxDocument.Controls.Add(Me.lbShipDate)
+        Me.gbxDocument.Controls.Add(Me.pnlRef)
+        Me.gbxDocument.Controls.Add(Me.Label1)
+        Me.gbxDocument.Controls.Add(Me.lblDocStatus)
+        Me.gbxDocument.Controls.Add(Me.txtNote)
+        Me.gbxDocument.Controls.Add(Me.Label27)
+        Me.gbxDocument.Controls.Add(Me.Label25)
+        Me.gbxDocument.Controls.Add(Me.pnlWarehouse)
+        Me.gbxDocument.Controls.Add(Me.Label14)
+        Me.gbxDocument.Location = New System.Drawing.Point(12, 44)
+        Me.gbxDocument.Name = "gbxDocument"
+        Me.gbxDocument.Size = New System.Drawing.Size(867, 187)
+        Me.gbxDocument.TabIndex = 0
+        Me.gbxDocument.TabStop = False
+        Me.gbxDocument.Text = "Document"
+        'pnlSales
+        Me.pnlSales.Controls.Add(Me.lblCustTax)
+        Me.pnlSales.Controls.Add(Me.lblCustAddress)
+        Me.pnlSales.Controls.Add(Me.lblCustName)
+        Me.pnlSales.Controls.Add(Me.lblCustNo)
+        Me.pnlSales.Controls.Add(Me.btnLookupSales)
+        Me.pnlSales.Controls.Add(Me.Label3)
+        Me.pnlSales.Controls.Add(Me.txtSalesNo)
+        Me.pnlSales.Controls.Add(Me.lblSalesDesc)
+        Me.pnlSales.Controls.Add(Me.Label4)
+        Me.pnlSales.Location = New System.Drawing.Point(6, 89)
+        Me.pnlSales.Name = "pnlSales"
+        Me.pnlSales.Size = New System.Drawing.Size(500, 95)
+        Me.pnlSales.TabIndex = 2
+        'lblCustTax
+        Me.lblCustTax.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblCustTax.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCustTax.ForeColor = System.Drawing.Color.Black
+        Me.lblCustTax.Location = New System.Drawing.Point(100, 71)
+        Me.lblCustTax.Name = "lblCustTax"
+        Me.lblCustTax.Size = New System.Drawing.Size(373, 20)
+        Me.lblCustTax.TabIndex = 31
+        Me.lblCustTax.Text = "lblCustTax"
+        Me.lblCustTax.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'lblCustAddress
+        Me.lblCustAddress.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblCustAddress.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCustAddress.ForeColor = System.Drawing.Color.Black
+        Me.lblCustAddress.Location = New System.Drawing.Point(100, 49)
+        Me.lblCustAddress.Name = "lblCustAddress"
+        Me.lblCustAddress.Size = New System.Drawing.Size(373, 20)
+        Me.lblCustAddress.TabIndex = 30
+        Me.lblCustAddress.Text = "lblCustAddress"
+        Me.lblCustAddress.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'lblCustName
+        Me.lblCustName.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblCustName.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCustName.ForeColor = System.Drawing.Color.Black
+        Me.lblCustName.Location = New System.Drawing.Point(226, 27)
+        Me.lblCustName.Name = "lblCustName"
+        Me.lblCustName.Size = New System.Drawing.Size(247, 20)
+        Me.lblCustName.TabIndex = 29
+        Me.lblCustName.Text = "lblCustName"
+        Me.lblCustName.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'lblCustNo
+        Me.lblCustNo.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblCustNo.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCustNo.ForeColor = System.Drawing.Color.Black
+        Me.lblCustNo.Location = New System.Drawing.Point(100, 27)
+        Me.lblCustNo.Name = "lblCustNo"
+        Me.lblCustNo.Size = New System.Drawing.Size(124, 20)
+        Me.lblCustNo.TabIndex = 3
+        Me.lblCustNo.Text = "100000"
+        Me.lblCustNo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'btnLookupSales
+        Me.btnLookupSales.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnLookupSales.Image = My.Resources.Resources.Computer_System_48_16x16
+        Me.btnLookupSales.Location = New System.Drawing.Point(202, 2)
+        Me.btnLookupSales.Name = "btnLookupSales"
+        Me.btnLookupSales.Size = New System.Drawing.Size(22, 22)
+        Me.btnLookupSales.TabIndex = 27
+        Me.btnLookupSales.TabStop = False
+        Me.btnLookupSales.Visible = False
+        'Label3
+        Me.Label3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.ForeColor = System.Drawing.Color.Black
+        Me.Label3.Location = New System.Drawing.Point(3, 27)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(90, 16)
+        Me.Label3.TabIndex = 5
+        Me.Label3.Text = "Customer  :"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtSalesNo
+        Me.txtSalesNo.BackColor = System.Drawing.SystemColors.Control
+        Me.txtSalesNo.Location = New System.Drawing.Point(100, 3)
+        Me.txtSalesNo.MaxLength = 10
+        Me.txtSalesNo.Name = "txtSalesNo"
+        Me.txtSalesNo.ReadOnly = True
+        Me.txtSalesNo.Size = New System.Drawing.Size(100, 21)
+        Me.txtSalesNo.TabIndex = 0
+        Me.txtSalesNo.Text = "txtSalesNo"
+        'lblSalesDesc
+        Me.lblSalesDesc.BackColor = System.Drawing.SystemColors.Control
+        Me.lblSalesDesc.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblSalesDesc.Location = New System.Drawing.Point(226, 3)
+        Me.lblSalesDesc.Name = "lblSalesDesc"
+        Me.lblSalesDesc.Size = New System.Drawing.Size(247, 20)
+        Me.lblSalesDesc.TabIndex = 28
+        Me.lblSalesDesc.Text = "lblSalesDesc"
+        Me.lblSalesDesc.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'Label4
+        Me.Label4.Location = New System.Drawing.Point(12, 4)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(81, 16)
+        Me.Label4.TabIndex = 25
+        Me.Label4.Text = "Salesman :"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtShipTo
+        Me.txtShipTo.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtShipTo.Location = New System.Drawing.Point(568, 90)
+        Me.txtShipTo.MaxLength = 200
+        Me.txtShipTo.Multiline = True
+        Me.txtShipTo.Name = "txtShipTo"
+        Me.txtShipTo.Size = New System.Drawing.Size(292, 23)
+        Me.txtShipTo.TabIndex = 52
+        'Label17
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(513, 92)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(49, 13)
+        Me.Label17.TabIndex = 53
+        Me.Label17.Text = "Ship To :"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblExportStatus
+        Me.lblExportStatus.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblExportStatus.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblExportStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblExportStatus.ForeColor = System.Drawing.Color.Navy
+        Me.lblExportStatus.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblExportStatus.Location = New System.Drawing.Point(730, 36)
+        Me.lblExportStatus.Name = "lblExportStatus"
+        Me.lblExportStatus.Size = New System.Drawing.Size(130, 20)
+        Me.lblExportStatus.TabIndex = 51
+        Me.lblExportStatus.Text = "lblExportStatus"
+        Me.lblExportStatus.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'lbShipDate
+        Me.lbShipDate.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbShipDate.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbShipDate.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbShipDate.ForeColor = System.Drawing.Color.Black
+        Me.lbShipDate.Location = New System.Drawing.Point(730, 58)
+        Me.lbShipDate.Name = "lbShipDate"
+        Me.lbShipDate.Size = New System.Drawing.Size(130, 20)
+        Me.lbShipDate.TabIndex = 27
+        Me.lbShipDate.Text = "lbShipDate"
+        Me.lbShipDate.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'pnlRef
+        Me.pnlRef.Controls.Add(Me.dtDocDate)
+        Me.pnlRef.Controls.Add(Me.Label5)
+        Me.pnlRef.Controls.Add(Me.dtRefDocDate)
+        Me.pnlRef.Controls.Add(Me.lblDocNo)
+        Me.pnlRef.Controls.Add(Me.txtRefDocNo)
+        Me.pnlRef.Controls.Add(Me.Label2)
+        Me.pnlRef.Controls.Add(Me.btnLookupRefDocNo)
+        Me.pnlRef.Controls.Add(Me.Label11)
+        Me.pnlRef.Controls.Add(Me.Label13)
+        Me.pnlRef.Location = New System.Drawing.Point(6, 14)
+        Me.pnlRef.Name = "pnlRef"
+        Me.pnlRef.Size = New System.Drawing.Size(500, 52)
+        Me.pnlRef.TabIndex = 0
+        'dtDocDate
+        Me.dtDocDate.CustomFormat = "dd MMM yyyy"
+        Me.dtDocDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtDocDate.Location = New System.Drawing.Point(100, 26)
+        Me.dtDocDate.Name = "dtDocDate"
+        Me.dtDocDate.Size = New System.Drawing.Size(126, 21)
+        Me.dtDocDate.TabIndex = 29
+        'Label5
+        Me.Label5.Location = New System.Drawing.Point(4, 25)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(89, 20)
+        Me.Label5.TabIndex = 28
+        Me.Label5.Text = "Document Date :"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'dtRefDocDate
+        Me.dtRefDocDate.CustomFormat = "dd MMM yyyy"
+        Me.dtRefDocDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtRefDocDate.Location = New System.Drawing.Point(373, 26)
+        Me.dtRefDocDate.Name = "dtRefDocDate"
+        Me.dtRefDocDate.Size = New System.Drawing.Size(125, 21)
+        Me.dtRefDocDate.TabIndex = 47
+        'lblDocNo
+        Me.lblDocNo.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblDocNo.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblDocNo.ForeColor = System.Drawing.Color.Black
+        Me.lblDocNo.Location = New System.Drawing.Point(100, 3)
+        Me.lblDocNo.Name = "lblDocNo"
+        Me.lblDocNo.Size = New System.Drawing.Size(126, 20)
+        Me.lblDocNo.TabIndex = 27
+        Me.lblDocNo.Text = "lblDocNo"
+        Me.lblDocNo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'txtRefDocNo
+        Me.txtRefDocNo.Location = New System.Drawing.Point(373, 3)
+        Me.txtRefDocNo.MaxLength = 15
+        Me.txtRefDocNo.Name = "txtRefDocNo"
+        Me.txtRefDocNo.Size = New System.Drawing.Size(100, 21)
+        Me.txtRefDocNo.TabIndex = 0
+        Me.txtRefDocNo.Text = "txtRefDocNo"
+        'Label2
+        Me.Label2.Location = New System.Drawing.Point(8, 3)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(85, 20)
+        Me.Label2.TabIndex = 26
+        Me.Label2.Text = "Document No. :"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'btnLookupRefDocNo
+        Me.btnLookupRefDocNo.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnLookupRefDocNo.Image = My.Resources.Resources.Computer_System_48_16x16
+        Me.btnLookupRefDocNo.Location = New System.Drawing.Point(475, 2)
+        Me.btnLookupRefDocNo.Name = "btnLookupRefDocNo"
+        Me.btnLookupRefDocNo.Size = New System.Drawing.Size(22, 22)
+        Me.btnLookupRefDocNo.TabIndex = 39
+        Me.btnLookupRefDocNo.TabStop = False
+        'Label11
+        Me.Label11.Location = New System.Drawing.Point(226, 25)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(141, 20)
+        Me.Label11.TabIndex = 44
+        Me.Label11.Text = "Referent Document Date :"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label13
+        Me.Label13.Location = New System.Drawing.Point(224, 3)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(143, 20)
+        Me.Label13.TabIndex = 46
+        Me.Label13.Text = "Referent Document No. :"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label1
+        Me.Label1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label1.Location = New System.Drawing.Point(615, 14)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(109, 16)
+        Me.Label1.TabIndex = 47
+        Me.Label1.Text = "Document Status :"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblDocStatus
+        Me.lblDocStatus.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblDocStatus.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblDocStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblDocStatus.ForeColor = System.Drawing.Color.Navy
+        Me.lblDocStatus.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblDocStatus.Location = New System.Drawing.Point(730, 14)
+        Me.lblDocStatus.Name = "lblDocStatus"
+        Me.lblDocStatus.Size = New System.Drawing.Size(130, 20)
+        Me.lblDocStatus.TabIndex = 48
+        Me.lblDocStatus.Text = "lblDocStatus"
+        Me.lblDocStatus.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'txtNote
+        Me.txtNote.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtNote.Location = New System.Drawing.Point(556, 116)
+        Me.txtNote.MaxLength = 200
+        Me.txtNote.Multiline = True
+        Me.txtNote.Name = "txtNote"
+        Me.txtNote.Size = New System.Drawing.Size(304, 23)
+        Me.txtNote.TabIndex = 3
+        'Label27
+        Me.Label27.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label27.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label27.Location = New System.Drawing.Point(623, 60)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(100, 16)
+        Me.Label27.TabIndex = 26
+        Me.Label27.Text = "Shipped Date :"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label25
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(513, 118)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(37, 13)
+        Me.Label25.TabIndex = 42
+        Me.Label25.Text = "Note :"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'pnlWarehouse
+        Me.pnlWarehouse.Controls.Add(Me.Label7)
+        Me.pnlWarehouse.Controls.Add(Me.txtWarehouse)
+        Me.pnlWarehouse.Controls.Add(Me.btnLookupWarehouse)
+        Me.pnlWarehouse.Controls.Add(Me.lblWarehouse)
+        Me.pnlWarehouse.Location = New System.Drawing.Point(6, 64)
+        Me.pnlWarehouse.Name = "pnlWarehouse"
+        Me.pnlWarehouse.Size = New System.Drawing.Size(500, 26)
+        Me.pnlWarehouse.TabIndex = 1
+        'Label7
+        Me.Label7.Location = New System.Drawing.Point(12, 4)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(81, 16)
+        Me.Label7.TabIndex = 43
+        Me.Label7.Text = "Warehouse :"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'txtWarehouse
+        Me.txtWarehouse.BackColor = System.Drawing.SystemColors.Control
+        Me.txtWarehouse.Location = New System.Drawing.Point(100, 3)
+        Me.txtWarehouse.Name = "txtWarehouse"
+        Me.txtWarehouse.ReadOnly = True
+        Me.txtWarehouse.Size = New System.Drawing.Size(100, 21)
+        Me.txtWarehouse.TabIndex = 0
+        Me.txtWarehouse.Text = "txtWarehouse"
+        'btnLookupWarehouse
+        Me.btnLookupWarehouse.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnLookupWarehouse.Image = My.Resources.Resources.Computer_System_48_16x16
+        Me.btnLookupWarehouse.Location = New System.Drawing.Point(202, 2)
+        Me.btnLookupWarehouse.Name = "btnLookupWarehouse"
+        Me.btnLookupWarehouse.Size = New System.Drawing.Size(22, 22)
+        Me.btnLookupWarehouse.TabIndex = 42
+        Me.btnLookupWarehouse.TabStop = False
+        Me.btnLookupWarehouse.Visible = False
+        'lblWarehouse
+        Me.lblWarehouse.BackColor = System.Drawing.SystemColors.Control
+        Me.lblWarehouse.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblWarehouse.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblWarehouse.ForeColor = System.Drawing.Color.Black
+        Me.lblWarehouse.Location = New System.Drawing.Point(226, 3)
+        Me.lblWarehouse.Name = "lblWarehouse"
+        Me.lblWarehouse.Size = New System.Drawing.Size(247, 20)
+        Me.lblWarehouse.TabIndex = 41
+        Me.lblWarehouse.Text = "lblWarehouse"
+        Me.lblWarehouse.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'Label14
+        Me.Label14.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label14.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label14.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label14.Location = New System.Drawing.Point(615, 36)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(109, 16)
+        Me.Label14.TabIndex = 50
+        Me.Label14.Text = "Export Status :"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'btnChangeStatus
+        Me.btnChangeStatus.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnChangeStatus.Enabled = False
+        Me.btnChangeStatus.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnChangeStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.btnChangeStatus.Location = New System.Drawing.Point(889, 137)
+        Me.btnChangeStatus.Name = "btnChangeStatus"
+        Me.btnChangeStatus.Size = New System.Drawing.Size(130, 28)
+        Me.btnChangeStatus.TabIndex = 49
+        Me.btnChangeStatus.Text = "Change Status D => N"
+        Me.btnChangeStatus.UseVisualStyleBackColor = True
+        Me.btnChangeStatus.Visible = False
+        'DetailGrid
+        Me.DetailGrid.AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
+        Me.DetailGrid.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.DetailGrid.BackColor = System.Drawing.Color.LightYellow
+        Me.DetailGrid.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.Light3D
+        Me.DetailGrid.ColumnInfo = resources.GetString("DetailGrid.ColumnInfo")
+        Me.DetailGrid.FocusRect = C1.Win.C1FlexGrid.FocusRectEnum.None
+        Me.DetailGrid.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.DetailGrid.Location = New System.Drawing.Point(12, 306)
+        Me.DetailGrid.Name = "DetailGrid"
+        Me.DetailGrid.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Row
+        Me.DetailGrid.Size = New System.Drawing.Size(1060, 91)
+        Me.DetailGrid.Styles = New C1.Win.C1FlexGrid.CellStyleCollection(resources.GetString("DetailGrid.Styles"))
+        Me.DetailGrid.TabIndex = 2
+        'lblLastModified
+        Me.lblLastModified.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.lblLastModified.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblLastModified.Enabled = False
+        Me.lblLastModified.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblLastModified.ForeColor = System.Drawing.Color.Green
+        Me.lblLastModified.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblLastModified.Location = New System.Drawing.Point(12, 434)
+        Me.lblLastModified.Name = "lblLastModified"
+        Me.lblLastModified.Size = New System.Drawing.Size(166, 23)
+        Me.lblLastModified.TabIndex = 55
+        Me.lblLastModified.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblLastModified.Visible = False
+        'Panel1
+        Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.Controls.Add(Me.lbTotalVolume)
+        Me.Panel1.Controls.Add(Me.lbTotalCurrentVolume)
+        Me.Panel1.Controls.Add(Me.Label20)
+        Me.Panel1.Controls.Add(Me.lbTotalRequisVolume)
+        Me.Panel1.Controls.Add(Me.lbTotalRequisWeight)
+        Me.Panel1.Controls.Add(Me.lbTotalWeight)
+        Me.Panel1.Controls.Add(Me.Label24)
+        Me.Panel1.Controls.Add(Me.lbTotalCurrentWeight)
+        Me.Panel1.Controls.Add(Me.Label22)
+        Me.Panel1.Controls.Add(Me.Label21)
+        Me.Panel1.Controls.Add(Me.Label26)
+        Me.Panel1.Location = New System.Drawing.Point(304, 428)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(433, 70)
+        Me.Panel1.TabIndex = 56
+        Me.Panel1.Visible = False
+        'lbTotalVolume
+        Me.lbTotalVolume.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalVolume.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalVolume.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalVolume.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalVolume.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalVolume.Location = New System.Drawing.Point(313, 19)
+        Me.lbTotalVolume.Name = "lbTotalVolume"
+        Me.lbTotalVolume.Size = New System.Drawing.Size(117, 23)
+        Me.lbTotalVolume.TabIndex = 15
+        Me.lbTotalVolume.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lbTotalCurrentVolume
+        Me.lbTotalCurrentVolume.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalCurrentVolume.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalCurrentVolume.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalCurrentVolume.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalCurrentVolume.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalCurrentVolume.Location = New System.Drawing.Point(119, 19)
+        Me.lbTotalCurrentVolume.Name = "lbTotalCurrentVolume"
+        Me.lbTotalCurrentVolume.Size = New System.Drawing.Size(94, 23)
+        Me.lbTotalCurrentVolume.TabIndex = 17
+        Me.lbTotalCurrentVolume.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label20
+        Me.Label20.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label20.AutoSize = True
+        Me.Label20.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label20.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label20.Location = New System.Drawing.Point(38, 24)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(75, 13)
+        Me.Label20.TabIndex = 16
+        Me.Label20.Text = "Total Volume :"
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lbTotalRequisVolume
+        Me.lbTotalRequisVolume.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalRequisVolume.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalRequisVolume.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalRequisVolume.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalRequisVolume.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalRequisVolume.Location = New System.Drawing.Point(216, 19)
+        Me.lbTotalRequisVolume.Name = "lbTotalRequisVolume"
+        Me.lbTotalRequisVolume.Size = New System.Drawing.Size(94, 23)
+        Me.lbTotalRequisVolume.TabIndex = 19
+        Me.lbTotalRequisVolume.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lbTotalRequisWeight
+        Me.lbTotalRequisWeight.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalRequisWeight.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalRequisWeight.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalRequisWeight.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalRequisWeight.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalRequisWeight.Location = New System.Drawing.Point(216, 44)
+        Me.lbTotalRequisWeight.Name = "lbTotalRequisWeight"
+        Me.lbTotalRequisWeight.Size = New System.Drawing.Size(94, 23)
+        Me.lbTotalRequisWeight.TabIndex = 25
+        Me.lbTotalRequisWeight.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lbTotalWeight
+        Me.lbTotalWeight.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalWeight.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalWeight.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalWeight.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalWeight.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalWeight.Location = New System.Drawing.Point(313, 44)
+        Me.lbTotalWeight.Name = "lbTotalWeight"
+        Me.lbTotalWeight.Size = New System.Drawing.Size(117, 23)
+        Me.lbTotalWeight.TabIndex = 21
+        Me.lbTotalWeight.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label24
+        Me.Label24.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label24.AutoSize = True
+        Me.Label24.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label24.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label24.Location = New System.Drawing.Point(38, 49)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(75, 13)
+        Me.Label24.TabIndex = 22
+        Me.Label24.Text = "Total Weight :"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lbTotalCurrentWeight
+        Me.lbTotalCurrentWeight.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lbTotalCurrentWeight.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbTotalCurrentWeight.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lbTotalCurrentWeight.ForeColor = System.Drawing.Color.Navy
+        Me.lbTotalCurrentWeight.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lbTotalCurrentWeight.Location = New System.Drawing.Point(119, 44)
+        Me.lbTotalCurrentWeight.Name = "lbTotalCurrentWeight"
+        Me.lbTotalCurrentWeight.Size = New System.Drawing.Size(94, 23)
+        Me.lbTotalCurrentWeight.TabIndex = 23
+        Me.lbTotalCurrentWeight.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label22
+        Me.Label22.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label22.AutoSize = True
+        Me.Label22.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label22.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label22.Location = New System.Drawing.Point(343, 4)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(63, 13)
+        Me.Label22.TabIndex = 28
+        Me.Label22.Text = "Grand Total"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label21
+        Me.Label21.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label21.AutoSize = True
+        Me.Label21.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label21.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label21.Location = New System.Drawing.Point(144, 4)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(42, 13)
+        Me.Label21.TabIndex = 27
+        Me.Label21.Text = "On Van"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label26
+        Me.Label26.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label26.AutoSize = True
+        Me.Label26.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label26.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label26.Location = New System.Drawing.Point(237, 4)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(48, 13)
+        Me.Label26.TabIndex = 26
+        Me.Label26.Text = "Transfer"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Timer1
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 500
+        'Label30
+        Me.Label30.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label30.Location = New System.Drawing.Point(11, 56)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(136, 18)
+        Me.Label30.TabIndex = 77
+        Me.Label30.Text = "Total Including VAT :"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label29
+        Me.Label29.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label29.Location = New System.Drawing.Point(18, 38)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(129, 18)
+        Me.Label29.TabIndex = 76
+        Me.Label29.Text = "Manual discount :"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label28
+        Me.Label28.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label28.ForeColor = System.Drawing.Color.Black
+        Me.Label28.Location = New System.Drawing.Point(26, 20)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(121, 18)
+        Me.Label28.TabIndex = 75
+        Me.Label28.Text = "Bill Discount :"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblBillDisc
+        Me.lblBillDisc.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblBillDisc.ForeColor = System.Drawing.Color.Black
+        Me.lblBillDisc.Location = New System.Drawing.Point(160, 20)
+        Me.lblBillDisc.Name = "lblBillDisc"
+        Me.lblBillDisc.Size = New System.Drawing.Size(96, 18)
+        Me.lblBillDisc.TabIndex = 68
+        Me.lblBillDisc.Text = "0.00"
+        Me.lblBillDisc.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblSubTotal
+        Me.lblSubTotal.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblSubTotal.ForeColor = System.Drawing.Color.Black
+        Me.lblSubTotal.Location = New System.Drawing.Point(160, 2)
+        Me.lblSubTotal.Name = "lblSubTotal"
+        Me.lblSubTotal.Size = New System.Drawing.Size(96, 18)
+        Me.lblSubTotal.TabIndex = 69
+        Me.lblSubTotal.Text = "0,000,000.00"
+        Me.lblSubTotal.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label23
+        Me.Label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label23.ForeColor = System.Drawing.Color.Black
+        Me.Label23.Location = New System.Drawing.Point(28, 2)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(119, 18)
+        Me.Label23.TabIndex = 70
+        Me.Label23.Text = "Sub Total :"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblNetTotal
+        Me.lblNetTotal.BackColor = System.Drawing.SystemColors.Control
+        Me.lblNetTotal.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblNetTotal.ForeColor = System.Drawing.Color.Black
+        Me.lblNetTotal.Location = New System.Drawing.Point(160, 56)
+        Me.lblNetTotal.Name = "lblNetTotal"
+        Me.lblNetTotal.Size = New System.Drawing.Size(96, 18)
+        Me.lblNetTotal.TabIndex = 71
+        Me.lblNetTotal.Text = "0,000,000.00"
+        Me.lblNetTotal.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'lblManualDisc
+        Me.lblManualDisc.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblManualDisc.ForeColor = System.Drawing.Color.Black
+        Me.lblManualDisc.Location = New System.Drawing.Point(160, 38)
+        Me.lblManualDisc.Name = "lblManualDisc"
+        Me.lblManualDisc.Size = New System.Drawing.Size(96, 18)
+        Me.lblManualDisc.TabIndex = 74
+        Me.lblManualDisc.Text = "0.00"
+        Me.lblManualDisc.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Panel2
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label30)
+        Me.Panel2.Controls.Add(Me.lblSubTotal)
+        Me.Panel2.Controls.Add(Me.Label29)
+        Me.Panel2.Controls.Add(Me.lblManualDisc)
+        Me.Panel2.Controls.Add(Me.Label28)
+        Me.Panel2.Controls.Add(Me.lblNetTotal)
+        Me.Panel2.Controls.Add(Me.Label23)
+        Me.Panel2.Controls.Add(Me.lblBillDisc)
+        Me.Panel2.Location = New System.Drawing.Point(797, 403)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(275, 104)
+        Me.Panel2.TabIndex = 58
+        'gbProduct
+        Me.gbProduct.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.gbProduct.Controls.Add(Me.chbIsFree)
+        Me.gbProduct.Controls.Add(Me.lblPendingQty)
+        Me.gbProduct.Controls.Add(Me.Label18)
+        Me.gbProduct.Controls.Add(Me.lblDeliveredQty)
+        Me.gbProduct.Controls.Add(Me.Label16)
+        Me.gbProduct.Controls.Add(Me.lblRequestAll)
+        Me.gbProduct.Controls.Add(Me.Label31)
+        Me.gbProduct.Controls.Add(Me.lblBookedQty)
+        Me.gbProduct.Controls.Add(Me.lblSeq)
+        Me.gbProduct.Controls.Add(Me.txtItemCode)
+        Me.gbProduct.Controls.Add(Me.btnLookupItem)
+        Me.gbProduct.Controls.Add(Me.lbItemDesc)
+        Me.gbProduct.Controls.Add(Me.lblWHStock)
+        Me.gbProduct.Controls.Add(Me.txtQty)
+        Me.gbProduct.Controls.Add(Me.lbPrice)
+        Me.gbProduct.Controls.Add(Me.ComboUnit)
+        Me.gbProduct.Controls.Add(Me.btnAddItem)
+        Me.gbProduct.Controls.Add(Me.Label15)
+        Me.gbProduct.Controls.Add(Me.Label6)
+        Me.gbProduct.Controls.Add(Me.Label12)
+        Me.gbProduct.Controls.Add(Me.Label8)
+        Me.gbProduct.Controls.Add(Me.Label10)
+        Me.gbProduct.Controls.Add(Me.Label9)
+        Me.gbProduct.Controls.Add(Me.Label32)
+        Me.gbProduct.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.gbProduct.Location = New System.Drawing.Point(12, 234)
+        Me.gbProduct.Name = "gbProduct"
+        Me.gbProduct.Size = New System.Drawing.Size(1060, 66)
+        Me.gbProduct.TabIndex = 59
+        Me.gbProduct.TabStop = False
+        Me.gbProduct.Text = "Product Information"
+        'chbIsFree
+        Me.chbIsFree.AutoSize = True
+        Me.chbIsFree.Enabled = False
+        Me.chbIsFree.Location = New System.Drawing.Point(552, 32)
+        Me.chbIsFree.Name = "chbIsFree"
+        Me.chbIsFree.Size = New System.Drawing.Size(48, 17)
+        Me.chbIsFree.TabIndex = 35
+        Me.chbIsFree.Text = "Free"
+        Me.chbIsFree.UseVisualStyleBackColor = True
+        'lblPendingQty
+        Me.lblPendingQty.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblPendingQty.Location = New System.Drawing.Point(675, 69)
+        Me.lblPendingQty.Name = "lblPendingQty"
+        Me.lblPendingQty.Size = New System.Drawing.Size(157, 20)
+        Me.lblPendingQty.TabIndex = 33
+        Me.lblPendingQty.Text = "lblPendingQty"
+        Me.lblPendingQty.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblPendingQty.Visible = False
+        'Label18
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(678, 53)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(90, 13)
+        Me.Label18.TabIndex = 34
+        Me.Label18.Text = "Pending Quantity"
+        Me.Label18.Visible = False
+        'lblDeliveredQty
+        Me.lblDeliveredQty.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblDeliveredQty.Location = New System.Drawing.Point(510, 69)
+        Me.lblDeliveredQty.Name = "lblDeliveredQty"
+        Me.lblDeliveredQty.Size = New System.Drawing.Size(157, 20)
+        Me.lblDeliveredQty.TabIndex = 31
+        Me.lblDeliveredQty.Text = "lblDeliveredQty"
+        Me.lblDeliveredQty.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblDeliveredQty.Visible = False
+        'Label16
+        Me.Label16.AutoSize = True
+        Me.Label16.Location = New System.Drawing.Point(513, 53)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(97, 13)
+        Me.Label16.TabIndex = 32
+        Me.Label16.Text = "Delivered Quantity"
+        Me.Label16.Visible = False
+        'lblRequestAll
+        Me.lblRequestAll.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblRequestAll.Location = New System.Drawing.Point(181, 69)
+        Me.lblRequestAll.Name = "lblRequestAll"
+        Me.lblRequestAll.Size = New System.Drawing.Size(157, 20)
+        Me.lblRequestAll.TabIndex = 29
+        Me.lblRequestAll.Text = "lblRequestAll"
+        Me.lblRequestAll.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblRequestAll.Visible = False
+        'Label31
+        Me.Label31.AutoSize = True
+        Me.Label31.Location = New System.Drawing.Point(184, 53)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(101, 13)
+        Me.Label31.TabIndex = 30
+        Me.Label31.Text = "All Booked Quantity"
+        Me.Label31.Visible = False
+        'lblBookedQty
+        Me.lblBookedQty.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblBookedQty.Location = New System.Drawing.Point(345, 69)
+        Me.lblBookedQty.Name = "lblBookedQty"
+        Me.lblBookedQty.Size = New System.Drawing.Size(157, 20)
+        Me.lblBookedQty.TabIndex = 27
+        Me.lblBookedQty.Text = "lblBookedQty"
+        Me.lblBookedQty.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblBookedQty.Visible = False
+        'lblSeq
+        Me.lblSeq.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblSeq.Location = New System.Drawing.Point(6, 30)
+        Me.lblSeq.Name = "lblSeq"
+        Me.lblSeq.Size = New System.Drawing.Size(26, 20)
+        Me.lblSeq.TabIndex = 0
+        Me.lblSeq.Text = "lblSeq"
+        Me.lblSeq.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'txtItemCode
+        Me.txtItemCode.BackColor = System.Drawing.SystemColors.Control
+        Me.txtItemCode.Location = New System.Drawing.Point(35, 30)
+        Me.txtItemCode.MaxLength = 16
+        Me.txtItemCode.Name = "txtItemCode"
+        Me.txtItemCode.Size = New System.Drawing.Size(100, 21)
+        Me.txtItemCode.TabIndex = 0
+        Me.txtItemCode.Text = "txtItemCode"
+        'btnLookupItem
+        Me.btnLookupItem.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnLookupItem.Image = My.Resources.Resources.Computer_System_48_16x16
+        Me.btnLookupItem.Location = New System.Drawing.Point(136, 29)
+        Me.btnLookupItem.Name = "btnLookupItem"
+        Me.btnLookupItem.Size = New System.Drawing.Size(22, 22)
+        Me.btnLookupItem.TabIndex = 3
+        Me.btnLookupItem.TabStop = False
+        Me.btnLookupItem.Visible = False
+        'lbItemDesc
+        Me.lbItemDesc.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbItemDesc.Location = New System.Drawing.Point(159, 30)
+        Me.lbItemDesc.Name = "lbItemDesc"
+        Me.lbItemDesc.Size = New System.Drawing.Size(441, 20)
+        Me.lbItemDesc.TabIndex = 5
+        Me.lbItemDesc.Text = "lbItemDesc"
+        Me.lbItemDesc.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'lblWHStock
+        Me.lblWHStock.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblWHStock.Location = New System.Drawing.Point(17, 69)
+        Me.lblWHStock.Name = "lblWHStock"
+        Me.lblWHStock.Size = New System.Drawing.Size(157, 20)
+        Me.lblWHStock.TabIndex = 7
+        Me.lblWHStock.Text = "lblWHStock"
+        Me.lblWHStock.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblWHStock.Visible = False
+        'txtQty
+        Me.txtQty.BackColor = System.Drawing.Color.White
+        Me.txtQty.Location = New System.Drawing.Point(606, 30)
+        Me.txtQty.MaxLength = 8
+        Me.txtQty.Name = "txtQty"
+        Me.txtQty.Size = New System.Drawing.Size(58, 21)
+        Me.txtQty.TabIndex = 1
+        Me.txtQty.Text = "0000.000"
+        Me.txtQty.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        'lbPrice
+        Me.lbPrice.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbPrice.Location = New System.Drawing.Point(759, 30)
+        Me.lbPrice.Name = "lbPrice"
+        Me.lbPrice.Size = New System.Drawing.Size(75, 20)
+        Me.lbPrice.TabIndex = 15
+        Me.lbPrice.Text = "lbPrice"
+        Me.lbPrice.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'ComboUnit
+        Me.ComboUnit.BackColor = System.Drawing.SystemColors.Control
+        Me.ComboUnit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboUnit.Enabled = False
+        Me.ComboUnit.FormattingEnabled = True
+        Me.ComboUnit.Location = New System.Drawing.Point(670, 30)
+        Me.ComboUnit.Name = "ComboUnit"
+        Me.ComboUnit.Size = New System.Drawing.Size(83, 21)
+        Me.ComboUnit.TabIndex = 2
+        'btnAddItem
+        Me.btnAddItem.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnAddItem.Location = New System.Drawing.Point(839, 25)
+        Me.btnAddItem.Name = "btnAddItem"
+        Me.btnAddItem.Size = New System.Drawing.Size(100, 30)
+        Me.btnAddItem.TabIndex = 3
+        Me.btnAddItem.Text = "Add Item"
+        'Label15
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(759, 14)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(75, 13)
+        Me.Label15.TabIndex = 14
+        Me.Label15.Text = "Price"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'Label6
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(670, 14)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(83, 13)
+        Me.Label6.TabIndex = 12
+        Me.Label6.Text = "Unit"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        'Label12
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.Location = New System.Drawing.Point(610, 14)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(54, 13)
+        Me.Label12.TabIndex = 10
+        Me.Label12.Text = "Deliver"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        'Label8
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(16, 53)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(107, 13)
+        Me.Label8.TabIndex = 6
+        Me.Label8.Text = "Warehouse Quantity"
+        Me.Label8.Visible = False
+        'Label10
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(162, 14)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(60, 13)
+        Me.Label10.TabIndex = 4
+        Me.Label10.Text = "Description"
+        'Label9
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(39, 14)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(57, 13)
+        Me.Label9.TabIndex = 1
+        Me.Label9.Text = "Item Code"
+        'Label32
+        Me.Label32.AutoSize = True
+        Me.Label32.Location = New System.Drawing.Point(348, 53)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(87, 13)
+        Me.Label32.TabIndex = 28
+        Me.Label32.Text = "Booked Quantity"
+        Me.Label32.Visible = False
+        'btnDeleteItem
+        Me.btnDeleteItem.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnDeleteItem.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnDeleteItem.Location = New System.Drawing.Point(98, 460)
+        Me.btnDeleteItem.Name = "btnDeleteItem"
+        Me.btnDeleteItem.Size = New System.Drawing.Size(80, 30)
+        Me.btnDeleteItem.TabIndex = 61
+        Me.btnDeleteItem.TabStop = False
+        Me.btnDeleteItem.Text = "Delete Item"
+        'btnEditItem
+        Me.btnEditItem.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnEditItem.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnEditItem.Location = New System.Drawing.Point(12, 460)
+        Me.btnEditItem.Name = "btnEditItem"
+        Me.btnEditItem.Size = New System.Drawing.Size(80, 30)
+        Me.btnEditItem.TabIndex = 60
+        Me.btnEditItem.TabStop = False
+        Me.btnEditItem.Text = "Edit Item"
+        'Button_OB_View
+        Me.Button_OB_View.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button_OB_View.BackColor = System.Drawing.Color.Green
+        Me.Button_OB_View.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Button_OB_View.ForeColor = System.Drawing.Color.White
+        Me.Button_OB_View.Location = New System.Drawing.Point(885, 58)
+        Me.Button_OB_View.Name = "Button_OB_View"
+        Me.Button_OB_View.Size = New System.Drawing.Size(187, 40)
+        Me.Button_OB_View.TabIndex = 62
+        Me.Button_OB_View.Text = "Referent Document View"
+        Me.Button_OB_View.UseVisualStyleBackColor = False
+        'btnApproved
+        Me.btnApproved.BackColor = System.Drawing.Color.OrangeRed
+        Me.btnApproved.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnApproved.ForeColor = System.Drawing.Color.White
+        Me.btnApproved.Location = New System.Drawing.Point(318, 12)
+        Me.btnApproved.Name = "btnApproved"
+        Me.btnApproved.Size = New System.Drawing.Size(100, 30)
+        Me.btnApproved.TabIndex = 64
+        Me.btnApproved.TabStop = False
+        Me.btnApproved.Text = "Approved"
+        Me.btnApproved.UseVisualStyleBackColor = False
+        'chkIR_Approved
+        Me.chkIR_Approved.AutoSize = True
+        Me.chkIR_Approved.BackColor = System.Drawing.Color.Blue
+        Me.chkIR_Approved.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chkIR_Approved.ForeColor = System.Drawing.Color.White
+        Me.chkIR_Approved.Location = New System.Drawing.Point(431, 13)
+        Me.chkIR_Approved.Name = "chkIR_Approved"
+        Me.chkIR_Approved.Size = New System.Drawing.Size(109, 20)
+        Me.chkIR_Approved.TabIndex = 65
+        Me.chkIR_Approved.Text = "IR Approved"
+        Me.chkIR_Approved.UseVisualStyleBackColor = False
+        Me.chkIR_Approved.Visible = False
+        'chbTemporaryBill
+        Me.chbTemporaryBill.AutoSize = True
+        Me.chbTemporaryBill.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chbTemporaryBill.Enabled = False
+        Me.chbTemporaryBill.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chbTemporaryBill.Location = New System.Drawing.Point(580, 12)
+        Me.chbTemporaryBill.Name = "chbTemporaryBill"
+        Me.chbTemporaryBill.Size = New System.Drawing.Size(141, 20)
+        Me.chbTemporaryBill.TabIndex = 66
+        Me.chbTemporaryBill.Text = "for Temporary Bill"
+        Me.chbTemporaryBill.UseVisualStyleBackColor = False
+        'pnlDirectShip
+        Me.pnlDirectShip.Controls.Add(Me.chbShipByCustomer)
+        Me.pnlDirectShip.Location = New System.Drawing.Point(742, 11)
+        Me.pnlDirectShip.Name = "pnlDirectShip"
+        Me.pnlDirectShip.Size = New System.Drawing.Size(150, 31)
+        Me.pnlDirectShip.TabIndex = 73
+        'chbShipByCustomer
+        Me.chbShipByCustomer.AutoSize = True
+        Me.chbShipByCustomer.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chbShipByCustomer.ForeColor = System.Drawing.Color.Red
+        Me.chbShipByCustomer.Location = New System.Drawing.Point(3, 3)
+        Me.chbShipByCustomer.Name = "chbShipByCustomer"
+        Me.chbShipByCustomer.Size = New System.Drawing.Size(126, 18)
+        Me.chbShipByCustomer.TabIndex = 0
+        Me.chbShipByCustomer.Text = "ลูกค้ามารับของเอง"
+        Me.chbShipByCustomer.UseVisualStyleBackColor = True
+        'frmCreateFromOrderBooking
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1084, 511)
+        Me.Controls.Add(Me.pnlDirectShip)
+        Me.Controls.Add(Me.chbTemporaryBill)
+        Me.Controls.Add(Me.gbxDocument)
+        Me.Controls.Add(Me.chkIR_Approved)
+        Me.Controls.Add(Me.btnApproved)
+        Me.Controls.Add(Me.Button_OB_View)
+        Me.Controls.Add(Me.btnDeleteItem)
+        Me.Controls.Add(Me.btnEditItem)
+        Me.Controls.Add(Me.btnChangeStatus)
+        Me.Controls.Add(Me.gbProduct)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.lblLastModified)
+        Me.Controls.Add(Me.DetailGrid)
+        Me.Controls.Add(Me.XpCaption1)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmCreateFromOrderBooking"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Maintain Invoice From Order Booking"
+        Me.gbxDocument.ResumeLayout(False)
+        Me.gbxDocument.PerformLayout()
+        Me.pnlSales.ResumeLayout(False)
+        Me.pnlSales.PerformLayout()
+        Me.pnlRef.ResumeLayout(False)
+        Me.pnlRef.PerformLayout()
+        Me.pnlWarehouse.ResumeLayout(False)
+        Me.pnlWarehouse.PerformLayout()
+        CType(Me.DetailGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.gbProduct.ResumeLayout(False)
+        Me.gbProduct.PerformLayout()
+        Me.pnlDirectShip.ResumeLayout(False)
+        Me.pnlDirectShip.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

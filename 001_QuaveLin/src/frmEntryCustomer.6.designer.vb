@@ -1,0 +1,6 @@
+Partial Class frmEntryCustomer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ColEndDate As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class

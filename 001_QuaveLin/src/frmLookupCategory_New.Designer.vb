@@ -1,0 +1,180 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmLookupCategory_New
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLookupCategory_New))
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.chkbAll = New System.Windows.Forms.CheckBox()
+        Me.btnSelect = New System.Windows.Forms.Button()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.dgvLookUp = New System.Windows.Forms.DataGridView()
+        Me.ColSeq = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.ColCategoryCode = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.ColCategoryName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.XpCaption1 = New SteepValley.Windows.Forms.XPCaption()
+        Me.Panel1.SuspendLayout()
+        CType(Me.dgvLookUp, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.Controls.Add(Me.chkbAll)
+        Me.Panel1.Controls.Add(Me.btnSelect)
+        Me.Panel1.Controls.Add(Me.btnCancel)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 321)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(334, 50)
+        Me.Panel1.TabIndex = 71
+        '
+        'chkbAll
+        '
+        Me.chkbAll.AutoSize = True
+        Me.chkbAll.Checked = True
+        Me.chkbAll.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkbAll.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chkbAll.Location = New System.Drawing.Point(3, 5)
+        Me.chkbAll.Name = "chkbAll"
+        Me.chkbAll.Size = New System.Drawing.Size(41, 18)
+        Me.chkbAll.TabIndex = 62
+        Me.chkbAll.Text = "ALL"
+        Me.chkbAll.UseVisualStyleBackColor = True
+        '
+        'btnSelect
+        '
+        Me.btnSelect.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnSelect.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.btnSelect.Image = CType(resources.GetObject("btnSelect.Image"), System.Drawing.Image)
+        Me.btnSelect.Location = New System.Drawing.Point(123, 5)
+        Me.btnSelect.Name = "btnSelect"
+        Me.btnSelect.Size = New System.Drawing.Size(100, 40)
+        Me.btnSelect.TabIndex = 1
+        Me.btnSelect.Text = "OK"
+        Me.btnSelect.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnSelect.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.btnCancel.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.btnCancel.Image = CType(resources.GetObject("btnCancel.Image"), System.Drawing.Image)
+        Me.btnCancel.Location = New System.Drawing.Point(229, 5)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(100, 40)
+        Me.btnCancel.TabIndex = 0
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'dgvLookUp
+        '
+        Me.dgvLookUp.AllowUserToAddRows = False
+        Me.dgvLookUp.AllowUserToDeleteRows = False
+        Me.dgvLookUp.AllowUserToResizeRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.dgvLookUp.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgvLookUp.BackgroundColor = System.Drawing.Color.Linen
+        Me.dgvLookUp.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvLookUp.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColSeq, Me.ColCategoryCode, Me.ColCategoryName})
+        Me.dgvLookUp.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.dgvLookUp.Location = New System.Drawing.Point(0, 36)
+        Me.dgvLookUp.MultiSelect = False
+        Me.dgvLookUp.Name = "dgvLookUp"
+        Me.dgvLookUp.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.dgvLookUp.RowHeadersVisible = False
+        Me.dgvLookUp.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.dgvLookUp.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgvLookUp.Size = New System.Drawing.Size(334, 285)
+        Me.dgvLookUp.TabIndex = 72
+        Me.dgvLookUp.TabStop = False
+        '
+        'ColSeq
+        '
+        Me.ColSeq.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.ColSeq.HeaderText = "#"
+        Me.ColSeq.Name = "ColSeq"
+        Me.ColSeq.Width = 30
+        '
+        'ColCategoryCode
+        '
+        Me.ColCategoryCode.DataPropertyName = "CategoryCode"
+        Me.ColCategoryCode.HeaderText = "Category Code"
+        Me.ColCategoryCode.Name = "ColCategoryCode"
+        Me.ColCategoryCode.ReadOnly = True
+        Me.ColCategoryCode.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.ColCategoryCode.Width = 104
+        '
+        'ColCategoryName
+        '
+        Me.ColCategoryName.DataPropertyName = "CategoryName"
+        Me.ColCategoryName.HeaderText = "Description"
+        Me.ColCategoryName.Name = "ColCategoryName"
+        Me.ColCategoryName.ReadOnly = True
+        Me.ColCategoryName.Width = 180
+        '
+        'XpCaption1
+        '
+        Me.XpCaption1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.XpCaption1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.XpCaption1.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.XpCaption1.Location = New System.Drawing.Point(0, 0)
+        Me.XpCaption1.Name = "XpCaption1"
+        Me.XpCaption1.Size = New System.Drawing.Size(334, 30)
+        Me.XpCaption1.TabIndex = 73
+        Me.XpCaption1.Text = "Lookup - Category"
+        '
+        'frmLookupCategory_New
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(334, 371)
+        Me.Controls.Add(Me.XpCaption1)
+        Me.Controls.Add(Me.dgvLookUp)
+        Me.Controls.Add(Me.Panel1)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmLookupCategory_New"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        CType(Me.dgvLookUp, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents chkbAll As System.Windows.Forms.CheckBox
+    Friend WithEvents btnSelect As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents dgvLookUp As System.Windows.Forms.DataGridView
+    Friend WithEvents ColSeq As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ColCategoryCode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColCategoryName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents XpCaption1 As SteepValley.Windows.Forms.XPCaption
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmMDIMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents MainMenuImportExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSetPath As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportMasterSQL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuExportTransSQL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportMasterText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuExportTransText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuReceiveHeadOffice As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MainMenuMasterData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCompany As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuBranch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuVan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuEmployee As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPosition As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEmployee As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuCustomer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuShopType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuRegion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuArea As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProvince As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAmphur As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCustomer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTripGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuClass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCategory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuUnit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuRefundType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuReason As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuBank As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSurvey As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuExpense As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuActivity As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCoupon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MainMenuSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTripSchedule As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSalesTarget As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGenerateCallCard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuBroadCast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCreateMessage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuClearMessage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuPromotion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGroupOfPromotion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiscountByItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiscountByGroup As System.Windows.Forms.ToolStripMenuItem
+End Class

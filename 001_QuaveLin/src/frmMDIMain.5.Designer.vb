@@ -1,0 +1,51 @@
+Partial Class frmMDIMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuTransferToVan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuReturnFromVan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTransferBetweenVan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSupplier As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWarehouse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuStockWarehouse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportExcel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents C1OutPageInventory As C1.Win.C1Command.C1OutPage
+    Friend WithEvents C1ToolBar5 As C1.Win.C1Command.C1ToolBar
+    Friend WithEvents C1CommandLink1 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdRFS As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink2 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdRTS As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink3 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdTTV As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink4 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdRFV As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink5 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdTBV As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink6 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents c1cmdStockOnWarehouse As C1.Win.C1Command.C1Command
+    Friend WithEvents menuRptSynchronize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuRange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAttribute As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuBudget As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdjustStock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tssMelveRo As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuEndDaily As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFreeSpecialTarget As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuRewardProm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuViewAccumulate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuExchangeReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents childmenuFreeSPReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuUpdateCustomerGPS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCustomerLocation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPCInformation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuToNonVisit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMustSellProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuPromotionPriceList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuViewPriceRequest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCompanyAccount As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmPromStep
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtGLAccount4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGLAccount3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGLAccount2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGLAccount1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGLAccount As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents LbTotalUnit As System.Windows.Forms.Label
+    Friend WithEvents lblBigUnit As System.Windows.Forms.Label
+    Friend WithEvents ComboBreakQtyUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelUnit As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxFreeItem As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboFreeUnit2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbFreeItemDesc2 As System.Windows.Forms.Label
+    Friend WithEvents btnLookupFreeItem2 As System.Windows.Forms.Button
+    Friend WithEvents txtFreeItem2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFreeQty2 As System.Windows.Forms.TextBox
+    Friend WithEvents ComboFreeUnit1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lbFreeItemDesc1 As System.Windows.Forms.Label
+    Friend WithEvents btnLookupFreeItem1 As System.Windows.Forms.Button
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtFreeQty1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents ComboFreeUnit3 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbFreeItemDesc3 As System.Windows.Forms.Label
+    Friend WithEvents btnLookupFreeItem3 As System.Windows.Forms.Button
+    Friend WithEvents txtFreeItem3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFreeQty3 As System.Windows.Forms.TextBox
+    Friend WithEvents ComboFreeUnit4 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbFreeItemDesc4 As System.Windows.Forms.Label
+    Friend WithEvents btnLookupFreeItem4 As System.Windows.Forms.Button
+    Friend WithEvents txtFreeItem4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFreeQty4 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupDiscount As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupPoint As System.Windows.Forms.GroupBox
+    Friend WithEvents lbPoint As System.Windows.Forms.Label
+    Friend WithEvents txtPoint As System.Windows.Forms.TextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lbItemDesc As System.Windows.Forms.Label
+    Friend WithEvents LabelDiscFor As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lbBreakBy As System.Windows.Forms.Label
+    Friend WithEvents lbDiscFor As System.Windows.Forms.Label
+    Friend WithEvents pnlStepDetail As System.Windows.Forms.Panel
+    Friend WithEvents btnRemoveStep As System.Windows.Forms.Button
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents btnAddToStep As System.Windows.Forms.Button
+    Friend WithEvents txtDiscBaht As System.Windows.Forms.TextBox
+    Friend WithEvents LabelDiscAmt As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txtBreakAmt As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmTaskProgram
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtGroupID As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroupName As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents tabSecurity As System.Windows.Forms.TabControl
+    Friend WithEvents pageInterface As System.Windows.Forms.TabPage
+    Friend WithEvents pageMasterData As System.Windows.Forms.TabPage
+    Friend WithEvents pageSetting As System.Windows.Forms.TabPage
+    Friend WithEvents treeMaster As System.Windows.Forms.TreeView
+    Friend WithEvents treeInterface As System.Windows.Forms.TreeView
+    Friend WithEvents treeSetting As System.Windows.Forms.TreeView
+    Friend WithEvents pageInventory As System.Windows.Forms.TabPage
+    Friend WithEvents pageMaintain As System.Windows.Forms.TabPage
+    Friend WithEvents treeInventory As System.Windows.Forms.TreeView
+    Friend WithEvents pageTransaction As System.Windows.Forms.TabPage
+    Friend WithEvents pageReport As System.Windows.Forms.TabPage
+    Friend WithEvents pageSystem As System.Windows.Forms.TabPage
+    Friend WithEvents treeTransaction As System.Windows.Forms.TreeView
+    Friend WithEvents treeMaintain As System.Windows.Forms.TreeView
+    Friend WithEvents treeReport As System.Windows.Forms.TreeView
+    Friend WithEvents treeSystem As System.Windows.Forms.TreeView
+    Friend WithEvents chbDeleted10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbDeleted01 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified01 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated01 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbDeleted02 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified02 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated02 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbDeleted04 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified04 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated04 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbDeleted05 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified05 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated05 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbDeleted08 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbModified08 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbCreated08 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbApproved10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbApproved01 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbApproved02 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbApproved04 As System.Windows.Forms.CheckBox
+    Friend WithEvents chbApproved05 As System.Windows.Forms.CheckBox
+End Class
