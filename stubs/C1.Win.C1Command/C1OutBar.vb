@@ -148,17 +148,33 @@ Namespace C1.Win.C1Command
             For i As Integer = 0 To _Pages.Count - 1
                 _Pages(i).Visible = (i = _SelectedIndex)
             Next
-            Me.PerformLayout()
+            LayoutPages()
             Me.Invalidate()
         End Sub
 
         Protected Overrides Sub OnFontChanged(ByVal e As EventArgs)
             MyBase.OnFontChanged(e)
-            Me.PerformLayout()
+            LayoutPages()
+            Me.Invalidate()
         End Sub
 
         Protected Overrides Sub OnLayout(ByVal levent As LayoutEventArgs)
             MyBase.OnLayout(levent)
+            LayoutPages()
+        End Sub
+
+        Protected Overrides Sub OnResize(ByVal e As EventArgs)
+            MyBase.OnResize(e)
+            LayoutPages()
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            LayoutPages()
+        End Sub
+
+        ''' <summary>Puts the selected page between the captions above and below it.</summary>
+        Private Sub LayoutPages()
             Dim page As C1OutPage = Me.SelectedPage
             If page Is Nothing Then Exit Sub
             Dim h As Integer = CaptionHeight()

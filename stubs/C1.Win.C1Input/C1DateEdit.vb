@@ -167,15 +167,16 @@ Namespace C1.Win.C1Input
             ParseText()
             If TypeOf _Value Is Date Then _Calendar.SetDate(CDate(_Value))
             If _DropDown Is Nothing Then
+                _DropDown = New ToolStripDropDown()
+                _DropDown.Padding = Padding.Empty
                 Dim host As New ToolStripControlHost(_Calendar)
                 host.Margin = Padding.Empty
                 host.Padding = Padding.Empty
-                host.AutoSize = False
-                host.Size = _Calendar.Size
-                _DropDown = New ToolStripDropDown()
-                _DropDown.Padding = Padding.Empty
                 _DropDown.Items.Add(host)
             End If
+            ' The calendar is drawn in the box's font and the drop-down sized to it.
+            _Calendar.Size = _Calendar.PreferredSize
+            _DropDown.Items(0).Size = _Calendar.Size
             _DropDown.Show(Me, New Point(0, Me.Height))
             _Calendar.Focus()
         End Sub
