@@ -1,6 +1,7 @@
 ' Stand-in for the SteepValley XPCaption control: own code written from the callers in this
 ' repository (their designer property sets and the code using them), not the vendor's.
-' A caption bar: a user control that paints a horizontal gradient and shows its Text.
+' A caption bar: a user control that paints a horizontal gradient from InactiveGradientLowColor
+' (left) to InactiveGradientHighColor (right) and shows its Text in InactiveTextColor.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
@@ -11,9 +12,11 @@ Namespace SteepValley.Windows.Forms
     Public Class XPCaption
         Inherits UserControl
 
-        Private _LowColor As Color = SystemColors.InactiveCaption
-        Private _HighColor As Color = SystemColors.GradientInactiveCaption
-        Private _TextColor As Color = SystemColors.InactiveCaptionText
+        ' The callers set these colours on most captions (dark low colour, light high colour); the
+        ' defaults follow that look.
+        Private _LowColor As Color = SystemColors.ActiveCaption
+        Private _HighColor As Color = SystemColors.GradientActiveCaption
+        Private _TextColor As Color = Color.White
 
         Public Sub New()
             MyBase.New()
@@ -72,6 +75,18 @@ Namespace SteepValley.Windows.Forms
         Protected Overrides Sub OnFontChanged(ByVal e As EventArgs)
             MyBase.OnFontChanged(e)
             Me.Invalidate()
+        End Sub
+
+        ''' <summary>With AutoSize on, the bar is made wide and high enough for its caption.</summary>
+        Public Overrides Function GetPreferredSize(ByVal proposedSize As Size) As Size
+            Dim txt As Size = TextRenderer.MeasureText(If(Me.Text, ""), Me.Font)
+            Dim border As Size = Me.Size - Me.ClientSize
+            Return New Size(txt.Width + 8 + border.Width, txt.Height + 4 + border.Height)
+        End Function
+
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            MyBase.OnTextChanged(e)
+            If Me.AutoSize AndAlso Me.Parent IsNot Nothing Then Me.Parent.PerformLayout(Me, "Text")
         End Sub
 
         Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
