@@ -174,7 +174,7 @@ Namespace C1.Win.C1Input
                 host.Padding = Padding.Empty
                 _DropDown.Items.Add(host)
             End If
-            ' The calendar is drawn in the box's font and the drop-down sized to it.
+            ' The drop-down is sized to the calendar as hosted (the host gives it the drop-down's font).
             _Calendar.Size = _Calendar.PreferredSize
             _DropDown.Items(0).Size = _Calendar.Size
             _DropDown.Show(Me, New Point(0, Me.Height))
