@@ -414,16 +414,6 @@ Partial Public Class Transac
         Return result
     End Function
 #Region "Function: Get_HeaderCode"
-    Structure HeaderCode
-        Dim CompanyID As String
-        Dim BranchCode As String
-        Dim PrefixCode As String        'Sales's PrefixCode
-        Dim SalesNo As String
-        Dim DocCode As String
-        Dim VanNo As String
-        Dim VanPrefixCode As String
-        Dim PaymentCode As String
-    End Structure
     ''' <summary>
     ''' Fills a HeaderCode for one salesman. If no row matches, SalesNo echoes the input and every
     ''' other field is "". If the query fails, the structure keeps its default, so its fields are

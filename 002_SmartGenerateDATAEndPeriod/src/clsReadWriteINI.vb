@@ -77,7 +77,7 @@ Friend Class clsReadWriteINI
         ' The API ends the value with a null inside the space-filled buffer, so cutting before the
         ' first null drops the padding. For example, "ABC" gives InStr 4, so Left takes 3
         ' characters.
-        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr$(0)) - 1)
+        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr(0)) - 1)
     End Function
 
     Public Function ReadINIFile(ByVal SectionName As String, _
@@ -91,7 +91,7 @@ Friend Class clsReadWriteINI
         ' A missing key returns DefaultValue instead.
         Rtn = GetPrivateProfileString(SectionName, KeyName, DefaultValue, _
         KeyValue, KeyValueSize, mFileName)
-        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr$(0)) - 1)
+        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr(0)) - 1)
     End Function
 
     Public Function ReadINIFile(ByVal SectionName As String, _
@@ -106,7 +106,7 @@ Friend Class clsReadWriteINI
         KeyValueSize = Len(KeyValue)
         Rtn = GetPrivateProfileString(SectionName, KeyName, DefaultValue, _
             KeyValue, KeyValueSize, mFileName)
-        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr$(0)) - 1)
+        ReadINIFile = Left(KeyValue, InStr(KeyValue, Chr(0)) - 1)
     End Function
 
 #End Region

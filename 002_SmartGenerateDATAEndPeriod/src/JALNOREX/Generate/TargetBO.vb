@@ -77,7 +77,7 @@ Public Class TargetBO
         Try
             With _targetrow
                 .SalesNo = iSalesNo
-                .TargetType = "02"
+                .TargetTypeCode = "02"
                 .TargetCode = iCategory
                 .YearMonth = iYearMonth
             End With
@@ -128,7 +128,7 @@ Public Class TargetBO
         Try
             With _targetrow
                 .SalesNo = iSalesNo
-                .TargetType = "01"
+                .TargetTypeCode = "01"
                 .TargetCode = iClass
                 .YearMonth = iYearMonth
             End With
@@ -177,7 +177,7 @@ Public Class TargetBO
         Try
             With _targetrow
                 .SalesNo = iSalesNo
-                .TargetType = "00"
+                .TargetTypeCode = "00"
                 .TargetCode = iTargetCode
                 .YearMonth = iYearMonth
             End With
@@ -374,7 +374,7 @@ Public Class TargetBO
             For Each RowA67 As DataRow In MyDS.Tables(0).Rows
                 With _targetrow
                     .SalesNo = _SalesNo
-                    .TargetType = TargetType
+                    .TargetTypeCode = TargetType
                     .TargetCode = CV.String(RowA67.Item("TargetCode"))
                     .YearMonth = YearMonth
                     .TargetQty = CV.Integer(RowA67.Item("TargetQty"))
