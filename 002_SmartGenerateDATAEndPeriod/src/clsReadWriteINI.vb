@@ -5,12 +5,35 @@ Friend Class clsReadWriteINI
     'local variable(s) to hold property value(s)
     Private mFileName As String 'local copy
     ''' <summary>
-    ''' ANSI entry point. A Declare without a charset modifier marshals strings as ANSI, and the
-    ''' read value is copied back into the buffer string passed in.
+    ''' Reads the file as the profile API does, so that it also runs where there is no kernel32:
+    ''' section and key names match without case, the value is trimmed and loses one pair of
+    ''' enclosing quotes, and a missing file, section or key gives lpDefault. At most nSize - 1
+    ''' characters are copied into lpReturnedString, ended by a null; the count is returned.
     ''' </summary>
-    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As _
-    String, ByVal lpDefault As String, ByVal lpReturnedString As String, _
+    Private Shared Function GetPrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As _
+    String, ByVal lpDefault As String, ByRef lpReturnedString As String, _
     ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Dim Value As String = lpDefault
+        Dim InSection As Boolean = False
+        If System.IO.File.Exists(lpFileName) Then
+            For Each Line As String In System.IO.File.ReadAllLines(lpFileName, System.Text.Encoding.Default)
+                Line = Line.Trim
+                If Line.StartsWith("[") AndAlso Line.EndsWith("]") Then
+                    InSection = String.Equals(Line.Substring(1, Line.Length - 2).Trim, lpApplicationName, StringComparison.OrdinalIgnoreCase)
+                ElseIf InSection AndAlso Line.Contains("=") AndAlso _
+                    String.Equals(Line.Substring(0, Line.IndexOf("=")).Trim, lpKeyName, StringComparison.OrdinalIgnoreCase) Then
+                    Value = Line.Substring(Line.IndexOf("=") + 1).Trim
+                    If Value.Length >= 2 AndAlso (Value.StartsWith("""") AndAlso Value.EndsWith("""") OrElse Value.StartsWith("'") AndAlso Value.EndsWith("'")) Then
+                        Value = Value.Substring(1, Value.Length - 2)
+                    End If
+                    Exit For
+                End If
+            Next
+        End If
+        If Value.Length > nSize - 1 Then Value = Value.Substring(0, nSize - 1)
+        lpReturnedString = Value & Chr(0) & lpReturnedString.Substring(Value.Length + 1)
+        Return Value.Length
+    End Function
 
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias _
     "WritePrivateProfileStringA" (ByVal lpApplicationName As String, _
