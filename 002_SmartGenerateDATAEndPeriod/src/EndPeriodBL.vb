@@ -332,7 +332,7 @@ Public Class EndPeriodBL
             ' The commit happens only after every period has been replayed. Any earlier exit
             ' leaves the work uncommitted.
             EndPeriodObj.COMMIT_TRANS()
-            progress.Minimum = progress.Maximum
+            progress.Value = progress.Maximum
 
         Catch ex As Exception
             ' Rolled back here, so Finally normally finds no open transaction.

@@ -250,6 +250,7 @@ Public Class frmSmartGenerate
                 ViewDate.RowFilter = "CustNo = '" & rowCust("CustNo") & "'"
 
                 OrderNo = 0
+                Back_InvoiceMain = ""
                 CountDetail = 0
                 CountInvoice = 0
                 SumMat = 0

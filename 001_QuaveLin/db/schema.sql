@@ -1,0 +1,195 @@
+
+-- gen002
+-- Tables the day-end generator (002_SmartGenerateDATAEndPeriod) reads and writes: end of period
+-- (Transac_Header/Detail, MonthlyStkBal, SystemConf, RefundType), call card (OrderHistory,
+-- OrderHistory_del, Customer averages, CustStockHeader/Detail, Item), special free item targets
+-- (PromTarget*) and the log (UserLOG). Dates the code compares as text are 'yyyy/mm/dd'.
+CREATE TABLE IF NOT EXISTS SystemConf (
+  PropertyName VARCHAR(50) NOT NULL PRIMARY KEY,
+  Value1 VARCHAR(255) NULL,
+  Value2 VARCHAR(255) NULL,
+  Value3 VARCHAR(255) NULL
+);
+
+CREATE TABLE IF NOT EXISTS UserLOG (
+  Seq INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  UserID VARCHAR(20) NULL,
+  LogDate VARCHAR(10) NULL,
+  LogTime VARCHAR(8) NULL,
+  MainMenu VARCHAR(100) NULL,
+  TaskID VARCHAR(50) NULL,
+  ScreenName VARCHAR(100) NULL,
+  ChangeData TEXT NULL,
+  CmdText TEXT NULL,
+  Viewed SMALLINT NULL,
+  Created SMALLINT NULL,
+  Modified SMALLINT NULL,
+  Deleted SMALLINT NULL,
+  Approved SMALLINT NULL,
+  Status VARCHAR(2) NULL
+);
+
+CREATE TABLE IF NOT EXISTS Item (
+  ItemCode VARCHAR(20) NOT NULL PRIMARY KEY,
+  ItemDesc VARCHAR(100) NULL
+);
+
+CREATE TABLE IF NOT EXISTS Customer (
+  CustNo VARCHAR(20) NOT NULL PRIMARY KEY,
+  CustName VARCHAR(100) NULL,
+  AvgItem INT NULL DEFAULT 0,
+  AvgSale DECIMAL(19,4) NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS Transac_Header (
+  DocNo VARCHAR(20) NOT NULL,
+  TransacType VARCHAR(2) NOT NULL,
+  DocDate VARCHAR(10) NULL,
+  DocStatus VARCHAR(2) NULL,
+  SalesNo VARCHAR(10) NULL,
+  CustNo VARCHAR(20) NULL,
+  VanNo VARCHAR(10) NULL,
+  FromVanNo VARCHAR(10) NULL,
+  NetTotal DECIMAL(19,4) NULL DEFAULT 0,
+  UpdateStk TINYINT NULL DEFAULT 0,
+  EndDaily TINYINT NULL DEFAULT 0,
+  EndPeriod TINYINT NULL DEFAULT 0,
+  EndPeriodDate DATETIME NULL,
+  Document_Modified DATETIME NULL,
+  last_modified TIMESTAMP NOT NULL DEFAULT CURRENT_TIMESTAMP ON UPDATE CURRENT_TIMESTAMP,
+  PRIMARY KEY (DocNo, TransacType)
+);
+
+CREATE TABLE IF NOT EXISTS Transac_Detail (
+  DocNo VARCHAR(20) NOT NULL,
+  TransacType VARCHAR(2) NOT NULL,
+  Seq INT NOT NULL DEFAULT 0,
+  ItemCode VARCHAR(20) NOT NULL,
+  Qty INT NULL DEFAULT 0,
+  UnitFactor DECIMAL(18,4) NULL DEFAULT 1,
+  Price DECIMAL(19,4) NULL DEFAULT 0,
+  Cost DECIMAL(19,4) NULL DEFAULT 0,
+  NetAmount DECIMAL(19,4) NULL DEFAULT 0,
+  AvgShopTypeDisc DECIMAL(19,4) NULL DEFAULT 0,
+  AvgCustDisc DECIMAL(19,4) NULL DEFAULT 0,
+  AvgDiscPer DECIMAL(19,4) NULL DEFAULT 0,
+  AvgDiscBaht DECIMAL(19,4) NULL DEFAULT 0,
+  AvgDiscCoupon DECIMAL(19,4) NULL DEFAULT 0,
+  AvgDiscProm DECIMAL(19,4) NULL DEFAULT 0,
+  IsFree TINYINT NULL DEFAULT 0,
+  FlagFree VARCHAR(5) NULL,
+  FreeBy VARCHAR(20) NULL,
+  RTypeCode VARCHAR(5) NULL,
+  AdjIncrease TINYINT NULL DEFAULT 0,
+  PRIMARY KEY (DocNo, TransacType, Seq, ItemCode)
+);
+
+CREATE TABLE IF NOT EXISTS RefundType (
+  RTypeCode VARCHAR(5) NOT NULL PRIMARY KEY,
+  RTypeDesc VARCHAR(100) NULL,
+  IsIncrement INT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS MonthlyStkBal (
+  VanNo VARCHAR(10) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  Period VARCHAR(7) NOT NULL,
+  PackSize INT NULL DEFAULT 0,
+  Cost DECIMAL(19,4) NULL DEFAULT 0,
+  BFQty INT NULL DEFAULT 0,
+  BFVal DECIMAL(19,4) NULL DEFAULT 0,
+  ReceivedQty INT NULL DEFAULT 0,
+  ReceivedVal DECIMAL(19,4) NULL DEFAULT 0,
+  IssuedQty INT NULL DEFAULT 0,
+  IssuedVal DECIMAL(19,4) NULL DEFAULT 0,
+  BalanceQty INT NULL DEFAULT 0,
+  BalanceVal DECIMAL(19,4) NULL DEFAULT 0,
+  BFQtyDamage INT NULL DEFAULT 0,
+  BFValDamage DECIMAL(19,4) NULL DEFAULT 0,
+  ReceivedQtyDamage INT NULL DEFAULT 0,
+  ReceivedValDamage DECIMAL(19,4) NULL DEFAULT 0,
+  IssuedQtyDamage INT NULL DEFAULT 0,
+  IssuedValDamage DECIMAL(19,4) NULL DEFAULT 0,
+  BalanceQtyDamage INT NULL DEFAULT 0,
+  BalanceValDamage DECIMAL(19,4) NULL DEFAULT 0,
+  PRIMARY KEY (VanNo, ItemCode, Period)
+);
+
+CREATE TABLE IF NOT EXISTS CustStockHeader (
+  CountNo VARCHAR(20) NOT NULL PRIMARY KEY,
+  CountDate VARCHAR(10) NULL,
+  SalesNo VARCHAR(10) NULL,
+  CustNo VARCHAR(20) NULL
+);
+
+CREATE TABLE IF NOT EXISTS CustStockDetail (
+  CountNo VARCHAR(20) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  CountQty INT NULL DEFAULT 0,
+  PRIMARY KEY (CountNo, ItemCode)
+);
+
+CREATE TABLE IF NOT EXISTS OrderHistory (
+  SalesNo VARCHAR(10) NOT NULL,
+  CustNo VARCHAR(20) NOT NULL,
+  InvDate VARCHAR(10) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  PackSize INT NULL DEFAULT 1,
+  InvQty INT NULL DEFAULT 0,
+  InvNetAmount DECIMAL(19,4) NULL DEFAULT 0,
+  BeginStkQty INT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS OrderHistory_del (
+  SalesNo VARCHAR(10) NOT NULL,
+  CustNo VARCHAR(20) NOT NULL,
+  InvDate VARCHAR(10) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  PackSize INT NULL DEFAULT 1,
+  InvQty INT NULL DEFAULT 0,
+  InvNetAmount DECIMAL(19,4) NULL DEFAULT 0,
+  BeginStkQty INT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS PromTargetHeader (
+  TargetCode VARCHAR(20) NOT NULL PRIMARY KEY,
+  TargetDesc VARCHAR(100) NULL,
+  CreatedDate VARCHAR(10) NULL,
+  StartDate VARCHAR(10) NULL,
+  EndDate VARCHAR(10) NULL,
+  Alway TINYINT NULL DEFAULT 0,
+  TargetStatus VARCHAR(2) NULL,
+  Approved TINYINT NULL DEFAULT 0,
+  RefCode VARCHAR(20) NULL,
+  UserID VARCHAR(20) NULL,
+  Note VARCHAR(255) NULL,
+  TargetAmt DECIMAL(19,4) NULL DEFAULT 0,
+  ActualAmt DECIMAL(19,4) NULL DEFAULT 0,
+  TargetQty INT NULL DEFAULT 0,
+  ActualQty INT NULL DEFAULT 0,
+  BudgetCode VARCHAR(20) NULL,
+  AccountCode VARCHAR(20) NULL,
+  SubAccountCode VARCHAR(20) NULL,
+  CostCenterCode VARCHAR(20) NULL
+);
+
+CREATE TABLE IF NOT EXISTS PromTargetDetail (
+  TargetCode VARCHAR(20) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  TargetAmt DECIMAL(19,4) NULL DEFAULT 0,
+  ActualAmt DECIMAL(19,4) NULL DEFAULT 0,
+  TargetQty INT NULL DEFAULT 0,
+  ActualQty INT NULL DEFAULT 0,
+  PRIMARY KEY (TargetCode, ItemCode)
+);
+
+CREATE TABLE IF NOT EXISTS PromTargetSales (
+  TargetCode VARCHAR(20) NOT NULL,
+  SalesNo VARCHAR(10) NOT NULL,
+  ItemCode VARCHAR(20) NOT NULL,
+  TargetAmt DECIMAL(19,4) NULL DEFAULT 0,
+  ActualAmt DECIMAL(19,4) NULL DEFAULT 0,
+  TargetQty INT NULL DEFAULT 0,
+  ActualQty INT NULL DEFAULT 0,
+  PRIMARY KEY (TargetCode, SalesNo, ItemCode)
+);
