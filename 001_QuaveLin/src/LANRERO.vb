@@ -493,6 +493,13 @@ Public Class LANRERO
                                            "",
                                            ""}
 
+    ''' <summary>
+    ''' The ServerURL setting of App.config, when given, takes the place of the addresses above.
+    ''' </summary>
+    Shared Sub New()
+        If AppSetting_Read.ServerURL <> "" Then ServerURL = AppSetting_Read.ServerURL.Split(";"c)
+    End Sub
+
 
 
 
