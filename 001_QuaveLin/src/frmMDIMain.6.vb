@@ -313,7 +313,7 @@ Partial Class frmMDIMain
                         Case "7K" : menuTaxReportToolStripMenuItem.Enabled = Viewed : menuTaxReportToolStripMenuItem.Visible = Visible
                         Case "7K1" : K1SalesTaxReportToolStripMenuItem.Enabled = Viewed : K1SalesTaxReportToolStripMenuItem.Visible = Visible
                         Case "7K2" : K2PurchaseTaxReportToolStripMenuItem.Enabled = Viewed : K2PurchaseTaxReportToolStripMenuItem.Visible = Visible
-                        Case "7K3" : menu7K3SalesTaxReportDORLEDEX.Enabled = Viewed : menu7K3SalesTaxReportDORLEDEX.Visible = Visible
+                        Case "7K3" : menu7K3SalesTaxReportPCG.Enabled = Viewed : menu7K3SalesTaxReportPCG.Visible = Visible
 
                         Case "7Z" : ZCustomReportToolStripMenuItem.Enabled = Viewed : ZCustomReportToolStripMenuItem.Visible = Visible
                         Case "7Z1" : Z1CustomJalnorex.Enabled = Viewed : Z1CustomJalnorex.Visible = Visible
