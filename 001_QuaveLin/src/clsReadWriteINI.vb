@@ -1,17 +1,70 @@
 ''' <summary>
-''' Reads and writes INI values through the ANSI Win32 profile functions. Every call uses mFileName.
+''' Reads and writes INI values through the profile functions below. Every call uses mFileName.
 ''' The overloads that take FileName also replace mFileName for all later calls.
 ''' </summary>
 Friend Class clsReadWriteINI
 
-    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" ( _
+    ''' <summary>
+    ''' The Win32 profile function in managed code, as the program runs where kernel32 is not: the
+    ''' value of KeyName in [ApplicationName] (names compared without case, blanks trimmed), else
+    ''' lpDefault, cut to nSize - 1 characters and ended by Chr(0) in lpReturnedString.
+    ''' </summary>
+    Private Shared Function GetPrivateProfileString( _
        ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-       ByVal lpDefault As String, ByVal lpReturnedString As String, _
+       ByVal lpDefault As String, ByRef lpReturnedString As String, _
        ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Dim sValue As String = lpDefault
+        Dim sSection As String = ""
+        If System.IO.File.Exists(lpFileName) Then
+            For Each sLine As String In System.IO.File.ReadAllLines(lpFileName, System.Text.Encoding.Default)
+                sLine = sLine.Trim()
+                If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
+                    sSection = sLine.Substring(1, sLine.Length - 2).Trim()
+                ElseIf sLine.Contains("=") AndAlso String.Compare(sSection, lpApplicationName, True) = 0 Then
+                    If String.Compare(sLine.Substring(0, sLine.IndexOf("=")).Trim(), lpKeyName, True) = 0 Then
+                        sValue = sLine.Substring(sLine.IndexOf("=") + 1).Trim()
+                        Exit For
+                    End If
+                End If
+            Next
+        End If
+        If sValue.Length > nSize - 1 Then sValue = sValue.Substring(0, nSize - 1)
+        lpReturnedString = sValue & Chr(0)
+        Return sValue.Length
+    End Function
 
-    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias _
-       "WritePrivateProfileStringA" (ByVal lpApplicationName As String, _
+    ''' <summary>
+    ''' Writes KeyName = lpString into [ApplicationName] of the file, adding the key, the section or
+    ''' the file where they are missing, as the Win32 profile function does.
+    ''' </summary>
+    Private Shared Function WritePrivateProfileString(ByVal lpApplicationName As String, _
        ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+        Dim lines As New List(Of String)
+        If System.IO.File.Exists(lpFileName) Then lines.AddRange(System.IO.File.ReadAllLines(lpFileName, System.Text.Encoding.Default))
+        Dim iSection As Integer = -1
+        Dim iInsert As Integer = -1
+        For i As Integer = 0 To lines.Count - 1
+            Dim sLine As String = lines(i).Trim()
+            If sLine.StartsWith("[") AndAlso sLine.EndsWith("]") Then
+                If iSection >= 0 Then Exit For
+                If String.Compare(sLine.Substring(1, sLine.Length - 2).Trim(), lpApplicationName, True) = 0 Then iSection = i : iInsert = i + 1
+            ElseIf iSection >= 0 AndAlso sLine.Contains("=") Then
+                If String.Compare(sLine.Substring(0, sLine.IndexOf("=")).Trim(), lpKeyName, True) = 0 Then
+                    lines(i) = lpKeyName & "=" & lpString
+                    System.IO.File.WriteAllLines(lpFileName, lines.ToArray(), System.Text.Encoding.Default)
+                    Return 1
+                End If
+                iInsert = i + 1
+            End If
+        Next
+        If iSection < 0 Then
+            lines.Add("[" & lpApplicationName & "]")
+            iInsert = lines.Count
+        End If
+        lines.Insert(iInsert, lpKeyName & "=" & lpString)
+        System.IO.File.WriteAllLines(lpFileName, lines.ToArray(), System.Text.Encoding.Default)
+        Return 1
+    End Function
 
     Private mFileName As String = ""
 
