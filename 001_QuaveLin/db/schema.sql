@@ -3,7 +3,7 @@
 -- Login (frmLogin / frmLogin_ReConnection, UserAccount, SimpleHash), the main window's menu
 -- permissions (GroupPermission.Select_GroupPermission over Menu, TaskProgram), the user log
 -- (UserLog, LANRERO.Save_Log_Login), the system settings (SysConf, SystemConf) and the branch
--- lookups of frmMDIMain.New_Request (Employee, EmpOfBranch).
+-- lookups of frmMDIMain.New_Request (Employee, EmpOfBranch, ReqHeader).
 
 CREATE TABLE IF NOT EXISTS UserAccount (
   UserID VARCHAR(20) NOT NULL,
@@ -148,6 +148,20 @@ CREATE TABLE IF NOT EXISTS EmpOfBranch (
   EmpCode VARCHAR(20) NOT NULL,
   BranchCode VARCHAR(20) NOT NULL,
   PRIMARY KEY (EmpCode, BranchCode)
+);
+
+-- The branch's open stock requests that the main window counts (Request.Exist_Request).
+CREATE TABLE IF NOT EXISTS ReqHeader (
+  ReqNo VARCHAR(20) NOT NULL,
+  SalesNo VARCHAR(20) NULL,
+  VanNo VARCHAR(20) NULL,
+  BranchCode VARCHAR(20) NULL,
+  ReqDate VARCHAR(10) NULL,
+  ShipDate VARCHAR(10) NULL,
+  ShipTo VARCHAR(200) NULL,
+  ReqStatus VARCHAR(1) NULL,
+  Export SMALLINT NOT NULL DEFAULT 0,
+  PRIMARY KEY (ReqNo)
 );
 
 -- Seed of a first login: group ADMIN allowed every menu of the main window, user admin in it.
