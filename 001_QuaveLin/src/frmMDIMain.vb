@@ -215,7 +215,8 @@ Partial Public Class frmMDIMain
     ''' </summary>
     Private Sub Show_ListView(ByVal iListViewName As String, ByVal iTaskID As String, ByVal sender As Object)
         Try
-            If Close_MDIChild_ListView(iListViewName) = False Then Exit Sub
+            ' The list takes the place of the active child; a child whose close was cancelled stays.
+            Close_MDIChild_ListView(iListViewName)
             gListViewName = iListViewName
             FormView = New frmListView
             With FormView
