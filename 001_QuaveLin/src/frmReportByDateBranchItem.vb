@@ -1411,17 +1411,17 @@ Cancel:
             Dim pageRect As Rectangle = New Rectangle(1024 * 2, 512)
             Dim doc As Document = New Document(pageRect, 5, 5, 5, 5)
 
-            Dim font8_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, Font.NORMAL)
-            Dim Font9_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 9, Font.NORMAL)
-            Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, Font.BOLD)
-            Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, Font.BOLD)
+            Dim font8_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, iTextSharp.text.Font.NORMAL)
+            Dim Font9_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 9, iTextSharp.text.Font.NORMAL)
+            Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
+            Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
             ' Embeds Tahoma from the Windows font folder with Identity-H encoding. If the file is
             ' absent, CreateFont throws before any PDF file is created.
             Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
-            Dim fontNormal As Font = New Font(bf, 7, Font.NORMAL, BaseColor.BLACK)
-            Dim fontBold As Font = New Font(bf, 7, Font.BOLD, BaseColor.BLACK)
+            Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
+            Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
 
             ' FileMode.Create overwrites the previous file; opening it throws if another program
             ' still holds it.
@@ -1753,16 +1753,16 @@ Cancel:
             Dim pageRect As Rectangle = New Rectangle(1024 * 2, 512)
             Dim doc As Document = New Document(pageRect, 5, 5, 5, 5)
 
-            Dim font8_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, Font.NORMAL)
-            Dim Font9_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 9, Font.NORMAL)
-            Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, Font.BOLD)
-            Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, Font.BOLD)
+            Dim font8_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, iTextSharp.text.Font.NORMAL)
+            Dim Font9_normal As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 9, iTextSharp.text.Font.NORMAL)
+            Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
+            Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
 
             Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
-            Dim fontNormal As Font = New Font(bf, 7, Font.NORMAL, BaseColor.BLACK)
-            Dim fontBold As Font = New Font(bf, 7, Font.BOLD, BaseColor.BLACK)
+            Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
+            Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
 
             PdfWriter.GetInstance(doc, New FileStream(Application.StartupPath + "\REPORT_PDF\Sum_Month_Date_Branch.PDF", FileMode.Create))
 

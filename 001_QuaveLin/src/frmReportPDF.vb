@@ -52,7 +52,7 @@ Public Class frmReportPDF
             Dim PDFDOC As New Document
             ' Embeds Tahoma with Identity-H encoding so Thai characters render in the PDF.
             Dim BF_Tahoma As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, True)
-            Dim Font_Tahoma As New Font(BF_Tahoma, 8, Font.NORMAL, BaseColor.BLACK)
+            Dim Font_Tahoma As New Font(BF_Tahoma, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
 
             PdfWriter.GetInstance(PDFDOC, New FileStream("E:\test_PDF.PDF", FileMode.Create))
 
@@ -79,10 +79,10 @@ Public Class frmReportPDF
         Dim StringDateFrom As String, StringDateTo As String
         Try
             PDFDOC = New Document
-            PDF_Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, Font.NORMAL)
-            PDF_Font_Header = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, Font.NORMAL)
-            PDF_Font_Header_SalesNo = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, Font.BOLD)
-            PDF_Font_Group2 = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, Font.BOLD)
+            PDF_Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, iTextSharp.text.Font.NORMAL)
+            PDF_Font_Header = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.NORMAL)
+            PDF_Font_Header_SalesNo = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
+            PDF_Font_Group2 = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
             StringDateFrom = CV.StringDateEN(dtFromDate.Value)
             StringDateTo = CV.StringDateEN(dtToDate.Value)
