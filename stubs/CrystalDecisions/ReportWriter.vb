@@ -16,7 +16,7 @@ Namespace CrystalDecisions
             Dim fHead As New iTextSharp.text.Font(bf, 9, iTextSharp.text.Font.BOLD)
             Dim fBody As New iTextSharp.text.Font(bf, 9, iTextSharp.text.Font.NORMAL)
             Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 20, 20)
-            Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
+            Using fs As New FileStream(fileName, FileMode.Create, FileAccess.ReadWrite)
                 iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
                 doc.Open()
                 doc.Add(New iTextSharp.text.Paragraph(report.Title(), fTitle))
@@ -97,7 +97,7 @@ Namespace CrystalDecisions
                         Next
                     Next
                 End If
-                Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
+                Using fs As New FileStream(fileName, FileMode.Create, FileAccess.ReadWrite)
                     wb.SaveAs(fs)
                 End Using
             End Using

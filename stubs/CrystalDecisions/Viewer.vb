@@ -33,6 +33,7 @@ Namespace CrystalDecisions.Viewer
                 g.AllowUserToDeleteRows = False
                 g.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells
             Next
+            _fields.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
             _fields.Columns.Add("Name", "Name")
             _fields.Columns.Add("Value", "Value")
             AddHandler _tables.SelectedIndexChanged, AddressOf ShowTable

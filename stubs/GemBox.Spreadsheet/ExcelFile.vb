@@ -71,7 +71,7 @@ Namespace GemBox.Spreadsheet
 
         Private Sub SaveTo(ByVal fileName As String)
             If Book.Worksheets.Count = 0 Then Book.Worksheets.Add("Sheet1")
-            Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
+            Using fs As New FileStream(fileName, FileMode.Create, FileAccess.ReadWrite)
                 Book.SaveAs(fs)
             End Using
         End Sub

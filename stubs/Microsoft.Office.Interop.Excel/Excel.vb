@@ -76,7 +76,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         Public Sub SaveAs(ByVal Filename As String)
-            Using fs As New FileStream(Filename, FileMode.Create, FileAccess.Write)
+            Using fs As New FileStream(Filename, FileMode.Create, FileAccess.ReadWrite)
                 Book.SaveAs(fs)
             End Using
         End Sub
