@@ -29,12 +29,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
             _data = Nothing
         End Sub
 
-        Friend ReadOnly Property FileName() As String
-            Get
-                Return _fileName
-            End Get
-        End Property
-
         Public Sub SetParameterValue(ByVal name As String, ByVal val As Object)
             Dim i As Integer = _parameters.FindIndex(Function(p) String.Equals(p.Key, name, StringComparison.OrdinalIgnoreCase))
             If i >= 0 Then
@@ -96,12 +90,12 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Select Case _exportOptions.ExportFormatType
                 Case ExportFormatType.PortableDocFormat
                     ReportWriter.WritePdf(Me, disk.DiskFileName)
-                Case ExportFormatType.Excel, ExportFormatType.ExcelRecord
+                Case ExportFormatType.Excel
                     ReportWriter.WriteXlsx(Me, disk.DiskFileName)
                 Case ExportFormatType.NoFormat
                     Throw New InvalidOperationException("Export format is not set.")
                 Case Else
-                    ReportWriter.WriteText(Me, disk.DiskFileName, If(_exportOptions.ExportFormatType = ExportFormatType.Text, vbTab, ","))
+                    ReportWriter.WriteText(Me, disk.DiskFileName, ",")
             End Select
         End Sub
 
@@ -161,7 +155,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             _name = name
         End Sub
 
-        Public ReadOnly Property Name() As String
+        Friend ReadOnly Property Name() As String
             Get
                 Return _name
             End Get
@@ -217,12 +211,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public ReadOnly Property Name() As String
             Get
                 Return _name
-            End Get
-        End Property
-
-        Public ReadOnly Property LogOnInfo() As TableLogOnInfo
-            Get
-                Return _logOnInfo
             End Get
         End Property
 

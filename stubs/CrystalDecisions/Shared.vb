@@ -10,11 +10,9 @@ Namespace CrystalDecisions.Shared
 
     Public Enum ExportFormatType
         NoFormat = 0
-        PortableDocFormat = 5
         Excel = 4
-        ExcelRecord = 8
+        PortableDocFormat = 5
         CharacterSeparatedValues = 10
-        Text = 11
     End Enum
 
     Public Class ConnectionInfo

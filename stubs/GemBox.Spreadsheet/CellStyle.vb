@@ -11,34 +11,20 @@ Namespace GemBox.Spreadsheet
         Left
         Center
         Right
-        Fill
-        Justify
-        CenterAcross
-        Distributed
     End Enum
 
     Public Enum VerticalAlignmentStyle
         Top
         Center
         Bottom
-        Justify
-        Distributed
     End Enum
 
     Public Enum FillPatternStyle
-        None
-        Solid
+        Solid = 1
     End Enum
 
     Public Enum LineStyle
-        None
-        Thin
-        Medium
-        Dashed
-        Dotted
-        Thick
-        DoubleLine
-        Hair
+        Thin = 1
     End Enum
 
     <Flags()> Public Enum MultipleBorders
@@ -171,10 +157,6 @@ Namespace GemBox.Spreadsheet
                 Case HorizontalAlignmentStyle.Left : Return XLAlignmentHorizontalValues.Left
                 Case HorizontalAlignmentStyle.Center : Return XLAlignmentHorizontalValues.Center
                 Case HorizontalAlignmentStyle.Right : Return XLAlignmentHorizontalValues.Right
-                Case HorizontalAlignmentStyle.Fill : Return XLAlignmentHorizontalValues.Fill
-                Case HorizontalAlignmentStyle.Justify : Return XLAlignmentHorizontalValues.Justify
-                Case HorizontalAlignmentStyle.CenterAcross : Return XLAlignmentHorizontalValues.CenterContinuous
-                Case HorizontalAlignmentStyle.Distributed : Return XLAlignmentHorizontalValues.Distributed
                 Case Else : Return XLAlignmentHorizontalValues.General
             End Select
         End Function
@@ -183,8 +165,6 @@ Namespace GemBox.Spreadsheet
             Select Case v
                 Case VerticalAlignmentStyle.Top : Return XLAlignmentVerticalValues.Top
                 Case VerticalAlignmentStyle.Center : Return XLAlignmentVerticalValues.Center
-                Case VerticalAlignmentStyle.Justify : Return XLAlignmentVerticalValues.Justify
-                Case VerticalAlignmentStyle.Distributed : Return XLAlignmentVerticalValues.Distributed
                 Case Else : Return XLAlignmentVerticalValues.Bottom
             End Select
         End Function
@@ -203,8 +183,6 @@ Namespace GemBox.Spreadsheet
         Private _weight As Integer?
         Private _color As Color?
         Private _size As Integer?
-        Private _name As String
-        Private _italic As Boolean?
 
         Friend Sub New(ByVal owner As CellStyle)
             _owner = owner
@@ -241,32 +219,10 @@ Namespace GemBox.Spreadsheet
             End Set
         End Property
 
-        Public Property Name() As String
-            Get
-                Return If(_name, "Calibri")
-            End Get
-            Set(ByVal value As String)
-                _name = value
-                _owner.Changed()
-            End Set
-        End Property
-
-        Public Property Italic() As Boolean
-            Get
-                Return _italic.GetValueOrDefault()
-            End Get
-            Set(ByVal value As Boolean)
-                _italic = value
-                _owner.Changed()
-            End Set
-        End Property
-
         Friend Sub ApplyTo(ByVal f As IXLFont)
             If _weight.HasValue Then f.Bold = _weight.Value >= BoldWeight
             If _color.HasValue Then f.FontColor = CellStyle.ToXL(_color.Value)
             If _size.HasValue Then f.FontSize = _size.Value / 20.0
-            If _name IsNot Nothing Then f.FontName = _name
-            If _italic.HasValue Then f.Italic = _italic.Value
         End Sub
     End Class
 
@@ -300,16 +256,8 @@ Namespace GemBox.Spreadsheet
         End Sub
 
         Private Shared Function ToXL(ByVal l As LineStyle) As XLBorderStyleValues
-            Select Case l
-                Case LineStyle.Thin : Return XLBorderStyleValues.Thin
-                Case LineStyle.Medium : Return XLBorderStyleValues.Medium
-                Case LineStyle.Dashed : Return XLBorderStyleValues.Dashed
-                Case LineStyle.Dotted : Return XLBorderStyleValues.Dotted
-                Case LineStyle.Thick : Return XLBorderStyleValues.Thick
-                Case LineStyle.DoubleLine : Return XLBorderStyleValues.Double
-                Case LineStyle.Hair : Return XLBorderStyleValues.Hair
-                Case Else : Return XLBorderStyleValues.None
-            End Select
+            If l = LineStyle.Thin Then Return XLBorderStyleValues.Thin
+            Return XLBorderStyleValues.None
         End Function
     End Class
 
@@ -341,11 +289,7 @@ Namespace GemBox.Spreadsheet
         End Property
 
         Friend Sub ApplyTo(ByVal f As IXLFill)
-            If _pattern.HasValue AndAlso _pattern.Value = FillPatternStyle.None Then
-                f.PatternType = XLFillPatternValues.None
-                Exit Sub
-            End If
-            ' A solid fill shows one colour: the foreground one where given, else the background one.
+            ' A solid fill shows one colour: the pattern's foreground one where given, else the background one.
             If _foreColor.HasValue Then
                 f.BackgroundColor = CellStyle.ToXL(_foreColor.Value)
             ElseIf _backColor.HasValue Then

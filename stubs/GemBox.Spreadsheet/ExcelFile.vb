@@ -78,19 +78,14 @@ Namespace GemBox.Spreadsheet
     End Class
 
     Public Class ExcelWorksheetCollection
-        Implements IEnumerable(Of ExcelWorksheet)
-
         Private ReadOnly _file As ExcelFile
-        Private ReadOnly _list As New List(Of ExcelWorksheet)
 
         Friend Sub New(ByVal file As ExcelFile)
             _file = file
         End Sub
 
         Public Function Add(ByVal name As String) As ExcelWorksheet
-            Dim ws As New ExcelWorksheet(_file.Book.Worksheets.Add(SheetName(name)))
-            _list.Add(ws)
-            Return ws
+            Return New ExcelWorksheet(_file.Book.Worksheets.Add(SheetName(name)))
         End Function
 
         ' Excel allows 31 characters and none of : \ / ? * [ ] in a sheet name.
@@ -100,34 +95,8 @@ Namespace GemBox.Spreadsheet
                 s = s.Replace(ch, "_"c)
             Next
             If s.Length > 31 Then s = s.Substring(0, 31)
-            If s = "" Then s = "Sheet" & (_list.Count + 1).ToString()
+            If s = "" Then s = "Sheet" & (_file.Book.Worksheets.Count + 1).ToString()
             Return s
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As ExcelWorksheet
-            Get
-                Return _list(index)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal name As String) As ExcelWorksheet
-            Get
-                Return _list.Find(Function(w) String.Equals(w.Name, name, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
-
-        Public ReadOnly Property Count() As Integer
-            Get
-                Return _list.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of ExcelWorksheet) Implements IEnumerable(Of ExcelWorksheet).GetEnumerator
-            Return _list.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _list.GetEnumerator()
         End Function
     End Class
 

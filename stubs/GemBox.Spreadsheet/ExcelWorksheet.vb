@@ -19,12 +19,6 @@ Namespace GemBox.Spreadsheet
             _printOptions = New ExcelPrintOptions(Me)
         End Sub
 
-        Public ReadOnly Property Name() As String
-            Get
-                Return Sheet.Name
-            End Get
-        End Property
-
         Public ReadOnly Property Cells() As CellRange
             Get
                 Return _cells
@@ -225,19 +219,6 @@ Namespace GemBox.Spreadsheet
             End Set
         End Property
 
-        ''' <summary>The first cell's value; setting it writes every cell of the range.</summary>
-        Public Property Value() As Object
-            Get
-                Return CellValues.Read(_ws.Sheet.Cell(_r1 + 1, _c1 + 1))
-            End Get
-            Set(ByVal value As Object)
-                For Each c As IXLCell In Range.Cells(False)
-                    CellValues.Write(c, value)
-                Next
-                CellValues.Write(_ws.Sheet.Cell(_r1 + 1, _c1 + 1), value)
-            End Set
-        End Property
-
         Public Property Style() As CellStyle
             Get
                 Return New CellStyle(Function() New IXLStyle() {Range.Style})
@@ -267,30 +248,6 @@ Namespace GemBox.Spreadsheet
             End Set
         End Property
 
-        Public Property Hidden() As Boolean
-            Get
-                Return _ws.Sheet.Row(_index + 1).IsHidden
-            End Get
-            Set(ByVal value As Boolean)
-                If value Then _ws.Sheet.Row(_index + 1).Hide() Else _ws.Sheet.Row(_index + 1).Unhide()
-            End Set
-        End Property
-
-        Public Property Style() As CellStyle
-            Get
-                Return New CellStyle(Function() New IXLStyle() {_ws.Sheet.Row(_index + 1).Style})
-            End Get
-            Set(ByVal value As CellStyle)
-                If value IsNot Nothing Then value.ApplyTo(_ws.Sheet.Row(_index + 1).Style)
-            End Set
-        End Property
-
-        ''' <summary>The row's cells, counted from column 0.</summary>
-        Public ReadOnly Property Cells() As CellRange
-            Get
-                Return New CellRange(_ws, _index, 0, _index, XLHelper.MaxColumnNumber - 1)
-            End Get
-        End Property
     End Class
 
     Public Class ExcelRowCollection
@@ -303,15 +260,6 @@ Namespace GemBox.Spreadsheet
         Default Public ReadOnly Property Item(ByVal index As Integer) As ExcelRow
             Get
                 Return New ExcelRow(_ws, index)
-            End Get
-        End Property
-
-        ''' <summary>Rows up to the last one that holds a value or a format.</summary>
-        Public ReadOnly Property Count() As Integer
-            Get
-                Dim last As IXLRow = _ws.Sheet.LastRowUsed(XLCellsUsedOptions.All)
-                If last Is Nothing Then Return 0
-                Return last.RowNumber()
             End Get
         End Property
     End Class
@@ -341,15 +289,6 @@ Namespace GemBox.Spreadsheet
             End Get
             Set(ByVal value As Boolean)
                 If value Then _ws.Sheet.Column(_index + 1).Hide() Else _ws.Sheet.Column(_index + 1).Unhide()
-            End Set
-        End Property
-
-        Public Property Style() As CellStyle
-            Get
-                Return New CellStyle(Function() New IXLStyle() {_ws.Sheet.Column(_index + 1).Style})
-            End Get
-            Set(ByVal value As CellStyle)
-                If value IsNot Nothing Then value.ApplyTo(_ws.Sheet.Column(_index + 1).Style)
             End Set
         End Property
 

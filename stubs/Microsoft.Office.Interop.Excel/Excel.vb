@@ -9,7 +9,6 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Enum XlInsertShiftDirection
         xlShiftDown = -4121
-        xlShiftToRight = -4161
     End Enum
 
     Public Class Application
@@ -202,14 +201,10 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>
-        ''' Inserts as many rows (or columns) as this range has before it. With rows on the clipboard the new
-        ''' rows are filled with copies of them, one after the other.
+        ''' Inserts as many rows as this range has before it, shifting the rows below down. With rows on the
+        ''' clipboard the new rows are filled with copies of them, one after the other.
         ''' </summary>
         Public Sub Insert(Optional ByVal Shift As Object = Nothing, Optional ByVal CopyOrigin As Object = Nothing)
-            If Shift IsNot Nothing AndAlso CInt(Shift) = XlInsertShiftDirection.xlShiftToRight Then
-                _sheet.Column(_c1).InsertColumnsBefore(_c2 - _c1 + 1)
-                Exit Sub
-            End If
             Dim count As Integer = _r2 - _r1 + 1
             Dim src As Range = _clipboard
             _sheet.Row(_r1).InsertRowsAbove(count)
