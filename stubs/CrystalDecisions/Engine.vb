@@ -99,7 +99,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             End Select
         End Sub
 
-        ''' <summary>Report name, then each formula field and parameter with its value.</summary>
+        ''' <summary>Each formula field and parameter with its value.</summary>
         Friend Function Fields() As List(Of KeyValuePair(Of String, String))
             Dim list As New List(Of KeyValuePair(Of String, String))
             For Each f As FormulaFieldDefinition In _dataDefinition.FormulaFields
