@@ -76,6 +76,7 @@ Namespace C1.Win.C1FlexGrid
                 .BackgroundColor = SystemColors.Window
             End With
             Controls.Add(_view)
+            BackColor = SystemColors.Window
 
             _syncing += 1
             _cols.Count = 10
@@ -615,12 +616,22 @@ Namespace C1.Win.C1FlexGrid
                 If _view.RowCount <> n Then
                     If n = 0 Then _view.Rows.Clear() Else _view.RowCount = n
                 End If
-                For i As Integer = 0 To n - 1
-                    _view.Rows(i).ReadOnly = (i + HeadRows < _rows.Fixed)
+                ' Heading rows after row 0 are shown as rows that cannot be edited.
+                For i As Integer = 0 To Math.Min(n, _rows.Fixed - HeadRows) - 1
+                    _view.Rows(i).ReadOnly = True
                 Next
             Finally
                 _syncing -= 1
             End Try
+            ' While the grid has data rows the cursor stays on one of them, the first by default.
+            If _view.CurrentCell Is Nothing AndAlso _rows.Count > Math.Max(_rows.Fixed, HeadRows) Then
+                _syncing += 1
+                Try
+                    MoveTo(Math.Max(_rows.Fixed, HeadRows), _cols.Fixed)
+                Finally
+                    _syncing -= 1
+                End Try
+            End If
             _lastRange = CurrentRange()
             _view.Invalidate()
         End Sub
@@ -641,6 +652,7 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>Makes the view's columns and rows again from the grid's.</summary>
         Private Sub RebuildView()
             If _initializing > 0 Then Exit Sub
+            Dim oldRow As Integer = Row, oldCol As Integer = Col
             _syncing += 1
             Try
                 If _view.IsCurrentCellInEditMode Then _view.CancelEdit()
@@ -658,6 +670,10 @@ Namespace C1.Win.C1FlexGrid
                     _view.Columns.Add(vc)
                     ApplyColumn(i)
                 Next
+                If oldRow >= 0 AndAlso oldRow < _rows.Count Then
+                    RowsChanged()
+                    MoveTo(oldRow, oldCol)
+                End If
             Finally
                 _syncing -= 1
             End Try
