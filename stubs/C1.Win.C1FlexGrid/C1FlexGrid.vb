@@ -30,7 +30,7 @@ Namespace C1.Win.C1FlexGrid
         Private ReadOnly _rows As RowCollection
         Private ReadOnly _cols As ColumnCollection
         Private _styles As CellStyleCollection
-        Private WithEvents _view As DataGridView
+        Private WithEvents _view As GridView
         Private _dataSource As Object
         Private _boundView As DataView
         Private _initializing As Integer
@@ -58,7 +58,7 @@ Namespace C1.Win.C1FlexGrid
             _styles = New CellStyleCollection()
             _styles.Changed = AddressOf OnStylesChanged
 
-            _view = New DataGridView()
+            _view = New GridView()
             With _view
                 .Dock = DockStyle.Fill
                 .VirtualMode = True
@@ -877,6 +877,24 @@ Namespace C1.Win.C1FlexGrid
         Private Sub _view_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles _view.KeyDown
             OnKeyDown(e)
         End Sub
+
+#End Region
+
+#Region " Inner view "
+
+        ''' <summary>
+        ''' The DataGridView that shows the cells. Keys go to the grid's KeyDown first; a key its
+        ''' handler marks Handled (e.g. Enter, to keep the cursor on the row) is not acted on again.
+        ''' </summary>
+        Private Class GridView
+            Inherits DataGridView
+
+            Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+                ' A key a KeyDown handler has taken is not acted on again.
+                If e.Handled Then Return True
+                Return MyBase.ProcessDataGridViewKey(e)
+            End Function
+        End Class
 
 #End Region
 
