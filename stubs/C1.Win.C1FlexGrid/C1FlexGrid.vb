@@ -76,6 +76,8 @@ Namespace C1.Win.C1FlexGrid
                 .BackgroundColor = SystemColors.Window
             End With
             Controls.Add(_view)
+            ' Only the inner view takes the focus, so Tab and Shift+Tab pass the grid once.
+            SetStyle(ControlStyles.Selectable, False)
             BackColor = SystemColors.Window
 
             _syncing += 1
@@ -93,7 +95,16 @@ Namespace C1.Win.C1FlexGrid
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
             If _initializing > 0 Then _initializing -= 1
-            If _initializing = 0 Then RebuildView()
+            If _initializing = 0 Then
+                ' The cursor starts on the first data cell of the layout just set.
+                _syncing += 1
+                Try
+                    _view.CurrentCell = Nothing
+                Finally
+                    _syncing -= 1
+                End Try
+                RebuildView()
+            End If
         End Sub
 
 #End Region
@@ -523,6 +534,13 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
+        ''' <summary>The last row of the selection; the grid selects one cell or row at a time, so it is Row.</summary>
+        Public ReadOnly Property RowSel() As Integer
+            Get
+                Return Row
+            End Get
+        End Property
+
         ''' <summary>Puts the cursor on (r1, c1); the grid selects one cell or row at a time.</summary>
         Public Overloads Sub [Select](ByVal r1 As Integer, ByVal c1 As Integer, ByVal r2 As Integer, ByVal c2 As Integer)
             MoveTo(r1, c1)
@@ -577,7 +595,7 @@ Namespace C1.Win.C1FlexGrid
             If now.Equals(_lastRange) Then Exit Sub
             Dim before As CellRange = _lastRange
             _lastRange = now
-            If _syncing = 0 Then RaiseEvent AfterRowColChange(Me, New RangeEventArgs(before, now))
+            If _syncing = 0 AndAlso _initializing = 0 AndAlso Not _view.Creating Then RaiseEvent AfterRowColChange(Me, New RangeEventArgs(before, now))
         End Sub
 
 #End Region
@@ -888,6 +906,32 @@ Namespace C1.Win.C1FlexGrid
         ''' </summary>
         Private Class GridView
             Inherits DataGridView
+
+            ''' <summary>True while the view rebinds itself (window made, form shown); cursor moves then are not the user's.</summary>
+            Friend Creating As Boolean
+
+            Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+                KeepCursor(Sub() MyBase.OnHandleCreated(e))
+            End Sub
+
+            Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+                KeepCursor(Sub() MyBase.OnBindingContextChanged(e))
+            End Sub
+
+            ''' <summary>Runs a step that resets the cursor and puts the cursor back where the grid had it.</summary>
+            Private Sub KeepCursor(ByVal work As Action)
+                Dim keep As Point = CurrentCellAddress
+                Dim outer As Boolean = Creating
+                Creating = True
+                Try
+                    work()
+                    If keep.Y >= 0 AndAlso keep.Y < RowCount AndAlso keep.X >= 0 AndAlso keep.X < ColumnCount AndAlso Columns(keep.X).Visible Then
+                        CurrentCell = Me(keep.X, keep.Y)
+                    End If
+                Finally
+                    Creating = outer
+                End Try
+            End Sub
 
             Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
                 ' A key a KeyDown handler has taken is not acted on again.
