@@ -333,7 +333,10 @@ Namespace C1.Win.C1FlexGrid
             End Select
         End Sub
 
-        ''' <summary>The value of a cell; row 0 holds the captions. Empty and DBNull cells give Nothing.</summary>
+        ''' <summary>
+        ''' The value of a cell as it was set, or as the bound data holds it (DBNull for a null);
+        ''' an unbound cell never set gives Nothing. Row 0 holds the captions.
+        ''' </summary>
         Default Public Property Item(ByVal row As Integer, ByVal col As Integer) As Object
             Get
                 Return GetCellValue(row, col)
@@ -371,18 +374,15 @@ Namespace C1.Win.C1FlexGrid
             Dim c As Column = _cols(col)
             If IsCaptionRow(row) Then Return c.Caption
             Dim r As Row = _rows(row)
-            Dim v As Object
             If r.DataRow IsNot Nothing AndAlso c.DataField IsNot Nothing Then
                 Try
-                    v = r.DataRow.Row(c.DataField)
+                    Return r.DataRow.Row(c.DataField)
                 Catch ex As Exception
-                    v = Nothing
+                    ' A row deleted from the data since the grid last read it.
+                    Return Nothing
                 End Try
-            Else
-                v = r.GetValue(col)
             End If
-            If TypeOf v Is DBNull Then Return Nothing
-            Return v
+            Return r.GetValue(col)
         End Function
 
         Private Sub SetCellValue(ByVal row As Integer, ByVal col As Integer, ByVal value As Object)
@@ -614,11 +614,36 @@ Namespace C1.Win.C1FlexGrid
             Dim i As Integer = c.Index
             If i < 0 OrElse i >= _view.ColumnCount Then Exit Sub
             If NeedsCheckBox(c) <> (TypeOf _view.Columns(i) Is DataGridViewCheckBoxColumn) Then
-                RebuildView()
+                ' Another kind of cell: the view's column is made again in its place.
+                Dim oldRow As Integer = Row, oldCol As Integer = Col
+                _syncing += 1
+                Try
+                    If _view.IsCurrentCellInEditMode Then _view.CancelEdit()
+                    If oldCol = i Then _view.CurrentCell = Nothing
+                    _view.Columns.RemoveAt(i)
+                    _view.Columns.Insert(i, NewViewColumn(c))
+                    ApplyColumn(i)
+                    If oldRow >= 0 Then MoveTo(oldRow, oldCol)
+                Finally
+                    _syncing -= 1
+                End Try
+                _lastRange = CurrentRange()
             Else
                 ApplyColumn(i)
             End If
         End Sub
+
+        Private Shared Function NewViewColumn(ByVal c As Column) As DataGridViewColumn
+            Dim vc As DataGridViewColumn
+            If NeedsCheckBox(c) Then
+                vc = New DataGridViewCheckBoxColumn()
+            Else
+                vc = New DataGridViewTextBoxColumn()
+                vc.ValueType = GetType(String)
+            End If
+            vc.SortMode = DataGridViewColumnSortMode.NotSortable
+            Return vc
+        End Function
 
         Friend Sub ColumnsChanged()
             If _initializing = 0 Then RebuildView()
@@ -677,15 +702,7 @@ Namespace C1.Win.C1FlexGrid
                 _view.Rows.Clear()
                 _view.Columns.Clear()
                 For i As Integer = 0 To _cols.Count - 1
-                    Dim vc As DataGridViewColumn
-                    If NeedsCheckBox(_cols(i)) Then
-                        vc = New DataGridViewCheckBoxColumn()
-                    Else
-                        vc = New DataGridViewTextBoxColumn()
-                        vc.ValueType = GetType(String)
-                    End If
-                    vc.SortMode = DataGridViewColumnSortMode.NotSortable
-                    _view.Columns.Add(vc)
+                    _view.Columns.Add(NewViewColumn(_cols(i)))
                     ApplyColumn(i)
                 Next
                 If oldRow >= 0 AndAlso oldRow < _rows.Count Then
