@@ -7,11 +7,13 @@
 ' row 1; Rows.Count counts the heading row. Columns below Cols.Fixed are heading columns. The
 ' grid shows its cells through a DataGridView in virtual mode that it holds inside.
 '
-' ColumnInfo, as the designers and the forms' resources give it:
-'   "<Cols.Count>,<Cols.Fixed>,0,0,0,<default width>,Columns:<column>\t<column>..."
-' where each <column> is "<index>{Name:"ColX";Caption:"Text";Width:80;Visible:False;
-' DataType:System.Int32;TextAlign:RightCenter;TextAlignFixed:CenterCenter;Format:"#,##0.00";
-' AllowEditing:False;}". Nothing or "" leaves the grid as it is.
+' ColumnInfo: the designers give "17,0,0,0,0,90,Columns:", read here as Cols.Count, Cols.Fixed,
+' three fields this stand-in does not use, and the default column width in pixels. After
+' "Columns:" this stand-in reads its own column entries, separated by tabs:
+'   <index>{Name:"ColX";Caption:"Text";Width:80;Visible:False;DataType:System.Int32;
+'   TextAlign:RightCenter;TextAlignFixed:CenterCenter;Format:"#,##0.00";AllowEditing:False;}
+' (every key optional). Nothing or "" (a form resource that is missing) leaves the grid as it is:
+' 10 columns, 1 fixed column, 2 rows (the heading row and one empty row).
 
 Imports System.ComponentModel
 Imports System.Collections.Generic
@@ -80,10 +82,10 @@ Namespace C1.Win.C1FlexGrid
             SetStyle(ControlStyles.Selectable, False)
             BackColor = SystemColors.Window
 
-            _syncing += 1
+            _initializing += 1
             _cols.Count = 10
             _rows.Count = 2
-            _syncing -= 1
+            _initializing -= 1
             RebuildView()
         End Sub
 
@@ -432,8 +434,9 @@ Namespace C1.Win.C1FlexGrid
             Dim test As Func(Of Integer, Boolean) =
                 Function(r As Integer)
                     Dim v As Object = GetCellValue(r, col)
-                    If objFind Is Nothing OrElse TypeOf objFind Is DBNull Then Return v Is Nothing
-                    If v Is Nothing Then Return False
+                    Dim empty As Boolean = v Is Nothing OrElse TypeOf v Is DBNull
+                    If objFind Is Nothing OrElse TypeOf objFind Is DBNull Then Return empty
+                    If empty Then Return False
                     Return v.Equals(objFind) OrElse String.Equals(Convert.ToString(v), Convert.ToString(objFind), StringComparison.Ordinal)
                 End Function
             Return SearchRows(rowStart, wrap, test)
@@ -455,10 +458,6 @@ Namespace C1.Win.C1FlexGrid
         Public Sub RemoveItem(ByVal row As Integer)
             _rows.Remove(row)
         End Sub
-
-        Public Function GetCellRange(ByVal row As Integer, ByVal col As Integer) As CellRange
-            Return GetCellRange(row, col, row, col)
-        End Function
 
         Public Function GetCellRange(ByVal r1 As Integer, ByVal c1 As Integer, ByVal r2 As Integer, ByVal c2 As Integer) As CellRange
             Dim rg As CellRange
@@ -721,6 +720,22 @@ Namespace C1.Win.C1FlexGrid
             Dim vc As DataGridViewColumn = _view.Columns(i)
             vc.HeaderText = c.Caption
             vc.Width = Math.Max(2, If(c.Width >= 0, c.Width, _defaultWidth))
+            If Not c.Visible AndAlso vc.Visible AndAlso _view.CurrentCell IsNot Nothing AndAlso _view.CurrentCell.ColumnIndex = i Then
+                ' The cursor leaves a column being hidden for the next one shown, on the same row.
+                Dim rowIndex As Integer = _view.CurrentCell.RowIndex
+                Dim other As Integer = -1
+                For j As Integer = 0 To _view.ColumnCount - 1
+                    If j <> i AndAlso _view.Columns(j).Visible AndAlso (other < 0 OrElse (other < i AndAlso j > i)) Then other = j
+                Next
+                _syncing += 1
+                Try
+                    If _view.IsCurrentCellInEditMode Then _view.CancelEdit()
+                    _view.CurrentCell = If(other < 0, Nothing, _view(other, rowIndex))
+                Finally
+                    _syncing -= 1
+                End Try
+                _lastRange = CurrentRange()
+            End If
             vc.Visible = c.Visible
             vc.Frozen = (i < _cols.Fixed)
             vc.ReadOnly = (i < _cols.Fixed) OrElse Not c.AllowEditing
