@@ -523,14 +523,11 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ''' <summary>The column of the cursor, -1 when there is none.</summary>
-        Public Property Col() As Integer
+        Friend ReadOnly Property Col() As Integer
             Get
                 If _view.CurrentCell Is Nothing Then Return -1
                 Return _view.CurrentCell.ColumnIndex
             End Get
-            Set(ByVal value As Integer)
-                MoveTo(Row, value)
-            End Set
         End Property
 
         ''' <summary>The last row of the selection; the grid selects one cell or row at a time, so it is Row.</summary>
@@ -594,7 +591,7 @@ Namespace C1.Win.C1FlexGrid
             If now.Equals(_lastRange) Then Exit Sub
             Dim before As CellRange = _lastRange
             _lastRange = now
-            If _syncing = 0 AndAlso _initializing = 0 AndAlso Not _view.Creating Then RaiseEvent AfterRowColChange(Me, New RangeEventArgs(before, now))
+            If _syncing = 0 AndAlso _initializing = 0 AndAlso Not _view.Creating Then RaiseEvent AfterRowColChange(Me, New RangeEventArgs(before))
         End Sub
 
 #End Region

@@ -2,7 +2,6 @@
 ' Written from how this program's screens call the grid (their designers and code), not from
 ' the vendor's code; it holds only the members those callers use.
 
-Imports System.Collections
 Imports System.Collections.Generic
 Imports System.Data
 
@@ -23,7 +22,7 @@ Namespace C1.Win.C1FlexGrid
             Grid = owner
         End Sub
 
-        Public ReadOnly Property Index() As Integer
+        Friend ReadOnly Property Index() As Integer
             Get
                 If Grid Is Nothing Then Return -1
                 Return Grid.Rows.IndexOf(Me)
@@ -69,7 +68,6 @@ Namespace C1.Win.C1FlexGrid
     ''' rows follow; in a bound grid they are the rows of the bound view.
     ''' </summary>
     Public Class RowCollection
-        Implements IEnumerable
 
         Private ReadOnly _grid As C1FlexGrid
         Private ReadOnly _list As New List(Of Row)
@@ -102,7 +100,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        Public Property Fixed() As Integer
+        Friend Property Fixed() As Integer
             Get
                 Return _fixed
             End Get
@@ -166,10 +164,6 @@ Namespace C1.Win.C1FlexGrid
                 Throw New InvalidOperationException("Rows cannot be added to a grid bound to a data source.")
             End If
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _list.ToArray().GetEnumerator()
-        End Function
     End Class
 
 End Namespace

@@ -29,7 +29,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        Public Property ForeColor() As Color
+        Friend Property ForeColor() As Color
             Get
                 Return _foreColor
             End Get
@@ -93,7 +93,7 @@ Namespace C1.Win.C1FlexGrid
         Private ReadOnly _styles As New Dictionary(Of String, CellStyle)(StringComparer.OrdinalIgnoreCase)
         Friend Changed As EventHandler
 
-        Public Sub New()
+        Friend Sub New()
         End Sub
 
         Public Sub New(ByVal styleInfo As String)
