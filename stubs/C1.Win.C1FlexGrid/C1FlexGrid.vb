@@ -819,6 +819,15 @@ Namespace C1.Win.C1FlexGrid
             _view.Focus()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            ' The data may outlive the grid; it must not call back into a closed grid.
+            If disposing AndAlso _boundView IsNot Nothing Then
+                RemoveHandler _boundView.ListChanged, AddressOf BoundView_ListChanged
+                _boundView = Nothing
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         Protected Overrides ReadOnly Property DefaultSize() As Size
             Get
                 Return New Size(240, 150)
