@@ -563,24 +563,4 @@ Partial Public Class Transac : Inherits Database
         End Try
     End Function
 
-    ''' <summary>
-    ''' Turns a comma list into a list of quoted values for an IN clause. Each item is trimmed,
-    ''' and one pair of surrounding single quotes is stripped with doubled quotes undone before
-    ''' CSQ quotes it again. So "'3','4'" and "3, 4" give the same result, and an already quoted
-    ''' item is not quoted twice.
-    ''' </summary>
-    Private Function QuoteInList(ByVal iList As String) As String
-        Dim items As New System.Collections.Generic.List(Of String)
-        ' A Nothing list is treated as empty and still yields one item, so the IN clause is
-        ' never left empty.
-        For Each item As String In If(iList, "").Split(","c)
-            Dim value As String = item.Trim()
-            If value.Length >= 2 AndAlso value.StartsWith("'") AndAlso value.EndsWith("'") Then
-                value = value.Substring(1, value.Length - 2).Replace("''", "'")
-            End If
-            items.Add(CSQ(value))
-        Next
-        Return String.Join(",", items)
-    End Function
-
 End Class

@@ -373,7 +373,8 @@ Partial Public Class Transac : Inherits Database
     ''' Turns a comma-separated list into SQL literals for an IN clause, each item passed through
     ''' CSQ. A single quote groups text so that commas inside it do not split items, and a doubled
     ''' quote inside a quoted part stands for one quote. For example, A,'B,C','D''E' gives three
-    ''' items: A, B,C and D'E. A null or empty input returns an empty string.
+    ''' items: A, B,C and D'E. A null or empty input yields one empty item, so the IN clause is
+    ''' never left empty.
     ''' </summary>
     Private Function QuoteInList(ByVal iList As String) As String
         Dim items As New System.Collections.Generic.List(Of String)
@@ -415,6 +416,7 @@ Partial Public Class Transac : Inherits Database
             End If
             i += 1
         Loop
+        If items.Count = 0 Then items.Add(CSQ(""))
         Return String.Join(",", items)
     End Function
 
