@@ -6,6 +6,14 @@ Imports System.Data.OleDb
 ''' </summary>
 Public Class AR
     Inherits Database
+    Private Property StrSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region "Enum/Struct Declare"
     ''' <summary>
     ''' This is one unpaid invoice of a customer, identified by CustNo and InvNumber. IsRecord

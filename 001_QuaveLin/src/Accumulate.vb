@@ -1,5 +1,13 @@
 Public Class Accumulate
     Inherits Database
+    Private Property str() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region "Table"
     ''' <summary>
     ''' One customer's accumulated discount under one promotion, keyed by CustNo, PromType and

@@ -6,6 +6,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class Activity
     Inherits Database
+    Private Property Sql_i() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure ActType
         Public ActCode As String

@@ -6,6 +6,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class Amphur
     Inherits Database
+    Private Property Sql_i() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure AmphurType
         Public AmphurCode As String

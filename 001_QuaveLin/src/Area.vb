@@ -5,6 +5,14 @@
 ''' </summary>
 Public Class Area
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
 
     ''' <summary>

@@ -1,5 +1,14 @@
 Public Class Attribute
     Inherits Database
+    Private Property mSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private mResult As Boolean
 #Region "Structure"
 
     ''' <summary>

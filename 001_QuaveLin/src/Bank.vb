@@ -1,5 +1,13 @@
 Public Class Bank
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure BankType
         Friend BankCode As String

@@ -1,5 +1,13 @@
 Public Class Bottle
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Sub New()
         MyBase.New()

@@ -1,6 +1,14 @@
 Imports System.Data.SqlClient
 Public Class Branch
     Inherits Database
+    Private Property sqlText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
 
     ''' <summary>

@@ -1,6 +1,14 @@
 Option Explicit On
 Public Class BroadCast
     Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
     ''' <summary>
     ''' IsRecord is True only when the record was loaded from an existing row.

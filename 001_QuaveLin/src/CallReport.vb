@@ -5,6 +5,14 @@ Imports System.Collections.Generic
 
 Public Class CallReport
     Inherits Database
+    Private Property pQuery() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure CallReportType
         Dim SalesNo As String

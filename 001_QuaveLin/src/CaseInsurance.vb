@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class CaseInsurance
     Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' With xByDocument True the range applies to DocDate, otherwise to the date part of

@@ -2,6 +2,14 @@ Imports System.Windows.Forms
 
 Public Class Category
     Inherits Database
+    Private Property sqlStr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
         Get

@@ -3,6 +3,14 @@ Imports System.Data.Odbc
 
 Partial Public Class Transac
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Query Data"
     ''' <summary>

@@ -6,6 +6,14 @@
 ''' </summary>
 Public Class ComboSet
     Inherits Database
+    Private Property _sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Return value shared by the Boolean methods; it keeps its last value between calls.

@@ -5,6 +5,14 @@
 ''' </summary>
 Public Class Company
     Inherits Database
+    Private Property sqlCmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Latitude and Longitude are neither read nor written by any method in this class. BranchCode
@@ -295,6 +303,14 @@ End Class
 ''' </summary>
 Public Class CompanyAccount
     Inherits Database
+    Private Property sqlCmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure CompanyAccType
         ''' <summary>

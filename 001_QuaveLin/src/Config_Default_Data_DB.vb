@@ -3,6 +3,14 @@
 ''' </summary>
 Public Class Config_Default_Data_DB
     Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' The result is never set, so callers always get False.

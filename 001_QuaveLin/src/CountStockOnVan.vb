@@ -1,5 +1,13 @@
 Public Class CountStockOnVan
     Inherits Database
+    Private Property STR_SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " CountStkHeader "
 

@@ -5,6 +5,15 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class Coupon
     Inherits Database
+    Private Property Sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Found As Boolean
 
     ''' <summary>
     ''' Holds the last failure text from the import methods and the code-only delete. Nothing here

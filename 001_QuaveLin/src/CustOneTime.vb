@@ -1,5 +1,13 @@
 Public Class CustOneTime
     Inherits Database
+    Private Property dbString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Holds one casual customer record. The Friend fields are visible only inside this

@@ -7,6 +7,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class CustStock
     Inherits Database
+    Private Property sqlCmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' One CustomerStock row. CustNo, StockDate and ItemCode together identify the row that the

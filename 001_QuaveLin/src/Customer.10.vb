@@ -1,5 +1,14 @@
 Partial Public Class Customer
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Is_Complete As Boolean
 
     Public Structure AttributeRecord
         Friend IsRecord As Boolean

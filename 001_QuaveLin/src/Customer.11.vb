@@ -2,6 +2,14 @@ Imports System.Data.SqlClient
 
 Public Class Warehouse
     Inherits QuaveLin.Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure WarehouseType
         Public WhsCode As String
@@ -90,6 +98,14 @@ End Class
 Public Class Supplier
 
     Inherits QuaveLin.Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Structure SupplierRecord
         Friend IsRecord As Boolean

@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Partial Public Class Customer
     Inherits Database
+    Private blnResult As Boolean
 
     Friend Function Exist_Customer(ByVal xCustNo As String, ByVal xCustName As String, ByVal xAddr1 As String, ByVal xTumbol As String, ByVal xAmphurCode As String) As Boolean
         Try

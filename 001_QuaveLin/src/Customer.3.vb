@@ -1,5 +1,14 @@
 Partial Public Class Customer
     Inherits Database
+    Private Property mSQLCmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnExist As Boolean
 
 #Region "Read"
     Public Function GetCustomerLookup() As DataTable

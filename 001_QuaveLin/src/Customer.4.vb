@@ -8,6 +8,14 @@ Imports System.Math
 
 Partial Public Class Customer
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     
     ''' <summary>
     ''' ประวัติการแก้ไข

@@ -2,6 +2,15 @@ Imports System.Data.SqlClient
 
 Partial Public Class Customer
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private ret As Boolean
 
 #Region " Constructors "
 

@@ -11,6 +11,14 @@ Imports iTextSharp.text.pdf
 
 Partial Public Class Customer
     Inherits Database
+    Private Property msSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Function GetCustomerPromotion(ByVal iCustNo As String) As CustomerPromotion
         Dim rCustomerProm As New CustomerPromotion

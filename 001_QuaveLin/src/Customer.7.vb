@@ -2,6 +2,15 @@ Imports System.Data.SqlClient
 Imports QuaveLin.mDeclaration
 Imports QuaveLin.mFunction
 Partial Public Class Customer : Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnHasRecord As Boolean
 
 #Region "Customer Promotion"
     Public Function UpdateCustomerPromotion_Import_All_Customer() As Integer

@@ -3,6 +3,15 @@ Imports System.Data.SqlClient
 
 Partial Public Class Customer
     Inherits Database
+    Private Property mSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private mComplete As Boolean
 
 #Region "Customer - Promotion / Combo Set"
 

@@ -1,5 +1,6 @@
 Partial Public Class Customer
     Inherits Database
+    Private Save As Boolean
 #Region "Query"
 #Region "Populate Company"
     ''' <summary>

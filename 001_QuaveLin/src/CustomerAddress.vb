@@ -6,6 +6,14 @@ Imports System.Data.OleDb
 
 Public Class CustomerAddress
     Inherits Database
+    Private Property cmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' One record shape serves both CustomerAddress branches and CustOneTime sales documents.
     ''' IsRecord tells whether a lookup found a row.

@@ -6,6 +6,14 @@ Imports Microsoft.VisualBasic
 ''' </summary>
 Public Class CustomerGroup
     Inherits Database
+    Private Property CMD() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure CustomerGroupType
         Public GroupCode As String

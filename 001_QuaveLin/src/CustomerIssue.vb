@@ -6,6 +6,14 @@ Imports System.Data
 ''' </summary>
 Public Class CustomerIssue
     Inherits Database
+    Private Property CMD() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' When xByDocument is True, rows are filtered on the stored IssueDate text. Otherwise they are
     ''' filtered on the day part of last_modified. In both cases Between compares text, so iFromDate

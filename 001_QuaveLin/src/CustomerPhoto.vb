@@ -6,6 +6,15 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class CustomerPhoto
     Inherits Database
+    Private Property CMD() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private _Result As Boolean
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
         Get

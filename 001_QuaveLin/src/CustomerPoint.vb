@@ -8,6 +8,14 @@ Option Explicit On
 ''' </summary>
 Public Class CustomerPoint
 	Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 	
 	''' <summary>
 	''' One CustomerPoint row. PeriodID, CustNo, PromType, PromNo and PromCode together pick the row

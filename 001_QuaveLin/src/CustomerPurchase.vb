@@ -8,6 +8,14 @@ Option Explicit On
 ''' </summary>
 Public Class CustomerPurchase
 	Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 	
 	''' <summary>
 	''' One CustomerPurchase row. The five string key fields match those of CustPointType and pick

@@ -1,5 +1,13 @@
 Public Class CustomerRoute
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure CustRouteType
         Public CustNo As String

@@ -4,6 +4,14 @@ Imports System.Data.Common
 Public Class CustomerStock
 
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure CustomerStkType
         Dim SalesNo As String

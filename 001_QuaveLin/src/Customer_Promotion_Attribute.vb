@@ -1,5 +1,13 @@
-Imports System.Collections.ObjectModel
+﻿Imports System.Collections.ObjectModel
 Public Class Customer_Promotion_Attribute : Inherits Database
+    Private Property Command() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Dim DS As New DataSet
     Dim CustNo As String
     Structure Customer_PromotionX

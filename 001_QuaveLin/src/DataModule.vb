@@ -59,12 +59,12 @@ Module DataModule
 
     ' Convert Date Format (string, int) from source date format to YYYY/MM/DD
     Public Function ConvertDateFormat(ByVal SourceDate As Date) As String
-        ConvertDateFormat = Year(SourceDate).ToString & "/" & Format(Month(SourceDate), "00") & "/" & Format(Day(SourceDate), "00")
+        ConvertDateFormat = Year(SourceDate).ToString & "/" & Format(Month(SourceDate), "00") & "/" & Format(DateAndTime.Day(SourceDate), "00")
     End Function
 
     Public Function ConvertDateToASAFormat(ByVal SourceDate As Date) As String
         ' Same date as ConvertDateFormat but dash-separated, for example 2004-01-30.
-        ConvertDateToASAFormat = Year(SourceDate).ToString & "-" & Format(Month(SourceDate), "00") & "-" & Format(Day(SourceDate), "00")
+        ConvertDateToASAFormat = Year(SourceDate).ToString & "-" & Format(Month(SourceDate), "00") & "-" & Format(DateAndTime.Day(SourceDate), "00")
     End Function
 
     ' Revert Date Format 

@@ -1,5 +1,14 @@
 Public Class DiscSeqDetail
     Inherits Database
+    Private Property cmdtext() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Result As Boolean
 
     ''' <summary>
     ''' One step of a discount sequence. DiscSeq, Promotion and DiscStep together identify the

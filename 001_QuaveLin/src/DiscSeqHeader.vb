@@ -4,6 +4,15 @@
 ''' instance must not overlap.
 ''' </summary>
 Public Class DiscSeqHeader : Inherits QuaveLin.Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private vReturn As Boolean
 
     ''' <summary>
     ''' Approved and IsRecord are Friend, so only this assembly can set them.

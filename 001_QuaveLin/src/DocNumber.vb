@@ -1,6 +1,15 @@
 Imports System.Data.SqlClient
 Public Class DocNumber
    Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bResult As Boolean
 
    ''' <summary>
    ''' Some types share a counter. CreateFromOrderBooking and CreateInvoice both use InvoiceNo, and

@@ -1,5 +1,13 @@
 Public Class Employee
     Inherits Database
+    Private Property CommandText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Declare Structure"
     Public Structure EmployeeRecord

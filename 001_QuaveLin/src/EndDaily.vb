@@ -7,6 +7,15 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class EndDaily
     Inherits Database
+    Private Property sSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bReturn As Boolean
     Friend Function Select_Transac(ByRef dsData As DataSet) As Boolean
         Try
             ' Picks only unclosed (EndDaily = 0) sales of TransacType '3' with DocStatus 'P'. Each

@@ -1,5 +1,13 @@
 Public Class EndPeriod
     Inherits Database
+    Private Property D() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
     ''' <summary>
     ''' Result and RecordAffect are fields shared by every method, so each call overwrites the

@@ -4,6 +4,15 @@
 ''' </summary>
 Public Class Exchange
     Inherits Database
+    Private Property cmdtext() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Result As Boolean
 
 
     Public Structure HEADER

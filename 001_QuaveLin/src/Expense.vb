@@ -1,5 +1,13 @@
 Public Class Expense
     Inherits Database
+    Private Property Sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region "Structure"
     Structure ExpenseMasterType
         Dim IsRecord As Boolean

@@ -5,6 +5,14 @@
 ''' </summary>
 Public Class FreeSPTarget
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 
     ''' <summary>

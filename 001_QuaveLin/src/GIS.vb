@@ -4,6 +4,14 @@ Imports Microsoft.VisualBasic.FileIO
 
 Public Class GIS
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Friend Function Select_GIS_Customer(ByRef dsData As DataSet) As DataSet
         Try

@@ -11,6 +11,14 @@ Imports System.Math
 ''' </summary>
 Public Class GPS
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' True only when Get_GPSApproved found a row. When False, only the four key fields are set
     ''' from the arguments, and every other field keeps its earlier value.

@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class GPS_Customer
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Overwrites the coordinates on the customer master row. Returns True only when a row changed,

@@ -3,6 +3,14 @@
 ''' </summary>
 Public Class GPS_Tracking
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' With xByDocument True, rows are filtered on the VisitedDate text. With False, they are

@@ -6,6 +6,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class GenerateData
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' The customer list joins customers with posted invoices (TransacType '3', DocStatus 'P') and

@@ -7,6 +7,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class GroupAccount
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region " iVar Properties "
     Private _ERR As String
     Friend ReadOnly Property ERR() As String

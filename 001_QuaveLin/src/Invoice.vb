@@ -7,6 +7,15 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class Invoice
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private IsSuccess As Boolean
 
 
 #Region "Field"

@@ -1,4 +1,12 @@
 Public Class LookupDB : Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' On failure the error is shown and an empty table named tbName is returned, never Nothing.

@@ -4,6 +4,14 @@
 ''' argument, so that order must be kept.
 ''' </summary>
 Public Class Menu : Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region "Menu Group"
     ''' <summary>
     ''' IsRecord picks the statement in Save_TaskProgram: True updates an existing TaskID, False

@@ -1,4 +1,12 @@
 Public Class MonthlyStkBal : Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' There is one row per VanNo, ItemCode and Period. These three fields form the key that the
     ''' edit, delete and single-row lookups match on.

@@ -1,4 +1,12 @@
 Public Class OrderHistory : Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' There is one row per CustNo, InvDate and ItemCode. Edits, deletes and lookups match on these
     ''' fields.

@@ -1,6 +1,15 @@
 Imports QuaveLin.mFunction
 
 Public Class Outstanding : Inherits Database
+    Private Property sqlStr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private _flag As Boolean
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
         Get

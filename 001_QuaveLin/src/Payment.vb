@@ -1,5 +1,14 @@
 Public Class Payment
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private lookup As Boolean
 #Region "RECORD"
     ''' <summary>
     ''' Insert_Header stores only part of these fields, and Update_Header only the status, totals

@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class PaymentDetail
   Inherits Database
+    Private Property ssql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
   Public Structure PaymentDetailType
     Public PaymentNo As String
     Public InvNo As String

@@ -7,6 +7,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class PaymentHeader
   Inherits Database
+    Private Property ssql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
   ''' <summary>
   ''' Field order matches the INSERT column list in AddPaymentHeader. Dates are kept as year-first
   ''' text, in the '%Y/%m/%d' form parsed below, because the queries compare them as strings with

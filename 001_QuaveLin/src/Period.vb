@@ -3,6 +3,14 @@
 ''' </summary>
 Public Class Period
   Inherits Database
+    Private Property ssql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
   Public Structure PeriodType
     Public PeriodNo As Integer

@@ -4,6 +4,15 @@
 ''' </summary>
 Public Class Person
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
         Get

@@ -1,5 +1,14 @@
 Public Class Position
     Inherits Database
+    Private Property sSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private myFlag As Boolean
 
     Public Structure PositionType
         ''' <summary>

@@ -1,6 +1,14 @@
 Imports QuaveLin.ClassMain
 Public Class PriceList
     Inherits Database
+    Private Property sc() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' Approved, PriceRequest and Alway are written into SQL as plain numbers, while StartDate and
     ''' EndDate go in as text. CompanyID is never read or written by this class.

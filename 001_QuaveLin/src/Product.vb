@@ -1,4 +1,13 @@
 Public Class Product : Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private rResult As Boolean
 
     Private _ERR As String
 

@@ -1,5 +1,14 @@
 Public Class ProductClass
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bResult As Boolean
 
     ''' <summary>
     ''' CompanyID is not written by AddClass or EditClass. Only the code and name reach the table.

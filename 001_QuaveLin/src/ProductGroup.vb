@@ -6,6 +6,14 @@ Imports System.Windows.Forms
 
 Public Class ProductGroup
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Rows of ProductGroup. IsRecord tells Save_ProductGroup whether to UPDATE an existing row or

@@ -2,6 +2,14 @@ Imports System.Math
 Imports System.Data.Odbc
 Public Class Range
     Inherits Database
+    Private Property bSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Declaration"
 
@@ -241,6 +249,14 @@ End Class
 
 Public Class Reason
     Inherits Database
+    Private Property bSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Private _ERR As String
     Friend ReadOnly Property ERR() As String

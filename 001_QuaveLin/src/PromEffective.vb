@@ -5,6 +5,14 @@ Imports System.Windows.Forms
 
 Public Class PromEffective
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' StartDate and EndDate together identify a row. The four Acc* fields are stored as strings.

@@ -8,6 +8,15 @@ Imports VB = Microsoft.VisualBasic
 ''' </summary>
 Public Class PromGroup
     Inherits Database
+    Private Property commandString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnResult As Boolean
     ''' <summary>
     ''' One PromGroup row. AllItem is Friend, so only code in this assembly can set it; the fields
     ''' declared with Dim are public.

@@ -6,6 +6,15 @@ Imports VB = Microsoft.VisualBasic
 ''' </summary>
 Public Class PromGroupItem
     Inherits Database
+    Private Property commandString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnResult As Boolean
     Public Structure PromGroupItemType
         Dim GroupCode As String
         Dim ItemCode As String

@@ -3,6 +3,14 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Public Class PromGroupItemView
     Inherits Database
+    Private Property commandString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Sums BigUnit over the group's rows in the view. For example, items with 12, 6 and 1 give 19.

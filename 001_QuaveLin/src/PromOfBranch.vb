@@ -7,6 +7,14 @@ Imports VB = Microsoft.VisualBasic
 ''' </summary>
 Public Class PromOfBranch
     Inherits Database
+    Private Property commandString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Public Structure PromOfBranchType
         Dim PromType As String
         Dim PromNo As String

@@ -6,6 +6,14 @@ Imports QuaveLin.mFunction
 
 Partial Public Class PromPeriod
     Inherits Database
+    Private Property sSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " Enumerations "
 

@@ -6,6 +6,14 @@ Imports System.Data.SqlClient
 
 Partial Public Class Promotion
 	Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 	
 #Region "DECLARE VARIABLES"
 #End Region

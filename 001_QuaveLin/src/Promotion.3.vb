@@ -1,5 +1,14 @@
 Partial Public Class Promotion
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Result As Boolean
 
 #Region " Public Data Declaration for Promotion  & PromoCust "
     '-------------------------------------------------------------------
@@ -542,7 +551,7 @@ Partial Public Class Promotion
                 Result = True
                 ' The log entry is written only after a row has actually changed, and it records
                 ' the exact UPDATE text that ran. A repeated approval leaves no second entry.
-                Me.LANRERO.Save_Log(Me.LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 1)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 1)
             Else
                 Result = False
             End If

@@ -8,6 +8,15 @@ Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Partial Public Class Promotion
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
     Friend Function Get_FreeGroup(ByVal iPromType As String, ByVal iPromNo As String, ByVal iPromCode As String, ByVal iStepNo As Short) As Boolean
         Try
             d = " SELECT FreeGroup FROM PromStep" _

@@ -1,5 +1,13 @@
 Partial Public Class Promotion
     Inherits Database
+    Private Property CmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Friend Function Select_PromHeader_Ordering_All_BLL(ByRef dsData As DataSet, ByVal xPromType As String) As Boolean
 

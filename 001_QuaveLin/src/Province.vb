@@ -1,5 +1,13 @@
 Public Class Province
     Inherits Database
+    Private Property SqlStr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' IsRecord is set only by Get_Province and tells whether the code was found in the table.
     ''' </summary>

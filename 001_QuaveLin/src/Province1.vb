@@ -1,5 +1,14 @@
 Public Class Province1
     Inherits Database
+    Private Property Command_Text() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Is_Success As Boolean
     ''' <summary>
     ''' IsRecord is set by Get_Province to tell a found row from a miss. CompanyID is never filled
     ''' in this class.

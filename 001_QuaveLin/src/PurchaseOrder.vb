@@ -9,6 +9,15 @@ Imports QuaveLin.mdlFunction
 ''' </summary>
 Public Class PurchaseOrder
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
 
     ''' <summary>
     ''' No method in this file assigns _ERR.

@@ -2,6 +2,14 @@ Option Explicit On
 Imports System.Data.SqlClient
 Public Class Refund
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     ''' <summary>
     ''' Only the fields through Note are read or written by this class. CompanyID, BranchCode,
     ''' DocCode, PrefixCode, Status, TimeIn and TimeOut are never put into RefundHeader here.

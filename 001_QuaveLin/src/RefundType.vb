@@ -2,6 +2,15 @@ Option Explicit On
 Imports System.Data.SqlClient
 Public Class RefundType
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bFound As Boolean
     Public Structure RefundTypeType
         Dim RTypeCode As String
         Dim RTypeDesc As String

@@ -1,4 +1,13 @@
 Public Class Region : Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private result As Boolean
     ''' <summary>
     ''' Holds the message of the last failed import call. Successful calls never clear it, so read
     ''' it only right after a call returns False.

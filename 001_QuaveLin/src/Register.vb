@@ -210,7 +210,7 @@ Public Class Register
 
     End Function
     Private Shared Function Software_Expired() As Boolean
-        Dim tmp_date As String = StringDateEN(Today)
+        Dim tmp_date As String = CV.StringDateEN(Today)
         Try
 
             Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey(KeyName)

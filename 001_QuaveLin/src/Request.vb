@@ -5,6 +5,15 @@
 ''' </summary>
 Public Class Request
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
 
     Public Sub New()
         MyBase.New()

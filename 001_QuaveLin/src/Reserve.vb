@@ -1,5 +1,13 @@
 Public Class Reserve
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _ERR As String
 
 #Region " Structure Private "

@@ -5,6 +5,15 @@
 ''' </summary>
 Public Class Reward
     Inherits Database
+    Private Property cmdtext() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private Result As Boolean
 
     ''' <summary>
     ''' One Reward row keyed by RewardCode. IsRecord is not a column. It decides whether Save_Reward

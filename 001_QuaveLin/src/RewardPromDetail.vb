@@ -5,6 +5,14 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RewardPromDetail
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Structure RewardPromDetailType
         Dim PromotionNo As String

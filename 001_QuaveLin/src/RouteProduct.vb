@@ -6,6 +6,14 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RouteProduct
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Structure RouteProductType
         Dim RouteNo As String

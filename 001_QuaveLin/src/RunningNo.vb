@@ -1,5 +1,13 @@
 Public Class RunningNo
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Declared without a return type, so it returns Object. The reader is returned only when

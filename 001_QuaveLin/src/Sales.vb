@@ -1,5 +1,13 @@
 Public Class Sales
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Public Structure SalesType
         Public SalesNo As String
         Public SalesName As String

@@ -1,5 +1,13 @@
 Public Class SalesArea
     Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Inserts one area and returns the affected row count, which callers can test for success. A

@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class SalesMessage
     Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Class Function"
     ''' <summary>

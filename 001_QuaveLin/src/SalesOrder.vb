@@ -1,6 +1,15 @@
 Public Class SalesOrder
 
     Inherits Database
+    Private Property mSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private myResult As Boolean
     ''' <summary>
     ''' Marks one order as cancelled (status C) and overwrites its Note with CP. The match is on
     ''' both SalesNo and OrderNo.

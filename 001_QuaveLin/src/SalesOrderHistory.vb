@@ -1,5 +1,13 @@
 Public Class SalesOrderHistory
     Inherits Database
+    Private Property sqlString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Structure SalesOrdHistType
         Public SalesNo As String

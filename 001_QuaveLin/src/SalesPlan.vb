@@ -1,5 +1,13 @@
 Public Class SalesPlan
     Inherits Database
+    Private Property cmdtext() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' One row of SalesPlan or SalesPlan_Tran. Field order matches the INSERT column lists, and

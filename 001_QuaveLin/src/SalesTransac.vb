@@ -1,6 +1,14 @@
 Public Class SalesTransac
 
 	Inherits Database
+    Private Property sqlCommandText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 
 	Public Sub New()

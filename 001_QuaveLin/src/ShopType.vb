@@ -1,5 +1,13 @@
 Public Class ShopType
     Inherits Database
+    Private Property statement() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Holds the message of the last failed import call. A later success does not clear it, so read

@@ -1,5 +1,13 @@
 Public Class Signature
     Inherits Database
+    Private Property statement() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Structure SignatureRecord
         Friend IsRecord As Boolean

@@ -5,6 +5,15 @@
 ''' </summary>
 Public Class StockOnVan
     Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private flag As Boolean
 #Region "StockOnVan Record"
     ''' <summary>
     ''' One stock row. VanNo and ItemCode together are the key every statement here filters on.

@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class Supervisor
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Constructors/Destructors ............................................................"
 

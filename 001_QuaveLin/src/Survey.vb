@@ -5,6 +5,14 @@
 ''' query fails. Writers return the affected row count as Short.
 ''' </summary>
 Public Class Survey : Inherits Database
+    Private Property fSQLStmt() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " Data Structure "
 #Region " Master Header "

@@ -1,5 +1,13 @@
 Imports System.Data.SqlClient
 Public Class SyncStat : Inherits Database
+    Private Property mSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Sub New()
         MyBase.New()

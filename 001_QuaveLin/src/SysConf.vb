@@ -2,6 +2,15 @@ Imports System.Data.SqlClient
 Imports System.Data.Odbc
 
 Public Class SysConf : Inherits Database
+    Private Property sqlstr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private OK As Boolean
 
     ''' <summary>
     ''' Used to decrypt values read from SystemConf. Each getter below states whether it decrypts.

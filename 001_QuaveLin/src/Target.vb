@@ -4,6 +4,14 @@
 ''' </summary>
 Public Class Target
     Inherits Database
+    Private Property sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' SalesNo, YearMonth, TargetType and TargetCode together pick the row that EditTarget updates.

@@ -7,6 +7,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class TaskProgram
     Inherits Database
+    Private Property sqlStr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Program Structure"
     ''' <summary>

@@ -2,6 +2,14 @@ Imports QuaveLin.mFunction
 
 Partial Public Class Transac
     Inherits Database
+    Private Property mStrSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region " Select Function "
 
     ''' <summary>

@@ -5,6 +5,15 @@ Imports System.Windows.Forms
 
 Partial Public Class Transac
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
 
 #Region "Partial Functions"
 

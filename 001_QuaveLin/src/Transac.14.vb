@@ -1,5 +1,13 @@
 Partial Public Class Transac
     Inherits Database
+    Private Property myQueryString() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " Structure "
     Structure TransacHeaderType

@@ -1,5 +1,6 @@
 Partial Public Class Transac
     Inherits Database
+    Private Result As Boolean
     ''' <summary>
     ''' Reads the lines of one credit note (TransacType '4') in Seq order. The inner joins drop
     ''' any line whose item or unit code has no master row. The left join keeps lines with no

@@ -5,6 +5,15 @@ Imports C1.Win.C1FlexGrid
 #End Region
 
 Partial Public Class Transac : Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private HasRecord As Boolean
 
 #Region "Change Status"
     Public Function ChangeStatus_D_to_N(ByVal iDocNo As String, ByVal iDocType As String) As Boolean

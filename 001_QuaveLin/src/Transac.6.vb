@@ -4,6 +4,15 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 
 Partial Public Class Transac : Inherits Database
+    Private Property sqlstr() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bResult As Boolean
 
 
  

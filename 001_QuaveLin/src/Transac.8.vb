@@ -4,6 +4,14 @@ Imports QuaveLin.Database
 
 
 Partial Public Class Transac : Inherits Database
+    Private Property mSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Insert_TransacHeader"
     ''' <summary>

@@ -1,4 +1,12 @@
 Public Class TransferMoney : Inherits Database
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Fields mirror the TransMoneyHeader columns. Dates and times are held as strings, like the

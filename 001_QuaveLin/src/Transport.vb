@@ -10,6 +10,15 @@ Imports System.Globalization
 ''' </summary>
 Public Class Transport
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
 
     Dim _ERR As String
     'COMMON DATA

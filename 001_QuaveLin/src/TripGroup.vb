@@ -2,6 +2,15 @@ Imports System.Data.Odbc
 
 Public Class TripGroup
     Inherits Database
+    Private Property Query() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnExecuted As Boolean
 
 #Region "Declare Variable"
 

@@ -1,5 +1,14 @@
 Public Class TripGroupMember
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
     ''' <summary>
     ''' Holds the message of the latest failed import call. Successful calls leave it unchanged.
     ''' </summary>
@@ -33,7 +42,7 @@ Public Class TripGroupMember
             RecordAffect = Execute_NonQuery(False)
             ' The fifth Save_Log argument marks an add. The sixth marks an edit and the seventh a
             ' delete, as in the other methods.
-            If (RecordAffect > 0) Then Save_Log(CurrentTask, , d, 0, 1, 0, 0, 0)
+            If (RecordAffect > 0) Then Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
         Catch ex As Exception
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "AddTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -71,7 +80,7 @@ Public Class TripGroupMember
             d = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & ", last_modified = Now() " & _
                 "WHERE GroupCode = " & CSQ(record.GroupCode) & " AND CustNo = " & CSQ(record.CustNo)
             RecordAffect = Execute_NonQuery(False)
-            If (RecordAffect > 0) Then f = True : Save_Log(CurrentTask, , d, 0, 0, 1, 0, 0) Else f = False
+            If (RecordAffect > 0) Then f = True : Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0) Else f = False
         Catch ex As Exception
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "EditTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
             f = False
@@ -103,7 +112,7 @@ Public Class TripGroupMember
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, , d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -121,7 +130,7 @@ Public Class TripGroupMember
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, , d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -142,7 +151,7 @@ Public Class TripGroupMember
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, , d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -312,9 +321,9 @@ Public Class TripGroupMember
             If (RecordAffect >= 1) Then
                 f = True
                 If record.IsRecord Then
-                    Save_Log(CurrentTask, , d, 0, 0, 1, 0, 0)
+                    Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
                 Else
-                    Save_Log(CurrentTask, , d, 0, 1, 0, 0, 0)
+                    Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
                 End If
 
             Else

@@ -4,6 +4,15 @@
 ''' </summary>
 Public Class Unit
     Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private f As Boolean
     Public Structure UnitType
         Dim UnitCode As String
         Dim UnitName As String

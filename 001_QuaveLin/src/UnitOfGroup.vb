@@ -7,6 +7,14 @@ Option Explicit On
 Public Class UnitOfGroup
 
 	Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 	Public Structure UnitOfGroupType
 		Dim GroupCode As String
 		Dim UnitCode As String

@@ -1,5 +1,13 @@
 Public Class UnitOfItem
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Holds the message of the last exception raised in an import method. Nothing here clears it,

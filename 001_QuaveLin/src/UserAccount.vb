@@ -1,4 +1,12 @@
 Public Class UserAccount : Inherits Database
+    Private Property cmdtext() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region "Public"
     Public Structure UserAccountRecord
         Friend IsRecord As Boolean

@@ -2,6 +2,14 @@ Option Explicit On
 
 Public Class UserLog
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " USERLOG STRUCTURE "
     Public Structure UserLogRecord

@@ -8,6 +8,15 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class Van
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private IsComplete As Boolean
 
     ''' <summary>
     ''' Set only when an import method's statement throws, and never cleared. It therefore holds the

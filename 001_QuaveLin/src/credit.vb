@@ -5,6 +5,14 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class Credit
     Inherits Database
+    Private Property Sql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Public Structure CreditType
         Public CreditTerm As Short
         Public Discount As Double

@@ -7,6 +7,15 @@ Imports System.Math
 #End Region
 
 Partial Public Class Customer : Inherits Database
+    Private Property strSql() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private blnReturn As Boolean
 
 #Region "Select_Customer_Attribute_All_Fixed"
 

@@ -235,7 +235,7 @@ Module mFunction
         Dim tmpMth As String = Mid(txtDate, 6, 2)
         Dim tmpDy As String = Right(txtDate, 2)
         ' Under the Thai calendar, 543 is added to the year string, for example 2024 becomes 2567.
-        If GetCalendarType() = CalendarType.Thailand Then
+        If UseCalendar = CalendarType.ThaiBuddhistCalendar Then
             RevertDateFromLANREROFormat = DateSerial(Convert.ToInt16(tmpYr) + 543, Convert.ToInt16(tmpMth), Convert.ToInt16(tmpDy))
         Else
             RevertDateFromLANREROFormat = DateSerial(Convert.ToInt16(tmpYr), Convert.ToInt16(tmpMth), Convert.ToInt16(tmpDy))
