@@ -404,4 +404,54 @@ Partial Public Class Customer
             Return ""
         End Try
     End Function
+    ''' <summary>
+    ''' The visit days of a customer's route: 1 on each day the customer is visited.
+    ''' </summary>
+    Public Structure VisitPattern
+        Public IsRecord As Boolean
+        Public CustNo As String
+        Public RouteNo As String
+        Public Sunday As Short
+        Public Monday As Short
+        Public Tuesday As Short
+        Public Wednesday As Short
+        Public Thursday As Short
+        Public Friday As Short
+        Public Saturday As Short
+    End Structure
+
+    ''' <summary>
+    ''' Reads the visit days of the customer's first route (by RouteNo) from CustomerRoute. With no
+    ''' route, IsRecord is False and every day is 0.
+    ''' </summary>
+    Friend Function Get_Customer_VisitPattern(ByRef rVisitP As VisitPattern, ByVal iCustNo As String) As Boolean
+        Dim ds As New DataSet
+        rVisitP = New VisitPattern
+        rVisitP.CustNo = iCustNo
+        Try
+            sSqlCmdText = "SELECT RouteNo, Sunday, Monday, Tuesday, Wednesday, Thursday, Friday, Saturday"
+            sSqlCmdText &= " FROM CustomerRoute WHERE CustNo = ? ORDER BY RouteNo"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iCustNo)
+            Fill_DataSet(ds, "CustomerRoute")
+            If ds.Tables.Contains("CustomerRoute") AndAlso ds.Tables("CustomerRoute").Rows.Count > 0 Then
+                With ds.Tables("CustomerRoute").Rows(0)
+                    rVisitP.IsRecord = True
+                    rVisitP.RouteNo = CV.String(.Item("RouteNo"))
+                    rVisitP.Sunday = CV.Short(.Item("Sunday"))
+                    rVisitP.Monday = CV.Short(.Item("Monday"))
+                    rVisitP.Tuesday = CV.Short(.Item("Tuesday"))
+                    rVisitP.Wednesday = CV.Short(.Item("Wednesday"))
+                    rVisitP.Thursday = CV.Short(.Item("Thursday"))
+                    rVisitP.Friday = CV.Short(.Item("Friday"))
+                    rVisitP.Saturday = CV.Short(.Item("Saturday"))
+                End With
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Get_Customer_VisitPattern", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return rVisitP.IsRecord
+    End Function
 End Class
