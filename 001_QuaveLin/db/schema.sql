@@ -235,13 +235,15 @@ CREATE TABLE IF NOT EXISTS `Budget` (
 
 CREATE TABLE IF NOT EXISTS `Buy_Bottle` (
   `docstatus` VARCHAR(10) NULL,
-  `docdate` VARCHAR(10) NULL
+  `docdate` VARCHAR(10) NULL,
+  `CaseTransac` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Case_Insure_Refund` (
   `docstatus` VARCHAR(10) NULL,
   `docdate` VARCHAR(10) NULL,
-  `doctype` VARCHAR(100) NULL
+  `doctype` VARCHAR(100) NULL,
+  `CaseTransac` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `CaseInsuranceDetail` (
@@ -439,7 +441,8 @@ CREATE TABLE IF NOT EXISTS `Customer` (
   `InvNumber` VARCHAR(100) NULL,
   `PriceListNo` DOUBLE NULL DEFAULT 0,
   `SeqNo` SMALLINT NULL DEFAULT 0,
-  `ShortName` VARCHAR(200) NULL
+  `ShortName` VARCHAR(200) NULL,
+  `Customer` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `CustomerAddress` (
@@ -479,7 +482,13 @@ CREATE TABLE IF NOT EXISTS `customergps` (
   `Remind` VARCHAR(100) NULL,
   `branchno` VARCHAR(100) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
-  `last_modified` DATETIME NULL
+  `last_modified` DATETIME NULL,
+  `Date` VARCHAR(10) NULL,
+  `Time` VARCHAR(8) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longtitude` VARCHAR(100) NULL,
+  `Discrepancy` VARCHAR(100) NULL,
+  `AutoApproved` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `CustomerGroup` (
@@ -929,7 +938,8 @@ CREATE TABLE IF NOT EXISTS `MonthlyStkBal` (
   `IssuedQtyDamage` DOUBLE NULL DEFAULT 0,
   `IssuedValDamage` DOUBLE NULL DEFAULT 0,
   `BalanceQtyDamage` DOUBLE NULL DEFAULT 0,
-  `BalanceValDamage` DOUBLE NULL DEFAULT 0
+  `BalanceValDamage` DOUBLE NULL DEFAULT 0,
+  `MonthlyStkBal` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `OrderDetail` (
@@ -1686,7 +1696,31 @@ CREATE TABLE IF NOT EXISTS `RunningNumber` (
   `TrnNo` VARCHAR(100) NULL,
   `AdjTakeNo` VARCHAR(100) NULL,
   `ReceivedSuppNo` VARCHAR(100) NULL,
-  `ReturnSuppNo` VARCHAR(100) NULL
+  `ReturnSuppNo` VARCHAR(100) NULL,
+  `IRFormat` VARCHAR(100) NULL,
+  `ToVanFormat` VARCHAR(100) NULL,
+  `ReturnFormat` VARCHAR(100) NULL,
+  `TrnFormat` VARCHAR(100) NULL,
+  `CNFormat` VARCHAR(100) NULL,
+  `CNNo` VARCHAR(100) NULL,
+  `AdjustFormat` VARCHAR(100) NULL,
+  `AdjTakeFormat` VARCHAR(100) NULL,
+  `ReceivedSuppFormat` VARCHAR(100) NULL,
+  `ReturnSuppFormat` VARCHAR(100) NULL,
+  `InvoiceFormat` VARCHAR(100) NULL,
+  `InvoiceNo` VARCHAR(100) NULL,
+  `POFormat` VARCHAR(100) NULL,
+  `PONo` VARCHAR(100) NULL,
+  `TempInvFormat` VARCHAR(100) NULL,
+  `TempInvNo` VARCHAR(100) NULL,
+  `TempCNFormat` VARCHAR(100) NULL,
+  `TempCNNo` VARCHAR(100) NULL,
+  `TransportFormat` VARCHAR(100) NULL,
+  `TransportNo` VARCHAR(100) NULL,
+  `PaymentFormat` VARCHAR(100) NULL,
+  `PaymentNo` VARCHAR(100) NULL,
+  `TempPaymentFormat` VARCHAR(100) NULL,
+  `TempPaymentNo` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Sales` (
@@ -2335,7 +2369,8 @@ CREATE TABLE IF NOT EXISTS `TripSchedule` (
   `GroupCode` VARCHAR(100) NULL,
   `VisitDate` VARCHAR(10) NULL,
   `custno` VARCHAR(100) NULL,
-  `last_modified` DATETIME NULL
+  `last_modified` DATETIME NULL,
+  `TripSchedule` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Unit` (
@@ -2466,4 +2501,5 @@ ALTER TABLE `Menu` ADD COLUMN IF NOT EXISTS `Modified` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Menu` ADD COLUMN IF NOT EXISTS `Deleted` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Menu` ADD COLUMN IF NOT EXISTS `Approved` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Menu` ADD COLUMN IF NOT EXISTS `Printed` SMALLINT NULL DEFAULT 0;
+ALTER TABLE `SysConf` ADD COLUMN IF NOT EXISTS `SysConf` VARCHAR(100) NULL;
 ALTER TABLE `UserLOG` ADD COLUMN IF NOT EXISTS `Delete_UserLog` VARCHAR(100) NULL;

@@ -314,10 +314,11 @@ Public Class DocNumber
                              Format(CDbl(DocRunning) - number, StrDup(DocFormat.Length - (inum - 1), "0"))
                End If
             Else
-               ' No stored counter yet, so the step itself is the first value. Padding is width -
+               ' No stored counter yet, so the prefix comes from the format and the step itself is the
+               ' first value. Padding is width -
                ' 1 zeros: "INV00000" with number 1 gives "INV" & "0000" & "1" = "INV00001". A step
                ' of two or more digits makes the result longer than the format.
-               GenDocNo = DocPrefix & StrDup(DocFormat.Length - inum, "0") & CType(number, String)
+               GenDocNo = Left(DocFormat, inum - 1) & StrDup(DocFormat.Length - inum, "0") & CType(number, String)
             End If
 
 
