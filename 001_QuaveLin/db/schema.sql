@@ -23,10 +23,10 @@ CREATE TABLE IF NOT EXISTS `AccumulateDiscount` (
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `AccumulateFreeItem` (
@@ -40,10 +40,10 @@ CREATE TABLE IF NOT EXISTS `AccumulateFreeItem` (
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `AccumulatePoint` (
@@ -53,14 +53,14 @@ CREATE TABLE IF NOT EXISTS `AccumulatePoint` (
   `UsePoint` DOUBLE NULL DEFAULT 0,
   `BalancePoint` DOUBLE NULL DEFAULT 0,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `TotalAmount` DOUBLE NULL DEFAULT 0,
   `CustNo` VARCHAR(100) NULL,
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0
+  `CostCenterCode` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Activity` (
@@ -76,22 +76,22 @@ CREATE TABLE IF NOT EXISTS `Amphur` (
 );
 
 CREATE TABLE IF NOT EXISTS `ARDetail` (
+  `DocNo` VARCHAR(100) NULL,
   `TransacType` VARCHAR(100) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
   `ItemCode` VARCHAR(100) NULL,
   `IsFree` SMALLINT NULL DEFAULT 0,
   `PackSize` SMALLINT NULL DEFAULT 0,
   `Qty` DOUBLE NULL DEFAULT 0,
+  `UnitCode` VARCHAR(100) NULL,
   `UnitFactor` DOUBLE NULL DEFAULT 0,
   `Price` DOUBLE NULL DEFAULT 0,
   `Amount` DOUBLE NULL DEFAULT 0,
   `ItemDisc` DOUBLE NULL DEFAULT 0,
   `AvgGroupDisc` DOUBLE NULL DEFAULT 0,
+  `AvgCustDisc` DOUBLE NULL DEFAULT 0,
   `AvgShopTypeDisc` DOUBLE NULL DEFAULT 0,
   `NetAmount` DOUBLE NULL DEFAULT 0,
-  `DocNo` VARCHAR(100) NULL,
-  `UnitCode` VARCHAR(100) NULL,
-  `AvgCustDisc` DOUBLE NULL DEFAULT 0,
   `VatAmount` DOUBLE NULL DEFAULT 0
 );
 
@@ -106,13 +106,13 @@ CREATE TABLE IF NOT EXISTS `ARHeader` (
   `DocCode` VARCHAR(100) NULL,
   `DocNo` VARCHAR(100) NULL,
   `TransacType` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `DocTime` VARCHAR(8) NULL,
-  `ShipDate` VARCHAR(10) NULL,
+  `ShipDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `RefNo` VARCHAR(100) NULL,
-  `RefDate` VARCHAR(10) NULL,
+  `RefDate` VARCHAR(30) NULL,
   `VatType` VARCHAR(100) NULL,
   `TotalBeforeDisc` DOUBLE NULL DEFAULT 0,
   `CustDisc` DOUBLE NULL DEFAULT 0,
@@ -175,7 +175,7 @@ CREATE TABLE IF NOT EXISTS `BottleDetail` (
 
 CREATE TABLE IF NOT EXISTS `BottleHeader` (
   `DocNo` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `TotalAmount` DOUBLE NULL DEFAULT 0,
@@ -219,7 +219,7 @@ CREATE TABLE IF NOT EXISTS `BroadCast` (
   `MessageBroad` TEXT NULL,
   `IsRead` SMALLINT NULL DEFAULT 0,
   `SalesNo` VARCHAR(100) NULL,
-  `BroadDate` VARCHAR(10) NULL,
+  `BroadDate` VARCHAR(30) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
   `Delete_BroadCast_ByMessage` VARCHAR(100) NULL
 );
@@ -229,19 +229,19 @@ CREATE TABLE IF NOT EXISTS `Budget` (
   `BudgetDesc` VARCHAR(200) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `Active` SMALLINT NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `Buy_Bottle` (
   `docstatus` VARCHAR(10) NULL,
-  `docdate` VARCHAR(10) NULL,
+  `docdate` VARCHAR(30) NULL,
   `CaseTransac` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Case_Insure_Refund` (
   `docstatus` VARCHAR(10) NULL,
-  `docdate` VARCHAR(10) NULL,
+  `docdate` VARCHAR(30) NULL,
   `doctype` VARCHAR(100) NULL,
   `CaseTransac` VARCHAR(100) NULL
 );
@@ -334,16 +334,16 @@ CREATE TABLE IF NOT EXISTS `ComboSetHeader` (
   `CSetNo` VARCHAR(100) NULL,
   `CSetDesc` VARCHAR(200) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `MaximumSet` VARCHAR(100) NULL,
   `MultiGroup` SMALLINT NULL DEFAULT 0,
   `Ordering` SMALLINT NULL DEFAULT 0,
   `Approved` SMALLINT NULL DEFAULT 0,
   `Note` TEXT NULL,
-  `CreatedDate` VARCHAR(10) NULL,
-  `ModifiedDate` VARCHAR(10) NULL,
-  `ApprovedDate` VARCHAR(10) NULL
+  `CreatedDate` VARCHAR(30) NULL,
+  `ModifiedDate` VARCHAR(30) NULL,
+  `ApprovedDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Company` (
@@ -375,7 +375,7 @@ CREATE TABLE IF NOT EXISTS `CountStkDetail` (
 
 CREATE TABLE IF NOT EXISTS `CountStkHeader` (
   `CountNo` VARCHAR(100) NULL,
-  `CountDate` VARCHAR(10) NULL,
+  `CountDate` VARCHAR(30) NULL,
   `VanNo` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `TotalOnhandAmt` DOUBLE NULL DEFAULT 0,
@@ -391,8 +391,8 @@ CREATE TABLE IF NOT EXISTS `Coupon` (
   `CouponCode` VARCHAR(100) NULL,
   `CompanyID` VARCHAR(100) NULL,
   `Value` DOUBLE NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Customer` (
@@ -412,6 +412,7 @@ CREATE TABLE IF NOT EXISTS `Customer` (
   `GroupCode` VARCHAR(100) NULL,
   `Phone` VARCHAR(100) NULL,
   `email` VARCHAR(100) NULL,
+  `Limit` DOUBLE NULL DEFAULT 0,
   `TaxID` VARCHAR(100) NULL,
   `TaxBranchID` VARCHAR(100) NULL,
   `shoptypecode` VARCHAR(100) NULL,
@@ -434,12 +435,12 @@ CREATE TABLE IF NOT EXISTS `Customer` (
   `TotalSalesAmt` DOUBLE NULL DEFAULT 0,
   `IsImage` SMALLINT NULL DEFAULT 0,
   `Exported` VARCHAR(100) NULL,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `RouteNo` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
-  `InvDate` VARCHAR(10) NULL,
+  `InvDate` VARCHAR(30) NULL,
   `InvNumber` VARCHAR(100) NULL,
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
   `SeqNo` SMALLINT NULL DEFAULT 0,
   `ShortName` VARCHAR(200) NULL,
   `Customer` VARCHAR(100) NULL
@@ -470,7 +471,7 @@ CREATE TABLE IF NOT EXISTS `CustomerAttribute` (
 
 CREATE TABLE IF NOT EXISTS `CustomerComboSet` (
   `CSetNo` VARCHAR(100) NULL,
-  `CreatedDateTime` DATETIME NULL,
+  `CreatedDateTime` VARCHAR(30) NULL,
   `CustNo` VARCHAR(100) NULL
 );
 
@@ -483,7 +484,7 @@ CREATE TABLE IF NOT EXISTS `customergps` (
   `branchno` VARCHAR(100) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
   `last_modified` DATETIME NULL,
-  `Date` VARCHAR(10) NULL,
+  `Date` VARCHAR(30) NULL,
   `Time` VARCHAR(8) NULL,
   `Latitude` VARCHAR(100) NULL,
   `Longtitude` VARCHAR(100) NULL,
@@ -504,7 +505,7 @@ CREATE TABLE IF NOT EXISTS `CustomerIssue` (
   `SolveStatus` SMALLINT NULL DEFAULT 0,
   `Longitude` VARCHAR(100) NULL,
   `Latitude` VARCHAR(100) NULL,
-  `IssueDate` VARCHAR(10) NULL,
+  `IssueDate` VARCHAR(30) NULL,
   `CustNo` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL
 );
@@ -512,7 +513,7 @@ CREATE TABLE IF NOT EXISTS `CustomerIssue` (
 CREATE TABLE IF NOT EXISTS `CustomerPhoto` (
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `PhotoDate` VARCHAR(10) NULL,
+  `PhotoDate` VARCHAR(30) NULL,
   `PhotoTime` VARCHAR(8) NULL,
   `PhotoName` VARCHAR(200) NULL,
   `PhotoComment` VARCHAR(100) NULL,
@@ -537,7 +538,7 @@ CREATE TABLE IF NOT EXISTS `CustomerPoint` (
 
 CREATE TABLE IF NOT EXISTS `customerpromotion` (
   `CustNo` VARCHAR(100) NULL,
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
   `DiscPromByItem1` VARCHAR(100) NULL,
   `CustName` VARCHAR(200) NULL,
   `DiscSeq` VARCHAR(100) NULL,
@@ -599,13 +600,13 @@ CREATE TABLE IF NOT EXISTS `CustomerRoute` (
 CREATE TABLE IF NOT EXISTS `CustomerStock` (
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `StockDate` VARCHAR(10) NULL,
+  `StockDate` VARCHAR(30) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `OnhandQty` DOUBLE NULL DEFAULT 0,
   `last_modified` DATETIME NULL,
   `RetailPrice` DOUBLE NULL DEFAULT 0,
   `RetailPrice2` DOUBLE NULL DEFAULT 0,
-  `ExpireDate` VARCHAR(10) NULL,
+  `ExpireDate` VARCHAR(30) NULL,
   `NumFacing` DOUBLE NULL DEFAULT 0
 );
 
@@ -640,7 +641,7 @@ CREATE TABLE IF NOT EXISTS `CustPromotion` (
   `PromType` VARCHAR(100) NULL,
   `PromNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `CreatedTime` VARCHAR(8) NULL,
   `Priority` SMALLINT NULL DEFAULT 0,
   `CustName` VARCHAR(200) NULL
@@ -656,7 +657,7 @@ CREATE TABLE IF NOT EXISTS `CustStockDetail` (
 CREATE TABLE IF NOT EXISTS `CustStockHeader` (
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `CountDate` VARCHAR(10) NULL,
+  `CountDate` VARCHAR(30) NULL,
   `CountNo` VARCHAR(100) NULL,
   `latitude` VARCHAR(100) NULL,
   `longitude` VARCHAR(100) NULL
@@ -665,8 +666,8 @@ CREATE TABLE IF NOT EXISTS `CustStockHeader` (
 CREATE TABLE IF NOT EXISTS `CustVisited` (
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `PlanDate` VARCHAR(10) NULL,
-  `VisitDate` VARCHAR(10) NULL,
+  `PlanDate` VARCHAR(30) NULL,
+  `VisitDate` VARCHAR(30) NULL,
   `ReasonCode` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL
 );
@@ -688,8 +689,8 @@ CREATE TABLE IF NOT EXISTS `DiscSeqDetail` (
 CREATE TABLE IF NOT EXISTS `DiscSeqHeader` (
   `DiscSeq` VARCHAR(100) NULL,
   `FreeItemCode` VARCHAR(100) NULL,
-  `PromoStartDate` VARCHAR(10) NULL,
-  `PromoEndDate` VARCHAR(10) NULL,
+  `PromoStartDate` VARCHAR(30) NULL,
+  `PromoEndDate` VARCHAR(30) NULL,
   `IsPromotion` SMALLINT NULL DEFAULT 0,
   `DiscType` VARCHAR(100) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
@@ -700,7 +701,7 @@ CREATE TABLE IF NOT EXISTS `DiscSeqHeader` (
 CREATE TABLE IF NOT EXISTS `EndDaily` (
   `DocNo` VARCHAR(100) NULL,
   `TransacType` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `DocTime` VARCHAR(8) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `VanNo` VARCHAR(100) NULL,
@@ -715,7 +716,7 @@ CREATE TABLE IF NOT EXISTS `EndDaily` (
   `NetAmount` DOUBLE NULL DEFAULT 0,
   `VatAmount` DOUBLE NULL DEFAULT 0,
   `FreeBy` VARCHAR(100) NULL,
-  `FlagFree` SMALLINT NULL DEFAULT 0,
+  `FlagFree` VARCHAR(100) NULL,
   `FreeByPromType` VARCHAR(100) NULL,
   `FreeByPromNo` VARCHAR(100) NULL
 );
@@ -726,11 +727,11 @@ CREATE TABLE IF NOT EXISTS `EquipmentProfile` (
   `EquipID` VARCHAR(100) NULL,
   `CustNoCurrent` VARCHAR(100) NULL,
   `BranchNo` VARCHAR(100) NULL,
-  `PurchasedDate` VARCHAR(10) NULL,
+  `PurchasedDate` VARCHAR(30) NULL,
   `PurchasedPrice` DOUBLE NULL DEFAULT 0,
   `Remark` TEXT NULL,
-  `UsingStartDate` VARCHAR(10) NULL,
-  `EndUsingDate` VARCHAR(10) NULL,
+  `UsingStartDate` VARCHAR(30) NULL,
+  `EndUsingDate` VARCHAR(30) NULL,
   `FactoryFrom` DOUBLE NULL DEFAULT 0,
   `DocNo_Installed` VARCHAR(100) NULL,
   `CurrentBranchCode` VARCHAR(100) NULL,
@@ -765,7 +766,7 @@ CREATE TABLE IF NOT EXISTS `ExpenseMaster` (
 
 CREATE TABLE IF NOT EXISTS `ExpenseTransac` (
   `SalesNo` VARCHAR(100) NULL,
-  `ExpenseDate` VARCHAR(10) NULL,
+  `ExpenseDate` VARCHAR(30) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
   `ExpenseType` VARCHAR(100) NULL,
   `ExpenseCode` VARCHAR(100) NULL,
@@ -777,22 +778,22 @@ CREATE TABLE IF NOT EXISTS `ExpenseTransac` (
 CREATE TABLE IF NOT EXISTS `GPSTracking` (
   `custno` VARCHAR(100) NULL,
   `branchno` VARCHAR(100) NULL,
-  `VisitedDate` VARCHAR(10) NULL,
+  `VisitedDate` VARCHAR(30) NULL,
   `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `GroupPrice` (
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
-  `PriceListDesc` DOUBLE NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
+  `PriceListDesc` VARCHAR(200) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
   `PriceRequest` SMALLINT NULL DEFAULT 0,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `GroupPriceList` (
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `UnitCode` VARCHAR(100) NULL,
   `UnitFactor` DOUBLE NULL DEFAULT 0,
@@ -812,7 +813,7 @@ CREATE TABLE IF NOT EXISTS `GroupTaskList` (
 );
 
 CREATE TABLE IF NOT EXISTS `GroupYearMonthOfOrderHistory` (
-  `YearMonth` VARCHAR(10) NULL
+  `YearMonth` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `IRDetail` (
@@ -829,7 +830,7 @@ CREATE TABLE IF NOT EXISTS `IRDetail_Qty` (
 CREATE TABLE IF NOT EXISTS `IRHeader` (
   `IRNo` VARCHAR(100) NULL,
   `IRStatus` VARCHAR(10) NULL,
-  `IRDate` VARCHAR(10) NULL,
+  `IRDate` VARCHAR(30) NULL,
   `IRTime` VARCHAR(8) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `UserID` VARCHAR(100) NULL,
@@ -877,13 +878,13 @@ CREATE TABLE IF NOT EXISTS `Item` (
   `Approved` SMALLINT NULL DEFAULT 0,
   `SuperSKU` VARCHAR(100) NULL,
   `Exported` VARCHAR(100) NULL,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `vWidth` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Message` (
   `MsgID` VARCHAR(100) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `CreatedTime` VARCHAR(8) NULL,
   `RefCustNo` VARCHAR(100) NULL,
   `RefDocNo` VARCHAR(100) NULL,
@@ -899,7 +900,7 @@ CREATE TABLE IF NOT EXISTS `MessageTo` (
   `MsgID` VARCHAR(100) NULL,
   `SentTo` VARCHAR(100) NULL,
   `IsRead` SMALLINT NULL DEFAULT 0,
-  `ReadDate` VARCHAR(10) NULL,
+  `ReadDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CreatedTime` VARCHAR(8) NULL,
   `RefCustNo` VARCHAR(100) NULL,
@@ -908,7 +909,7 @@ CREATE TABLE IF NOT EXISTS `MessageTo` (
   `Latitude` VARCHAR(100) NULL,
   `Longitude` VARCHAR(100) NULL,
   `SatelliteTime` VARCHAR(8) NULL,
-  `CreatedDate` VARCHAR(10) NULL
+  `CreatedDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Model` (
@@ -920,7 +921,7 @@ CREATE TABLE IF NOT EXISTS `Model` (
 CREATE TABLE IF NOT EXISTS `MonthlyStkBal` (
   `VanNo` VARCHAR(100) NULL,
   `ItemCode` VARCHAR(100) NULL,
-  `Period` VARCHAR(10) NULL,
+  `Period` VARCHAR(30) NULL,
   `PackSize` SMALLINT NULL DEFAULT 0,
   `Cost` DOUBLE NULL DEFAULT 0,
   `BFQty` DOUBLE NULL DEFAULT 0,
@@ -943,9 +944,9 @@ CREATE TABLE IF NOT EXISTS `MonthlyStkBal` (
 );
 
 CREATE TABLE IF NOT EXISTS `OrderDetail` (
-  `PointByPromType` DOUBLE NULL DEFAULT 0,
-  `PointByPromNo` DOUBLE NULL DEFAULT 0,
-  `PointByPromCode` DOUBLE NULL DEFAULT 0,
+  `PointByPromType` VARCHAR(100) NULL,
+  `PointByPromNo` VARCHAR(100) NULL,
+  `PointByPromCode` VARCHAR(100) NULL,
   `ItemPoint` DOUBLE NULL DEFAULT 0,
   `GroupPoint` DOUBLE NULL DEFAULT 0,
   `DocNo` VARCHAR(100) NULL,
@@ -975,7 +976,7 @@ CREATE TABLE IF NOT EXISTS `OrderDetail` (
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `PackSize` SMALLINT NULL DEFAULT 0,
   `GroupDiscLevel1` VARCHAR(100) NULL,
   `GroupDiscLevel2` VARCHAR(100) NULL,
@@ -987,7 +988,7 @@ CREATE TABLE IF NOT EXISTS `OrderDetail` (
   `AvgDiscPer` DOUBLE NULL DEFAULT 0,
   `AvgDiscBaht` DOUBLE NULL DEFAULT 0,
   `FreeBy` VARCHAR(100) NULL,
-  `FlagFree` SMALLINT NULL DEFAULT 0,
+  `FlagFree` VARCHAR(100) NULL,
   `FreeByPromType` VARCHAR(100) NULL,
   `FreeByPromNo` VARCHAR(100) NULL,
   `FreeByPromCode` VARCHAR(100) NULL,
@@ -999,7 +1000,7 @@ CREATE TABLE IF NOT EXISTS `OrderDetail` (
 CREATE TABLE IF NOT EXISTS `OrderDetail_MustSell` (
   `OrderNo` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
-  `OrderDate` VARCHAR(10) NULL,
+  `OrderDate` VARCHAR(30) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `ReasonCode` VARCHAR(100) NULL
 );
@@ -1019,7 +1020,7 @@ CREATE TABLE IF NOT EXISTS `OrderHeader` (
   `CustNo` VARCHAR(100) NULL,
   `BranchNo` VARCHAR(100) NULL,
   `DocNo` VARCHAR(100) NULL,
-  `OrderDate` VARCHAR(10) NULL,
+  `OrderDate` VARCHAR(30) NULL,
   `OrderStatus` VARCHAR(10) NULL,
   `DirectShip` SMALLINT NULL DEFAULT 0,
   `SlipNo` VARCHAR(100) NULL,
@@ -1027,7 +1028,7 @@ CREATE TABLE IF NOT EXISTS `OrderHeader` (
   `last_modified` DATETIME NULL,
   `SalesNo` VARCHAR(100) NULL,
   `VanNo` VARCHAR(100) NULL,
-  `ShipDate` VARCHAR(10) NULL,
+  `ShipDate` VARCHAR(30) NULL,
   `ShipAddr` VARCHAR(100) NULL,
   `Note` TEXT NULL,
   `CompanyID` VARCHAR(100) NULL,
@@ -1044,7 +1045,7 @@ CREATE TABLE IF NOT EXISTS `OrderHeader` (
   `NetTotal` DOUBLE NULL DEFAULT 0,
   `VatTotal` DOUBLE NULL DEFAULT 0,
   `OverCreditAmt` DOUBLE NULL DEFAULT 0,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `ordertype` VARCHAR(100) NULL,
   `OrderTime` VARCHAR(8) NULL,
   `DiscComboSet` VARCHAR(100) NULL,
@@ -1053,14 +1054,14 @@ CREATE TABLE IF NOT EXISTS `OrderHeader` (
   `SatelliteTime` VARCHAR(8) NULL,
   `AccountNo` VARCHAR(100) NULL,
   `TransferAmt` DOUBLE NULL DEFAULT 0,
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
-  `document_modified` SMALLINT NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
+  `document_modified` VARCHAR(30) NULL,
   `Export` SMALLINT NULL DEFAULT 0,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `CreditLimit` DOUBLE NULL DEFAULT 0,
   `PONo` VARCHAR(100) NULL,
   `VatType` VARCHAR(100) NULL,
-  `VDate` VARCHAR(10) NULL,
+  `VDate` VARCHAR(30) NULL,
   `OverCredit` VARCHAR(100) NULL,
   `CreditBalance` DOUBLE NULL DEFAULT 0,
   `SumNetTotal` DOUBLE NULL DEFAULT 0
@@ -1069,7 +1070,7 @@ CREATE TABLE IF NOT EXISTS `OrderHeader` (
 CREATE TABLE IF NOT EXISTS `OrderHistory` (
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `InvDate` VARCHAR(10) NULL,
+  `InvDate` VARCHAR(30) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `PackSize` SMALLINT NULL DEFAULT 0,
   `InvQty` DOUBLE NULL DEFAULT 0,
@@ -1078,7 +1079,7 @@ CREATE TABLE IF NOT EXISTS `OrderHistory` (
 );
 
 CREATE TABLE IF NOT EXISTS `outstanding` (
-  `invdate` VARCHAR(10) NULL,
+  `invdate` VARCHAR(30) NULL,
   `invnumber` VARCHAR(100) NULL,
   `custno` VARCHAR(100) NULL,
   `Balance` DOUBLE NULL DEFAULT 0,
@@ -1090,7 +1091,7 @@ CREATE TABLE IF NOT EXISTS `outstanding` (
   `CompanyID` VARCHAR(100) NULL,
   `BranchCode` VARCHAR(100) NULL,
   `IsTemporary` SMALLINT NULL DEFAULT 0,
-  `BillingDate` VARCHAR(10) NULL,
+  `BillingDate` VARCHAR(30) NULL,
   `InvoiceNo` VARCHAR(100) NULL
 );
 
@@ -1098,9 +1099,9 @@ CREATE TABLE IF NOT EXISTS `Payment` (
   `CustNo` VARCHAR(100) NULL,
   `InvNumber` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
-  `PayDate` VARCHAR(10) NULL,
+  `PayDate` VARCHAR(30) NULL,
   `CheqNo` VARCHAR(100) NULL,
-  `CheqDate` VARCHAR(10) NULL,
+  `CheqDate` VARCHAR(30) NULL,
   `CheqAmt` DOUBLE NULL DEFAULT 0,
   `BankCode` VARCHAR(100) NULL,
   `BranchCode` VARCHAR(100) NULL,
@@ -1110,7 +1111,7 @@ CREATE TABLE IF NOT EXISTS `Payment` (
   `PayNet` VARCHAR(100) NULL,
   `PayStatus` VARCHAR(10) NULL,
   `last_modified` DATETIME NULL,
-  `InvDate` VARCHAR(10) NULL,
+  `InvDate` VARCHAR(30) NULL,
   `Pass` VARCHAR(100) NULL,
   `Export` SMALLINT NULL DEFAULT 0
 );
@@ -1119,7 +1120,7 @@ CREATE TABLE IF NOT EXISTS `PaymentDetail` (
   `InvNo` VARCHAR(100) NULL,
   `PaymentType` VARCHAR(100) NULL,
   `CheqNo` VARCHAR(100) NULL,
-  `CheqDate` VARCHAR(10) NULL,
+  `CheqDate` VARCHAR(30) NULL,
   `BankCode` VARCHAR(100) NULL,
   `PaymentAmt` DOUBLE NULL DEFAULT 0,
   `PaymentNo` VARCHAR(100) NULL,
@@ -1129,7 +1130,7 @@ CREATE TABLE IF NOT EXISTS `PaymentDetail` (
 
 CREATE TABLE IF NOT EXISTS `PaymentHeader` (
   `PaymentNo` VARCHAR(100) NULL,
-  `PaymentDate` VARCHAR(10) NULL,
+  `PaymentDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `TotalCash` DOUBLE NULL DEFAULT 0,
@@ -1139,7 +1140,7 @@ CREATE TABLE IF NOT EXISTS `PaymentHeader` (
   `TotalDisc` DOUBLE NULL DEFAULT 0,
   `Export` SMALLINT NULL DEFAULT 0,
   `last_modified` DATETIME NULL,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `PaymentStatus` VARCHAR(10) NULL,
   `TotalCoupon` DOUBLE NULL DEFAULT 0,
   `TotalDiscNote` DOUBLE NULL DEFAULT 0,
@@ -1150,14 +1151,14 @@ CREATE TABLE IF NOT EXISTS `PaymentHeader` (
   `CompanyID` VARCHAR(100) NULL,
   `BranchCode` VARCHAR(100) NULL,
   `IsTemporary` SMALLINT NULL DEFAULT 0,
-  `UniversalDateTime` DATETIME NULL,
+  `UniversalDateTime` VARCHAR(30) NULL,
   `TimeZone` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Period` (
   `PeriodNo` VARCHAR(100) NULL,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `person_master` (
@@ -1171,9 +1172,10 @@ CREATE TABLE IF NOT EXISTS `person_master` (
 );
 
 CREATE TABLE IF NOT EXISTS `person_work` (
-  `period` VARCHAR(10) NULL,
+  `period` VARCHAR(30) NULL,
   `vcode` VARCHAR(100) NULL,
-  `branchcode` VARCHAR(100) NULL
+  `branchcode` VARCHAR(100) NULL,
+  `d` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `PODetail` (
@@ -1203,14 +1205,14 @@ CREATE TABLE IF NOT EXISTS `PODetail` (
 );
 
 CREATE TABLE IF NOT EXISTS `POHeader` (
-  `PODate` VARCHAR(10) NULL,
+  `PODate` VARCHAR(30) NULL,
   `VanNo` VARCHAR(100) NULL,
   `DocStatus` VARCHAR(10) NULL,
   `DocNo` VARCHAR(100) NULL,
   `PONo` VARCHAR(100) NULL,
   `POTime` VARCHAR(8) NULL,
   `RefDocNo` VARCHAR(100) NULL,
-  `RefDocDate` VARCHAR(10) NULL,
+  `RefDocDate` VARCHAR(30) NULL,
   `SuppCode` VARCHAR(100) NULL,
   `NetTotal` DOUBLE NULL DEFAULT 0,
   `VatTotal` DOUBLE NULL DEFAULT 0,
@@ -1220,13 +1222,13 @@ CREATE TABLE IF NOT EXISTS `POHeader` (
   `BranchCode` VARCHAR(100) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
   `Completed` VARCHAR(100) NULL,
-  `UniversalDateTime` DATETIME NULL,
+  `UniversalDateTime` VARCHAR(30) NULL,
   `TimeZone` VARCHAR(100) NULL,
   `TotalBeforeDisc` DOUBLE NULL DEFAULT 0,
   `DiscPer` DOUBLE NULL DEFAULT 0,
   `DiscPerAmt` DOUBLE NULL DEFAULT 0,
   `DiscBaht` DOUBLE NULL DEFAULT 0,
-  `ApprovedDate` VARCHAR(10) NULL
+  `ApprovedDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Position` (
@@ -1258,8 +1260,8 @@ CREATE TABLE IF NOT EXISTS `ProductGroupDetail` (
 );
 
 CREATE TABLE IF NOT EXISTS `PromEffective` (
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `AccPointPromByItem` DOUBLE NULL DEFAULT 0,
   `AccPointPromByGroup` DOUBLE NULL DEFAULT 0,
   `AccPurPromByItem` VARCHAR(100) NULL,
@@ -1270,7 +1272,7 @@ CREATE TABLE IF NOT EXISTS `PromExclude` (
   `PromType` VARCHAR(100) NULL,
   `PromNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `CustName` VARCHAR(200) NULL
 );
 
@@ -1300,20 +1302,20 @@ CREATE TABLE IF NOT EXISTS `PromHeader` (
   `PromType` VARCHAR(100) NULL,
   `PromNo` VARCHAR(100) NULL,
   `PromDesc` VARCHAR(200) NULL,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
   `Priority` SMALLINT NULL DEFAULT 0,
   `Note` TEXT NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `UseAlway` VARCHAR(100) NULL,
-  `UseStartDate` VARCHAR(10) NULL,
-  `UseEndDate` VARCHAR(10) NULL,
+  `UseStartDate` VARCHAR(30) NULL,
+  `UseEndDate` VARCHAR(30) NULL,
   `Ordering` SMALLINT NULL DEFAULT 0,
   `TargetQty` DOUBLE NULL DEFAULT 0,
   `TargetAmt` DOUBLE NULL DEFAULT 0,
@@ -1331,7 +1333,7 @@ CREATE TABLE IF NOT EXISTS `PromItem` (
   `CustNo` VARCHAR(100) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `GroupCode` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `TransacType` VARCHAR(100) NULL
 );
 
@@ -1344,8 +1346,8 @@ CREATE TABLE IF NOT EXISTS `PromOfBranch` (
 CREATE TABLE IF NOT EXISTS `PromPeriod` (
   `PeriodID` VARCHAR(100) NULL,
   `PeriodDesc` VARCHAR(200) NULL,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `AccPointPromByItem` DOUBLE NULL DEFAULT 0,
   `AccPointPromByGroup` DOUBLE NULL DEFAULT 0,
   `AccPurPromByItem` VARCHAR(100) NULL,
@@ -1357,7 +1359,7 @@ CREATE TABLE IF NOT EXISTS `PromProperty` (
   `PromNo` VARCHAR(100) NULL,
   `TableCode` VARCHAR(100) NULL,
   `DataCode` VARCHAR(100) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `Priority` SMALLINT NULL DEFAULT 0,
   `Alway` SMALLINT NULL DEFAULT 0,
   `Ordering` SMALLINT NULL DEFAULT 0
@@ -1400,8 +1402,8 @@ CREATE TABLE IF NOT EXISTS `PromStep` (
   `FreeGroup` VARCHAR(100) NULL,
   `Free4Item` VARCHAR(100) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `PromTargetDetail` (
@@ -1416,9 +1418,9 @@ CREATE TABLE IF NOT EXISTS `PromTargetDetail` (
 CREATE TABLE IF NOT EXISTS `PromTargetHeader` (
   `TargetCode` VARCHAR(100) NULL,
   `TargetDesc` VARCHAR(200) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
   `TargetStatus` VARCHAR(10) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
@@ -1430,7 +1432,7 @@ CREATE TABLE IF NOT EXISTS `PromTargetHeader` (
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `ActualQty` DOUBLE NULL DEFAULT 0,
   `TargetQty` DOUBLE NULL DEFAULT 0
 );
@@ -1502,7 +1504,7 @@ CREATE TABLE IF NOT EXISTS `RefundHeader` (
   `CustNo` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `RefundNo` VARCHAR(100) NULL,
-  `RefundDate` VARCHAR(10) NULL,
+  `RefundDate` VARCHAR(30) NULL,
   `InvNumber` VARCHAR(100) NULL,
   `TotalAmount` DOUBLE NULL DEFAULT 0,
   `VatTotal` DOUBLE NULL DEFAULT 0,
@@ -1510,7 +1512,7 @@ CREATE TABLE IF NOT EXISTS `RefundHeader` (
   `RefundStatus` VARCHAR(10) NULL,
   `Latitude` VARCHAR(100) NULL,
   `Longitude` VARCHAR(100) NULL,
-  `PickDate` VARCHAR(10) NULL,
+  `PickDate` VARCHAR(30) NULL,
   `VanNo` VARCHAR(100) NULL,
   `VatType` VARCHAR(100) NULL,
   `Note` TEXT NULL,
@@ -1546,8 +1548,8 @@ CREATE TABLE IF NOT EXISTS `ReqHeader` (
   `ReqStatus` VARCHAR(10) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `VanNo` VARCHAR(100) NULL,
-  `ReqDate` VARCHAR(10) NULL,
-  `ShipDate` VARCHAR(10) NULL,
+  `ReqDate` VARCHAR(30) NULL,
+  `ShipDate` VARCHAR(30) NULL,
   `ShipTo` VARCHAR(100) NULL,
   `Transporter` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL,
@@ -1568,11 +1570,11 @@ CREATE TABLE IF NOT EXISTS `ReserveDetail` (
 
 CREATE TABLE IF NOT EXISTS `ReserveHeader` (
   `DocNo` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `DocTime` VARCHAR(8) NULL,
   `ShipDayOfWeek` VARCHAR(100) NULL,
   `OutPlan` VARCHAR(100) NULL,
-  `ShipDate` VARCHAR(10) NULL,
+  `ShipDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `DocStatus` VARCHAR(10) NULL,
@@ -1584,9 +1586,9 @@ CREATE TABLE IF NOT EXISTS `ReserveHeader` (
   `BranchCode` VARCHAR(100) NULL,
   `Flag1` VARCHAR(100) NULL,
   `Export` SMALLINT NULL DEFAULT 0,
-  `CreatedDate` VARCHAR(10) NULL,
-  `Document_Modified` SMALLINT NULL DEFAULT 0,
-  `UniversalDateTime` DATETIME NULL,
+  `CreatedDate` VARCHAR(30) NULL,
+  `Document_Modified` VARCHAR(30) NULL,
+  `UniversalDateTime` VARCHAR(30) NULL,
   `TimeZone` VARCHAR(100) NULL
 );
 
@@ -1596,10 +1598,10 @@ CREATE TABLE IF NOT EXISTS `Reward` (
   `Point` DOUBLE NULL DEFAULT 0,
   `Amount` DOUBLE NULL DEFAULT 0,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `Active` SMALLINT NULL DEFAULT 0,
-  `CreatedDate` VARCHAR(10) NULL
+  `CreatedDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `RewardDetail` (
@@ -1615,16 +1617,16 @@ CREATE TABLE IF NOT EXISTS `RewardHeader` (
   `RewardNo` VARCHAR(100) NULL,
   `RewardName` VARCHAR(200) NULL,
   `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
-  `CreatedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
   `Note` TEXT NULL
 );
 
 CREATE TABLE IF NOT EXISTS `RewardPeriod` (
-  `StartDate` VARCHAR(10) NULL,
-  `EndDate` VARCHAR(10) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
   `PromotionNo` VARCHAR(100) NULL
 );
 
@@ -1650,22 +1652,22 @@ CREATE TABLE IF NOT EXISTS `RewardTransDetail` (
   `Point` DOUBLE NULL DEFAULT 0,
   `Qty` DOUBLE NULL DEFAULT 0,
   `UnitFactor` DOUBLE NULL DEFAULT 0,
-  `PointByPromType` DOUBLE NULL DEFAULT 0,
-  `PointByPromNo` DOUBLE NULL DEFAULT 0,
+  `PointByPromType` VARCHAR(100) NULL,
+  `PointByPromNo` VARCHAR(100) NULL,
   `UnitCode` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `RewardTransHeader` (
   `SalesNo` VARCHAR(100) NULL,
   `DocNo` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `DocTime` VARCHAR(8) NULL,
   `CustNo` VARCHAR(100) NULL,
   `TotalUsePoint` DOUBLE NULL DEFAULT 0,
   `DocStatus` VARCHAR(10) NULL,
   `Note` TEXT NULL,
-  `PointByPromType` DOUBLE NULL DEFAULT 0,
-  `PointByPromNo` DOUBLE NULL DEFAULT 0,
+  `PointByPromType` VARCHAR(100) NULL,
+  `PointByPromNo` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL
 );
 
@@ -1790,13 +1792,13 @@ CREATE TABLE IF NOT EXISTS `Sales` (
   `PrefixCode` VARCHAR(100) NULL,
   `Volume` DOUBLE NULL DEFAULT 0,
   `Exported` VARCHAR(100) NULL,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
   `IsCancel` SMALLINT NULL DEFAULT 0,
   `PositionLevel` SMALLINT NULL DEFAULT 0,
   `EmpCode` VARCHAR(100) NULL,
-  `CountDate` VARCHAR(10) NULL
+  `CountDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `SalesArea` (
@@ -1806,7 +1808,7 @@ CREATE TABLE IF NOT EXISTS `SalesArea` (
 
 CREATE TABLE IF NOT EXISTS `SalesOrderHistory` (
   `SalesNo` VARCHAR(100) NULL,
-  `YearMonth` VARCHAR(10) NULL,
+  `YearMonth` VARCHAR(30) NULL,
   `TargetType` VARCHAR(100) NULL,
   `TargetCode` VARCHAR(100) NULL,
   `TargetQty` DOUBLE NULL DEFAULT 0,
@@ -1819,10 +1821,10 @@ CREATE TABLE IF NOT EXISTS `SalesOrderHistory` (
 CREATE TABLE IF NOT EXISTS `salesplan` (
   `CustNo` VARCHAR(100) NULL,
   `SalesNo` VARCHAR(100) NULL,
-  `VisitDate` VARCHAR(10) NULL,
+  `VisitDate` VARCHAR(30) NULL,
   `Visit` SMALLINT NULL DEFAULT 0,
   `VisitReason1` VARCHAR(100) NULL,
-  `PlanDate` VARCHAR(10) NULL,
+  `PlanDate` VARCHAR(30) NULL,
   `VisitReason2` VARCHAR(100) NULL,
   `VisitReason3` VARCHAR(100) NULL,
   `VisitReason4` VARCHAR(100) NULL,
@@ -1841,11 +1843,11 @@ CREATE TABLE IF NOT EXISTS `salesplan` (
 );
 
 CREATE TABLE IF NOT EXISTS `SalesPlan_Tran` (
-  `PlanDate` VARCHAR(10) NULL,
+  `PlanDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `Visit` SMALLINT NULL DEFAULT 0,
-  `VisitDate` VARCHAR(10) NULL,
+  `VisitDate` VARCHAR(30) NULL,
   `VisitReason1` VARCHAR(100) NULL,
   `VisitReason2` VARCHAR(100) NULL,
   `VisitReason3` VARCHAR(100) NULL,
@@ -1896,7 +1898,7 @@ CREATE TABLE IF NOT EXISTS `Signature` (
   `SalesNo` VARCHAR(100) NULL,
   `DocNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
-  `SignDate` VARCHAR(10) NULL,
+  `SignDate` VARCHAR(30) NULL,
   `Signature` TEXT NULL,
   `CompanyID` VARCHAR(100) NULL,
   `BranchCode` VARCHAR(100) NULL
@@ -1967,7 +1969,7 @@ CREATE TABLE IF NOT EXISTS `SurveyMasterHeader` (
 
 CREATE TABLE IF NOT EXISTS `SurveyTransac` (
   `CustNo` VARCHAR(100) NULL,
-  `SurveyDate` VARCHAR(10) NULL,
+  `SurveyDate` VARCHAR(30) NULL,
   `SetNo` VARCHAR(100) NULL,
   `QuesNo` SMALLINT NULL DEFAULT 0,
   `AnswerDesc` TEXT NULL,
@@ -1988,7 +1990,7 @@ CREATE TABLE IF NOT EXISTS `SurveyTransac` (
 CREATE TABLE IF NOT EXISTS `SyncStat` (
   `UserName` VARCHAR(200) NULL,
   `TableName` VARCHAR(200) NULL,
-  `SyncDate` VARCHAR(10) NULL,
+  `SyncDate` VARCHAR(30) NULL,
   `SyncType` VARCHAR(100) NULL,
   `warnings` VARCHAR(100) NULL,
   `errors` VARCHAR(100) NULL,
@@ -2009,7 +2011,7 @@ CREATE TABLE IF NOT EXISTS `SyncStat` (
 
 CREATE TABLE IF NOT EXISTS `Target` (
   `salesno` VARCHAR(100) NULL,
-  `yearmonth` VARCHAR(10) NULL,
+  `yearmonth` VARCHAR(30) NULL,
   `targettype` VARCHAR(100) NULL,
   `targetcode` VARCHAR(100) NULL,
   `targetqty` DOUBLE NULL DEFAULT 0,
@@ -2094,8 +2096,8 @@ CREATE TABLE IF NOT EXISTS `Transac_Detail` (
   `NetAmount` DOUBLE NULL DEFAULT 0,
   `VatAmount` DOUBLE NULL DEFAULT 0,
   `FreeBy` VARCHAR(100) NULL,
-  `InvDate` VARCHAR(10) NULL,
-  `FlagFree` SMALLINT NULL DEFAULT 0,
+  `InvDate` VARCHAR(30) NULL,
+  `FlagFree` VARCHAR(100) NULL,
   `FreeByPromType` VARCHAR(100) NULL,
   `FreeByPromNo` VARCHAR(100) NULL,
   `FreeByPromCode` VARCHAR(100) NULL,
@@ -2117,24 +2119,24 @@ CREATE TABLE IF NOT EXISTS `Transac_Detail` (
   `BudgetCode` VARCHAR(100) NULL,
   `AccountCode` VARCHAR(100) NULL,
   `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` DOUBLE NULL DEFAULT 0,
+  `CostCenterCode` VARCHAR(100) NULL,
   `FreeGroupDiscLevel1` VARCHAR(100) NULL,
   `FreeByStepNo` VARCHAR(100) NULL,
   `FreeDiscLevel1` VARCHAR(100) NULL,
   `FreeDiscLevel2` VARCHAR(100) NULL,
   `FreeDiscLevel3` VARCHAR(100) NULL,
+  `FreeItemDiscPerAmt` DOUBLE NULL DEFAULT 0,
   `FreeItemDiscBaht` DOUBLE NULL DEFAULT 0,
+  `FreeGroupDiscLevel2` VARCHAR(100) NULL,
   `FreeGroupDiscLevel3` VARCHAR(100) NULL,
+  `FreeGroupDiscPerAmt` DOUBLE NULL DEFAULT 0,
   `FreeGroupDiscBaht` DOUBLE NULL DEFAULT 0,
   `ItemPoint` DOUBLE NULL DEFAULT 0,
   `GroupPoint` DOUBLE NULL DEFAULT 0,
   `OrderType` VARCHAR(100) NULL,
-  `PointByPromType` DOUBLE NULL DEFAULT 0,
-  `PointByPromNo` DOUBLE NULL DEFAULT 0,
-  `PointByPromCode` DOUBLE NULL DEFAULT 0,
-  `FreeItemDiscPerAmt` DOUBLE NULL DEFAULT 0,
-  `FreeGroupDiscLevel2` VARCHAR(100) NULL,
-  `FreeGroupDiscPerAmt` DOUBLE NULL DEFAULT 0,
+  `PointByPromType` VARCHAR(100) NULL,
+  `PointByPromNo` VARCHAR(100) NULL,
+  `PointByPromCode` VARCHAR(100) NULL,
   `AvgDiscComboSet` VARCHAR(100) NULL,
   `AvgDiscCoupon` VARCHAR(100) NULL,
   `AvgDiscProm` VARCHAR(100) NULL,
@@ -2159,24 +2161,24 @@ CREATE TABLE IF NOT EXISTS `Transac_Detail_Coupon` (
 );
 
 CREATE TABLE IF NOT EXISTS `transac_detail_discount` (
-  `discounttype` DOUBLE NULL DEFAULT 0,
+  `discounttype` VARCHAR(100) NULL,
   `docno` VARCHAR(100) NULL,
   `doctype` VARCHAR(100) NULL,
   `DiscountAmount` DOUBLE NULL DEFAULT 0,
   `Code` VARCHAR(100) NULL,
   `DiscountAmountBaht` DOUBLE NULL DEFAULT 0,
   `QtyActived` DOUBLE NULL DEFAULT 0,
-  `DiscountNo` DOUBLE NULL DEFAULT 0,
-  `DiscountCode` DOUBLE NULL DEFAULT 0,
+  `DiscountNo` VARCHAR(100) NULL,
+  `DiscountCode` VARCHAR(100) NULL,
   `DiscountStep` DOUBLE NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `Transac_Header` (
-  `Document_Modified` SMALLINT NULL DEFAULT 0,
+  `Document_Modified` VARCHAR(30) NULL,
   `UpdateStk` SMALLINT NULL DEFAULT 0,
   `EndPeriod` SMALLINT NULL DEFAULT 0,
-  `Document_Period` VARCHAR(10) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `Document_Period` VARCHAR(30) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `FromVanNo` VARCHAR(100) NULL,
   `VanNo` VARCHAR(100) NULL,
   `TransacType` VARCHAR(100) NULL,
@@ -2184,17 +2186,17 @@ CREATE TABLE IF NOT EXISTS `Transac_Header` (
   `DocStatus` VARCHAR(10) NULL,
   `BranchCode` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL,
-  `EndPeriodDate` VARCHAR(10) NULL,
+  `EndPeriodDate` VARCHAR(30) NULL,
   `EndDaily` SMALLINT NULL DEFAULT 0,
   `DocTime` VARCHAR(8) NULL,
-  `ShipDate` VARCHAR(10) NULL,
+  `ShipDate` VARCHAR(30) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
   `RefNo` VARCHAR(100) NULL,
-  `RefDate` VARCHAR(10) NULL,
-  `PriceListNo` DOUBLE NULL DEFAULT 0,
+  `RefDate` VARCHAR(30) NULL,
+  `PriceListNo` VARCHAR(100) NULL,
   `VatType` VARCHAR(100) NULL,
-  `VisitDate` VARCHAR(10) NULL,
+  `VisitDate` VARCHAR(30) NULL,
   `TotalBeforeDisc` DOUBLE NULL DEFAULT 0,
   `CustDisc` DOUBLE NULL DEFAULT 0,
   `ShopTypeDisc` DOUBLE NULL DEFAULT 0,
@@ -2233,29 +2235,29 @@ CREATE TABLE IF NOT EXISTS `Transac_Header` (
   `Approved` SMALLINT NULL DEFAULT 0,
   `TotalUseDisc` DOUBLE NULL DEFAULT 0,
   `RefInvNo` VARCHAR(100) NULL,
-  `RefInvDate` VARCHAR(10) NULL,
-  `UpdateStkDate` VARCHAR(10) NULL,
-  `CanceledDate` VARCHAR(10) NULL,
+  `RefInvDate` VARCHAR(30) NULL,
+  `UpdateStkDate` VARCHAR(30) NULL,
+  `CanceledDate` VARCHAR(30) NULL,
   `TransacNo` VARCHAR(100) NULL,
-  `CreatedDate` VARCHAR(10) NULL,
-  `ApprovedDate` VARCHAR(10) NULL,
-  `ImportedDate` VARCHAR(10) NULL,
+  `CreatedDate` VARCHAR(30) NULL,
+  `ApprovedDate` VARCHAR(30) NULL,
+  `ImportedDate` VARCHAR(30) NULL,
   `DiscComboSet` VARCHAR(100) NULL,
   `SlipNo` VARCHAR(100) NULL,
   `AccountNo` VARCHAR(100) NULL,
   `TransferAmt` DOUBLE NULL DEFAULT 0,
-  `SlipDate` VARCHAR(10) NULL,
+  `SlipDate` VARCHAR(30) NULL,
   `PriceRequest` SMALLINT NULL DEFAULT 0,
   `SalesInvoiceNo` VARCHAR(100) NULL,
   `OrderNo` VARCHAR(100) NULL,
   `Invnumber` VARCHAR(100) NULL,
-  `ExportedDate` VARCHAR(10) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
   `ItemCode` VARCHAR(100) NULL,
   `DocYear` VARCHAR(100) NULL,
-  `Period` VARCHAR(10) NULL,
+  `Period` VARCHAR(30) NULL,
   `TotalPoint` DOUBLE NULL DEFAULT 0,
   `IsTemporary` SMALLINT NULL DEFAULT 0,
-  `UniversalDateTime` DATETIME NULL,
+  `UniversalDateTime` VARCHAR(30) NULL,
   `TimeZone` VARCHAR(100) NULL,
   `TotalBeforeDiscOfTax` DOUBLE NULL DEFAULT 0,
   `TotalAfterDiscOfTax` DOUBLE NULL DEFAULT 0,
@@ -2269,18 +2271,18 @@ CREATE TABLE IF NOT EXISTS `TransMoneyDetail` (
   `DocNo` VARCHAR(100) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
   `InvNo` VARCHAR(100) NULL,
-  `InvDate` VARCHAR(10) NULL,
+  `InvDate` VARCHAR(30) NULL,
   `NetAmt` DOUBLE NULL DEFAULT 0,
   `TransferAmt` DOUBLE NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `TransMoneyHeader` (
   `DocNo` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(10) NULL,
+  `DocDate` VARCHAR(30) NULL,
   `DocTime` VARCHAR(8) NULL,
   `SalesNo` VARCHAR(100) NULL,
   `TransferNo` VARCHAR(100) NULL,
-  `TransferDate` VARCHAR(10) NULL,
+  `TransferDate` VARCHAR(30) NULL,
   `BankCode` VARCHAR(100) NULL,
   `NetTotal` DOUBLE NULL DEFAULT 0,
   `TransferTotal` DOUBLE NULL DEFAULT 0,
@@ -2306,7 +2308,7 @@ CREATE TABLE IF NOT EXISTS `transport` (
 
 CREATE TABLE IF NOT EXISTS `transportdetail` (
   `refdocno` VARCHAR(100) NULL,
-  `shipdate` VARCHAR(10) NULL,
+  `shipdate` VARCHAR(30) NULL,
   `docno` VARCHAR(100) NULL,
   `shiptime` VARCHAR(8) NULL,
   `note` TEXT NULL,
@@ -2320,7 +2322,7 @@ CREATE TABLE IF NOT EXISTS `transportdetail` (
 CREATE TABLE IF NOT EXISTS `transportheader` (
   `transportcode` VARCHAR(100) NULL,
   `docno` VARCHAR(100) NULL,
-  `docdate` VARCHAR(10) NULL,
+  `docdate` VARCHAR(30) NULL,
   `doctime` VARCHAR(8) NULL,
   `docstatus` VARCHAR(10) NULL,
   `cartype1` VARCHAR(100) NULL,
@@ -2337,11 +2339,11 @@ CREATE TABLE IF NOT EXISTS `transportheader` (
   `amount3` DOUBLE NULL DEFAULT 0,
   `driver` VARCHAR(100) NULL,
   `porter` VARCHAR(100) NULL,
-  `factorycode` DOUBLE NULL DEFAULT 0,
-  `pickupdate` VARCHAR(10) NULL,
+  `factorycode` VARCHAR(100) NULL,
+  `pickupdate` VARCHAR(30) NULL,
   `pickuptime` VARCHAR(8) NULL,
   `note` TEXT NULL,
-  `finishdate` VARCHAR(10) NULL,
+  `finishdate` VARCHAR(30) NULL,
   `finishtime` VARCHAR(8) NULL,
   `companyid` VARCHAR(100) NULL,
   `branchcode` VARCHAR(100) NULL
@@ -2367,7 +2369,7 @@ CREATE TABLE IF NOT EXISTS `TripGroupMember` (
 CREATE TABLE IF NOT EXISTS `TripSchedule` (
   `SalesNo` VARCHAR(100) NULL,
   `GroupCode` VARCHAR(100) NULL,
-  `VisitDate` VARCHAR(10) NULL,
+  `VisitDate` VARCHAR(30) NULL,
   `custno` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL,
   `TripSchedule` VARCHAR(100) NULL
@@ -2465,7 +2467,7 @@ CREATE TABLE IF NOT EXISTS `Warehouse` (
 
 CREATE TABLE IF NOT EXISTS `WorkingTime` (
   `SalesNo` VARCHAR(100) NULL,
-  `WorkDate` VARCHAR(10) NULL,
+  `WorkDate` VARCHAR(30) NULL,
   `TimeIn` VARCHAR(100) NULL,
   `TimeOut` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,

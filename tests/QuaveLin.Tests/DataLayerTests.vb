@@ -42,14 +42,16 @@ Public Class DataLayerTests
         _Db.Run("DELETE FROM Transac_Detail")
         _Db.Run("DELETE FROM StockOnVan")
         _Db.Run("DELETE FROM Item")
+        _Db.Run("DELETE FROM Unit")
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc) VALUES('I001','Water')")
+        _Db.Run("INSERT INTO Unit(UnitCode,UnitName) VALUES('BT','Bottle')")
         Using boxes As New MessageBoxes
             Dim t As New Transac
             Dim h As New Transac.TransacHeaderType
             h.DocNo = "ADJ0001" : h.TransacType = "5" : h.BranchCode = "B01" : h.VanNo = "V01"
             h.DocDate = "2026/12/14" : h.DocStatus = "N"
             Dim d As New Transac.TransacDetailType
-            d.DocNo = h.DocNo : d.TransacType = h.TransacType : d.Seq = 1 : d.ItemCode = "I001"
+            d.DocNo = h.DocNo : d.TransacType = h.TransacType : d.Seq = 1 : d.ItemCode = "I001" : d.UnitCode = "BT"
             d.Qty = 24 : d.KeyInQty = 24 : d.UnitFactor = 12 : d.Price = 50 : d.Amount = 100
             t.BEGIN_TRANS()
             Assert.True(t.Insert_TransacHeader(h))
