@@ -651,7 +651,14 @@ CREATE TABLE IF NOT EXISTS `CustStockDetail` (
   `ItemCode` VARCHAR(100) NULL,
   `CountQty` DOUBLE NULL DEFAULT 0,
   `CountNo` VARCHAR(100) NULL,
-  `unitcode` VARCHAR(100) NULL
+  `unitcode` VARCHAR(100) NULL,
+  `ExpiredDate` VARCHAR(30) NULL,
+  `RetailPrice` DOUBLE NULL DEFAULT 0,
+  `NumFacing` DOUBLE NULL DEFAULT 0,
+  `LastFlag` VARCHAR(100) NULL,
+  `PromType` VARCHAR(100) NULL,
+  `PromNo` VARCHAR(100) NULL,
+  `PromCorrect` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `CustStockHeader` (
@@ -835,7 +842,8 @@ CREATE TABLE IF NOT EXISTS `IRHeader` (
   `SalesNo` VARCHAR(100) NULL,
   `UserID` VARCHAR(100) NULL,
   `Note` TEXT NULL,
-  `RefNos` VARCHAR(100) NULL
+  `RefNos` VARCHAR(100) NULL,
+  `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `IssueMaster` (
@@ -1434,7 +1442,8 @@ CREATE TABLE IF NOT EXISTS `PromTargetHeader` (
   `SubAccountCode` VARCHAR(100) NULL,
   `CostCenterCode` VARCHAR(100) NULL,
   `ActualQty` DOUBLE NULL DEFAULT 0,
-  `TargetQty` DOUBLE NULL DEFAULT 0
+  `TargetQty` DOUBLE NULL DEFAULT 0,
+  `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `PromTargetSales` (
@@ -1497,7 +1506,9 @@ CREATE TABLE IF NOT EXISTS `RefundDetail` (
   `RTypeCode` VARCHAR(100) NULL,
   `PackSize` SMALLINT NULL DEFAULT 0,
   `NetAmount` DOUBLE NULL DEFAULT 0,
-  `ReturnedQty` DOUBLE NULL DEFAULT 0
+  `ReturnedQty` DOUBLE NULL DEFAULT 0,
+  `AvgDiscPerAmt` DOUBLE NULL DEFAULT 0,
+  `AvgDiscBaht` DOUBLE NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `RefundHeader` (
@@ -1589,7 +1600,8 @@ CREATE TABLE IF NOT EXISTS `ReserveHeader` (
   `CreatedDate` VARCHAR(30) NULL,
   `Document_Modified` VARCHAR(30) NULL,
   `UniversalDateTime` VARCHAR(30) NULL,
-  `TimeZone` VARCHAR(100) NULL
+  `TimeZone` VARCHAR(100) NULL,
+  `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Reward` (
@@ -1621,7 +1633,8 @@ CREATE TABLE IF NOT EXISTS `RewardHeader` (
   `EndDate` VARCHAR(30) NULL,
   `Approved` SMALLINT NULL DEFAULT 0,
   `CreatedDate` VARCHAR(30) NULL,
-  `Note` TEXT NULL
+  `Note` TEXT NULL,
+  `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `RewardPeriod` (
@@ -2056,6 +2069,13 @@ CREATE TABLE IF NOT EXISTS `temp_supersku` (
   `MinimumOrder` VARCHAR(100) NULL,
   `qtyperset` DOUBLE NULL DEFAULT 0,
   `bigunit` SMALLINT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS `temp_supersku_group` (
+  `GroupCode` VARCHAR(100) NULL,
+  `SuperSKU` VARCHAR(100) NULL,
+  `ItemCode` VARCHAR(100) NULL,
+  `OrderQty` DOUBLE NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `Transac_Detail` (

@@ -249,6 +249,7 @@ Public Class Database
             ' it again changes nothing, so retries can repeat it.
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                Quote_Limit_MySQL()
             End If
 
             _Use_Connection_Type = LANRERO.Use_Connection_Type.ToUpper
@@ -305,6 +306,7 @@ Public Class Database
             sSqlCmdText = iCmdText
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                Quote_Limit_MySQL()
             End If
 
             _Use_Connection_Type = LANRERO.Use_Connection_Type.ToUpper
@@ -348,6 +350,7 @@ Public Class Database
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                Quote_Limit_MySQL()
             End If
 
             _Use_Connection_Type = LANRERO.Use_Connection_Type.ToUpper
@@ -393,6 +396,7 @@ Public Class Database
             sSqlCmdText = iCmdText
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                Quote_Limit_MySQL()
             End If
 
             _Use_Connection_Type = LANRERO.Use_Connection_Type.ToUpper
@@ -538,6 +542,20 @@ Public Class Database
         Return Me._Record
     End Function
 
+    ''' <summary>
+    ''' The column Limit is a reserved word in MySQL. The reads quote it the same way as
+    ''' Execute_NonQuery does: CreditLimit and any "_Limit" are kept, every other "Limit" gets
+    ''' backticks.
+    ''' </summary>
+    Private Sub Quote_Limit_MySQL()
+        sSqlCmdText = sSqlCmdText.Replace("CreditLimit", "CreditXXXXX")
+        sSqlCmdText = sSqlCmdText.Replace("_Limit", "_XXXXX")
+        sSqlCmdText = sSqlCmdText.Replace("`Limit`", "Limit")
+        sSqlCmdText = sSqlCmdText.Replace("Limit", "`Limit`")
+        sSqlCmdText = sSqlCmdText.Replace("CreditXXXXX", "CreditLimit")
+        sSqlCmdText = sSqlCmdText.Replace("_XXXXX", "_Limit")
+    End Sub
+
     Protected Function Execute_NonQuery_NoMSG() As Integer
         If sSqlCmdText.Trim = "" Then
             Me._Record = -1
@@ -590,6 +608,7 @@ Public Class Database
     Protected Function Execute_Reader_ODBC() As Data.Odbc.OdbcDataReader
         If LANRERO.DB_DRIVER = "MySQL ODBC" Then
             sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+            Quote_Limit_MySQL()
         End If
 
         Try
@@ -623,6 +642,7 @@ Public Class Database
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                Quote_Limit_MySQL()
             End If
 
             Dim _Use_Connection_Type As String
