@@ -1,0 +1,40 @@
+Imports System.Diagnostics
+Imports System.IO
+
+''' <summary>
+''' Makes the database quavelin_test from 001_QuaveLin/db/schema.sql on the MariaDB that .ci/run
+''' starts (user quavelin on 127.0.0.1), and points the program's connection at it the way the
+''' login does: LANRERO.ConnectionString and LANRERO.DB_DRIVER.
+''' </summary>
+Public Class DatabaseFixture
+    Public Const DBName As String = "quavelin_test"
+    Public Const DBUser As String = "quavelin"
+    Public Const DBPassword As String = "quavelin"
+
+    Public Sub New()
+        RunSql("DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
+        RunSql("USE " & DBName & ";" & vbLf & File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
+        LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
+            "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";"
+        LANRERO.DB_DRIVER = "MySQL ODBC"
+    End Sub
+
+    ''' <summary>Runs SQL through the mysql client, as .ci/run loads the schema.</summary>
+    Private Shared Sub RunSql(ByVal sql As String)
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3306 -u" & DBUser) With {
+            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True}
+        psi.EnvironmentVariables("MYSQL_PWD") = DBPassword
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(sql)
+            p.StandardInput.Close()
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New InvalidOperationException("mysql: " & err)
+        End Using
+    End Sub
+End Class
+
+<CollectionDefinition("Database")>
+Public Class DatabaseCollection
+    Implements ICollectionFixture(Of DatabaseFixture)
+End Class
