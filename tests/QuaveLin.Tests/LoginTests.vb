@@ -16,7 +16,7 @@ Public Class LoginTests
         frm.txtUserID.Text = userID
         frm.txtPassword.Text = password
         ' Raises btnLogin.Click as a press does, without showing the window.
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnLogin, {EventArgs.Empty})
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnLogin, {EventArgs.Empty})
         Return frm
     End Function
 
