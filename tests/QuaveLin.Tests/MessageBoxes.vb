@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The program's windows, message boxes and shared connection are used by one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Closes the message boxes that the code under test shows (each runs its own modal loop, in
 ''' which this timer ticks) and keeps their texts.
