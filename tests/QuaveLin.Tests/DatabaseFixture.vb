@@ -12,24 +12,23 @@ Public Class DatabaseFixture
     Public Const DBPassword As String = "quavelin"
 
     Public Sub New()
-        RunSql("DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
-        RunSql("USE " & DBName & ";" & vbLf & File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
+        RunSql("", "DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
+        RunSql(DBName, "source " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql"))
         LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
             "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";"
         LANRERO.DB_DRIVER = "MySQL ODBC"
     End Sub
 
     ''' <summary>Runs SQL through the mysql client, as .ci/run loads the schema.</summary>
-    Private Shared Sub RunSql(ByVal sql As String)
-        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3306 -u" & DBUser) With {
-            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True}
+    Private Shared Sub RunSql(ByVal db As String, ByVal sql As String)
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3306 -u" & DBUser & " -e """ & sql & """ " & db) With {
+            .UseShellExecute = False, .RedirectStandardError = True}
         psi.EnvironmentVariables("MYSQL_PWD") = DBPassword
         Using p As Process = Process.Start(psi)
-            p.StandardInput.Write(sql)
-            p.StandardInput.Close()
             Dim err As String = p.StandardError.ReadToEnd()
             p.WaitForExit()
-            If p.ExitCode <> 0 Then Throw New InvalidOperationException("mysql: " & err)
+            ' An error in a sourced file does not set the exit code.
+            If p.ExitCode <> 0 OrElse err.Contains("ERROR") Then Throw New InvalidOperationException("mysql: " & err)
         End Using
     End Sub
 End Class
