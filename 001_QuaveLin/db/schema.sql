@@ -1,3 +1,8 @@
+-- Schema of the back office's database (MariaDB), read by both programs.
+-- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test`.
+-- Each part adds its tables in its own block at the end, headed `-- <branch>`:
+-- CREATE TABLE IF NOT EXISTS, columns and types as the code's SQL and DataRow reads use them.
+-- The seed holds only what a first login needs (one user group with its permissions, one user).
 
 -- start-main
 -- Login (frmLogin / frmLogin_ReConnection, UserAccount, SimpleHash), the main window's menu
@@ -576,11 +581,6 @@ CREATE TABLE IF NOT EXISTS PromTargetSales (
   ActualQty INT NULL DEFAULT 0,
   PRIMARY KEY (TargetCode, SalesNo, ItemCode)
 );
--- Schema of the back office's database (MariaDB), read by both programs.
--- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test`.
--- Each part adds its tables in its own block at the end, headed `-- <branch>`:
--- CREATE TABLE IF NOT EXISTS, columns and types as the code's SQL and DataRow reads use them.
--- The seed holds only what a first login needs (one user group with its permissions, one user).
 
 -- data-core
 -- Tables that the data and business classes of 001 (Database and its subclasses, the *BO
