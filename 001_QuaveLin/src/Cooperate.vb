@@ -10,6 +10,15 @@ Imports System.Data.Odbc
 Public Class Cooperate
     Inherits Database
 
+    Private Property _SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' Outcome of one sync call. On the stored-procedure path, the fields are read from the
     ''' same-named columns of the first returned row. On the direct-statement path, only

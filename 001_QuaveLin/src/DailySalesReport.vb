@@ -5,6 +5,14 @@ Imports System.Data.OleDb
 ''' </summary>
 Public Class DailySalesReport
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region "Custom Data Type"
     Structure DailySalesReportType

@@ -403,7 +403,7 @@ Public Class ExportEpicor
                 ' The header and detail files share this suffix, which is how the ERP side pairs
                 ' them. For example: SOHeader_<SalesNo>_<yymmdd><HHmmss>.txt. CreateNew throws if
                 ' that exact name already exists.
-                tmFilePath = SalesNO + "_" + LANRERO.get_CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmmss.Replace(":", "") + ".txt"
+                tmFilePath = SalesNO + "_" + LANRERO.CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmmss.Replace(":", "") + ".txt"
 
                 FileHTPath = SalesNoFolder & "\" & "SOHeader_" & tmFilePath
                 FileDTPath = SalesNoFolder & "\" & "SODetail_" & tmFilePath
@@ -786,7 +786,7 @@ Public Class ExportEpicor
                 iProgress.Maximum = mTotal.Total
                 iProgress.Value = mTotal.Count
 
-                tmFilePath = SalesNO + "_" + LANRERO.get_CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmmss.Replace(":", "") + ".txt"
+                tmFilePath = SalesNO + "_" + LANRERO.CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmmss.Replace(":", "") + ".txt"
 
                 FileHTPath = SalesNoFolder & "\" & "SOHeader_" & tmFilePath
                 FileDTPath = SalesNoFolder & "\" & "SODetail_" & tmFilePath
@@ -1089,7 +1089,7 @@ Public Class ExportEpicor
             iProgress.Value = mTotal.Count
             ' This name is also minute-resolution, so a repeat run within the same minute fails on
             ' CreateNew.
-            tmFilePath = LANRERO.get_CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmm.Replace(":", "") + ".txt"
+            tmFilePath = LANRERO.CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmm.Replace(":", "") + ".txt"
             FilePath = _InterfacePath_Export_Promotion & "\" & "Promotion_" & tmFilePath
             file = New FileStream(FilePath, FileMode.CreateNew, FileAccess.Write, FileShare.Read)
             stream = New StreamWriter(file, System.Text.Encoding.UTF8)
@@ -1175,7 +1175,7 @@ Public Class ExportEpicor
 
             ' The file name only goes down to the minute. A second run within the same minute
             ' fails on CreateNew before any line is written.
-            tmFilePath = "P" & LANRERO.get_CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmm.Replace(":", "") + ".csv"
+            tmFilePath = "P" & LANRERO.CurrentDate_YYMMDD("") + LANRERO.CurrentTime_HHmm.Replace(":", "") + ".csv"
             FilePath = _InterfacePath & "\" & tmFilePath
             file = New FileStream(FilePath, FileMode.CreateNew, FileAccess.Write, FileShare.Read)
             ' This file uses code page 874 rather than UTF-8. Despite the .csv name, its fields

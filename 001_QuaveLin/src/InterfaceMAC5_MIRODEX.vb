@@ -158,9 +158,9 @@ Public Class InterfaceMAC5_MIRODEX
                     'File /CASH//IV_20140902_1130.txt/CREDIT//IR_20140902_1130.txt
                     Dim FileName As String
                     If xExportType.Equals("CASH") Then
-                        FileName = "IV_" & LANRERO.CurrentDate_YYMMDD & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                        FileName = "IV_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     Else
-                        FileName = "IR_" & LANRERO.CurrentDate_YYMMDD & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                        FileName = "IR_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     End If
 
                     ' The file opens in append mode and its name resolves only to the minute. Two
@@ -249,7 +249,7 @@ Public Class InterfaceMAC5_MIRODEX
             '*** Save Data to Text File ***
             Try
                 If AR.Count > 0 Then
-                    Dim FileName As String = "IV_" & LANRERO.CurrentDate_YYMMDD & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                    Dim FileName As String = "IV_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     Using sw As StreamWriter = New StreamWriter(Path.Combine(_Export_InterfacePath, FileName), True, System.Text.Encoding.Default)
                         sw.Write(SS.ToString)
                     End Using
@@ -325,7 +325,7 @@ Public Class InterfaceMAC5_MIRODEX
             '*** Save Data to Text File ***
             Try
                 If AR.Count > 0 Then
-                    Dim FileName As String = "CN_" & LANRERO.CurrentDate_YYMMDD & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                    Dim FileName As String = "CN_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     Using sw As StreamWriter = New StreamWriter(Path.Combine(_Export_InterfacePath, FileName), True, System.Text.Encoding.Default)
                         sw.Write(SS.ToString)
                     End Using
@@ -598,7 +598,7 @@ Public Class InterfaceMAC5_MIRODEX
             Try
                 If AR.Count > 0 Then
                     'TFV_20141029_1658.txt
-                    Dim FileName As String = "TFV_" & LANRERO.CurrentDate_YYMMDD & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                    Dim FileName As String = "TFV_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     Using sw As StreamWriter = New StreamWriter(Path.Combine(_Export_InterfacePath, FileName), True, System.Text.Encoding.Default)
                         sw.Write(SS.ToString)
                     End Using

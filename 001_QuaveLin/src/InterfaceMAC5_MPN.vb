@@ -274,7 +274,7 @@ Public Class InterfaceMAC5_MPN
                     ' The name resolves only to the minute and the writer opens in append mode, so
                     ' two runs in the same minute add to one file rather than replacing it.
                     Dim _FileName As String = "CN_" _
-                                            + LANRERO.get_CurrentDate_YYMMDD("") & "_" _
+                                            + LANRERO.CurrentDate_YYMMDD("") & "_" _
                                             + LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
 
                     ' Encoding.Default is the machine's ANSI code page, so non-ASCII text such as
@@ -687,7 +687,7 @@ Public Class InterfaceMAC5_MPN
             Try
                 If AffRowReturn.Count > 0 Then
 
-                    Dim _FileName As String = "T" & xTransacType & "_" & LANRERO.get_CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+                    Dim _FileName As String = "T" & xTransacType & "_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
 
                     Using sw As New StreamWriter(Path.Combine(_Export_InterfacePath, _FileName), True, Encoding.Default)
                         sw.Write(sb.ToString)
@@ -959,7 +959,7 @@ Public Class InterfaceMAC5_MPN
             Try
                 If AffRowReturn.Count > 0 Then
                     Dim _FileName As String = "B_" _
-                                            + LANRERO.get_CurrentDate_YYMMDD("") & "_" _
+                                            + LANRERO.CurrentDate_YYMMDD("") & "_" _
                                             + LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
 
                     Using sw As New StreamWriter(Path.Combine(_Export_InterfacePath, _FileName), True, Encoding.Default)
@@ -1298,7 +1298,7 @@ Public Class InterfaceMAC5_MPN
             Try
                 If AffRowReturn.Count > 0 Then
                     Dim _FileName As String = "P_" _
-                                            + LANRERO.get_CurrentDate_YYMMDD("") & "_" _
+                                            + LANRERO.CurrentDate_YYMMDD("") & "_" _
                                             + LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
 
                     Using sw As New StreamWriter(Path.Combine(_Export_InterfacePath, _FileName), True, Encoding.Default)

@@ -3,6 +3,14 @@
 ''' Salesman, Transac_Header and Transac_Detail.
 ''' </summary>
 Public Class MAC5_MIRODEX : Inherits Database
+    Private Property d() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _err As String
     Friend ReadOnly Property ERR() As String
         Get

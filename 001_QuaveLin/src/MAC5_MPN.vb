@@ -1,6 +1,14 @@
 Public Class MAC5_MPN
 
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Private _err As String
 
     Friend ReadOnly Property ERR() As String

@@ -1,5 +1,13 @@
 Public Class MAC5
     Inherits Database
+    Private Property strSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 
 #Region "Variable"

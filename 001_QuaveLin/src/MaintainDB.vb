@@ -1,4 +1,12 @@
 Public Class MaintainDB : Inherits Database
+    Private Property mySQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Returns the Execute_NonQuery count. Any error is shown in a message box here and not

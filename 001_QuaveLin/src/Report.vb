@@ -8,6 +8,17 @@
 Public Class Report
     Inherits Database
 
+    Private _result As Boolean
+
+    Private Property _cmd() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+
 #Region " **************************  Report_DaySaleSchedule "
 
     ''' <summary>

@@ -5,7 +5,14 @@ Namespace GBReportGenerateData
 Partial Friend Class Rpt_Exchange
 #Region " Data Access Methods "
     Inherits Database
-    Private cmdText As String
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
 #Region " Private "
 

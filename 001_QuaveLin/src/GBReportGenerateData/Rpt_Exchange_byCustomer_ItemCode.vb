@@ -2,7 +2,14 @@ Namespace GBReportGenerateData
 Class Rpt_Exchange_byCustomer_ItemCode
     Inherits Database
 
-    Private cmdText As String
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Function GetExchangeInTransaction(ByVal iSales As String, ByVal iFromDate As String, ByVal iToDate As String, ByVal iItemCode As String)
         Dim _dt As New DataTable

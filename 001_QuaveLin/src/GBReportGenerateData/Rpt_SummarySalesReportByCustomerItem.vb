@@ -1,9 +1,16 @@
-Namespace GBReportGenerateData
-Class Rpt_SummarySalesReportByCustomerItem
+Namespace ReportGenerateData
+Partial Class Rpt_SummarySalesReportByCustomerItem
     Inherits Database
 
 
-    Private cmdText As String
+    Private Property cmdText() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 
     Public Function GetSalesInTransaction(ByVal iSales As String, ByVal iFromDate As String, ByVal iToDate As String, ByVal iItemCode As String,
                                           ByVal iStatus_CN As Boolean)

@@ -3,8 +3,16 @@ Imports System.Data
 Imports System.Configuration.ConfigurationManager
 
 Namespace ReportGenerateData
-Class Rpt_SummarySalesReportByCustomerItem
+Partial Class Rpt_SummarySalesReportByCustomerItem
     Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
     Sub New()
 
     End Sub
