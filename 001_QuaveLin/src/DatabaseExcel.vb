@@ -19,6 +19,11 @@ Public Class DatabaseExcel
     Private _strProvider As String = "Provider=Microsoft.ACE.OLEDB.12.0;Extended Properties=""Excel 12.0 Xml;HDR=YES;IMEX=1"";Data Source="
     Private _strConnection As String
     Private _ERR As String
+    ''' <summary>
+    ''' Set when the ACE provider is missing on this machine (Mono, no Office): the workbook is
+    ''' then read through ClosedXML with the same HDR=YES, one-table-per-sheet result.
+    ''' </summary>
+    Private _xlsxPath As String = ""
 
     Public Property StrConnection() As String
         Get
@@ -61,9 +66,15 @@ Public Class DatabaseExcel
     End Sub
     Public Sub New(ByVal iDatabasePath As String)
         _strConnection = _strProvider & iDatabasePath
-        _conn = New OleDbConnection(StrConnection)
+        Try
+            _conn = New OleDbConnection(StrConnection)
 
-        _conn.Open()
+            _conn.Open()
+        Catch ex As Exception
+            _conn = Nothing
+            _xlsxPath = iDatabasePath
+            Return
+        End Try
 
         cmd.Connection = _conn
 
@@ -119,6 +130,7 @@ Public Class DatabaseExcel
     ''' </summary>
     Public Function GetDataExcel(ByVal DBName As String) As DataSet
         Try
+            If _conn Is Nothing Then Return GetDataXlsx(DBName)
             Dim ds As New DataSet
             Dim strsql As String = "SELECT * FROM " & DBName
             Dim da As New OleDbDataAdapter(strsql, _conn)
@@ -133,7 +145,50 @@ Public Class DatabaseExcel
         End Try
     End Function
 
+    ''' <summary>
+    ''' Reads the sheet named by DBName ([Sheet1$] gives Sheet1) as the provider would: the first
+    ''' used row names the columns, each later row of the used range is a row, and an empty cell
+    ''' is DBNull.
+    ''' </summary>
+    Private Function GetDataXlsx(ByVal DBName As String) As DataSet
+        Dim ds As New DataSet
+        Dim dt As DataTable = ds.Tables.Add(DBName)
+        Using wb As New ClosedXML.Excel.XLWorkbook(_xlsxPath)
+            Dim ws As ClosedXML.Excel.IXLWorksheet = wb.Worksheet(DBName.Trim("["c, "]"c).TrimEnd("$"c))
+            Dim used As ClosedXML.Excel.IXLRange = ws.RangeUsed()
+            If used Is Nothing Then Return ds
+            Dim firstRow As Integer = used.FirstRow().RowNumber()
+            Dim firstCol As Integer = used.FirstColumn().ColumnNumber()
+            Dim lastCol As Integer = used.LastColumn().ColumnNumber()
+            For c As Integer = firstCol To lastCol
+                Dim name As String = ws.Cell(firstRow, c).GetString().Trim()
+                If name = "" Or dt.Columns.Contains(name) Then name = "F" & (c - firstCol + 1)
+                dt.Columns.Add(name, GetType(Object))
+            Next
+            For r As Integer = firstRow + 1 To used.LastRow().RowNumber()
+                Dim dr As DataRow = dt.NewRow()
+                For c As Integer = firstCol To lastCol
+                    Dim v As ClosedXML.Excel.XLCellValue = ws.Cell(r, c).Value
+                    If v.IsBlank Then
+                        dr(c - firstCol) = DBNull.Value
+                    ElseIf v.IsNumber Then
+                        dr(c - firstCol) = v.GetNumber()
+                    ElseIf v.IsDateTime Then
+                        dr(c - firstCol) = v.GetDateTime()
+                    ElseIf v.IsBoolean Then
+                        dr(c - firstCol) = v.GetBoolean()
+                    Else
+                        dr(c - firstCol) = v.ToString()
+                    End If
+                Next
+                dt.Rows.Add(dr)
+            Next
+        End Using
+        Return ds
+    End Function
+
     Public Sub CloseConnection()
+        If _conn Is Nothing Then Return
         _conn.Close()
     End Sub
 
