@@ -2326,3 +2326,15 @@ Module ExcelReport
         End Try
     End Function
 End Module
+
+Namespace BO
+    ''' <summary>
+    ''' The report builders above declare a route and a pay-type variable of these types and call no
+    ''' member of them.
+    ''' </summary>
+    Friend Class BOSFASaleVanConfig
+    End Class
+
+    Friend Class BOCustomerPayType
+    End Class
+End Namespace
