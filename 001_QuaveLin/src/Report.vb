@@ -1696,4 +1696,407 @@ Public Class Report
 
 #End Region
 
+#Region "************************** Report_YH (GenerateExcelReport) "
+
+    ' Written from the calls and DataRow reads of GenerateExcelReport. Values go to the database as
+    ' parameters of the shared command; a class list is the caller's ready-quoted list ('2','3').
+    ' Sales are type '3' documents and returns type '4', posted ('P'), netted as in the queries
+    ' above: quantity and net amount of '4' lines are subtracted.
+
+    Private Sub Set_Parameters(ByVal ParamArray iValues() As Object)
+        ODBC_Command.Parameters.Clear()
+        For Each v As Object In iValues
+            ODBC_Command.Parameters.AddWithValue("?", v)
+        Next
+    End Sub
+
+    Private Const Net_Qty As String = "sum(case when d.transactype='4' then -d.qty else d.qty end)"
+    Private Const Net_Amount As String = "sum(case when d.transactype='4' then -(d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) else (d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) end)"
+    Private Const Posted_Lines As String = " from transac_detail d inner join transac_header h on d.docno=h.docno and d.transactype=h.transactype and d.transactype in ('3','4') and h.docstatus='P' "
+    ' The due date of an outstanding invoice: its date plus the customer's term in days.
+    Private Const Due_Date As String = "date_format(date_add(str_to_date(o.InvDate,'%Y/%m/%d'), interval ifnull(c.Term,0) day),'%Y/%m/%d')"
+
+    ''' <summary>
+    ''' Products: ItemCode, ItemDesc, ShortName and unitprice_1 (the price of the factor-1 unit) of
+    ''' the items of the listed classes.
+    ''' </summary>
+    Friend Function Select_Products_by_ClassCode(ByRef dsData As DataSet, ByVal xClassList As String) As Boolean
+        Try
+            _cmd = " select i.ItemCode, i.ItemDesc, i.UnitName as ShortName" & _
+                   ", (select UnitPrice from UnitOfItem where ItemCode=i.ItemCode and UnitFactor=1 limit 1) as unitprice_1" & _
+                   " from Item i where i.ClassCode in (" & xClassList & ") order by i.ItemCode"
+            Set_Parameters()
+            Fill_DataSet(dsData, "Products")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Products_by_ClassCode", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' SalesData: one row per branchcode, supno and itemcode with the net qty and netamount of the
+    ''' items of the listed classes in the date range.
+    ''' </summary>
+    Friend Function Select_SalesData_by_SupNo(ByRef dsData As DataSet, ByVal xFromDate As String, ByVal xToDate As String, ByVal xClassList As String) As Boolean
+        Try
+            _cmd = " select h.branchcode, s.supno, d.itemcode, " & Net_Qty & " as qty, " & Net_Amount & " as netamount" & _
+                   Posted_Lines & _
+                   " inner join sales s on h.salesno=s.salesno inner join item i on d.itemcode=i.itemcode" & _
+                   " where h.docdate between ? and ? and i.classcode in (" & xClassList & ")" & _
+                   " group by h.branchcode, s.supno, d.itemcode"
+            Set_Parameters(xFromDate, xToDate)
+            Fill_DataSet(dsData, "SalesData")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_SalesData_by_SupNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Products: ItemCode, ItemDesc, ShortName and UnitFactor_Default (the factor of the unitstatus
+    ''' '2' unit) of every item.
+    ''' </summary>
+    Friend Function Select_Products__All(ByRef dsData As DataSet) As Boolean
+        Try
+            _cmd = " select i.ItemCode, i.ItemDesc, i.UnitName as ShortName" & _
+                   ", (select max(UnitFactor) from UnitOfItem where ItemCode=i.ItemCode and UnitStatus='2') as UnitFactor_Default" & _
+                   " from Item i order by i.ItemCode"
+            Set_Parameters()
+            Fill_DataSet(dsData, "Products")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Products__All", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Salesman: SalesNo and SalesName of the branch and supervisor; a blank branch or supervisor
+    ''' does not filter.
+    ''' </summary>
+    Friend Function Select_Salesman_by_Branch_Sup(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xSupNo As String) As Boolean
+        Try
+            _cmd = " select s.SalesNo, s.SalesName, s.VanNo from sales s" & _
+                   " where (?='' or s.branchcode=?) and (?='' or s.supno=?) and s.salesno not like 'X%' order by s.salesno"
+            Set_Parameters(xBranchCode, xBranchCode, xSupNo, xSupNo)
+            Fill_DataSet(dsData, "Salesman")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Salesman_by_Branch_Sup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' SalesData: one row per salesno and itemcode with the net qty and netamount of the salesmen
+    ''' that Select_Salesman_by_Branch_Sup lists, in the date range.
+    ''' </summary>
+    Friend Function Select_SalesData_by_Branch_Sup(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xSupNo As String, ByVal xFromDate As String, ByVal xToDate As String) As Boolean
+        Try
+            _cmd = " select h.salesno, d.itemcode, " & Net_Qty & " as qty, " & Net_Amount & " as netamount" & _
+                   Posted_Lines & _
+                   " inner join sales s on h.salesno=s.salesno" & _
+                   " where (?='' or s.branchcode=?) and (?='' or s.supno=?) and h.docdate between ? and ?" & _
+                   " group by h.salesno, d.itemcode"
+            Set_Parameters(xBranchCode, xBranchCode, xSupNo, xSupNo, xFromDate, xToDate)
+            Fill_DataSet(dsData, "SalesData")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_SalesData_by_Branch_Sup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Outstanding: the unpaid invoices of the branch's customers dated in the range and due by
+    ''' xDueDate, ordered by CustNo. TransacType is that of the invoice's document.
+    ''' </summary>
+    Friend Function Select_Outstanding(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xFromDate As String, ByVal xToDate As String, ByVal xDueDate As String) As Boolean
+        Try
+            _cmd = " select o.CustNo, c.CustName, h.TransacType, o.IsTemporary, o.InvDate, o.InvNumber, " & Due_Date & " as DueDate, o.Balance, o.PayTotal" & _
+                   " from outstanding o inner join customer c on o.custno=c.custno" & _
+                   " left join transac_header h on h.docno=o.invnumber and h.transactype in ('3','4')" & _
+                   " where (?='' or c.branchcode=?) and o.InvDate between ? and ? and o.Completely=0" & _
+                   " and " & Due_Date & " <= ?" & _
+                   " order by o.CustNo, o.InvDate, o.InvNumber"
+            Set_Parameters(xBranchCode, xBranchCode, xFromDate, xToDate, xDueDate)
+            Fill_DataSet(dsData, "Outstanding")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Outstanding", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Outstanding: the unpaid invoices of the branch's customers that are past due on xDueDate,
+    ''' with their salesman, ordered by SalesNo.
+    ''' </summary>
+    Friend Function Select_Outstanding_by_DueDate(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xDueDate As String) As Boolean
+        Try
+            _cmd = " select h.SalesNo, s.SalesName, c.Paytype as PayType, t.ShopTypeName, o.CustNo, c.CustName, c.Phone, c.Term" & _
+                   ", o.InvDate, " & Due_Date & " as DueDate, o.Balance, o.PayTotal" & _
+                   " from outstanding o inner join customer c on o.custno=c.custno" & _
+                   " left join transac_header h on h.docno=o.invnumber and h.transactype='3'" & _
+                   " left join sales s on h.salesno=s.salesno left join shoptype t on c.shoptypecode=t.shoptypecode" & _
+                   " where (?='' or c.branchcode=?) and o.Completely=0 and " & Due_Date & " < ?" & _
+                   " order by h.SalesNo, o.CustNo, o.InvDate"
+            Set_Parameters(xBranchCode, xBranchCode, xDueDate)
+            Fill_DataSet(dsData, "Outstanding")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Outstanding_by_DueDate", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' The customer's address on one line: address lines, tumbol, amphur, province and postcode.
+    ''' </summary>
+    Friend Function Get_Customer_Address(ByVal xCustNo As String) As String
+        Dim Address As String = ""
+        Try
+            _cmd = " select concat_ws(' ', c.Addr1, c.Addr2, c.Tumbol, a.AmphurDesc, p.ProvDesc, c.Postcode) from customer c" & _
+                   " left join amphur a on c.amphurcode=a.amphurcode and c.provcode=a.provcode left join province p on c.provcode=p.provcode" & _
+                   " where c.custno=?"
+            Set_Parameters(xCustNo)
+            Address = Execute_Scalar_String()
+        Catch ex As Exception
+            Address = ""
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return Address
+    End Function
+
+    ''' <summary>
+    ''' Class: ClassCode and ClassName of every class.
+    ''' </summary>
+    Friend Function Select_Class(ByRef dsData As DataSet) As Boolean
+        Try
+            _cmd = " select ClassCode, ClassName from class order by ClassCode"
+            Set_Parameters()
+            Fill_DataSet(dsData, "Class")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Class", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Class_SalesData: the net amount per van and class of the branch's documents in the month
+    ''' (xYYYYMM is yyyy/MM).
+    ''' </summary>
+    Friend Function Select_Class_SalesData(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xYYYYMM As String) As Boolean
+        Try
+            _cmd = " select h.vanno, i.classcode, " & Net_Amount & " as NetAmount" & _
+                   Posted_Lines & " inner join item i on d.itemcode=i.itemcode" & _
+                   " where (?='' or h.branchcode=?) and h.docdate like concat(?, '%')" & _
+                   " group by h.vanno, i.classcode"
+            Set_Parameters(xBranchCode, xBranchCode, xYYYYMM)
+            Fill_DataSet(dsData, "Class_SalesData")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Class_SalesData", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Class_SalesData: the net amount per salesman and class of the supervisor's salesmen in the
+    ''' month (xYYYYMM is yyyy/MM).
+    ''' </summary>
+    Friend Function Select_Class_SalesData_Supervisor(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xYYYYMM As String, ByVal xSupNo As String) As Boolean
+        Try
+            _cmd = " select h.salesno, i.classcode, " & Net_Amount & " as NetAmount" & _
+                   Posted_Lines & " inner join item i on d.itemcode=i.itemcode inner join sales s on h.salesno=s.salesno" & _
+                   " where (?='' or s.branchcode=?) and (?='' or s.supno=?) and h.docdate like concat(?, '%')" & _
+                   " group by h.salesno, i.classcode"
+            Set_Parameters(xBranchCode, xBranchCode, xSupNo, xSupNo, xYYYYMM)
+            Fill_DataSet(dsData, "Class_SalesData")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Class_SalesData_Supervisor", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Salesman: SalesNo, SalesName and VanNo of the supervisor's salesmen in the branch.
+    ''' </summary>
+    Friend Function Select_Salesman_by_Supervisor(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xSupNo As String) As Boolean
+        Return Select_Salesman_by_Branch_Sup(dsData, xBranchCode, xSupNo)
+    End Function
+
+    ''' <summary>
+    ''' PaymentData: salesno and paytotal (cash, cheque, draft, transfer and discount) of the
+    ''' supervisor's salesmen's payments in the month (xYYYYMM is yyyy/MM).
+    ''' </summary>
+    Friend Function Select_Salesman_PaymentData(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xYYYYMM As String, ByVal xSupNo As String) As Boolean
+        Try
+            _cmd = " select p.salesno, sum(p.totalcash + p.totalcheq + p.totaldraff + p.totaltransfer + p.totaldisc) as paytotal" & _
+                   " from paymentheader p inner join sales s on p.salesno=s.salesno" & _
+                   " where (?='' or s.branchcode=?) and (?='' or s.supno=?) and p.paymentdate like concat(?, '%')" & _
+                   " group by p.salesno"
+            Set_Parameters(xBranchCode, xBranchCode, xSupNo, xSupNo, xYYYYMM)
+            Fill_DataSet(dsData, "PaymentData")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Salesman_PaymentData", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Position: the staff positions in the order of Person.Select_Position, each with Person, the
+    ''' rows the work-day sheet keeps for it (one).
+    ''' </summary>
+    Friend Function Select_Position(ByRef dsData As DataSet) As Boolean
+        Try
+            _cmd = " select 1 as id,'Salesman' as Position,1 as Person union select 2,'Spare Salesman',1 union select 3,'Driver',1" & _
+                   " union select 4,'Spare Driver',1 union select 5,'Trainer Fix',1 union select 6,'Trainer Rollout',1" & _
+                   " union select 7,'Assistance Manager',1 union select 8,'Manager',1 order by id"
+            Set_Parameters()
+            Fill_DataSet(dsData, "Position")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Position", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' The day columns d01 to d31 of person_work put into xFormat and joined, e.g.
+    ''' "w.d01 as D01,w.d02 as D02,...".
+    ''' </summary>
+    Private Function Day_Columns(ByVal xFormat As String, Optional ByVal xSeparator As String = ",") As String
+        Dim Columns As New System.Collections.Generic.List(Of String)
+        For dd As Integer = 1 To 31
+            Columns.Add(String.Format(xFormat, dd.ToString("00")))
+        Next
+        Return String.Join(xSeparator, Columns)
+    End Function
+
+    ''' <summary>
+    ''' PersonWork: the branch's staff (VCode, Name, Position, SalesNo, VanNo) with their day
+    ''' columns D01 to D31 of the period (yyyy-MM).
+    ''' </summary>
+    Friend Function Select_Person_Work(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xPeriod As String) As Boolean
+        Try
+            _cmd = " select m.vcode as VCode, m.name as Name, m.position as Position, m.salesno as SalesNo, m.vanno as VanNo, " & _
+                   Day_Columns("w.d{0} as D{0}") & _
+                   " from person_master m left join person_work w on m.vcode=w.vcode and m.branchcode=w.branchcode and w.period=?" & _
+                   " where m.branchcode=? order by m.vcode"
+            Set_Parameters(xPeriod, xBranchCode)
+            Fill_DataSet(dsData, "PersonWork")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Person_Work", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' PersonWork_Count: per staff member of the period (yyyy-MM), DDD the days worked, and how
+    ''' many of them were marked '2' (Count_Work_Only) or '1' (Count_Work_Normal).
+    ''' </summary>
+    Friend Function Select_Person_Work_Count(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xPeriod As String) As Boolean
+        Try
+            Dim Only As String = Day_Columns("(case when ifnull(w.d{0},'0') like '2%' then 1 else 0 end)", "+")
+            Dim Normal As String = Day_Columns("(case when ifnull(w.d{0},'0')='1' then 1 else 0 end)", "+")
+            _cmd = " select w.vcode as VCode, (" & Only & ")+(" & Normal & ") as DDD, " & Only & " as Count_Work_Only, " & Normal & " as Count_Work_Normal" & _
+                   " from person_work w where w.branchcode=? and w.period=? order by w.vcode"
+            Set_Parameters(xBranchCode, xPeriod)
+            Fill_DataSet(dsData, "PersonWork_Count")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Person_Work_Count", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' PersonWork_Only_Count: per staff member of the period (yyyy-MM), count_dd the days marked
+    ''' '2'.
+    ''' </summary>
+    Friend Function Select_Person_Work_Only_Count(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xPeriod As String) As Boolean
+        Try
+            _cmd = " select w.vcode, " & Day_Columns("(case when ifnull(w.d{0},'0') like '2%' then 1 else 0 end)", "+") & " as count_dd" & _
+                   " from person_work w where w.branchcode=? and w.period=? order by w.vcode"
+            Set_Parameters(xBranchCode, xPeriod)
+            Fill_DataSet(dsData, "PersonWork_Only_Count")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Person_Work_Only_Count", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' The VCode of the staff member in the given position on the van, or "".
+    ''' </summary>
+    Friend Function Get_VCode(ByVal xPosition As String, ByVal xVanNo As String) As String
+        Dim VCode As String = ""
+        Try
+            _cmd = " select vcode from person_master where position=? and vanno=? order by vcode limit 1"
+            Set_Parameters(xPosition, xVanNo)
+            VCode = Execute_Scalar_String()
+        Catch ex As Exception
+            VCode = ""
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return VCode
+    End Function
+
+#End Region
+
 End Class
