@@ -11,8 +11,8 @@ Public Class LoginTests
     Private Const SeedPassword As String = "admin"
     Private Const SeedGroupID As String = "ADMIN"
 
-    Private Shared Function Login(ByVal userID As String, ByVal password As String) As frmLogin_ReConnection
-        Dim frm As New frmLogin_ReConnection
+    Private Shared Function Login(ByVal userID As String, ByVal password As String) As frmLogin
+        Dim frm As New frmLogin
         frm.txtUserID.Text = userID
         frm.txtPassword.Text = password
         ' Raises btnLogin.Click as a press does, without showing the window.
