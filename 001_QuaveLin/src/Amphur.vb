@@ -393,4 +393,62 @@ Public Class Amphur
         Return dsData
     End Function
 
+    ''' <summary>
+    ''' Districts of the provinces in iProvCodes (a comma list of CSQ-quoted codes, as the province
+    ''' lookup hands it on), with a UseChecked column for the lookup grid. An empty list shows all.
+    ''' </summary>
+    Friend Function Select_Amphur_View(ByRef dsData As DataSet, ByVal iProvCodes As String) As DataSet
+        Try
+            sSqlCmdText = " SELECT 0 AS UseChecked, a.AmphurCode, a.AmphurDesc, p.ProvDesc" & _
+                          " FROM Amphur a LEFT JOIN Province p ON a.ProvCode = p.ProvCode"
+            sSqlCmdText &= Where_In_Parameters("a.ProvCode", iProvCodes)
+            sSqlCmdText &= " ORDER BY p.ProvDesc, a.AmphurDesc"
+            Fill_DataSet(dsData, "Amphur")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Amphur_View", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
+    End Function
+
+    ''' <summary>
+    ''' Sub-districts (the Tumbol of the customers) of the districts in iAmphurCodes, a comma list
+    ''' of CSQ-quoted codes as the district lookup hands it on. An empty list shows all.
+    ''' </summary>
+    Friend Function Select_Tumbol_View(ByRef dsData As DataSet, ByVal iAmphurCodes As String) As DataSet
+        Try
+            sSqlCmdText = " SELECT DISTINCT 0 AS UseChecked, c.Tumbol, a.AmphurDesc, p.ProvDesc" & _
+                          " FROM Customer c LEFT JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode" & _
+                          " LEFT JOIN Province p ON c.ProvCode = p.ProvCode"
+            sSqlCmdText &= Where_In_Parameters("c.AmphurCode", iAmphurCodes)
+            sSqlCmdText &= IIf(sSqlCmdText.Contains(" WHERE "), " AND", " WHERE") & " IFNULL(c.Tumbol,'') <> ''"
+            sSqlCmdText &= " ORDER BY p.ProvDesc, a.AmphurDesc, c.Tumbol"
+            Fill_DataSet(dsData, "Tumbol")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Tumbol_View", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
+    End Function
+
+    ''' <summary>
+    ''' Turns a comma list of CSQ-quoted codes into " WHERE iField IN (?,?...)" with one command
+    ''' parameter a code; an empty list gives "".
+    ''' </summary>
+    Private Function Where_In_Parameters(ByVal iField As String, ByVal iQuotedList As String) As String
+        Dim Marks As String = ""
+        ODBC_Command.Parameters.Clear()
+        If iQuotedList Is Nothing OrElse iQuotedList.Trim = "" Then Return ""
+        For Each Code As String In System.Text.RegularExpressions.Regex.Split(iQuotedList.Trim, "'\s*,\s*'")
+            If Code.StartsWith("'") Then Code = Code.Substring(1)
+            If Code.EndsWith("'") Then Code = Code.Substring(0, Code.Length - 1)
+            If Marks.Length > 0 Then Marks &= ","
+            Marks &= "?"
+            ODBC_Command.Parameters.AddWithValue("@p" & ODBC_Command.Parameters.Count, Code.Replace("''", "'"))
+        Next
+        Return " WHERE " & iField & " IN (" & Marks & ")"
+    End Function
+
 End Class

@@ -34,8 +34,8 @@ Public Class frmLookUp_PODocument
     Private Sub ShowPODocList()
         Dim sDateFrom As String
         Dim sDateTo As String
-        sDateFrom = StringDateEN(DTPFromDate.Value)
-        sDateTo = StringDateEN(DTPToDate.Value)
+        sDateFrom = CV.StringDateEN(DTPFromDate.Value)
+        sDateTo = CV.StringDateEN(DTPToDate.Value)
         Try
             dsDoc = New DataSet
             ' Tag must be set by the caller to one of these three strings. A null Tag, or any
