@@ -740,7 +740,7 @@ Public Class frmEntryGroup
     Private Sub btnLookupClass_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookupClass.Click
 
         If CheckValidHeader() Then
-            Dim dlg As New frmLookupClass
+            Dim dlg As New frmLookupClass_New
 
             If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtClassCode.Text = dlg.ClassCode
@@ -780,7 +780,7 @@ Public Class frmEntryGroup
 
     Private Sub btnLookupCategory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookupCategory.Click
         If CheckValidHeader() Then
-            Dim dlg As New frmLookupCategory
+            Dim dlg As New frmLookupCategory_New
 
             ' The category lookup is limited to the class currently entered.
             dlg.ClassCode = txtClassCode.Text

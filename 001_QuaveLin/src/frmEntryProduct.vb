@@ -572,7 +572,7 @@ Public Class frmEntryProduct
 
     Private Sub btnClassLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClassLookup.Click
         Try
-            Dim dlg As New frmLookupClass
+            Dim dlg As New frmLookupClass_New
             If dlg.ShowDialog() = DialogResult.OK Then
                 txtClass.Text = dlg.ClassCode
                 If txtClass.TextLength > 0 Then lbClassDesc.Text = ClassObj.GetClassName(txtClass.Text)
@@ -593,7 +593,7 @@ Public Class frmEntryProduct
 
     Private Sub btnCategoryLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCategoryLookup.Click
         Try
-            Dim dlg As New frmLookupCategory
+            Dim dlg As New frmLookupCategory_New
             ' The lookup is filtered to the current class.
             dlg.ClassCode = txtClass.Text 'lookup category follow by class
             If dlg.ShowDialog() = DialogResult.OK Then

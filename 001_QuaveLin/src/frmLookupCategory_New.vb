@@ -14,6 +14,15 @@ Public Class frmLookupCategory_New
         End Set
     End Property
 
+    ''' <summary>
+    ''' Limits the list to one class: Select_LookUpCategory reads the class list from Lp_ClassCode.
+    ''' </summary>
+    Public WriteOnly Property ClassCode As String
+        Set(ByVal value As String)
+            Lp_ClassCode = CSQ(value)
+        End Set
+    End Property
+
     Private Sub ShowCategoryData()
         dt = CategoryObj.Select_LookUpCategory
         dgvLookUp.DataSource = dt
@@ -139,6 +148,7 @@ Public Class frmLookupCategory_New
                 _categorycode = "ALL"
             End If
         End If
+        _CatCode = _categorycode
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
 

@@ -15,6 +15,14 @@ Public Class frmLookupClass_New
             _branchcode = val
         End Set
     End Property
+    ''' <summary>
+    ''' The ticked codes as the dialog leaves them in _ClassCode: "A,C", or the word for all.
+    ''' </summary>
+    Public ReadOnly Property ClassCode() As String
+        Get
+            Return _ClassCode
+        End Get
+    End Property
 
     Private Sub ShowEmpData()
         dt = ClassObj.Select_ClassLookup
@@ -53,6 +61,7 @@ Public Class frmLookupClass_New
         Dim Seperator As String
 
         Lp_ClassCode = ""
+        _ClassCode = ""
         For ii = 0 To dgvLookUp.Rows.Count - 1
             sChkCode = ""
             ' Every ticked code is run through CSQ, joined with commas, and ends with a trailing
@@ -89,7 +98,11 @@ Public Class frmLookupClass_New
         ' With the ALL box ticked, the plain list becomes "ALL", but the quoted list keeps every
         ' code.
         If chkbAll.Checked = True Then
-            _ClassCode = "ALL"
+            If Use_Language = "TH" Then
+                _ClassCode = "ทั้งหมด"
+            Else
+                _ClassCode = "ALL"
+            End If
         End If
 
 

@@ -33,7 +33,7 @@ Public Class frmLookupSupvisor
     Private Sub btnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
-    Private Sub SupvisorGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub SupvisorGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SupvisorGrid.KeyDown
         If (e.KeyCode = Keys.Enter) Then
             e.Handled = True
         End If

@@ -378,7 +378,7 @@ Public Class frmReportExchange
 
     Private Sub btnSearchClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchClass.Click
         Try
-            Dim objFrmSub As New frmLookupClass_New_
+            Dim objFrmSub As New frmLookupClass_New
 
             _ClassCode = ""
             If objFrmSub.ShowDialog() = Windows.Forms.DialogResult.OK Then
