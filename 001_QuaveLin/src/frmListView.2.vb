@@ -22,12 +22,6 @@ Partial Public Class frmListView
         End Set
     End Property
 
-    Friend WriteOnly Property TaskID() As String
-        Set(ByVal value As String)
-            _TaskID = value
-        End Set
-    End Property
-
     Friend WriteOnly Property Parent_Menu() As String
         Set(ByVal value As String)
             _parent_menu = value

@@ -873,6 +873,63 @@ Partial Public Class frmListView
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Column_CompanyID As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_CompanyName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnSalesNo As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnSalesName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnVanNo As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnVanDesc As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnCarLicense As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnRouteNo As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnRouteDesc As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnShopTypeCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnShopTypeDesc As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnCustNo As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnCustName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnPaymentType As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnTerm As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnLimit As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnBalance As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnPriceList As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnRoute As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnShopType As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnStatusConvert As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnNew As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnClassCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnClassName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnCategoryCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnCategoryName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_ItemCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_ItemDesc As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_PackSize As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_Cost As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_Price As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents Column_Status As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnItemBarcode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnBarcodeItemCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnRTypeCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ColumnRTypeDesc As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn1 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn2 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn3 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn4 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn5 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn6 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn7 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn8 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ProvinceCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents AmphurName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents ShortName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents FullName As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents BranchCode As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn13 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn9 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn10 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn11 As System.Windows.Forms.DataGridTextBoxColumn
+    Friend WithEvents DataGridTextBoxColumn12 As System.Windows.Forms.DataGridTextBoxColumn
 
 #End Region
 
