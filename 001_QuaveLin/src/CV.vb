@@ -1007,4 +1007,17 @@ a1:
         Return UnixTime
     End Function
 
+    ''' <summary>
+    ''' The date in the given format with the Gregorian (en-US) calendar, e.g. "yyyy-MM" gives
+    ''' 2024-05 whatever calendar the machine uses.
+    ''' </summary>
+    Public Shared Function Date_toStringEN(ByVal value As Date, ByVal format As String) As String
+        Try
+            If value = Nothing Then Return ""
+            Return value.ToString(format, New System.Globalization.CultureInfo("en-US"))
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
 End Class

@@ -1684,4 +1684,82 @@ Public Class Product : Inherits Database
     End Function
 #End Region
 
+#Region " Mix Product "
+    ''' <summary>
+    ''' One component line of a mix product (bundle): Qty is in the item's base unit, UnitCode and
+    ''' UnitFactor are the unit it was entered in.
+    ''' </summary>
+    Public Structure MixItem
+        Public IsRecord As Boolean
+        Public MixCode As String
+        Public ItemCode As String
+        Public Qty As Integer
+        Public UnitCode As String
+        Public UnitFactor As Double
+    End Structure
+
+    ''' <summary>
+    ''' Fills table MixItem with the components of one mix product; QtyCS is the quantity in the
+    ''' unit the line was entered in.
+    ''' </summary>
+    Friend Function Select_MixProduct(ByRef dsData As DataSet, ByVal iMixCode As String) As DataSet
+        Try
+            sSqlCmdText = " SELECT M.ItemCode, I.ItemDesc, M.Qty, M.UnitCode, U.UnitName, M.UnitFactor"
+            sSqlCmdText &= ", CASE WHEN M.UnitFactor > 0 THEN M.Qty / M.UnitFactor ELSE M.Qty END AS QtyCS"
+            sSqlCmdText &= " FROM MixItem M LEFT JOIN Item I ON M.ItemCode = I.ItemCode"
+            sSqlCmdText &= " LEFT JOIN Unit U ON M.UnitCode = U.UnitCode"
+            sSqlCmdText &= " WHERE M.MixCode = ? ORDER BY M.SeqNo"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iMixCode)
+            Fill_DataSet(dsData, "MixItem")
+        Catch ex As Exception
+            MessageBox.Show("Could not read mix product data!" & vbCrLf & ex.Message, "Select_MixProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
+    End Function
+
+    ''' <summary>
+    ''' Deletes every component of the mix. True also when it had none, so a first save goes on.
+    ''' </summary>
+    Friend Function Delete_MixProduct(ByVal iMixCode As String) As Boolean
+        Try
+            sSqlCmdText = "DELETE FROM MixItem WHERE MixCode = ?"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iMixCode)
+            rResult = Execute_NonQuery() >= 0
+        Catch ex As Exception
+            rResult = False
+            MessageBox.Show("Could not delete mix product data!" & vbCrLf & ex.Message, "Delete_MixProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return rResult
+    End Function
+
+    Friend Function Save_MixProduct(ByVal rMixItem As MixItem) As Boolean
+        Try
+            sSqlCmdText = "INSERT INTO MixItem (MixCode, SeqNo, ItemCode, Qty, UnitCode, UnitFactor)"
+            sSqlCmdText &= " SELECT ?, COALESCE(MAX(SeqNo), 0) + 1, ?, ?, ?, ? FROM MixItem WHERE MixCode = ?"
+            ODBC_Command.Parameters.Clear()
+            With rMixItem
+                ODBC_Command.Parameters.AddWithValue("?", .MixCode)
+                ODBC_Command.Parameters.AddWithValue("?", .ItemCode)
+                ODBC_Command.Parameters.AddWithValue("?", .Qty)
+                ODBC_Command.Parameters.AddWithValue("?", .UnitCode)
+                ODBC_Command.Parameters.AddWithValue("?", .UnitFactor)
+                ODBC_Command.Parameters.AddWithValue("?", .MixCode)
+            End With
+            rResult = Execute_NonQuery() > 0
+        Catch ex As Exception
+            rResult = False
+            MessageBox.Show("Could not save mix product data!" & vbCrLf & ex.Message, "Save_MixProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return rResult
+    End Function
+#End Region
+
 End Class

@@ -710,7 +710,7 @@ Public Class frmEntryGroup
     ''' </summary>
     Private Sub txtMinimum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinimumSKU.KeyPress
         If Asc(e.KeyChar) <> Keys.Enter Then
-            mFunction.FilterNumeric(txtMinimumSKU, e)
+            mFunction.FilterNumeric(txtMinimumSKU, e, False)
         End If
     End Sub
 
@@ -851,7 +851,7 @@ Public Class frmEntryGroup
                 ComboItemUnit.DroppedDown = True
             End If
         Else
-            mFunction.FilterNumeric(txtMinimumOrder, e)
+            mFunction.FilterNumeric(txtMinimumOrder, e, False)
         End If
     End Sub
 

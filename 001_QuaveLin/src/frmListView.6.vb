@@ -48,10 +48,13 @@ Partial Public Class frmListView
     Dim IssueBO_Obj As IssueBO
 
     Dim ProductGroupBO_Obj As ProductGroupBO
+    Dim ShopTypeObj As New ShopType
+    Dim TripGroupObj As New TripGroup
+    Dim BranchObj As New Branch
 
     Dim IsNotRefreshData As Boolean  'ใช้สำหรับ Check ว่า อนุญาตให้ Refresh Data เมื่อปิดหน้าสำหรับ Print
 
-    Dim MenuObj As Menu
+    Dim MenuObj As New Menu
     Dim SuperSKU_Visibled As Boolean
 
     Public Sub SearchFilterListView(ByVal Searching As Boolean)

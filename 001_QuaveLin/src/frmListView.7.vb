@@ -11,7 +11,7 @@ Partial Public Class frmListView
 
 #Region "Class Variables"
     Private _GroupID, _TaskID As String
-    Private GroupPermissionObj As GroupPermission
+    Private GroupPermissionObj As New GroupPermission
     Private rGroupPermission As GroupPermission.GroupPermissionRecord
     Private _LoadView As Boolean
     Private _parent_menu As String
