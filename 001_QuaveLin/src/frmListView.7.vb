@@ -31,137 +31,9 @@ Partial Public Class frmListView
 
 #End Region
 
-#Region " Private Function (ListView) "
-
-    Private Sub RefreshListview()
-
-        ' List names are matched exactly and are case-sensitive. A name not listed here, or
-        ' "Barcode" or "GroupPrice", loads no data, and the count stays at 0.
-        If gListViewName = "Supervisor" Then
-            Call LoadSupervisorData()
-        ElseIf gListViewName = "Sales" OrElse gListViewName = "Sales Document" Then
-            Call LoadSalesData()
-        ElseIf gListViewName = "Van" Then
-            Call LoadVanData()
-        ElseIf gListViewName = "Route" Then
-            Call LoadRouteData()
-        ElseIf gListViewName = "Branch" Then
-            Call LoadBranchData()
-        ElseIf gListViewName = "Class" Then
-            Call LoadClassData()
-        ElseIf gListViewName = "Category" Then
-            Me.pnlCombo1.Visible = True
-            ' The filter panel is shown but disabled for this list.
-            Me.pnlCombo1.Enabled = False
-            Me.CheckBoxAll.Visible = True
-            Call LoadCategoryData()
-        ElseIf gListViewName = "Group of Product" Then
-            Call LoadPromGroupData()
-        ElseIf gListViewName = "Unit" Then
-            Call LoadUnitData()
-        ElseIf gListViewName = "Product" OrElse gListViewName = "Item" Then
-            Me.pnlCombo2.Visible = True
-            Me.pnlCombo2.Enabled = False
-
-            Me.pnlCombo1.Visible = True
-            Me.pnlCombo1.Enabled = False
-            Me.CheckBoxAll.Visible = True
-            Call LoadProductData()
-        ElseIf gListViewName = "Province" Then
-            Call LoadProvinceData()
-        ElseIf gListViewName = "Amphur" Then
-            Me.pnlCombo1.Visible = True
-            Me.pnlCombo1.Enabled = False
-            Me.CheckBoxAll.Visible = True
-            Call LoadAmphurData()
-        ElseIf gListViewName = "ShopType" Then
-            Call LoadShopTypeData()
-        ElseIf gListViewName = "SalesArea" Then
-            Call LoadSalesAreaData()
-        ElseIf gListViewName = "CustomerGroup" Then
-            Call LoadCustomerGroupData()
-        ElseIf gListViewName = "Customer" Then
-            Me.CheckBoxAll.Visible = False
-            Me.chkbHolding.Visible = True
-            lbCombo2.Text = "Shop Type"
-            Me.pnlCombo1.Visible = True
-            Me.pnlCombo2.Visible = True
-            Me.CheckBoxAll.Visible = True
-            Me.pnlBranch.Enabled = True
-            Me.pnlBranch.Visible = True
-
-            ' The branch, shop type and trip group combos are filled before the customer rows are
-            ' loaded.
-            Call Load_Branch()
-            Call LoadDataShopTypeToCombo()
-            Call LoadDataTripGroupToCombo()
-
-            Call LoadCustomerData(False, "")
-
-        ElseIf gListViewName = "Customer Folder" OrElse gListViewName = "Trip Group" OrElse gListViewName = "TripGroup" Then
-            Call LoadTripGroupData()
-        ElseIf gListViewName = "RefundType" OrElse gListViewName = "ReturnType" Then
-            Call LoadReturnTypeData()
-        ElseIf gListViewName = "Reason" Then
-            Call LoadReasonData()
-        ElseIf gListViewName = "Reason To Non-Visit" Then
-            Call LoadReasonNonVisitData()
-        ElseIf gListViewName = "Reason To not selling the Must Sell Product" Then
-            Call LoadReasonMustSellData()
-        ElseIf gListViewName = "Bank" Then
-            Call LoadBankData()
-
-        ElseIf gListViewName = "BankBranch" Then
-            Call LoadBankBranchData()
-
-        ElseIf gListViewName = "Reward" Then
-            Call LoadRewardData()
-
-        ElseIf gListViewName = "Barcode" OrElse gListViewName = "GroupPrice" Then
-
-        ElseIf gListViewName = "Activity" Then
-            Call LoadActivityData()
-        ElseIf gListViewName = "Coupon" Then
-            Call LoadCouponData()
-        ElseIf gListViewName = "Position" Then
-            Call LoadPositionData()
-        ElseIf gListViewName = "Employee" OrElse gListViewName = "Sales Position" Then
-            Call LoadEmployeeData()
-        ElseIf gListViewName = "Region" Then
-            Call LoadRegionData()
-        ElseIf gListViewName = "Area" Then
-            Call LoadAreaData()
-        ElseIf gListViewName = "Supplier" Then
-            Call LoadSupplierData()
-        ElseIf gListViewName = "Warehouse" Then
-            Call LoadWarehouseData()
-        ElseIf gListViewName = "Budget" Then
-            Call Load_BudgetData()
-        ElseIf gListViewName = "Attribute" Then
-            Call Load_AttributeData()
-        ElseIf gListViewName = "Company Bank Account" Then
-            Call LoadCompanyAccData()
-        End If
-
-        If Me.ViewGrid.Rows.Count > 0 Then
-            ' Rows.Count includes the grid's fixed header row, so one is subtracted. For example,
-            ' 11 rows show as "Total 10 Record(s)."
-            Me.xpcTotalRecord.Text = LanguageRM.Get_Language("Total") & "  " & (Me.ViewGrid.Rows.Count - 1).ToString("###0") & "  " & LanguageRM.Get_Language("Record(s).")
-        Else
-            Me.xpcTotalRecord.Text = LanguageRM.Get_Language("Total") & "  0  " & LanguageRM.Get_Language("Record(s).")
-        End If
-
-        ' This runs after every branch, so CheckBoxAll always ends up visible, even where a branch
-        ' hid it.
-        Me.CheckBoxAll.Visible = True
-
-    End Sub
-
-#End Region
-
 #Region " Form Event Handlers "
 
-    Private Sub frmListView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmListView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim oText As String()
 
@@ -229,7 +101,7 @@ Partial Public Class frmListView
         End If
 
         ' Only these lists show the load button. The other lists get their data from
-        ' RefreshListview without it.
+        ' DisplayListView without it.
         If gListViewName = "Product" OrElse gListViewName = "Item" OrElse gListViewName = "Customer" Then
             btnLoadData.Visible = True
 
@@ -246,7 +118,7 @@ Partial Public Class frmListView
         ' were.
         Try
             ' The name is trimmed and lowercased, so matching here ignores case, unlike
-            ' RefreshListview.
+            ' DisplayListView.
             uMeLang = gListViewName.Trim.ToLower
 
             Select Case uMeLang
@@ -284,7 +156,7 @@ Partial Public Class frmListView
         End Try
 
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Select Case gListViewName
             Case "Customer"
                 If gListViewName = "Customer" Then
@@ -312,10 +184,10 @@ Partial Public Class frmListView
 
         End Select
     End Sub
-    Private Sub frmListView_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmListView_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
 
     End Sub
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         If _LoadView = True Then
 
             Try

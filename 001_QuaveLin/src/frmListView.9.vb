@@ -17,7 +17,7 @@ Partial Public Class frmListView
     ''' Checks the images of customers in the branch picked in cboBranch. Only the "Customer" list
     ''' view acts on this.
     ''' </summary>
-    Private Sub btnVerifyImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVerifyImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVerifyImage.Click
         Try
             Select Case gListViewName
                 Case "Customer"
@@ -41,7 +41,7 @@ Partial Public Class frmListView
 
 #Region " Show each record in detail for each listview "
 
-    Private Sub ViewGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ViewGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewGrid.Click
     End Sub
 
 #End Region

@@ -176,7 +176,7 @@ Partial Public Class frmListView
 
 #Region "KeyDown Entry"
 
-    Private Sub frmListView_KeyDown(sender As [Object], e As KeyEventArgs)
+    Private Sub frmListView_KeyDown(sender As [Object], e As KeyEventArgs) Handles Me.KeyDown
 
         ' Comparison binds tighter than And in VB, so each test is Ctrl held and the given key.
         ' Delete has no modifier check, so Ctrl+Delete also deletes.
@@ -193,7 +193,7 @@ Partial Public Class frmListView
 
 #End Region
 
-    Private Sub ViewGrid_DoubleClick(sender As Object, e As System.EventArgs)
+    Private Sub ViewGrid_DoubleClick(sender As Object, e As System.EventArgs) Handles ViewGrid.DoubleClick
         Try
             ' An exception from opening the editor is shown here, so a double-click never escapes
             ' the grid event unhandled.
@@ -210,7 +210,7 @@ Partial Public Class frmListView
     End Sub
 
 
-    Private Sub CheckBoxAll_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub CheckBoxAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxAll.CheckedChanged
         ' One-shot guard: when the flag is set, exactly one change event is skipped and the flag
         ' is cleared.
         If IsNotRefreshData = True Then
@@ -231,7 +231,7 @@ Partial Public Class frmListView
 
 
     End Sub
-    Private Sub chkbHolding_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub chkbHolding_Click(sender As System.Object, e As System.EventArgs) Handles chkbHolding.Click
 
 
     End Sub
@@ -427,11 +427,11 @@ Partial Public Class frmListView
     End Sub
 
 
-    Private Sub cboBranch_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cboBranch_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboBranch.SelectedIndexChanged
 
     End Sub
 
-    Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs) Handles btnRefresh.Click
         DisplayListView()
         ' The checkbox handler is called directly so the combo enable state and the filter are
         ' reapplied after the reload.
@@ -439,7 +439,7 @@ Partial Public Class frmListView
 
 
     End Sub
-    Private Sub btnLoadData_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLoadData_Click(sender As System.Object, e As System.EventArgs) Handles btnLoadData.Click
         Try
             Select Case gListViewName
                 Case "Product"
@@ -465,7 +465,7 @@ Partial Public Class frmListView
 
     End Sub
 
-    Private Sub chkbHolding_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkbHolding_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkbHolding.CheckedChanged
     End Sub
 
 End Class
