@@ -10,8 +10,8 @@ Partial Public Class frmListView
     Inherits System.Windows.Forms.Form
 
 #Region "Var Declarations"
-    Private ds, dsLookup As DataSet
-    Private LookupObj As LookupDB
+    Private ds As DataSet, dsLookup As New DataSet
+    Private LookupObj As New LookupDB
 #End Region
 
 #Region "Controls"
