@@ -257,6 +257,29 @@ Partial Public Class frmCreateFromCN
         End Try
     End Sub
     
+    ''' <summary>
+    ''' Sets the entry for the kind of credit note chosen in pnlCN. By invoice (rdoReturnAll) the
+    ''' lines come from the reference document picked with btnLookupRefDocNo. By item
+    ''' (rdoReturnItem) the lines are typed in, each against the invoice it returns, so the
+    ''' reference document is cleared and the invoice number and return price are shown.
+    ''' </summary>
+    Private Sub CreditNote_Mode()
+        Dim ByInvoice As Boolean = Me.rdoReturnAll.Checked
+
+        Me.txtRefDocNo.Enabled = ByInvoice
+        Me.btnLookupRefDocNo.Enabled = ByInvoice
+        If Not ByInvoice AndAlso NewDocument Then
+            Me.txtRefDocNo.Text = ""
+            Me.txtRefDocNo.Tag = False
+        End If
+
+        Me.Label33.Visible = Not ByInvoice
+        Me.txtInvoiceNo.Visible = Not ByInvoice
+        Me.btnLookupInvoiceNo.Visible = Not ByInvoice
+        Me.lblReturnPrice.Visible = Not ByInvoice
+        Me.txtPrice.Visible = Not ByInvoice
+    End Sub
+
     Private Function Show_Warehouse_and_Van()
         Try
             ' When checked, the van number is shown. Otherwise the warehouse code from the same

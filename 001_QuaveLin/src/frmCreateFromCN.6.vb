@@ -106,7 +106,7 @@ Partial Public Class frmCreateFromCN
             ' below after the label is assigned.
             strNewDocNo = objRunDocNo.Generate_LANRERO_No(Branchcode)
 
-            If TransacObj.DocumentExist(strNewDocNo, TransacObj.TransacType.CreditNote) Then
+            If TransacObj.DocumentExist(strNewDocNo, TransactionType.CreateCN) Then
                 TransacObj.ROLLBACK_TRANS()
                 IsLoading = False
                 Cursor.Current = Cursors.Default

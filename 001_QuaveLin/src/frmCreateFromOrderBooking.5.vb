@@ -242,7 +242,7 @@ Partial Public Class frmCreateFromOrderBooking
                     tHD.OrderType = "VS" & CustObj.GetPayType(tHD.CustNo)
                     tHD.DirectShip = IIf(chbShipByCustomer.Checked() = True, 1, 0)
                     tHD.UniversalDateTime = UniversalDateTime
-                    tHD.TimeZone = TimeZone
+                    tHD.TimeZone = LANRERO.TimeZone
 
                     If NewDocument = True Then 'Insert
                         ' The duplicate check uses document type 37 for temporary bills and 32

@@ -335,7 +335,7 @@ Public Class frmCreateIR
             Do
                 iTryGenCode = CShort(iTryGenCode + 1)
                 DocumentNo = DocObj.GenDocNo(BranchCode, DocNumber.TransactionType.CreateIR, True, iTryGenCode)
-            Loop While TransacObj.DocumentExist(DocumentNo, CStr(TransactionType.IR))
+            Loop While TransacObj.DocumentExist_IR(DocumentNo)
 
             lblDocNo.Text = DocumentNo
 

@@ -197,7 +197,7 @@ Partial Public Class frmCreateInvoice
                 Me.lblCustName.Text = CustObj.GetCustomerName(iCustNo)
             End If
             'calu discount group by item
-            Call Get_Promotion_By_Attribute(Me.PromotionObj, iCustNo)
+            Call InvoiceLogic.Get_Promotion_By_Attribute(Me.PromotionObj, iCustNo)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_CustomerInfo")
         End Try

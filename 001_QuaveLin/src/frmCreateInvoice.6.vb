@@ -173,7 +173,7 @@ Partial Public Class frmCreateInvoice
                 sDocNo = docLib.Generate_LANRERO_No(branchcode)
                 ' The new number is already in use. The transaction is rolled back and the user
                 ' may retry, which generates a fresh number.
-                If TransacObj.DocumentExist(sDocNo, CType(eTransactionType.Invoice, String)) = True Then
+                If TransacObj.DocumentExist(sDocNo, CType(TransactionType.CreateInvoice, String)) = True Then
                     '[ขอขอบคุณ]หน้านี้จะปิด เพื่อแก้ปัญหาเลขที่เอกสารตรงกัน
                     'ต้องการยกเลิก และทำรายการนี้ใหม่ หรือไม่?
                     TransacObj.ROLLBACK_TRANS()
@@ -284,13 +284,13 @@ Partial Public Class frmCreateInvoice
 
             If NewDocument = True Then
                 If Me.chbTemporaryBill.Checked = True Then
-                    If TransacObj.DocumentExist(tHD.DocNo, CType(eTransactionType.Temp_Invoice, String)) = True Then
+                    If TransacObj.DocumentExist(tHD.DocNo, CType(TransactionType.CreateTemporary, String)) = True Then
                         bIsComplete = False
                     Else
                         bIsComplete = TransacObj.Insert_TransacHeader(tHD)
                     End If
                 Else
-                    If TransacObj.DocumentExist(tHD.DocNo, CType(eTransactionType.Invoice, String)) = True Then
+                    If TransacObj.DocumentExist(tHD.DocNo, CType(TransactionType.CreateInvoice, String)) = True Then
                         bIsComplete = False
                     Else
                         bIsComplete = TransacObj.Insert_TransacHeader(tHD)

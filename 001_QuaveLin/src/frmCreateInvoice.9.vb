@@ -286,7 +286,7 @@ Partial Public Class frmCreateInvoice
                 .Rows(_Seq).Cells("ColAvgDiscPer").Value = 0
                 .Rows(_Seq).Cells("ColAvgDiscBaht").Value = 0
 
-                .Rows(_Seq).Cells("ColStockOnVan").Value = StkBO.GetOnhandTotalUnit(txtWarehouse.Text, txtItemCode.Text)
+                .Rows(_Seq).Cells("ColStockOnVan").Value = StkBO.GetOnhandTotalUnit(txtWarehouse.Text, txtItemCode.Text, 1)
 
                 ' Lines typed in have no free-by or promotion links. An edited line keeps the
                 ' links of the row it replaces.

@@ -164,7 +164,7 @@ Partial Public Class frmPurchaseOrder
     ''' the note, but leaves the export status and document date as they are.
     ''' </summary>
     Friend Sub Create_NewDoc()
-        Dim rPermission As GroupPermissionRecord = rGroupPermission
+        Dim rPermission As GroupPermission.GroupPermissionRecord = rGroupPermission
 
         '-- Default value
         LoadedForm = False
