@@ -335,4 +335,532 @@ Partial Public Class frmCreateFromCN
         End Try
     End Sub
 
+#Region "Control Event"
+    ''' <summary>
+    ''' Shows the pending return (pre-CN) document that this credit note refers to.
+    ''' </summary>
+    Private Sub Button_OB_View_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_OB_View.Click
+        If Me.txtRefDocNo.Text.Trim = "" Then Exit Sub
+        Dim frm As New frmCN_View(Me.txtRefDocNo.Text.Trim)
+        frm.ShowDialog()
+        frm.Dispose()
+    End Sub
+
+    Private Sub rdoReturnAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoReturnAll.CheckedChanged
+        Change_CreditNote_Mode()
+    End Sub
+
+    Private Sub rdoReturnItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoReturnItem.CheckedChanged
+        Change_CreditNote_Mode()
+    End Sub
+
+    ''' <summary>
+    ''' Switching the kind of credit note on a new document drops the lines of the other kind.
+    ''' </summary>
+    Private Sub Change_CreditNote_Mode()
+        If LoadedForm = False OrElse IsLoading OrElse NewDocument = False Then Exit Sub
+        If DetailGrid.Rows.Count > 2 Then
+            ClearDetailGrid()
+            Sum_Amount()
+        End If
+        Returned_Bill = False
+        Me.btnEditItem.Enabled = True
+        Me.btnDeleteItem.Enabled = True
+        Me.pnlManualDiscountH.Enabled = True
+        CreditNote_Mode()
+    End Sub
+
+    Private Sub chbSelectVan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbSelectVan.CheckedChanged
+
+    End Sub
+
+    Private Sub chbSelectVan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbSelectVan.Click
+        ' Shows the salesman's van instead of the warehouse, or back.
+        If LoadedForm = True AndAlso chbSelectVan.Enabled = True AndAlso txtSalesNo.Text <> "" Then
+            Show_Warehouse_and_Van()
+        End If
+    End Sub
+
+    Private Sub btnLookupCustomer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupCustomer.Click
+        If IsLoading = True Then Exit Sub
+        If txtSalesNo.Text = "" OrElse lblSalesDesc.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid salesman data."), LanguageRM.Get_Language("Salesman"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtSalesNo.Focus()
+            Exit Sub
+        End If
+
+        Try
+            Dim FormLookup As New frmLookupCustomer
+            ' Only the customers of the chosen salesman are listed.
+            FormLookup.View_By_Salesman = True
+            FormLookup.SalesmanNo = txtSalesNo.Text
+            If FormLookup.ShowDialog() = DialogResult.OK Then
+                If FormLookup.CustNo <> "" Then
+                    Show_CustomerInfo(FormLookup.CustNo)
+                    IsModified = True
+                    txtItemCode.Focus()
+                End If
+            Else
+                txtCustNo.Focus()
+            End If
+            FormLookup.Dispose()
+            FormLookup.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupCustomer", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnLookupItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupItem.Click
+        If IsLoading = True Then Exit Sub
+        If txtWarehouse.Text = "" OrElse lblWarehouse.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Warehouse"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtWarehouse.Focus()
+            Exit Sub
+        End If
+
+        Try
+            Dim FormLookup As New frmLookupProduct
+            FormLookup.VanNo = txtWarehouse.Text
+            FormLookup.SalesNo = txtSalesNo.Text
+            FormLookup.Tag = "Product"
+            FormLookup.LookupFor = txtItemCode.Text
+            If FormLookup.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                If CV.String(FormLookup.LookupSelected) <> "" Then
+                    txtItemCode.Text = FormLookup.LookupSelected
+                    If GetProductRecord(txtItemCode.Text) Then
+                        txtQty.Focus()
+                    Else
+                        txtItemCode.Focus()
+                    End If
+                    IsModified = True
+                End If
+            End If
+            FormLookup.Dispose()
+            FormLookup.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub txtItemCode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtItemCode.KeyPress
+        ' Enter reads the typed item.
+        If Asc(e.KeyChar) = 13 Then
+            If txtItemCode.TextLength > 0 Then
+                If GetProductRecord(txtItemCode.Text.Trim) = False Then
+                    txtItemCode.Focus()
+                    txtItemCode.SelectAll()
+                End If
+            Else
+                lbItemDesc.Text = ""
+            End If
+            IsModified = True
+        End If
+    End Sub
+
+    Private Sub txtItemCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtItemCode.TextChanged
+        ' Another code typed over a read item leaves no item read until Enter or the lookup.
+        If txtItemCode.Text.Trim <> CV.String(rProduct.ItemCode) Then
+            lbItemDesc.Text = ""
+        End If
+    End Sub
+
+    Private Sub ComboUnit_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboUnit.SelectedIndexChanged
+        ' An item returned against an invoice keeps the invoice's return price; otherwise the
+        ' price list gives the price of the unit chosen.
+        If LoadedForm = False OrElse ComboUnit.SelectedIndex < 0 Then Exit Sub
+        Try
+            ComboUnit.Tag = UnitItemObj.GetUnitFactor(txtItemCode.Text.Trim, CStr(ComboUnit.SelectedValue))
+            If txtInvoiceNo.Text.Trim <> "" Then Exit Sub
+            txtPrice.Text = CV.StringMoney(UnitBO_Obj.GetItemUnitPrice(txtItemCode.Text, CStr(ComboUnit.SelectedValue), Invoice.Use_PriceList_No), 2)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub txtQty_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtQty.TextChanged
+        If LoadedForm Then IsModified = True
+    End Sub
+
+    Private Sub chbIsFree_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbIsFree.CheckedChanged
+        ' A free item is returned at no value.
+        txtPrice.Enabled = Not chbIsFree.Checked
+    End Sub
+
+    Private Sub chbIsFree_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbIsFree.Click
+        ' The invoice chosen for a paid item need not hold it free, so the choice is made again.
+        txtInvoiceNo.Text = ""
+        IsModified = True
+    End Sub
+
+    ''' <summary>
+    ''' Picks the invoice that sold the item to this customer; its date and return price come
+    ''' with it.
+    ''' </summary>
+    Private Sub btnLookupInvoiceNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupInvoiceNo.Click
+        If IsLoading = True Then Exit Sub
+        If txtCustNo.Text = "" OrElse lblCustName.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Customer"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtCustNo.Focus()
+            Exit Sub
+        End If
+        If txtItemCode.Text.Trim = "" OrElse lbItemDesc.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Item", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtItemCode.Focus()
+            Exit Sub
+        End If
+
+        Try
+            Dim f As New frmLookupInvoiceNo2
+            f.CustNo = txtCustNo.Text.Trim
+            f.ItemCode = txtItemCode.Text.Trim
+            f.Qty = CInt(CV.Double(txtQty.Text) * CV.Double(ComboUnit.Tag))
+            f.IsFree = chbIsFree.Checked
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+                txtInvoiceNo.Text = f.InvoiceNo
+                txtInvoiceNo.Tag = f.InvoiceDate
+                txtPrice.Text = CV.StringMoney(f.ReturnPrice, 2)
+                IsModified = True
+            End If
+            f.Dispose()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupInvoiceNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub txtInvoiceNo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtInvoiceNo.KeyPress
+        If Asc(e.KeyChar) = 13 Then btnLookupInvoiceNo.PerformClick()
+    End Sub
+
+    Private Sub txtInvoiceNo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInvoiceNo.TextChanged
+        ' A typed number has no invoice date until it is picked from the lookup.
+        txtInvoiceNo.Tag = ""
+    End Sub
+
+    ''' <summary>
+    ''' Adds the item in the entry fields as a return line, or replaces the line being edited.
+    ''' </summary>
+    Private Sub btnAddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddItem.Click
+        If IsLoading = True Then Exit Sub
+
+        If txtWarehouse.Text = "" OrElse lblWarehouse.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Warehouse"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtWarehouse.Focus()
+            Exit Sub
+        ElseIf txtCustNo.Text = "" OrElse lblCustName.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Customer"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtCustNo.Focus()
+            Exit Sub
+        ElseIf txtItemCode.Text.Trim = "" OrElse lbItemDesc.Text = "" OrElse ComboUnit.SelectedIndex < 0 Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Item", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtItemCode.Focus()
+            Exit Sub
+        ElseIf CV.Double(txtQty.Text) <= 0 Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Return Qty", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtQty.Focus()
+            Exit Sub
+        ElseIf cboReturnType.SelectedIndex < 0 Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Return Type", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            cboReturnType.Focus()
+            Exit Sub
+        ElseIf Use_Return_DetailByInvoice.Equals("1") AndAlso txtInvoiceNo.Text.Trim = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Invoice No.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtInvoiceNo.Focus()
+            Exit Sub
+        End If
+
+        Dim UnitFactor As Double = UnitItemObj.GetUnitFactor(txtItemCode.Text.Trim, CStr(ComboUnit.SelectedValue))
+        If UnitFactor <= 0 Then UnitFactor = 1
+        Dim Qty As Double = CV.Double(txtQty.Text)
+        Dim Price As Double = CV.Double(txtPrice.Text)
+        Dim Amount As Double = If(chbIsFree.Checked, 0, LANRERO.CRound(Qty * Price, 2))
+
+        With DetailGrid
+            ' The line being edited is replaced in place; a new line goes above the grid's last row.
+            Dim iRow As Integer = CV.Integer(lblSeq.Tag)
+            If iRow < 1 OrElse iRow > .Rows.Count - 2 Then
+                iRow = .Rows.Count - 1
+                .Rows.Insert(iRow)
+                .Item(iRow, "ColSeq") = iRow
+            End If
+            .Item(iRow, "ColItemCode") = txtItemCode.Text.Trim
+            .Item(iRow, "ColDescription") = lbItemDesc.Text
+            .Item(iRow, "ColIsFree") = If(chbIsFree.Checked, 1, 0)
+            .Item(iRow, "ColReturnQty") = Qty
+            .Item(iRow, "ColStockQty") = Qty * UnitFactor
+            .Item(iRow, "ColUnitName") = ComboUnit.Text
+            .Item(iRow, "ColUnitCode") = CStr(ComboUnit.SelectedValue)
+            .Item(iRow, "ColUnitFactor") = UnitFactor
+            .Item(iRow, "ColCost") = 0
+            .Item(iRow, "ColPrice") = Price
+            .Item(iRow, "ColAmount") = Amount
+            .Item(iRow, "ColItemDisc") = 0
+            .Item(iRow, "ColNetAmount") = Amount
+            .Item(iRow, "ColAvgDiscPer") = 0
+            .Item(iRow, "ColAvgDiscBaht") = 0
+            .Item(iRow, "ColVatAmount") = 0
+            .Item(iRow, "ColOB_Seq") = 0
+            .Item(iRow, "ColRTypeCode") = CStr(cboReturnType.SelectedValue)
+            .Item(iRow, "ColReturnType") = CStr(cboReturnType.SelectedValue) & "-" & cboReturnType.Text
+            .Item(iRow, "ColInvoiceNo") = txtInvoiceNo.Text.Trim
+            .Item(iRow, "ColInvDate") = CV.String(txtInvoiceNo.Tag)
+            .Item(iRow, "ColVatRate") = Sys_VatRate
+        End With
+
+        Sum_Amount()
+        Clear_ItemEntry()
+        ' Warehouse and salesman stay as they are while the note holds lines.
+        pnlWarehouse.Enabled = False
+        pnlSales.Enabled = False
+        IsModified = True
+        txtItemCode.Focus()
+    End Sub
+
+    Private Sub btnEditItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditItem.Click
+        If IsLoading = True OrElse btnEditItem.Enabled = False Then Exit Sub
+        Dim iRow As Integer = DetailGrid.Row
+        If iRow < 1 OrElse iRow > DetailGrid.Rows.Count - 2 Then Exit Sub
+
+        With DetailGrid
+            lblSeq.Text = CV.String(.Item(iRow, "ColSeq"))
+            lblSeq.Tag = iRow
+            txtItemCode.Text = CV.String(.Item(iRow, "ColItemCode"))
+            GetProductRecord(txtItemCode.Text)
+            ComboUnit.SelectedValue = CV.String(.Item(iRow, "ColUnitCode"))
+            chbIsFree.Checked = (CV.Bit(.Item(iRow, "ColIsFree")) = 1)
+            txtQty.Text = CV.String(.Item(iRow, "ColReturnQty"))
+            txtInvoiceNo.Text = CV.String(.Item(iRow, "ColInvoiceNo"))
+            txtInvoiceNo.Tag = CV.String(.Item(iRow, "ColInvDate"))
+            txtPrice.Text = CV.StringMoney(CV.Double(.Item(iRow, "ColPrice")), 2)
+            cboReturnType.SelectedValue = CV.String(.Item(iRow, "ColRTypeCode"))
+        End With
+        _Edit_ItemCode = txtItemCode.Text.Trim
+        txtQty.Focus()
+        txtQty.SelectAll()
+    End Sub
+
+    Private Sub btnDeleteItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteItem.Click
+        If IsLoading = True OrElse btnDeleteItem.Enabled = False Then Exit Sub
+        Dim iRow As Integer = DetailGrid.Row
+        If iRow < 1 OrElse iRow > DetailGrid.Rows.Count - 2 Then Exit Sub
+
+        If MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Do you want to delete the data?"), LanguageRM.Get_Language_ExactData("Delete"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+            Exit Sub
+        End If
+
+        With DetailGrid
+            .Rows.Remove(iRow)
+            ' Sequences are renumbered 1..n after a delete.
+            For i As Integer = 1 To .Rows.Count - 2
+                .Item(i, "ColSeq") = i
+            Next
+            If .Rows.Count = 2 AndAlso NewDocument Then
+                pnlWarehouse.Enabled = True
+                pnlSales.Enabled = True
+            End If
+        End With
+        Clear_ItemEntry()
+        Sum_Amount()
+        IsModified = True
+    End Sub
+
+    Private Sub btnApplyDisc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyDisc.Click
+        If IsLoading = True Then Exit Sub
+        ' A percentage of 100 or more, or a baht discount above the lines, is refused.
+        If CV.Double(txtDiscPerH.Text) < 0 OrElse CV.Double(txtDiscPerH.Text) >= 100 OrElse CV.Double(txtDiscBahtH.Text) < 0 _
+           OrElse CV.Double(txtDiscBahtH.Text) > CV.Double(lblSubTotal.Text) Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Discount", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            txtDiscPerH.Focus()
+            Exit Sub
+        End If
+        Sum_Amount()
+        IsModified = True
+    End Sub
+
+    Private Sub btnApproved_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApproved.Click
+        If LoadedForm = False OrElse IsLoading = True Then Exit Sub
+
+        If lblDocNo.Text.Trim = "" OrElse NewDocument Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "DocNo", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+
+        If TransacObj.HasTransac_Modified(lblDocNo.Text.Trim, varTransacType, lblLastModified.Text.Trim) = True Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Can not update the data because they have been updated by the other machine."), "Modified", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+
+        Try
+            If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to approve the data?") & vbCrLf & mFunction.CSQ(lblDocNo.Text), "Approved confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+                Exit Sub
+            End If
+
+            If TransacObj.Approved_Document(lblDocNo.Text, varTransacType) Then
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Tha data have been successfully approved."), "Approved Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                btnApproved.Enabled = False
+                btnApproved.Visible = False
+            End If
+            lblLastModified.Text = TransacObj.GetTransac_Modified(lblDocNo.Text, varTransacType)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnApproved", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reopens a credit note in status D to N after the user confirms.
+    ''' </summary>
+    Private Sub btnChangeStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeStatus.Click
+        If IsLoading = True OrElse NewDocument = True Then Exit Sub
+
+        If MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Do you want to change the stock quantity ?"), "Confirm", _
+            MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+            Exit Sub
+        End If
+
+        Cursor.Current = Cursors.WaitCursor
+        Try
+            If TransacObj.ChangeStatus_D_to_N(lblDocNo.Text.Trim, varTransacType) = True Then
+                lblDocStatus.Text = DataModule.ShowDocStatusDesc("N"c)
+                btnChangeStatus.Enabled = False
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnChangeStatus")
+        Finally
+            Cursor.Current = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub DetailGrid_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles DetailGrid.BeforeEdit
+        ' Only the return quantity of a line typed in (not one copied from an invoice) can be
+        ' changed, and only on a draft.
+        If Returned_Bill OrElse btnEditItem.Enabled = False OrElse Microsoft.VisualBasic.Left(lblDocStatus.Text, 1) <> "N" _
+           OrElse DetailGrid.Cols(e.Col).Name <> "ColReturnQty" Then
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub DetailGrid_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles DetailGrid.AfterEdit
+        With DetailGrid
+            If .Cols(e.Col).Name <> "ColReturnQty" Then Exit Sub
+            If CV.Double(.Item(e.Row, "ColReturnQty")) <= 0 Then
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Return Qty", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                .Item(e.Row, "ColReturnQty") = CV.Double(.Item(e.Row, "ColStockQty")) / CV.Double(.Item(e.Row, "ColUnitFactor"))
+                Exit Sub
+            End If
+            .Item(e.Row, "ColStockQty") = CV.Double(.Item(e.Row, "ColReturnQty")) * CV.Double(.Item(e.Row, "ColUnitFactor"))
+            If CV.Bit(.Item(e.Row, "ColIsFree")) = 1 Then
+                .Item(e.Row, "ColAmount") = 0
+            Else
+                .Item(e.Row, "ColAmount") = LANRERO.CRound(CV.Double(.Item(e.Row, "ColReturnQty")) * CV.Double(.Item(e.Row, "ColPrice")), 2)
+            End If
+        End With
+        Sum_Amount()
+        IsModified = True
+    End Sub
+
+    Private Sub DetailGrid_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailGrid.Click
+
+    End Sub
+
+    Private Sub DetailGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailGrid.DoubleClick
+        If Me.btnEditItem.Enabled = True Then Me.btnEditItem.PerformClick()
+    End Sub
+#End Region
+
+#Region "Item Function"
+    ''' <summary>
+    ''' Reads the item typed in the entry fields: its name and units, and the price of the
+    ''' chosen unit. Returns False for an unknown or held item.
+    ''' </summary>
+    Private Function GetProductRecord(ByVal iItemCode As String) As Boolean
+        Try
+            rProduct = ProdObj.Get_Product_by_Salesman_Product(iItemCode, txtSalesNo.Text.Trim)
+            If rProduct.IsRecord AndAlso CStr(rProduct.IsCancel) = "0" Then
+                txtItemCode.Text = rProduct.ItemCode
+                lbItemDesc.Text = rProduct.ItemDesc
+                UnitBO_Obj.LoadItemUnitToCombo(ComboUnit, rProduct.ItemCode)
+                If ComboUnit.SelectedIndex >= 0 Then
+                    ComboUnit.Tag = UnitItemObj.GetUnitFactor(rProduct.ItemCode, CStr(ComboUnit.SelectedValue))
+                    If txtInvoiceNo.Text.Trim = "" Then
+                        txtPrice.Text = CV.StringMoney(UnitBO_Obj.GetItemUnitPrice(rProduct.ItemCode, CStr(ComboUnit.SelectedValue), Invoice.Use_PriceList_No), 2)
+                    End If
+                End If
+                Return True
+            End If
+            lbItemDesc.Text = ""
+            txtPrice.Text = ""
+            ComboUnit.DataSource = Nothing
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The item is invalid or it is hold."), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "GetProductRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Return False
+    End Function
+
+    Private Sub Clear_ItemEntry()
+        lblSeq.Text = ""
+        lblSeq.Tag = Nothing
+        txtItemCode.Text = ""
+        lbItemDesc.Text = ""
+        txtQty.Text = ""
+        txtPrice.Text = ""
+        txtInvoiceNo.Text = ""
+        chbIsFree.Checked = False
+        ComboUnit.DataSource = Nothing
+        _Edit_ItemCode = ""
+    End Sub
+
+    ''' <summary>
+    ''' Sums the typed return lines into the bill: the header discount (txtDiscPerH percent, then
+    ''' txtDiscBahtH baht) is shared over the paid lines by their value, and VAT is taken by the
+    ''' system VAT type (IV: included in the amounts, else added); a temporary bill has no VAT.
+    ''' </summary>
+    Private Sub Sum_Amount()
+        Dim SubTotal As Double = 0
+        With DetailGrid
+            For i As Integer = 1 To .Rows.Count - 2
+                If CV.Bit(.Item(i, "ColIsFree")) = 0 Then
+                    .Item(i, "ColNetAmount") = CV.Double(.Item(i, "ColAmount")) - CV.Double(.Item(i, "ColItemDisc"))
+                    SubTotal += CV.Double(.Item(i, "ColNetAmount"))
+                Else
+                    .Item(i, "ColNetAmount") = 0
+                End If
+            Next
+
+            Dim DiscPerAmt As Double = LANRERO.CRound(SubTotal * CV.Double(txtDiscPerH.Text) / 100, 2)
+            Dim DiscBaht As Double = CV.Double(txtDiscBahtH.Text)
+            Dim TotalDisc As Double = DiscPerAmt + DiscBaht
+            Dim AfterDisc As Double = SubTotal - TotalDisc
+            Dim VatType As String = If(chbTemporaryBill.Checked, "NV", CV.String(Sys_VatType).ToUpper)
+            Dim VatRate As Double = CV.Double(Sys_VatRate)
+
+            For i As Integer = 1 To .Rows.Count - 2
+                Dim LineNet As Double = CV.Double(.Item(i, "ColNetAmount"))
+                Dim Share As Double = If(SubTotal = 0, 0, LineNet / SubTotal)
+                .Item(i, "ColAvgDiscPer") = DiscPerAmt * Share
+                .Item(i, "ColAvgDiscBaht") = DiscBaht * Share
+                If VatType = "NV" Then
+                    .Item(i, "ColVatAmount") = 0
+                Else
+                    .Item(i, "ColVatAmount") = Calculate_Vat(VatType, VatRate, "1", LineNet - DiscPerAmt * Share - DiscBaht * Share)
+                End If
+            Next
+
+            Dim VatTotal As Double = 0
+            Dim NetTotal As Double = AfterDisc
+            If VatType = "IV" Then
+                VatTotal = LANRERO.CRound(Calculate_Vat("IV", VatRate, "1", AfterDisc), 2)
+            ElseIf VatType <> "NV" Then
+                VatTotal = LANRERO.CRound(Calculate_Vat("EV", VatRate, "1", AfterDisc), 2)
+                NetTotal = AfterDisc + VatTotal
+            End If
+
+            lblSubTotal.Text = SubTotal.ToString("#,##0.00")
+            lblManualDiscount.Text = TotalDisc.ToString("#,##0.00")
+            lblTotalBillDiscount.Text = TotalDisc.ToString("#,##0.00")
+            lblBeforeVatTotal.Text = (NetTotal - VatTotal).ToString("#,##0.00")
+            lblVatTotal.Text = VatTotal.ToString("#,##0.00")
+            lblNetTotal.Text = NetTotal.ToString("#,##0.00")
+        End With
+    End Sub
+#End Region
+
 End Class
