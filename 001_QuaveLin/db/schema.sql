@@ -576,3 +576,10 @@ CREATE TABLE IF NOT EXISTS PromTargetSales (
   ActualQty INT NULL DEFAULT 0,
   PRIMARY KEY (TargetCode, SalesNo, ItemCode)
 );
+
+-- sales
+-- The reserve order's running number (frmMaintainReserveOrder through DocNumber.GenDocNo and
+-- UpdateDocNo with TransactionType.CreateReserve): its format and last number per branch, beside
+-- the other document formats of RunningNumber (data-core block).
+ALTER TABLE IF EXISTS RunningNumber ADD COLUMN IF NOT EXISTS ReserveFormat VARCHAR(100) NULL;
+ALTER TABLE IF EXISTS RunningNumber ADD COLUMN IF NOT EXISTS ReserveNo VARCHAR(100) NULL;

@@ -26,6 +26,7 @@ Public Class DocNumber
       CreateTransport = 36
       CreatePayment = 390
       CreateTemporaryPayment = 391
+      CreateReserve = 392
    End Enum
 
    Private _ERR As String
@@ -93,6 +94,9 @@ Public Class DocNumber
 
             Case TransactionType.CreateTemporaryPayment
                SQL &= " TempPaymentNo = " & CSQ(iDocNo)
+
+            Case TransactionType.CreateReserve
+               SQL &= " ReserveNo = " & CSQ(iDocNo)
          End Select
          SQL &= " WHERE TransacNo = " & CSQ(xBranchCode)
          recordAffect = Execute_NonQuery(False)
@@ -285,6 +289,11 @@ Public Class DocNumber
                   DocFormat = CType(drTemp.Item("TempPaymentFormat"), String)
                   inum = InStr(DocFormat, "0", 0)
                   DocNo = CType(drTemp.Item("TempPaymentNo"), String)
+
+               Case TransactionType.CreateReserve
+                  DocFormat = CType(drTemp.Item("ReserveFormat"), String)
+                  inum = InStr(DocFormat, "0", 0)
+                  DocNo = CType(drTemp.Item("ReserveNo"), String)
             End Select
             ' The prefix is cut from the stored number using the format's zero position. Stored
             ' numbers must share the format's prefix length, or the split lands in the wrong
