@@ -1,0 +1,39 @@
+Imports System.Diagnostics
+Imports System.IO
+
+''' <summary>
+''' Makes the database quavelin_test from 001_QuaveLin/db/schema.sql on the MariaDB that .ci/run
+''' starts (user quavelin on 127.0.0.1), and points the program's connection at it the way the
+''' login does: LANRERO.ConnectionString and LANRERO.DB_DRIVER.
+''' </summary>
+Public Class DatabaseFixture
+    Public Const DBName As String = "quavelin_test"
+    Public Const DBUser As String = "quavelin"
+    Public Const DBPassword As String = "quavelin"
+
+    Public Sub New()
+        RunSql("", "DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
+        RunSql(DBName, "source " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql"))
+        LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
+            "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";"
+        LANRERO.DB_DRIVER = "MySQL ODBC"
+    End Sub
+
+    ''' <summary>Runs SQL through the mysql client, as .ci/run loads the schema.</summary>
+    Private Shared Sub RunSql(ByVal db As String, ByVal sql As String)
+        Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3306 -u" & DBUser & " -e """ & sql & """ " & db) With {
+            .UseShellExecute = False, .RedirectStandardError = True}
+        psi.EnvironmentVariables("MYSQL_PWD") = DBPassword
+        Using p As Process = Process.Start(psi)
+            Dim err As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            ' An error in a sourced file does not set the exit code.
+            If p.ExitCode <> 0 OrElse err.Contains("ERROR") Then Throw New InvalidOperationException("mysql: " & err)
+        End Using
+    End Sub
+End Class
+
+<CollectionDefinition("Database")>
+Public Class DatabaseCollection
+    Implements ICollectionFixture(Of DatabaseFixture)
+End Class
