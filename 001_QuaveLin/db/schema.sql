@@ -2949,3 +2949,12 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NUL
 -- the other document formats of RunningNumber (data-core block).
 ALTER TABLE IF EXISTS RunningNumber ADD COLUMN IF NOT EXISTS ReserveFormat VARCHAR(100) NULL;
 ALTER TABLE IF EXISTS RunningNumber ADD COLUMN IF NOT EXISTS ReserveNo VARCHAR(100) NULL;
+-- The two menu 3 items the main window shows beside 31..36 (37 collection, 39 IR), allowed to
+-- the first login's group ADMIN as the start-main seed allows the others.
+INSERT IGNORE INTO Menu (MenuID, MenuName, MainMenu, SubMenu, Visible) VALUES
+  ('37', '37.Maintain Collection', '3', '', 1),
+  ('39', '39.Maintain Create IR', '3', '', 1);
+INSERT INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Modified, Deleted, Approved, Printed)
+  SELECT 'ADMIN', MenuID, MenuID, 1, 1, 1, 1, 1, 1 FROM Menu
+  WHERE MenuID IN ('37', '39')
+  AND NOT EXISTS (SELECT 1 FROM GroupPermission G WHERE G.GroupID = 'ADMIN' AND G.MenuID = Menu.MenuID);
