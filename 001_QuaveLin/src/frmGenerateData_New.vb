@@ -144,7 +144,7 @@ Public Class frmGenerateData_New
     End Function
 
     Private Sub SpecialFreeeItem()
-        Dim resInfo As New ResultInfo
+        Dim resInfo As New EndDailyBO.ResultInfo
         Cursor.Current = Cursors.WaitCursor
         Try
 

@@ -8,6 +8,8 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmViewTransaction
     Inherits System.Windows.Forms.Form
 
+    Private _GroupID, _TaskID As String
+
     Friend WriteOnly Property GroupID() As String
         Set(ByVal Value As String)
             _GroupID = Value

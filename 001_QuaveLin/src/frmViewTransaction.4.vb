@@ -203,7 +203,7 @@ Partial Public Class frmViewTransaction
 
         ' The cancel button for order bookings is shown only to groups with the Modified
         ' permission on this task.
-        rGroupPermission = GroupPermissionObj.Get_GroupPermission(mDeclaration._GroupID, _TaskID)
+        rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         If rGroupPermission.Modified Then
             btnCancel_OrderBooking.Visible = True
         Else
