@@ -441,7 +441,7 @@ Partial Public Class frmViewTransaction
 
 #Region "Return"
 
-    Private Sub ReturnHeaderGrid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub ReturnHeaderGrid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ReturnHeaderGrid.CellClick
         If e.RowIndex <> -1 Then
             With ReturnHeaderGrid
                 ShowRefund_Detail(.Item("colRefundNo1", e.RowIndex).Value)

@@ -292,7 +292,7 @@ Partial Public Class frmViewTransaction
         End With
     End Sub
 
-    Private Sub btnSavetoCustomer_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSavetoCustomer_Click(sender As System.Object, e As System.EventArgs) Handles btnSavetoCustomer.Click
         ' An empty grid has no row to convert. A missing CurrentRow is still caught by the Try
         ' below.
         If OneTimeGrid.RowCount = 0 Then
@@ -458,11 +458,11 @@ Partial Public Class frmViewTransaction
 
 #End Region
 
-    Private Sub btnLoadData_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLoadData_Click(sender As System.Object, e As System.EventArgs) Handles btnLoadData.Click
         Call ShowPDATransaction()
     End Sub
 
-    Private Sub btnViewMap_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnViewMap_Click(sender As System.Object, e As System.EventArgs) Handles btnViewMap.Click
         Try
             ' Both coordinates of the selected row are required before a map is opened.
             If SelectedLatitude = "" Or SelectedLongitude = "" Then
@@ -503,7 +503,7 @@ Partial Public Class frmViewTransaction
 
     End Sub
 
-    Private Sub CustomerIssueGrid_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub CustomerIssueGrid_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CustomerIssueGrid.CellClick
         Try
             SelectedCustomer = sender.CurrentRow.Cells("ColCustNo_Issue").Value
             ' The issue grid converts its cells through CV.String, whereas the other grids assign
