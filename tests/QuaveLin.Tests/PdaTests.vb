@@ -1,0 +1,100 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+
+''' <summary>
+''' Menus 5 and 6 (PDA transactions, day-end): the screens as the main window opens them (menu text
+''' as title), after the program's own login, on PDA data that each test inserts.
+''' </summary>
+<Collection("Database")>
+Public Class PdaTests
+    Private Shared ReadOnly ConnStr As String = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
+        "Database=" & DatabaseFixture.DBName & ";Uid=" & DatabaseFixture.DBUser & ";Pwd=" & DatabaseFixture.DBPassword & ";Option=3;"
+    Private Const Day As String = "2020/11/05"
+
+    Public Sub New(ByVal db As DatabaseFixture)
+        Exec("DELETE FROM Transac_Header; DELETE FROM Transac_Detail; DELETE FROM Customer WHERE CustNo IN ('C1', 'C2');" &
+             " DELETE FROM Sales WHERE SalesNo = 'S1'; DELETE FROM Item WHERE ItemCode = 'A'; DELETE FROM Unit WHERE UnitCode = 'U';" &
+             " DELETE FROM Message; DELETE FROM MessageTo; DELETE FROM CustomerGPS; DELETE FROM CountStkHeader; DELETE FROM CountStkDetail;" &
+             " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales")
+        Exec("INSERT INTO Sales (SalesNo, SalesName, VanNo) VALUES ('S1', 'Salesman 1', 'V1');" &
+             " INSERT INTO Customer (CustNo, CustName, Latitude, Longtitude) VALUES ('C1', 'Shop 1', 13.1, 100.1);" &
+             " INSERT INTO Item (ItemCode, ItemDesc) VALUES ('A', 'Item A'); INSERT INTO Unit (UnitCode, UnitName) VALUES ('U', 'Piece')")
+        ' The program's own login sets up the shared data objects (user log, system settings).
+        Dim login As New frmLogin_ReConnection
+        login.txtUserID.Text = "admin"
+        login.txtPassword.Text = "admin"
+        Click(login.btnLogin)
+        If FormMDIMain Is Nothing Then FormMDIMain = New frmMDIMain With {.UserID = "admin"}
+        Login_Account.GroupID = "ADMIN"
+        Login_Account.UserID = "admin"
+        Login_Account.EmpCode = "E1"
+    End Sub
+
+    <Fact>
+    Public Sub ViewTransaction_ListsTheDaysInvoicesAndOpensOneByDocument()
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewTransaction With {.GroupID = "ADMIN", .TaskID = "51"}, "51.View PDA Transaction")
+            frm.chkAllSales.Checked = True
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            Click(frm.btnLoadData)
+            Assert.Equal(1, frm.OrderHeaderGrid.Rows.Count)
+            Assert.Equal("1", frm.txtTotalInvNo.Text)
+            Assert.Equal("250.00", frm.txtTotalSalesAmount.Text)
+            Run(frm, "OrderHeaderGrid_CellClick1", frm.OrderHeaderGrid, New DataGridViewCellEventArgs(1, 0))
+            Assert.Equal(1, frm.OrderDetailGrid.Rows.Count)
+            Assert.Equal("Item A", frm.OrderDetailGrid.Rows(0).Cells("ColItemDesc").Value)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    ' ---- helpers ----
+    Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
+        frm.Text = title
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Private Shared Sub Click(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Run(ByVal frm As Form, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
+    End Function
+
+    ''' <summary>A posted invoice of salesman S1 on the test day with (item, qty, net amount) lines.</summary>
+    Private Shared Sub AddInvoice(ByVal docNo As String, ByVal custNo As String, ByVal netTotal As Double, ByVal ParamArray lines() As Object)
+        Exec("INSERT INTO Transac_Header (DocNo, TransacType, DocDate, DocStatus, SalesNo, VanNo, CustNo, NetTotal, EndDaily) VALUES ('" &
+             docNo & "', '3', '" & Day & "', 'P', 'S1', 'V1', '" & custNo & "', " & netTotal & ", 0)")
+        For i As Integer = 0 To lines.Length - 1 Step 3
+            Exec("INSERT INTO Transac_Detail (DocNo, TransacType, Seq, ItemCode, Qty, UnitCode, UnitFactor, NetAmount, Amount) VALUES ('" &
+                 docNo & "', '3', " & (i \ 3 + 1) & ", '" & lines(i) & "', " & lines(i + 1) & ", 'U', 1, " & lines(i + 2) & ", " & lines(i + 2) & ")")
+        Next
+    End Sub
+
+    Private Shared Sub Exec(ByVal sql As String)
+        Using cn As New OdbcConnection(ConnStr)
+            cn.Open()
+            For Each s As String In sql.Split(";"c)
+                If s.Trim <> "" Then
+                    Using cmd As New OdbcCommand(s, cn)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(ByVal sql As String) As String
+        Using cn As New OdbcConnection(ConnStr)
+            cn.Open()
+            Using cmd As New OdbcCommand(sql, cn)
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+End Class
