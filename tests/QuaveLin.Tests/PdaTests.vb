@@ -50,6 +50,48 @@ Public Class PdaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UpdateCustomerGPS_MovesTheCustomerToTheVisitsLocationAndStopsTheReminder()
+        Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Latitude, Longtitude, Remind, Approved) VALUES" &
+             " ('S1', 'C1', 1, '" & Day & "', '10:00', '13.5', '100.5', '1', 0)")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmCustomerGPSUpdatebySales With {.GroupID = "ADMIN", .TaskID = "54"}, "54.Update Customer GPS")
+            frm.DateTimePicker1.Value = New Date(2020, 11, 5)
+            frm.DateTimePicker2.Value = New Date(2020, 11, 5)
+            frm.chkAllSalesNo.Checked = True
+            Assert.Equal(1, frm.DataGridView1.Rows.Count)
+            frm.chkUpdate.Checked = True
+            Click(frm.btnUpdateGPS)
+            Assert.Contains("The GPS location has been successfully updated.", boxes.Texts)
+            Assert.Equal(0, frm.DataGridView1.Rows.Count)
+            frm.Close()
+        End Using
+        Assert.Equal("13.5 100.5", Scalar("SELECT CONCAT(Latitude, ' ', Longtitude) FROM Customer WHERE CustNo = 'C1'"))
+        Assert.Equal("0", Scalar("SELECT Remind FROM CustomerGPS WHERE CustNo = 'C1'"))
+    End Sub
+
+    <Fact>
+    Public Sub GPSApproved_ApprovesTheChosenVisitsOfTheDay()
+        Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Latitude, Longtitude, Remind, Approved) VALUES" &
+             " ('S1', 'C1', 1, '" & Day & "', '10:00', '13.5', '100.5', '0', 0)")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmGPSApproved With {.GroupID = "ADMIN", .TaskID = "58"}, "58.GPS Approved")
+            frm.chbAllSales.Checked = True
+            frm.chbAllCustomer.Checked = True
+            frm.chbNotApproved.Checked = True
+            frm.dtDateFrom.Value = New Date(2020, 11, 5)
+            Click(frm.btnViewData)
+            Assert.Equal(1, frm.dgDetail.Rows.Count)
+            Click(frm.chbSelectAll)
+            Click(frm.btnApprovedAll)
+            Assert.Equal(0, frm.dgDetail.Rows.Count)
+            frm.Close()
+            Assert.Equal({"Do you want to approve the data?"}, boxes.Texts)
+        End Using
+        Assert.Equal("1", Scalar("SELECT Approved FROM CustomerGPS WHERE CustNo = 'C1'"))
+        Assert.NotEqual("", Scalar("SELECT Passwd FROM CustomerGPS WHERE CustNo = 'C1'"))
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
