@@ -14,7 +14,7 @@ Public Class PdaTests
     Public Sub New(ByVal db As DatabaseFixture)
         Exec("DELETE FROM Transac_Header; DELETE FROM Transac_Detail; DELETE FROM Customer WHERE CustNo IN ('C1', 'C2');" &
              " DELETE FROM Sales WHERE SalesNo = 'S1'; DELETE FROM Item WHERE ItemCode = 'A'; DELETE FROM Unit WHERE UnitCode = 'U';" &
-             " DELETE FROM Message; DELETE FROM MessageTo; DELETE FROM CustomerGPS; DELETE FROM CountStkHeader; DELETE FROM CountStkDetail;" &
+             " DELETE FROM Message; DELETE FROM MessageTo; DELETE FROM CustomerGPS; DELETE FROM CountStkHeader; DELETE FROM CountStkDetail; DELETE FROM StockOnVan;" &
              " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales")
         Exec("INSERT INTO Sales (SalesNo, SalesName, VanNo) VALUES ('S1', 'Salesman 1', 'V1');" &
              " INSERT INTO Customer (CustNo, CustName, Latitude, Longtitude) VALUES ('C1', 'Shop 1', 13.1, 100.1);" &
@@ -92,6 +92,26 @@ Public Class PdaTests
         Assert.NotEqual("", Scalar("SELECT Passwd FROM CustomerGPS WHERE CustNo = 'C1'"))
     End Sub
 
+    <Fact>
+    Public Sub UpdateCountStockOnVan_AdjustsTheVanToTheCountAndClosesTheCount()
+        Exec("INSERT INTO CountStkHeader (CountNo, CountDate, VanNo, SalesNo, CountStatus) VALUES ('K1', '" & Day & "', 'V1', 'S1', 'N');" &
+             " INSERT INTO CountStkDetail (CountNo, ItemCode, PackSize, OnhandQty, CountQty, DiffQty) VALUES ('K1', 'A', 1, 10, 8, -2);" &
+             " INSERT INTO StockOnVan (VanNo, ItemCode, OnhandQty) VALUES ('V1', 'A', 10)")
+        Using boxes As New YesBoxes
+            Dim frm = Open(New frmUpdateCountStockOnVan With {.GroupID = "ADMIN", .TaskID = "55"}, "55.Update Count Stock On Van")
+            Click(frm.chkAllSales)
+            Assert.Equal(1, frm.GridCountStkHeader.Rows.Count)
+            frm.GridCountStkHeader.Rows(0).Selected = True
+            Click(frm.btnUpdate)
+            frm.Close()
+            Assert.Contains("The stock count data have been successfully updated.", boxes.Texts)
+        End Using
+        Assert.Equal("F", Scalar("SELECT CountStatus FROM CountStkHeader WHERE CountNo = 'K1'"))
+        Assert.Equal("8", Scalar("SELECT OnhandQty FROM StockOnVan WHERE VanNo = 'V1' AND ItemCode = 'A'"))
+        Assert.Equal("-2", Scalar("SELECT D.Qty FROM Transac_Header H INNER JOIN Transac_Detail D ON H.DocNo = D.DocNo" &
+                                  " WHERE H.TransacType = '8' AND H.RefNo = 'K1'"))
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
@@ -139,4 +159,30 @@ Public Class PdaTests
             End Using
         End Using
     End Function
+End Class
+
+''' <summary>Answers Yes to the message boxes that the code under test asks, and keeps their texts.</summary>
+Friend Class YesBoxes
+    Implements IDisposable
+    Public ReadOnly Texts As New List(Of String)
+    Private WithEvents _Timer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        _Timer.Start()
+    End Sub
+
+    Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Modal AndAlso f.GetType().Name = "MessageBoxForm" Then
+                Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
+                f.DialogResult = DialogResult.Yes
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Timer.Stop()
+        _Timer.Dispose()
+    End Sub
 End Class
