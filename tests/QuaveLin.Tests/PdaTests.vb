@@ -15,7 +15,8 @@ Public Class PdaTests
         Exec("DELETE FROM Transac_Header; DELETE FROM Transac_Detail; DELETE FROM Customer WHERE CustNo IN ('C1', 'C2');" &
              " DELETE FROM Sales WHERE SalesNo = 'S1'; DELETE FROM Item WHERE ItemCode = 'A'; DELETE FROM Unit WHERE UnitCode = 'U';" &
              " DELETE FROM Message; DELETE FROM MessageTo; DELETE FROM CustomerGPS; DELETE FROM CountStkHeader; DELETE FROM CountStkDetail; DELETE FROM StockOnVan;" &
-             " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales")
+             " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales;" &
+             " DELETE FROM MonthlyStkBal; DELETE FROM OrderHistory; DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'")
         Exec("INSERT INTO Sales (SalesNo, SalesName, VanNo) VALUES ('S1', 'Salesman 1', 'V1');" &
              " INSERT INTO Customer (CustNo, CustName, Latitude, Longtitude) VALUES ('C1', 'Shop 1', 13.1, 100.1);" &
              " INSERT INTO Item (ItemCode, ItemDesc) VALUES ('A', 'Item A'); INSERT INTO Unit (UnitCode, UnitName) VALUES ('U', 'Piece')")
@@ -110,6 +111,31 @@ Public Class PdaTests
         Assert.Equal("8", Scalar("SELECT OnhandQty FROM StockOnVan WHERE VanNo = 'V1' AND ItemCode = 'A'"))
         Assert.Equal("-2", Scalar("SELECT D.Qty FROM Transac_Header H INNER JOIN Transac_Detail D ON H.DocNo = D.DocNo" &
                                   " WHERE H.TransacType = '8' AND H.RefNo = 'K1'"))
+    End Sub
+
+    <Fact>
+    Public Sub DayEnd_ClosesThePeriodBuildsTheCallCardAndEndsTheDay()
+        Exec("INSERT INTO SystemConf (PropertyName, Value1) VALUES ('LastEndPeriod', '2020/11/01');" &
+             " INSERT INTO MonthlyStkBal (VanNo, ItemCode, Period, BalanceQty) VALUES ('V1', 'A', '2020/10', 100)")
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Exec("UPDATE Transac_Header SET UpdateStk = 1, EndPeriod = 0, FromVanNo = '', Document_Modified = '2020-11-05' WHERE DocNo = 'I1'")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmGenerateData With {.GroupID = "ADMIN", .TaskID = "61"}, "61.Day-end Data Processing")
+            frm.chbEndStock.Checked = True
+            frm.chkCalledCard.Checked = True
+            frm.chkAccumulatePurchase.Checked = False
+            frm.chkSpecialFreeItem.Checked = True
+            Click(frm.Button_Ok)
+            frm.Close()
+            Assert.Equal({"Finished"}, boxes.Texts)
+        End Using
+        ' The period: October's balance brought forward less the invoice.
+        Assert.Equal("100 0 5 95", Scalar("SELECT CONCAT_WS(' ', BFQty, ReceivedQty, IssuedQty, BalanceQty) FROM MonthlyStkBal WHERE ItemCode = 'A' AND Period = '2020/11'"))
+        ' The call card: the customer's order history and averages per visit.
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM OrderHistory WHERE CustNo = 'C1'"))
+        Assert.Equal("1 250.0000", Scalar("SELECT CONCAT(AvgItem, ' ', AvgSale) FROM Customer WHERE CustNo = 'C1'"))
+        ' End Daily: the day's posted invoices are closed.
+        Assert.Equal("1", Scalar("SELECT EndDaily FROM Transac_Header WHERE DocNo = 'I1'"))
     End Sub
 
     ' ---- helpers ----
