@@ -138,6 +138,84 @@ Public Class PdaTests
         Assert.Equal("1", Scalar("SELECT EndDaily FROM Transac_Header WHERE DocNo = 'I1'"))
     End Sub
 
+    <Fact>
+    Public Sub FullDownload_ClosesTheMonthChosenByHand()
+        Exec("INSERT INTO SystemConf (PropertyName, Value1) VALUES ('LastEndPeriod', '2020/12/01');" &
+             " INSERT INTO MonthlyStkBal (VanNo, ItemCode, Period, BalanceQty) VALUES ('V1', 'A', '2020/10', 100)")
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Exec("UPDATE Transac_Header SET UpdateStk = 1, EndPeriod = 0, FromVanNo = '', Document_Modified = '2020-11-05' WHERE DocNo = 'I1'")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmGenerateData_New With {.GroupID = "ADMIN", .TaskID = "62"}, "62.Full Download Data")
+            frm.chbEndStock.Checked = True
+            frm.chbEndPeriodManual.Checked = True
+            frm.dtYearMonth.Value = New Date(2020, 11, 1)
+            frm.chkCalledCard.Checked = False
+            frm.chkAccumulatePurchase.Checked = False
+            frm.chkSpecialFreeItem.Checked = False
+            frm.chkSalesTarget.Checked = False
+            Click(frm.Button_Ok)
+            frm.Close()
+            Assert.Equal({"Finished"}, boxes.Texts)
+        End Using
+        Assert.Equal("100 0 5 95", Scalar("SELECT CONCAT_WS(' ', BFQty, ReceivedQty, IssuedQty, BalanceQty) FROM MonthlyStkBal WHERE ItemCode = 'A' AND Period = '2020/11'"))
+    End Sub
+
+    <Fact>
+    Public Sub ViewPriceRequest_ListsOnlyTheInvoicesThatAskForAPrice()
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        AddInvoice("I2", "C1", 100, "A", 2, 100)
+        Exec("UPDATE Transac_Header SET PriceRequest = 1 WHERE DocNo = 'I2'")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewPriceRequest With {.GroupID = "ADMIN", .TaskID = "52"}, "52.View Price Request")
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            Click(frm.chkAllSales)
+            Assert.Equal(1, frm.OrderHeaderGrid.Rows.Count)
+            Assert.Equal("I2", frm.OrderHeaderGrid.Rows(0).Cells("ColDocNo").Value)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SalesMessage_ListsTheSalesmansMessagesAndMarksOneReadWhenItsRecipientOpensIt()
+        Exec("INSERT INTO Message (MsgID, SalesNo, CreatedDate, CreatedTime, MsgText) VALUES ('M1', 'S1', '" & Day & "', '09:00', 'Shop closed')," &
+             " ('M2', 'S2', '" & Day & "', '09:30', 'Other salesman');" &
+             " INSERT INTO MessageTo (MsgID, SentTo, IsRead, ReadDate) VALUES ('M1', 'E1', 0, ''), ('M1', 'E2', 0, '')")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmSalesMsg, "53.View Salesman Message")
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            frm.txtSalesNo.Text = "S1"
+            Click(frm.btnLoadData)
+            Assert.Equal(1, frm.MsgHeaderGrid.Rows.Count)
+            Assert.Equal("Shop closed", frm.MsgHeaderGrid.Rows(0).Cells("ColMsgText").Value)
+            Run(frm, "MsgHeaderGrid_CellClick", frm.MsgHeaderGrid, New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(2, frm.MsgDetailGrid.Rows.Count)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+        ' The logged-in employee (E1) read it; the other recipient has not.
+        Assert.Equal("E1 1,E2 0", Scalar("SELECT GROUP_CONCAT(CONCAT(SentTo, ' ', IsRead) ORDER BY SentTo) FROM MessageTo WHERE MsgID = 'M1'"))
+    End Sub
+
+    <Fact>
+    Public Sub SyncInfo_ShowsTheSalesmansDownloadsAndUploads()
+        Exec("DELETE FROM SyncStat; INSERT INTO SyncStat (UserName, TableName, SyncDate, SyncType, fetched_rows, inserted_rows) VALUES" &
+             " ('S1', 'Customer', '" & Day & "', 'D', 12, 0), ('S1', 'Transac_Header', '" & Day & "', 'U', 0, 3)")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmSyncInfo With {.GroupID = "ADMIN", .TaskID = "56"}, "56.Sync Info")
+            frm.txtSalesNo.Text = "S1"
+            Click(frm.RadioAll)
+            Assert.Equal("Customer", frm.DownloadGrid.Item(1, "TableName"))
+            Assert.Equal("12", CStr(frm.DownloadGrid.Item(1, "Fetched_rows")))
+            Assert.Equal("Transac_Header", frm.UploadGrid.Item(1, "TableName"))
+            Assert.Equal("3", CStr(frm.UploadGrid.Item(1, "Inserted_rows")))
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
