@@ -55,6 +55,7 @@ Public Class frmMaintainRunning
     ''' digit, so a value looks like "ABC-000123". That is 10 characters.
     ''' </summary>
     Private Const format_Default As String = "CCC-000000"
+    Private Const typeString As TypeOfField = TypeOfField.typeString
 
     Private Sub frmMaintainRunning_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only prompts when exit prompts are switched on and a key has been typed since the last
