@@ -42,6 +42,12 @@ Public Class GroupPermission
 #End Region
 #Region " Structure "
     ''' <summary>
+    ''' A permission flag of GroupPermissionRecord is 1 when the group may do it.
+    ''' </summary>
+    Friend Enum enumPermission As Short
+        Permitted = 1
+    End Enum
+    ''' <summary>
     ''' Each flag is a Short written into the SQL as its numeric text. IsRecord picks UPDATE or
     ''' INSERT in Save_GroupPermission, and Get_GroupPermission sets it from whether the pair was
     ''' found.

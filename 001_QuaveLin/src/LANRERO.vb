@@ -285,6 +285,12 @@ Public Class LANRERO
         Friend EmpCode As String
     End Structure
     Friend Shared CurrentTask As TaskRecord
+    ''' <summary>
+    ''' Values of Save_Log's flag arguments: opening a form logs a view (1).
+    ''' </summary>
+    Friend Enum Action_Log As Short
+        ACTION_Open_Form = 1
+    End Enum
     Public Shared Function Save_Log(ByVal iCurrentTask As TaskRecord, ByVal iChangeData As String, ByVal iCmdText As String, ByVal iViewed As Int16, _
                                     ByVal iCreated As Int16, ByVal iModified As Int16, ByVal iDeleted As Int16, ByVal iApproved As Int16) As Boolean
         Dim MyLog As UserLog.UserLogRecord = Nothing

@@ -541,7 +541,7 @@ Public Class frmTarget
         Dim rTarget As Target.TargetType
         Try
             rTarget.SalesNo = iSalesNo
-            rTarget.q = "02"
+            rTarget.TargetType = "02"
             rTarget.TargetCode = iCategory
             rTarget.YearMonth = iYearMonth
             ls_Target = TargetObj.GetTargetBySalesNoByYearMonthByTypeByCode(iSalesNo, iYearMonth, "02", iCategory)
@@ -586,7 +586,7 @@ Public Class frmTarget
         Dim rTarget As Target.TargetType
         Try
             rTarget.SalesNo = iSalesNo
-            rTarget.q = "01"
+            rTarget.TargetType = "01"
             rTarget.TargetCode = iClass
             rTarget.YearMonth = iYearMonth
             ls_Target = TargetObj.GetTargetBySalesNoByYearMonthByTypeByCode(iSalesNo, iYearMonth, "01", iClass)
@@ -627,7 +627,7 @@ Public Class frmTarget
         Dim rTarget As Target.TargetType
         Try
             rTarget.SalesNo = iSalesNo
-            rTarget.q = "00"
+            rTarget.TargetType = "00"
             rTarget.TargetCode = iTargetCode
             rTarget.YearMonth = iYearMonth
             ls_Target = TargetObj.GetTargetBySalesNoByYearMonthByTypeByCode(iSalesNo, iYearMonth, "00", iTargetCode)
@@ -740,7 +740,7 @@ Public Class frmTarget
                     rTarget.SalesNo = Me.txtSalesNo.Text
                     ' Every row is saved under the level of the checked radio, not the TargetType
                     ' held in the grid cell.
-                    rTarget.q = TargetType
+                    rTarget.TargetType = TargetType
                     rTarget.TargetCode = .Item(loopindex, "TargetCode")
                     rTarget.YearMonth = YearMonth
                     ' The stored TargetQty is StockQty. For item rows that is the entered quantity
