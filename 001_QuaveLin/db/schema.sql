@@ -3763,3 +3763,8 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `NetTotalOfTax` DOUBLE NUL
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photocomment` VARCHAR(100) NULL;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `seq` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
+
+-- reports
+-- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
+-- beside those of the blocks above.
+ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;

@@ -637,5 +637,50 @@ Public Class Branch
         End Try
     End Function
 
+    ' Written from the calls of frmReport_YH; values go to the database as parameters.
+
+    ''' <summary>
+    ''' Branch combobox of every branch except the head office '00', headed by the ' #0Select' row
+    ''' when xSelectRow is True.
+    ''' </summary>
+    Friend Function Select_Branch_without_00(ByVal dsData As DataSet, ByVal xSelectRow As Boolean) As DataSet
+        Try
+            sqlText = ""
+            If xSelectRow Then
+                sqlText = " SELECT ' #0Select' AS BranchCode, '== Select Branch ==' AS BranchName UNION"
+            End If
+            Select Case DB_DRIVER
+                Case "MySQL ODBC"
+                    sqlText &= " SELECT BranchCode, CONCAT(BranchCode,'  ',BranchName) AS BranchName"
+                Case Else   'SQL Server Driver
+                    sqlText &= " SELECT BranchCode, (BranchCode+'  '+BranchName) AS BranchName"
+            End Select
+            sqlText &= " FROM Branch WHERE BranchCode <> '00'"
+            Filter_Security_Branch(sqlText, False, "")
+            sqlText &= " ORDER BY BranchCode"
+            Fill_DataSet(dsData, "Branch")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Branch_without_00", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Return dsData
+    End Function
+
+    ''' <summary>
+    ''' The branch's IsNew flag as stored; "" when the branch has none or the read fails.
+    ''' </summary>
+    Public Function Get_IsNew(ByVal iBranchCode As String) As String
+        Get_IsNew = ""
+        Try
+            sqlText = " SELECT IsNew FROM Branch WHERE BranchCode = ?"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iBranchCode)
+            Get_IsNew = Execute_Scalar_String()
+        Catch ex As Exception
+            Get_IsNew = ""
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+    End Function
+
 #End Region
 End Class

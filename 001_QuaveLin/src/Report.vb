@@ -1694,6 +1694,115 @@ Public Class Report
         End Try
     End Function
 
+    ' Written from the calls of frmReportTransportSummary_Month (7O2, 7O3). Values go to the
+    ' database as parameters of the shared command. A trip is one transport document; its days
+    ' are counted from the document date to the finish date.
+
+    ''' <summary>
+    ''' Transport_Summary: one row per transport company of the branch in the month (yyyy/MM):
+    ''' TransportCode, Description, Amount (car charges), Qty (cars), Qty_T (trips), Diff_3 and
+    ''' Diff_Over3 (trips finished within 3 days or later).
+    ''' </summary>
+    Friend Function Select_Transport_Summary(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xYYYYMM As String) As Boolean
+        Try
+            _cmd = " select h.transportcode as TransportCode, t.description as Description" & _
+                   ", sum(ifnull(h.amount1,0)+ifnull(h.amount2,0)+ifnull(h.amount3,0)) as Amount" & _
+                   ", sum(ifnull(h.qty1,0)+ifnull(h.qty2,0)+ifnull(h.qty3,0)) as Qty, count(h.docno) as Qty_T" & _
+                   ", sum(case when datediff(str_to_date(h.finishdate,'%Y/%m/%d'),str_to_date(h.docdate,'%Y/%m/%d')) <= 3 then 1 else 0 end) as Diff_3" & _
+                   ", sum(case when datediff(str_to_date(h.finishdate,'%Y/%m/%d'),str_to_date(h.docdate,'%Y/%m/%d')) <= 3 then 0 else 1 end) as Diff_Over3" & _
+                   " from transportheader h left join transport t on t.code=h.transportcode and t.type='T'" & _
+                   " where h.branchcode=? and left(h.docdate,7)=? and h.docstatus<>'C'" & _
+                   " group by h.transportcode, t.description order by h.transportcode"
+            Set_Parameters(xBranchCode, xYYYYMM)
+            Fill_DataSet(dsData, "Transport_Summary")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Transport_Summary", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Case count of class '1' items on the invoices that the transport company carried for the
+    ''' branch in the month (yyyy/MM). A failed query gives 0.
+    ''' </summary>
+    Friend Function Get_Detail_Qty_Class1(ByRef Qty As Integer, ByVal xBranchCode As String, ByVal xYYYYMM As String, ByVal xTransportCode As String) As Boolean
+        Try
+            _cmd = " select sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) as qtycs from transac_detail d" & _
+                   " inner join item i on d.itemcode=i.itemcode" & _
+                   " where i.classcode = '1' and d.docno in (select td.refdocno from transportdetail td" & _
+                   " inner join transportheader h on td.docno=h.docno" & _
+                   " where h.branchcode=? and left(h.docdate,7)=? and h.transportcode=? and h.docstatus<>'C')"
+            Set_Parameters(xBranchCode, xYYYYMM, xTransportCode)
+            Qty = Execute_Scalar_Integer(False)
+            _result = True
+        Catch ex As Exception
+            Qty = 0
+            _result = False
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Products: ItemCode, ItemDesc and UnitFactor_Default (the factor of the unitstatus '2' unit)
+    ''' of the class '1' items.
+    ''' </summary>
+    Friend Function Select_Products_Class1(ByRef dsData As DataSet) As Boolean
+        Try
+            _cmd = " select i.ItemCode, i.ItemDesc" & _
+                   ", (select max(UnitFactor) from UnitOfItem where ItemCode=i.ItemCode and UnitStatus='2') as UnitFactor_Default" & _
+                   " from Item i where i.ClassCode='1' order by i.ItemCode"
+            Set_Parameters()
+            Fill_DataSet(dsData, "Products")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Products_Class1", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
+    ''' <summary>
+    ''' Transport_7O3: one row per invoice carried by a transport document dated in the range:
+    ''' th_docno, CustName, amphurdesc, provdesc, ShipDate (asked by the customer), PickupDate,
+    ''' FinishDate (the document date), FinishDateCustomer (the finish date), Car1Desc and
+    ''' TransportDesc.
+    ''' </summary>
+    Friend Function Select_Transport_7O3(ByRef dsData As DataSet, ByVal xFromDate As String, ByVal xToDate As String) As Boolean
+        Try
+            _cmd = " select th.docno as th_docno, c.custname as CustName, a.amphurdesc, p.provdesc" & _
+                   ", d.shipdate as ShipDate, h.pickupdate as PickupDate, h.docdate as FinishDate, h.finishdate as FinishDateCustomer" & _
+                   ", c1.description as Car1Desc, t.description as TransportDesc" & _
+                   " from transportheader h" & _
+                   " left join transport t on t.code=h.transportcode and t.type='T'" & _
+                   " left join transport c1 on c1.code=h.cartype1 and c1.type='C'" & _
+                   " inner join transportdetail d on d.docno=h.docno" & _
+                   " inner join transac_header th on d.refdocno=th.docno" & _
+                   " left join customer c on th.custno=c.custno" & _
+                   " left join amphur a on c.amphurcode=a.amphurcode" & _
+                   " left join province p on c.provcode=p.provcode" & _
+                   " where h.docdate between ? and ? and h.docstatus<>'C'" & _
+                   " group by th.docno, c.custname, a.amphurdesc, p.provdesc, d.shipdate, h.pickupdate, h.docdate, h.finishdate, c1.description, t.description" & _
+                   " order by h.docdate, th.docno"
+            Set_Parameters(xFromDate, xToDate)
+            Fill_DataSet(dsData, "Transport_7O3")
+            _result = True
+        Catch ex As Exception
+            _result = False
+            MessageBox.Show(ex.Message, "Select_Transport_7O3", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return _result
+    End Function
+
 #End Region
 
 #Region "************************** Report_YH (GenerateExcelReport) "

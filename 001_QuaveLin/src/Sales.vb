@@ -1755,4 +1755,53 @@ Public Class Sales
             Delete_SalesTarget_Import = False
         End Try
     End Function
+    ' Written from the calls of frmReport_YH; values go to the database as parameters.
+
+    ''' <summary>
+    ''' Supervisor combobox of the branch (SalesNo, SupervisorName), headed by the ' #0Select' row:
+    ''' the salesmen that other salesmen name as SupNo, or every salesman of the branch when
+    ''' xAllSales is True (the incentive report 72R, paid by each one's PaymentCode).
+    ''' </summary>
+    Friend Function Select_Supervisor_Combobox_Select(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xAllSales As Boolean) As DataSet
+        Try
+            SQL = " SELECT ' #0Select' AS SalesNo, '== Select Supervisor ==' AS SupervisorName UNION"
+            Select Case LANRERO.DB_DRIVER
+                Case "MySQL ODBC"
+                    SQL = SQL & " SELECT s.SalesNo, CONCAT(s.SalesNo,'  ',s.SalesName) AS SupervisorName FROM Sales s"
+                Case Else
+                    SQL = SQL & " SELECT s.SalesNo, (s.SalesNo+'  '+s.SalesName) AS SupervisorName FROM Sales s"
+            End Select
+            SQL = SQL & " WHERE s.BranchCode = ?"
+            If Not xAllSales Then
+                SQL = SQL & " AND s.SalesNo IN (SELECT SupNo FROM Sales WHERE SupNo IS NOT NULL)"
+            End If
+            SQL = SQL & " ORDER BY SalesNo"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", xBranchCode)
+            Fill_DataSet(dsData, "Supervisor")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Supervisor_Combobox_Select", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Select_Supervisor_Combobox_Select = dsData
+    End Function
+
+    ''' <summary>
+    ''' The salesman's PaymentCode; "" when there is none.
+    ''' </summary>
+    Public Function GetPaymentCode(ByVal iSalesNo As String) As String
+        GetPaymentCode = ""
+        Try
+            SQL = "SELECT PaymentCode FROM Sales WHERE SalesNo = ?"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iSalesNo)
+            GetPaymentCode = Execute_Scalar_String()
+        Catch ex As Exception
+            MessageBox.Show("Could not read sales data!" _
+                               & ControlChars.CrLf & ex.Message, "GetPaymentCode", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+    End Function
 End Class

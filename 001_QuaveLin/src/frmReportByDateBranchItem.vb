@@ -1597,7 +1597,7 @@ Cancel:
 
                     ' The grey background stays on every added cell until it is set back to white
                     ' after this salesman's total row.
-                    table.DefaultCell.BackgroundColor = BaseColor.LIGHT_GRAY
+                    table.DefaultCell.BackgroundColor = BaseColor.LightGray
                     table.DefaultCell.Colspan = 2
                     table.AddCell(New Phrase(" ", fontNormal))
                     table.DefaultCell.Colspan = 4

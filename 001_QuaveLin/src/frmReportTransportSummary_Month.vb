@@ -571,7 +571,7 @@ Public Class frmReportTransportSummary_Month
                 worksheet.Cells(i16, j + 2).Value = CV.String(row("amphurdesc")) & "/" & CV.String(row("provdesc"))
                 j = j + 3
                 For Each prow As DataRow In dsProduct.Tables("Products").Rows
-                    objRpt.Get_Quantity(qty, CV.String(row("th_docno")), CV.String(prow("ItemCode")))
+                    objRpt.Get_Quantity(qty, 0, "", CV.String(row("th_docno")), CV.String(prow("ItemCode")))
 
                     If qty > 0 Then
                         ' Only whole units by UnitFactor_Default are written, e.g. qty 50 with

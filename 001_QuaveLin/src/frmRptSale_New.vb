@@ -481,7 +481,7 @@ Public Class frmRptSale_New
             ReportObj.Report.Close()
             Select Case RptName.ToUpper
                 Case "SUMSALES_DATE_SALES"
-                    strCCT = Application.StartupPath & "\REPORT_PDF\" & "SummarySalesBySalesNo_" & StringDateEN(Now, "-") & "_" & StringTimeHHMM(Now, "-") & ".PDF"
+                    strCCT = Application.StartupPath & "\REPORT_PDF\" & "SummarySalesBySalesNo_" & CV.StringDateEN(Now, "-") & "_" & CV.StringTimeHHMM(Now, "-") & ".PDF"
 
                     ' Enable_Graph is set only on the plain file; the PayType file gets no such
                     ' parameter from here.
