@@ -224,6 +224,37 @@ Public Class frmRptCollect_Pellavo
 
         _LookupGM.Dispose()
     End Sub
+    Private Sub btnSearchMGR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchMGR.Click
+        Dim _LookupMGR As New frmLookupMGR_New
+        mDeclaration._MGRCode = ""
+
+        If _LookupMGR.ShowDialog() = DialogResult.OK Then
+            lbMgr.Text = mDeclaration._MGRCode
+            SendKeys.Send("{TAB}")
+
+            ' Picking a manager resets only the levels below it.
+            lbSup.Text = sALL
+            lbSalesCode.Text = sALL
+            Call LoadSupervisorShow()
+            Call LoadSalesShow()
+        End If
+
+        _LookupMGR.Dispose()
+    End Sub
+    Private Sub btnSearchSup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchSup.Click
+        Dim _LookupSup As New frmLookupSup_New
+        mDeclaration._SupCode = ""
+
+        If _LookupSup.ShowDialog() = DialogResult.OK Then
+            lbSup.Text = mDeclaration._SupCode
+            SendKeys.Send("{TAB}")
+
+            lbSalesCode.Text = sALL
+            Call LoadSalesShow()
+        End If
+
+        _LookupSup.Dispose()
+    End Sub
     Private Sub btnSearchSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchSales.Click
         Dim _LookupCust As New frmLookupSales_New
         mDeclaration._SalesCode = ""

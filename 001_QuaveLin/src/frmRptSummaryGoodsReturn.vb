@@ -130,6 +130,43 @@ Public Class frmRptSummaryGoodsReturn
 
     End Sub
 
+    Private Sub btnSearchClass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchClass.Click
+        Dim f As New frmLookupClass_New
+        _ClassCode = ""
+        If f.ShowDialog = DialogResult.OK Then
+            lbClass.Text = _ClassCode
+            SendKeys.Send("{TAB}")
+
+            ' A new class resets the category filter to ALL and reloads the category codes.
+            lbCategory.Text = sALL
+            LoadCategoryShow()
+        End If
+        f.Dispose()
+    End Sub
+
+    Private Sub btnSearchCat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchCat.Click
+        Dim f As New frmLookupCategory_New
+        _CatCode = ""
+        If f.ShowDialog = DialogResult.OK Then
+            lbCategory.Text = _CatCode
+            SendKeys.Send("{TAB}")
+        End If
+        f.Dispose()
+    End Sub
+
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
+        If btnPreview.Enabled Then
+            btnPreview.Enabled = False
+            Try
+                PrintRpt(True)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "btnPreview_Click")
+            Finally
+                btnPreview.Enabled = True
+            End Try
+        End If
+    End Sub
+
     Private Sub chkbAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkbAll.CheckedChanged
 
         If chkbAll.Checked = True Then
