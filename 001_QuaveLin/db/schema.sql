@@ -3877,3 +3877,8 @@ ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
 ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `PriceRequest` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `PriceListNo` VARCHAR(100) NULL;
 ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `Document_Modified` DATETIME NULL;
+
+-- reports
+-- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
+-- beside those of the blocks above.
+ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;
