@@ -61,7 +61,7 @@ Partial Class frmLookUpBank
         '
         'ColSeq
         '
-        Me.ColSeq.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.ColSeq.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.ColSeq.HeaderText = "#"
         Me.ColSeq.Name = "ColSeq"
         Me.ColSeq.ReadOnly = True

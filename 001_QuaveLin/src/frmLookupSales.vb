@@ -17,11 +17,31 @@ Public Class frmLookupSales
     Private _warehousecode As String = ""
     Private _select_branch As Boolean = True
     Private _select_all_warehouse As Boolean = False
+    Private _branchcode As String = ""
+    Private _vanno As String = ""
 
     Friend ReadOnly Property SalesNo() As String
         Get
             SalesNo = _salesno
         End Get
+    End Property
+
+    ''' <summary>
+    ''' The chosen salesman's van, read with SalesNo after an OK result.
+    ''' </summary>
+    Friend ReadOnly Property VanNo() As String
+        Get
+            VanNo = _vanno
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' With the branch picker off, limits the list to the salesmen of this branch.
+    ''' </summary>
+    Friend WriteOnly Property BranchCode() As String
+        Set(ByVal Value As String)
+            _branchcode = Value
+        End Set
     End Property
 
     Friend WriteOnly Property LookupFor() As String
@@ -98,7 +118,7 @@ Public Class frmLookupSales
             dsSales = New DataSet
             ' When the branch picker is off, the list comes from the warehouse.
             ' Select_All_Warehouse chooses the All variant.
-            If Not _select_branch Then
+            If Not _select_branch AndAlso _branchcode = "" Then
                 If _select_all_warehouse Then
                     SalesObj.Lookup_Sales_ByWarehouse_All(dsSales, _warehousecode)
                 Else
@@ -108,6 +128,7 @@ Public Class frmLookupSales
                 SalesObj.Lookup_Sales(dsSales)
             End If
             SalesGrid.DataSource = dsSales.Tables("Sales").DefaultView
+            If Not _select_branch AndAlso _branchcode <> "" Then dsSales.Tables("Sales").DefaultView.RowFilter = " BranchCode = " & CSQ(_branchcode)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_SalesLookup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -134,6 +155,7 @@ Public Class frmLookupSales
         ' With no rows, OK does nothing and the dialog stays open.
         If (SalesGrid.Rows.Count > 0) Then
             _salesno = CType(SalesGrid.SelectedRows(0).Cells("ColSalesNo").Value, String)
+            _vanno = CV.String(SalesGrid.SelectedRows(0).Cells("ColVanNo").Value)
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
