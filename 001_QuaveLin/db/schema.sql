@@ -3882,3 +3882,11 @@ ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `Document_Modified` DATETIME 
 -- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
 -- beside those of the blocks above.
 ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;
+
+-- lookups
+-- Columns that the lookup and select dialogs read beside those of the blocks above: the van and
+-- warehouse lookups (Van.Select_LookUpVanNo, Select_Warehouse, GetVanLookup) and the salesman
+-- lookup by warehouse (Sales.Lookup_Sales_ByWarehouse).
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `Volume` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `IsWarehouse` SMALLINT NULL DEFAULT 0;
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `WHCode` VARCHAR(100) NULL;

@@ -1,0 +1,95 @@
+Imports System.Reflection
+
+''' <summary>
+''' The lookup dialogs through their own code: each lists the rows it reads, narrows them on what
+''' is typed or chosen, and hands the chosen code back to its caller.
+''' </summary>
+<Collection("Database")>
+Public Class LookupTests
+    Private Class Db
+        Inherits Database
+        Public Sub Run(ByVal sql As String)
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            sSqlCmdText = sql
+            Execute_NonQuery()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly _Db As New Db
+
+    Public Sub New(ByVal fixture As DatabaseFixture)
+    End Sub
+
+    ''' <summary>Raises a control's event as a user's action does, without a modal loop.</summary>
+    Private Shared Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(onMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    Private Shared Function Grid(ByVal frm As Form, ByVal name As String) As DataGridView
+        Return CType(frm.Controls.Find(name, True)(0), DataGridView)
+    End Function
+
+    <Fact>
+    Public Sub Class_lookup_hands_back_the_ticked_codes()
+        _Db.Run("DELETE FROM Class")
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C1','Drinks'),('C2','Snacks'),('C3','Sweets')")
+        Using boxes As New MessageBoxes, frm As New frmLookupClass_New
+            frm.Show()
+            Dim dgv = Grid(frm, "dgvLookUp")
+            Assert.Equal(3, dgv.RowCount)
+            ' Untick all, then tick C1 and C3 by clicking their rows.
+            Raise(frm.chkbAll, "OnClick", EventArgs.Empty)
+            Assert.False(frm.chkbAll.Checked)
+            For Each r In {0, 2}
+                Raise(dgv, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(1, r, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            Next
+            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("C1,C3", frm.ClassCode)
+            Assert.Equal("'C1','C3'", Lp_ClassCode)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Reference_document_lookup_filters_on_typed_text_and_hands_back_the_invoice()
+        _Db.Run("DELETE FROM RefundHeader")
+        _Db.Run("DELETE FROM Transac_Header WHERE DocNo IN ('INV9','INV8')")
+        _Db.Run("INSERT INTO RefundHeader(RefundNo,RefundDate,SalesNo,CustNo,RefundStatus) VALUES('RF1','2026/12/01','S01','C001','P'),('RF2','2026/12/01','S01','C001','F')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocDate,SalesNo,CustNo,UpdateStk,Flag1) VALUES('INV9','3','2026/12/02','S02','C001',1,'PC'),('INV8','3','2026/12/02','S02','C001',0,'PC')")
+        Using boxes As New MessageBoxes, frm As New frmLookupDoc("CN")
+            frm.Show()
+            Dim dgv = Grid(frm, "dgDocument")
+            ' The pending refund and the posted invoice; the finished refund and the unposted invoice stay out.
+            Assert.Equal(2, dgv.RowCount)
+            frm.txtSearch.Text = "inv"
+            Assert.Equal(1, dgv.RowCount)
+            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("INV9", frm.DocNo)
+            Assert.True(frm.CN_Invoice)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub District_lookup_lists_the_chosen_provinces_and_hands_back_quoted_codes()
+        _Db.Run("DELETE FROM Amphur")
+        _Db.Run("DELETE FROM Province")
+        _Db.Run("INSERT INTO Province(ProvCode,ProvDesc) VALUES('10','Bangkok'),('20','Chonburi'),('3''0','Quote')")
+        _Db.Run("INSERT INTO Amphur(ProvCode,AmphurCode,AmphurDesc) VALUES('10','1001','Phra Nakhon'),('20','2001','Mueang'),('3''0','3001','Q'),('40','4001','Other')")
+        Using boxes As New MessageBoxes, frm As New frmLookupAmphur
+            ' As the province lookup hands its choice on: CSQ-quoted codes, a quote doubled.
+            frm.Filter = "'20','3''0'"
+            frm.Show()
+            Dim dgv = Grid(frm, "dgData")
+            Assert.Equal(2, dgv.RowCount)
+            Raise(dgv, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("'2001'", frm.Selected_Data)
+            Assert.Equal("Mueang", frm.Selected_Data_Display)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+End Class
