@@ -53,6 +53,7 @@ Public Class frmLookupDoc
     Private Sub Show_Document()
         Try
             DocObj.Lookup_RefDocument(dsDoc, _kind)
+            dgDocument.AutoGenerateColumns = False
             dgDocument.DataSource = dsDoc.Tables("RefDocument").DefaultView
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)

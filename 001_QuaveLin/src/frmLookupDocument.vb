@@ -82,6 +82,7 @@ Public Class frmLookupDocument
         Try
             dsDoc = New DataSet
             Call TransObj.Lookup_Document(dsDoc, _TransacType, DateFrom, DateTo, _DisplaySales)
+            dgDocument.AutoGenerateColumns = False
             dgDocument.DataSource = dsDoc.Tables("Transac_Header").DefaultView
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ShowDocumentList", MessageBoxButtons.OK, MessageBoxIcon.Error)
