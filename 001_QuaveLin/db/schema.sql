@@ -3768,3 +3768,12 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NUL
 -- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
 -- beside those of the blocks above.
 ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;
+-- The transport summary (7O2) reads these of transportheader beside those of the blocks above.
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `branchcode` VARCHAR(100) NULL;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty1` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty2` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty3` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount1` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount2` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount3` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `finishdate` VARCHAR(30) NULL;

@@ -85,6 +85,17 @@ Public Class frmCaseInsuranceBottleReport_New
             Panel1.Visible = False
         End If
     End Sub
+    Private Sub cmbProvince_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbProvince.SelectedIndexChanged
+        ' Skipped while _LoadedAmphur is False: the first binding in Load and a failed Show_Amphur.
+        If Not _LoadedAmphur Then Exit Sub
+        Try
+            If Not cmbProvince.Text = "" Then
+                Show_Amphur(cmbProvince.SelectedValue.ToString)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "cmbProv", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
     Private Sub Show_Province()
         Dim ds As New DataSet
 

@@ -219,6 +219,11 @@ Namespace GemBox.Spreadsheet
             End Set
         End Property
 
+        ''' <summary>The range's address as formulas name it, e.g. "E9:E12" (the callers build SUM formulas of it).</summary>
+        Public Overrides Function ToString() As String
+            Return Range.RangeAddress.ToStringRelative()
+        End Function
+
         Public Property Style() As CellStyle
             Get
                 Return New CellStyle(Function() New IXLStyle() {Range.Style})
