@@ -3777,3 +3777,6 @@ ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount1` DOUBLE NULL DEF
 ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount2` DOUBLE NULL DEFAULT 0;
 ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount3` DOUBLE NULL DEFAULT 0;
 ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `finishdate` VARCHAR(30) NULL;
+-- The stock and warehouse reports (76) pick the branch's warehouses from Van.
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `IsWarehouse` SMALLINT NULL DEFAULT 0;
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;

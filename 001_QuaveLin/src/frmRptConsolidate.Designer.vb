@@ -303,7 +303,7 @@ Partial Class frmRptConsolidate
         '
         'colSeqComp
         '
-        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.colSeqComp.HeaderText = "#"
         Me.colSeqComp.Name = "colSeqComp"
         Me.colSeqComp.ReadOnly = true
@@ -351,7 +351,7 @@ Partial Class frmRptConsolidate
         '
         'ColSeq
         '
-        Me.ColSeq.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.ColSeq.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.ColSeq.HeaderText = "#"
         Me.ColSeq.Name = "ColSeq"
         Me.ColSeq.ReadOnly = true

@@ -274,7 +274,7 @@ Partial Class frmRptGISCustShopType
         '
         'colSeqComp
         '
-        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.colSeqComp.HeaderText = "#"
         Me.colSeqComp.Name = "colSeqComp"
         Me.colSeqComp.ReadOnly = True

@@ -136,7 +136,7 @@ Partial Class frmRptGISCustomer
         '
         'colSeqComp
         '
-        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.colSeqComp.HeaderText = "#"
         Me.colSeqComp.Name = "colSeqComp"
         Me.colSeqComp.ReadOnly = True

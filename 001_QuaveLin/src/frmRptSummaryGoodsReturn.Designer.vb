@@ -373,7 +373,7 @@ Partial Class frmRptSummaryGoodsReturn
         '
         'colSeqComp
         '
-        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.colSeqComp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.colSeqComp.HeaderText = "#"
         Me.colSeqComp.Name = "colSeqComp"
         Me.colSeqComp.TrueValue = ""
