@@ -135,4 +135,19 @@ Public Class ReportTests
             Assert.Equal(1, ws.Cell(6, 11).GetValue(Of Integer)())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Full_sales_tax_report_refuses_dates_of_two_months()
+        Using boxes As New MessageBoxes
+            Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
+            frm.Show()
+            boxes.Texts.Clear()
+            frm.DTPFromDate.Value = New Date(2026, 11, 30)
+            frm.DTPToDate.Value = New Date(2026, 12, 1)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Equal(1, boxes.Texts.Count)
+            Assert.Contains("Invalid date range", boxes.Texts(0))
+        End Using
+    End Sub
 End Class
