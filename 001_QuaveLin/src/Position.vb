@@ -23,7 +23,7 @@ Public Class Position
 
         Try
             ' Only code, name and level are stored. CompanyID and IsRecord are not written.
-            sSql = " INSERT INTO Position(PositionCode, PositionName, PositionLevel)" _
+            sSql = " INSERT INTO Position (PositionCode, PositionName, PositionLevel)" _
                     & " VALUES( " _
                     & CSQ(record.PositionCode) & "," _
                     & CSQ(record.PositionName) & "," _
