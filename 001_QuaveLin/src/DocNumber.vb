@@ -1,6 +1,15 @@
 Imports System.Data.SqlClient
 Public Class DocNumber
    Inherits Database
+    Private Property SQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
+    Private bResult As Boolean
 
    ''' <summary>
    ''' Some types share a counter. CreateFromOrderBooking and CreateInvoice both use InvoiceNo, and
@@ -26,6 +35,7 @@ Public Class DocNumber
       CreateTransport = 36
       CreatePayment = 390
       CreateTemporaryPayment = 391
+      CreateReserve = 392
    End Enum
 
    Private _ERR As String
@@ -93,6 +103,9 @@ Public Class DocNumber
 
             Case TransactionType.CreateTemporaryPayment
                SQL &= " TempPaymentNo = " & CSQ(iDocNo)
+
+            Case TransactionType.CreateReserve
+               SQL &= " ReserveNo = " & CSQ(iDocNo)
          End Select
          SQL &= " WHERE TransacNo = " & CSQ(xBranchCode)
          recordAffect = Execute_NonQuery(False)
@@ -285,6 +298,11 @@ Public Class DocNumber
                   DocFormat = CType(drTemp.Item("TempPaymentFormat"), String)
                   inum = InStr(DocFormat, "0", 0)
                   DocNo = CType(drTemp.Item("TempPaymentNo"), String)
+
+               Case TransactionType.CreateReserve
+                  DocFormat = CType(drTemp.Item("ReserveFormat"), String)
+                  inum = InStr(DocFormat, "0", 0)
+                  DocNo = CType(drTemp.Item("ReserveNo"), String)
             End Select
             ' The prefix is cut from the stored number using the format's zero position. Stored
             ' numbers must share the format's prefix length, or the split lands in the wrong
@@ -305,10 +323,11 @@ Public Class DocNumber
                              Format(CDbl(DocRunning) - number, StrDup(DocFormat.Length - (inum - 1), "0"))
                End If
             Else
-               ' No stored counter yet, so the step itself is the first value. Padding is width -
+               ' No stored counter yet, so the prefix comes from the format and the step itself is the
+               ' first value. Padding is width -
                ' 1 zeros: "INV00000" with number 1 gives "INV" & "0000" & "1" = "INV00001". A step
                ' of two or more digits makes the result longer than the format.
-               GenDocNo = DocPrefix & StrDup(DocFormat.Length - inum, "0") & CType(number, String)
+               GenDocNo = Left(DocFormat, inum - 1) & StrDup(DocFormat.Length - inum, "0") & CType(number, String)
             End If
 
 

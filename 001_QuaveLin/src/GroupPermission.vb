@@ -6,6 +6,14 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class GroupPermission
     Inherits Database
+    Private Property sSQL() As String
+        Get
+            Return sSqlCmdText
+        End Get
+        Set(ByVal value As String)
+            sSqlCmdText = value
+        End Set
+    End Property
 #Region " iVar Properties "
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
@@ -33,6 +41,12 @@ Public Class GroupPermission
     End Property
 #End Region
 #Region " Structure "
+    ''' <summary>
+    ''' A permission flag of GroupPermissionRecord is 1 when the group may do it.
+    ''' </summary>
+    Friend Enum enumPermission As Short
+        Permitted = 1
+    End Enum
     ''' <summary>
     ''' Each flag is a Short written into the SQL as its numeric text. IsRecord picks UPDATE or
     ''' INSERT in Save_GroupPermission, and Get_GroupPermission sets it from whether the pair was
