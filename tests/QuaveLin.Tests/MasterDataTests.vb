@@ -1,0 +1,159 @@
+Imports System.Reflection
+
+''' <summary>
+''' The master data of menu 1 through frmListView and the entry screens it opens, against the
+''' database that DatabaseFixture makes: a record entered, edited and deleted from its list, a
+''' required field left empty, and the mix product lines of frmEntryMixProduct.
+''' </summary>
+<Collection("Database")>
+Public Class MasterDataTests
+    Private Class Db
+        Inherits Database
+        Public Sub Run(ByVal sql As String)
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            sSqlCmdText = sql
+            Execute_NonQuery()
+        End Sub
+        Public Function Value(ByVal sql As String) As Object
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            Dim dt As New DataTable
+            sSqlCmdText = sql
+            Fill_DataTable(dt, "T")
+            Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+        End Function
+    End Class
+
+    Private Shared ReadOnly _Db As New Db
+
+    ''' <summary>
+    ''' Fills the entry screen that the list opens as a dialog once it shows, presses its Save, and
+    ''' answers the delete question with Yes.
+    ''' </summary>
+    Private Class Dialogs
+        Implements IDisposable
+        Private WithEvents _Timer As New Timer With {.Interval = 50}
+        Public Fill As Action(Of Form)
+
+        Public Sub New()
+            _Timer.Start()
+        End Sub
+
+        Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If Not (f.Modal AndAlso f.Visible) Then Continue For
+                If f.GetType().Name = "MessageBoxForm" Then
+                    Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    If CStr(fi?.GetValue(f)).Contains("delete") Then f.DialogResult = DialogResult.Yes
+                ElseIf Fill IsNot Nothing Then
+                    Dim act = Fill : Fill = Nothing
+                    f.BeginInvoke(Sub()
+                                      act(f)
+                                      CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                  End Sub)
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Stop()
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    Public Sub New(ByVal fixture As DatabaseFixture)
+        If mDeclaration.FormMDIMain Is Nothing Then mDeclaration.FormMDIMain = New frmMDIMain With {.UserID = "admin", .GroupID = "ADMIN"}
+        If mDeclaration.UserLOGObj Is Nothing Then mDeclaration.UserLOGObj = New UserLog
+        If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
+        For Each t As String In {"Class", "Category", "MixItem", "Item", "Unit"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+    End Sub
+
+    ''' <summary>The Class list (171) as the main window opens it, with the seeded group's rights.</summary>
+    Private Shared Function ClassList() As frmListView
+        gListViewName = "Class"
+        Dim lv As New frmListView With {.Text = "171. Class", .Tag = "Class", .GroupID = "ADMIN", .TaskID = "171"}
+        lv.Show()
+        Return lv
+    End Function
+
+    Private Shared Function Cell(ByVal lv As frmListView, ByVal col As Integer) As String
+        Return CStr(lv.ViewGrid(lv.ViewGrid.Rows.Count - 1, col))
+    End Function
+
+    <Fact>
+    Public Sub Class_entered_from_the_list_is_saved_and_listed()
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            Dim lv = ClassList()
+            dlg.Fill = Sub(f As Form)
+                           CType(f, frmEntryClass).txtClassCode.Text = "C10"
+                           CType(f, frmEntryClass).txtClassName.Text = "Drinks"
+                       End Sub
+            lv.NewEntry("New")
+            Assert.Equal("C10", Cell(lv, 0))
+            Assert.Equal("Drinks", Cell(lv, 1))
+            lv.Close()
+        End Using
+        Assert.Equal("Drinks", CStr(_Db.Value("SELECT ClassName FROM Class WHERE ClassCode = 'C10'")))
+    End Sub
+
+    <Fact>
+    Public Sub Class_edited_from_the_list_keeps_the_change()
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C20','Snacks')")
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            Dim lv = ClassList()
+            lv.ViewGrid.Row = lv.ViewGrid.Rows.Count - 1
+            Dim codeLocked As Boolean
+            dlg.Fill = Sub(f As Form)
+                           codeLocked = Not CType(f, frmEntryClass).txtClassCode.Enabled
+                           CType(f, frmEntryClass).txtClassName.Text = "Dry snacks"
+                       End Sub
+            lv.NewEntry("Edit")
+            Assert.True(codeLocked)
+            Assert.Equal("Dry snacks", Cell(lv, 1))
+            lv.Close()
+        End Using
+        Assert.Equal("Dry snacks", CStr(_Db.Value("SELECT ClassName FROM Class WHERE ClassCode = 'C20'")))
+    End Sub
+
+    <Fact>
+    Public Sub Class_deleted_from_the_list_is_gone()
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C30','Frozen')")
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            Dim lv = ClassList()
+            lv.ViewGrid.Row = lv.ViewGrid.Rows.Count - 1
+            lv.DeleteEntry()
+            Assert.Equal(1, lv.ViewGrid.Rows.Count)
+            lv.Close()
+        End Using
+        Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM Class WHERE ClassCode = 'C30'")))
+    End Sub
+
+    <Fact>
+    Public Sub Category_without_a_name_gets_the_warning_and_is_not_saved()
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C40','Water')")
+        Using boxes As New MessageBoxes
+            Dim frm As New frmEntryCategory With {.NewRow = True}
+            GetType(Form).GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {EventArgs.Empty})
+            frm.txtCategoryCode.Text = "K1"
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find("btnSave", True)(0), {EventArgs.Empty})
+            Assert.Contains(boxes.Texts, Function(t) t.Contains("Invalid data."))
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM Category")))
+    End Sub
+
+    <Fact>
+    Public Sub Mix_product_lines_are_replaced_on_save_and_read_back_in_their_unit()
+        Dim prod As New Product
+        Dim line As New Product.MixItem With {.MixCode = "MIX1", .ItemCode = "I1", .Qty = 24, .UnitCode = "CS", .UnitFactor = 12}
+        Assert.True(prod.Save_MixProduct(line))
+        Assert.True(prod.Delete_MixProduct("MIX1"))
+        line.Qty = 36
+        Assert.True(prod.Save_MixProduct(line))
+        Dim ds As New DataSet
+        prod.Select_MixProduct(ds, "MIX1")
+        Assert.Equal(1, ds.Tables("MixItem").Rows.Count)
+        Assert.Equal(3, CV.Integer(ds.Tables("MixItem").Rows(0)("QtyCS")))
+    End Sub
+End Class
