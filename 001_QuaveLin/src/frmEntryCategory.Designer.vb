@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmEntryCategory
-    Inherits System.Windows.Forms.Form
+    Inherits QuaveLin.frmEntryMaster
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,44 +22,32 @@ Partial Class frmEntryCategory
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btnClose = New System.Windows.Forms.Button
-        Me.Panel1 = New System.Windows.Forms.Panel
         Me.txtCategoryCode = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.txtCategoryName = New System.Windows.Forms.TextBox
         Me.Label2 = New System.Windows.Forms.Label
         Me.cboClass = New System.Windows.Forms.ComboBox
         Me.Label3 = New System.Windows.Forms.Label
-        Me.btnSave = New System.Windows.Forms.Button
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'btnClose
         '
-        Me.btnClose.BackColor = System.Drawing.SystemColors.Control
-        Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Popup
         Me.btnClose.Location = New System.Drawing.Point(106, 119)
-        Me.btnClose.Name = "btnClose"
-        Me.btnClose.Size = New System.Drawing.Size(88, 32)
-        Me.btnClose.TabIndex = 12
-        Me.btnClose.TabStop = False
-        Me.btnClose.Text = "Close"
-        Me.btnClose.UseVisualStyleBackColor = False
         '
         'Panel1
         '
-        Me.Panel1.BackColor = System.Drawing.SystemColors.Control
-        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel1.Controls.Add(Me.cboClass)
         Me.Panel1.Controls.Add(Me.txtCategoryName)
         Me.Panel1.Controls.Add(Me.txtCategoryCode)
         Me.Panel1.Controls.Add(Me.Label3)
         Me.Panel1.Controls.Add(Me.Label2)
         Me.Panel1.Controls.Add(Me.Label1)
-        Me.Panel1.Location = New System.Drawing.Point(12, 12)
-        Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(385, 97)
-        Me.Panel1.TabIndex = 10
+        '
+        'btnSave
+        '
+        Me.btnSave.Location = New System.Drawing.Point(12, 119)
         '
         'txtCategoryCode
         '
@@ -114,49 +102,20 @@ Partial Class frmEntryCategory
         Me.Label3.Text = "Class :"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'btnSave
-        '
-        Me.btnSave.BackColor = System.Drawing.SystemColors.Control
-        Me.btnSave.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.btnSave.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
-        Me.btnSave.Location = New System.Drawing.Point(12, 119)
-        Me.btnSave.Name = "btnSave"
-        Me.btnSave.Size = New System.Drawing.Size(88, 32)
-        Me.btnSave.TabIndex = 11
-        Me.btnSave.TabStop = False
-        Me.btnSave.Text = "Save"
-        Me.btnSave.UseVisualStyleBackColor = False
-        '
         'frmEntryCategory
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(407, 163)
-        Me.Controls.Add(Me.btnClose)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.btnSave)
-        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
-        Me.KeyPreview = True
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
         Me.Name = "frmEntryCategory"
-        Me.ShowIcon = False
-        Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Category"
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnClose As System.Windows.Forms.Button
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents txtCategoryCode As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtCategoryName As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents cboClass As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Protected WithEvents btnSave As System.Windows.Forms.Button
 End Class

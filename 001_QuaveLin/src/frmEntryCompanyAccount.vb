@@ -45,38 +45,25 @@ Public Class frmEntryCompanyAccount
 #End Region
 
 #Region " Form Event "
-    Private IsModified As Boolean
+    Public Sub New()
+        MyBase.New()
 
-    Private Sub frmEntryCompanyAccount_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If mDeclaration.Use_Exit_Message_Approved = True And IsModified = True Then
-            Dim result As DialogResult
-
-            result = MessageAlert.Show_NoHeader(Get_Language_ExactData("Do you want to save the changes?"), Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-            Select Case result
-                Case Windows.Forms.DialogResult.Cancel
-                    e.Cancel = True
-                Case Windows.Forms.DialogResult.Yes
-                    btnSave.PerformClick()
-                    If IsModified = True Then
-                        e.Cancel = True
-                    End If
-            End Select
-        End If
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
     End Sub
 
-    Private Sub frmEntryCompanyAccount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmEntryCompanyAccount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F10 Then btnSave_Click(Me, EventArgs.Empty)
     End Sub
 
-    Private Sub frmEntryCompanyAccount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmEntryCompanyAccount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         ElseIf Asc(e.KeyChar) = Keys.Escape Then
-            e.Handled = False
-            btnClose_Click(Me, EventArgs.Empty)
+            btnClose.PerformClick()
         Else
-            IsModified = True
+            Me.IsModified = True
         End If
     End Sub
 
@@ -94,7 +81,7 @@ Public Class frmEntryCompanyAccount
             txtAccountNo.Enabled = False
             ShowData()
         End If
-        IsModified = False
+        Me.IsModified = False
     End Sub
 #End Region
 
@@ -137,7 +124,7 @@ Public Class frmEntryCompanyAccount
                 _accountno = rAccount.AccountNo
                 gUpdateStatus = UpdateRecord.COMPLETE
                 MessageAlert.Show_NoHeader(Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                IsModified = False
+                Me.IsModified = False
                 Me.DialogResult = DialogResult.OK
             Else
                 txtAccountNo.Focus()
@@ -147,11 +134,6 @@ Public Class frmEntryCompanyAccount
             MessageAlert.Show_Error("Could not save company account!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.DialogResult = DialogResult.Cancel
-    End Sub
-
 #End Region
 
 End Class
