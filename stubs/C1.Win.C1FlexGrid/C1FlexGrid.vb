@@ -716,6 +716,7 @@ Namespace C1.Win.C1FlexGrid
             Dim c As Column = _cols(i)
             Dim vc As DataGridViewColumn = _view.Columns(i)
             vc.HeaderText = c.Caption
+            vc.MinimumWidth = 2
             vc.Width = Math.Max(2, If(c.Width >= 0, c.Width, _defaultWidth))
             If Not c.Visible AndAlso vc.Visible AndAlso _view.CurrentCell IsNot Nothing AndAlso _view.CurrentCell.ColumnIndex = i Then
                 ' The cursor leaves a column being hidden for the next one shown, on the same row.
