@@ -49,6 +49,9 @@ Partial Public Class frmListView
         ElseIf Mode = "Edit" Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Please select at least one item."), "Delete", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub
+        Else
+            gCriteria = ""
+            gCriteria2 = ""
         End If
 
 
