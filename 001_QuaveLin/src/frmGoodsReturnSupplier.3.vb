@@ -30,7 +30,7 @@ Partial Public Class frmGoodsReturnSupplier
             Exit Function
         End If
         ' ---  Check Document Status
-        If Left(Me.lblDocStatus.Text, 1) <> "N" Then
+        If Microsoft.VisualBasic.Left(Me.lblDocStatus.Text, 1) <> "N" Then
             msg = "Cannot be cancel the document."
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg) + vbNewLine + CSQ(Me.lblDocNo.Text), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Function
@@ -70,7 +70,7 @@ Partial Public Class frmGoodsReturnSupplier
 
         ' A document still marked new never opens a transaction, and result stays False.
         If Me.NewDocument = False Then
-            If Left(Me.lblDocStatus.Text, 1) = "N" Then
+            If Microsoft.VisualBasic.Left(Me.lblDocStatus.Text, 1) = "N" Then
                 TransacObj.BEGIN_TRANS()
                 ' The stock type comes from the radio buttons at cancel time, so it must match the
                 ' type the stock was originally deducted from.

@@ -84,6 +84,35 @@ Partial Public Class frmGoodsReturnSupplier
     Dim IsLoading As Boolean = False
 
     ''' <summary>
+    ''' The stock a return takes from: on-hand goods for a normal return, the damaged balance for a
+    ''' damaged one.
+    ''' </summary>
+    Private Enum StockType
+        Ready_Sell_Normal = 1
+        Damage = 2
+    End Enum
+
+    ''' <summary>
+    ''' Passed as the Increase flag of StockOnVan.Update_OnhandQty/Update_DamageQty when a cancel
+    ''' puts the saved quantity (in stock units) back.
+    ''' </summary>
+    Private Enum Transac_Unit
+        Big = 1
+    End Enum
+
+    Friend WriteOnly Property GroupID() As String
+        Set(ByVal value As String)
+            _GroupID = value
+        End Set
+    End Property
+
+    Friend WriteOnly Property TaskID() As String
+        Set(ByVal value As String)
+            _TaskID = value
+        End Set
+    End Property
+
+    ''' <summary>
     ''' InitializeComponent must run before anything touches a control, since every WithEvents
     ''' control field is Nothing until it does.
     ''' </summary>
