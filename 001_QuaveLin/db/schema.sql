@@ -3780,6 +3780,21 @@ INSERT INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Modified,
   SELECT 'ADMIN', MenuID, MenuID, 1, 1, 1, 1, 1, 1 FROM Menu
   WHERE MenuID IN ('37', '39')
   AND NOT EXISTS (SELECT 1 FROM GroupPermission G WHERE G.GroupID = 'ADMIN' AND G.MenuID = Menu.MenuID);
+-- Order booking lines as frmCreateFromOrderBooking and frmOB_View read them (OrderDetail rd.*):
+-- the free-item and free-group discounts, the coupon share, the promotion step and order type.
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeDiscLevel1 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeDiscLevel2 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeDiscLevel3 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeItemDiscPerAmt DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeItemDiscBaht DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeGroupDiscLevel1 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeGroupDiscLevel2 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeGroupDiscLevel3 DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeGroupDiscPerAmt DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeGroupDiscBaht DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS AvgDiscCoupon DOUBLE NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS FreeByStepNo SMALLINT NULL DEFAULT 0;
+ALTER TABLE IF EXISTS OrderDetail ADD COLUMN IF NOT EXISTS OrderType VARCHAR(20) NULL;
 
 -- pda
 -- Columns that the PDA transaction and day-end screens (menus 5 and 6) read beside those of the
