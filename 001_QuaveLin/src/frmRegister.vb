@@ -280,6 +280,11 @@ Public Class frmRegister
                 ' RegisterStatus is now "waiting", so this call hides Register, disables both
                 ' groups and adds the 24-hour note.
                 Show_Status_Register()
+            Else
+                ' BackOffice_Register is True only for status "0": a refusal or no answer.
+                result = "Register not successful."
+                MessageAlert.Show_NoHeader(Get_Language(result), "ws register", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                btnRegister.Enabled = True
             End If
 
         Catch ex As Exception
