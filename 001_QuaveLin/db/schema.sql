@@ -4051,3 +4051,12 @@ ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `finishdate` VARCHAR(30) 
 -- The stock and warehouse reports (76) pick the branch's warehouses from Van.
 ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `IsWarehouse` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+-- The GIS reports (7E, 7F) read the position and origin of each visit document.
+ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `RefundTime` VARCHAR(8) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
