@@ -565,10 +565,10 @@ Partial Public Class frmMDIMain
                     frmChild = New frmCustomerVisitReport_New With {.RptName = "783"}
                     iTaskID = "783"
                 Case "CustomerVisitInEachMonthBySalesman"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "784"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 2}
                     iTaskID = "784"
                 Case "F1SalesmanMovementTrackingonLineToolStripMenuItem"
-                    frmChild = New frmReportGISGoogleMapsSales
+                    frmChild = New frmReportGISGoogleMapsSalesTracking
                     iTaskID = "7F1"
                 Case "F2SalesmanMovementTrackingOffLineToolStripMenuItem"
                     frmChild = New frmReportGISSales
@@ -583,7 +583,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmReportGISGoogleMApsCustomerShopType
                     iTaskID = "7F5"
                 Case "GFreeItemInEachMonthReportBySalesmanToolStripMenuItem"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72G"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 6}
                     iTaskID = "72G"
                 Case "GoodsReturnedTemporaryDocumentToolStripMenuItem"
                     frmChild = New frmRptSummaryGoodsReturn With {.RptName = "737"}
@@ -604,7 +604,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptSummarySalesByCustomer With {.RptName = "EXCHANGE_BY_Customer_Item"}
                     iTaskID = "7M3"
                 Case "SalesmanWorkingDateToolStripMenuItem"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "786"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 1}
                     iTaskID = "786"
                 Case "ToolStripMenuItem4"
                     frmChild = New frmReportGISGoogleMapsSales
@@ -736,13 +736,13 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptPurchaseOrder With {.RptName = "7628"}
                     iTaskID = "7628"
                 Case "menuReport72H"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72H"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 5}
                     iTaskID = "72H"
                 Case "menuReport72I"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72I"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 7}
                     iTaskID = "72I"
                 Case "menuReport72J"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72J"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 8}
                     iTaskID = "72J"
                 Case "menuReport72K"
                     frmChild = New frmCustomerVisitReport_New With {.RptName = "72K"}
@@ -751,7 +751,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptSaleOrderByItem_New With {.RptName = "72L"}
                     iTaskID = "72L"
                 Case "menuReport72M"
-                    frmChild = New frmReport_YH With {.RptName = "72N"}
+                    frmChild = New frmReportByMonthBranch With {.RptName = "72M"}
                     iTaskID = "72N"
                 Case "menuReportTransport"
                     frmChild = New frmReportTransportSummary_Month With {.RptName = "7O2"}
@@ -802,7 +802,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "STK_CARD_VANITEM"}
                     iTaskID = "7616"
                 Case "menuStockCardWarehouseReport_Warehouse"
-                    frmChild = New frmStockCardByWarehouse With {.RptName = "stockcardbywarehouse"}
+                    frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7626"
                 Case "menuStockDiscrepancyByVan"
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "7618"}
@@ -817,7 +817,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "STK_MOVEMENT_VANITEM"}
                     iTaskID = "7617"
                 Case "menuStockMovementWarehouseReport_Warehouse"
-                    frmChild = New frmStockCardByWarehouse With {.RptName = "stockmovementbywarehouse"}
+                    frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7627"
                 Case "menuStockReturnFromVan"
                     frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "B"}
@@ -874,7 +874,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmViewUserLog
                     iTaskID = "7H"
                 Case "mnuCustomerNameSoldInEachMonthReportBySalesman"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "785"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 3}
                     iTaskID = "785"
             End Select
             If frmChild IsNot Nothing Then Show_MDIChild(frmChild, sender.Text, iTaskID)
