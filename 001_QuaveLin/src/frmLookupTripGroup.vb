@@ -10,6 +10,24 @@ Public Class frmLookupTripGroup
             _groupcode = Value
         End Set
     End Property
+    Private _groupname As String
+    ''' <summary>
+    ''' The chosen group's name, read with GroupCode after an OK result.
+    ''' </summary>
+    Friend ReadOnly Property GroupName() As String
+        Get
+            Return _groupname
+        End Get
+    End Property
+    Private _branchcode As String = ""
+    ''' <summary>
+    ''' Limits the list to the trip groups of this branch.
+    ''' </summary>
+    Friend WriteOnly Property BranchCode() As String
+        Set(ByVal value As String)
+            _branchcode = value
+        End Set
+    End Property
     Private _filter_salesno As String = ""
     ''' <summary>
     ''' This is read only when the form loads, so set it before showing the dialog. Empty lists all
@@ -24,7 +42,9 @@ Public Class frmLookupTripGroup
     Private Sub ShowGroupData()
         Try
 
-            If _filter_salesno = "" Then
+            If _branchcode <> "" Then
+                dsData.Tables.Add(Me.TripGroupObj.Select_TripGroupLookup(CSQ(_branchcode)))
+            ElseIf _filter_salesno = "" Then
                 Me.TripGroupObj.Lookup_TripGroup(dsData)
             Else
                 Me.TripGroupObj.Lookup_TripGroup(dsData, Me._filter_salesno)
@@ -63,6 +83,7 @@ Public Class frmLookupTripGroup
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click, GroupGrid.DoubleClick
         If Me.GroupGrid.Rows.Count > 0 Then
             _groupcode = Me.GroupGrid.SelectedRows(0).Cells("ColGroupCode").Value
+            _groupname = CV.String(Me.GroupGrid.SelectedRows(0).Cells("ColGroupName").Value)
             Me.DialogResult = DialogResult.OK
         End If
     End Sub
