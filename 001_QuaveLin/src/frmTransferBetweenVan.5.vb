@@ -619,4 +619,312 @@ Partial Public Class frmTransferBetweenVan
 
 
 #End Region
+
+#Region " Events joined from the designer "
+
+    ''' <summary>
+    ''' Source of the goods: the source salesman's van, or the source warehouse.
+    ''' </summary>
+    Private Function Source_VanNo() As String
+        If rdoWH.Checked Then Return txtFromWarehouse.Text Else Return lblFromVanNo.Text
+    End Function
+
+    ''' <summary>
+    ''' Destination of the goods: the destination salesman's van, or the destination warehouse.
+    ''' </summary>
+    Private Function Destination_VanNo() As String
+        If rdoWH.Checked Then Return txtToWarehouse.Text Else Return lblVanNo.Text
+    End Function
+
+    Private Sub btnLookupFromWarehouse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupFromWarehouse.Click
+        If IsLoading Then Exit Sub
+        Try
+            Dim Dlg As New frmLookupVan
+            Dlg.Select_Warehouse = True
+            If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                txtFromWarehouse.Text = Dlg.VanNo
+                lblFromWarehouse.Text = VanObj.Get_WarehouseName(txtFromWarehouse.Text)
+                IsModified = True
+            Else
+                txtFromWarehouse.Focus()
+            End If
+            Dlg.Dispose()
+            Dlg.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupFromWarehouse", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnLookupToWarehouse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupToWarehouse.Click
+        If IsLoading Then Exit Sub
+        Try
+            Dim Dlg As New frmLookupVan
+            Dlg.Select_Warehouse = True
+            If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' Goods cannot be transferred to the warehouse they come from.
+                If Dlg.VanNo = txtFromWarehouse.Text Then
+                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Warehouse", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    txtToWarehouse.Text = ""
+                    lblToWarehouse.Text = ""
+                Else
+                    txtToWarehouse.Text = Dlg.VanNo
+                    lblToWarehouse.Text = VanObj.Get_WarehouseName(txtToWarehouse.Text)
+                    IsModified = True
+                End If
+            Else
+                txtToWarehouse.Focus()
+            End If
+            Dlg.Dispose()
+            Dlg.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupToWarehouse", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub rdoVan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoVan.CheckedChanged, rdoWH.CheckedChanged
+        ' The warehouse panels cover the salesman fields of both sides, as Display_Document shows
+        ' them.
+        pnlFromWarehouse.Visible = rdoWH.Checked
+        pnlToWarehouse.Visible = rdoWH.Checked
+    End Sub
+
+    Private Sub rdoVan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoVan.Click, rdoWH.Click
+        IsModified = True
+    End Sub
+
+    Private Sub rdoTransferNormal_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoTransferNormal.CheckedChanged, rdoTransferDamage.CheckedChanged
+        ' The All Goods box is offered only while a transfer type is selected.
+        chbAllProduct.Enabled = rdoTransferNormal.Checked OrElse rdoTransferDamage.Checked
+    End Sub
+
+    Private Sub rdoTransferNormal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoTransferNormal.Click, rdoTransferDamage.Click
+        IsModified = True
+    End Sub
+
+    Private Sub chbAllProduct_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbAllProduct.CheckedChanged
+        ' An all-goods transfer takes no item entry, as Display_Document shows it.
+        gbProduct.Enabled = Not chbAllProduct.Checked
+        btnEditItem.Enabled = Not chbAllProduct.Checked
+        btnDeleteItem.Enabled = Not chbAllProduct.Checked
+    End Sub
+
+    Private Sub chbAllProduct_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbAllProduct.Click
+        IsModified = True
+    End Sub
+
+    Private Sub txtItemCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemCode.KeyDown
+        Select Case e.KeyCode
+            Case Keys.F2
+                btnLookupItem.PerformClick()
+        End Select
+    End Sub
+
+    Private Sub txtItemCode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtItemCode.KeyPress
+        ' 13 is the Enter key.
+        If Asc(e.KeyChar) = 13 Then
+            If txtItemCode.TextLength > 0 Then
+                If _Edit_ItemCode <> txtItemCode.Text.Trim Then lblSeq.Text = Convert.ToString(DetailGrid.Rows.Count - 1)
+                If GetProductRecord(txtItemCode.Text) = False Then
+                    txtItemCode.Focus()
+                    txtItemCode.SelectAll()
+                End If
+            Else
+                lbItemDesc.Text = ""
+                txtItemCode.Focus()
+            End If
+        End If
+    End Sub
+
+    Private Sub btnAddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddItem.Click
+        If IsLoading = True Then Exit Sub
+
+        If txtItemCode.Text.Trim = "" OrElse lbItemDesc.Text.Trim = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Item Code"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtItemCode.Focus()
+            Exit Sub
+        End If
+        If txtQty.Text.Trim = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Quantity"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtQty.Focus()
+            Exit Sub
+        End If
+        If CV.Integer(txtQty.Text.Trim) < 0 Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Nagative Quantity"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtQty.Focus()
+            Exit Sub
+        End If
+        txtItemCode.Text = txtItemCode.Text.ToUpper
+
+        If AddItemToDetailGrid() Then
+            SumVolume()
+            txtQty.Text = ""
+            lbItemDesc.Text = ""
+            lbPrice.Text = ""
+            txtItemCode.Text = ""
+            ComboUnit.DataSource = Nothing
+            lbCurrentStock.Text = ""
+            lbCurrentVolume.Text = ""
+            lbItemVolume.Text = ""
+            lbCurrentWeight.Text = ""
+            lbItemWeight.Text = ""
+            IsModified = True
+            _Edit_ItemCode = ""
+            ' Lines changed: the stock update waits for the next save.
+            gbStockStatus.Enabled = False
+            lblSeq.Text = Convert.ToString(DetailGrid.Rows.Count - 1)
+            txtItemCode.Focus()
+        End If
+    End Sub
+
+    Private Sub btnEditItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditItem.Click
+        If IsLoading Or btnEditItem.Enabled = False Then Exit Sub
+        Dim i As Short = DetailGrid.Row
+        ' Two rows are the header and the entry row: there is no line to edit.
+        If DetailGrid.Rows.Count = 2 OrElse i = DetailGrid.Rows.Count - 1 OrElse i < 1 Then Exit Sub
+
+        With DetailGrid
+            lblSeq.Text = CStr(.Item(i, "ColSeq"))
+            txtItemCode.Text = CStr(.Item(i, "ColItemCode"))
+            _Edit_ItemCode = txtItemCode.Text.Trim
+            ' GetProductRecord reloads the item panel and the current stock of the source.
+            If GetProductRecord(txtItemCode.Text) Then
+                ComboUnit.SelectedValue = .Item(i, "ColUnitCode")
+                txtQty.Text = CStr(.Item(i, "ColQty"))
+            End If
+        End With
+        txtQty.Focus()
+        txtQty.SelectAll()
+        IsModified = True
+        gbStockStatus.Enabled = False
+        ' The entry controls now stand for the line in lblSeq.
+        NewRecord = False
+    End Sub
+
+    Private Sub btnDeleteItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteItem.Click
+        If IsLoading Then Exit Sub
+        Dim i As Short = DetailGrid.Row
+        If DetailGrid.Rows.Count = 2 OrElse i = DetailGrid.Rows.Count - 1 OrElse i < 1 Then Exit Sub
+
+        With DetailGrid
+            .RemoveItem(i)
+            ' Lines below move up one place, and their sequence with them.
+            For j As Short = i To .Rows.Count - 2
+                .Item(j, "ColSeq") = .Item(j, "ColSeq") - 1
+            Next
+        End With
+        If CV.Integer(i) = CV.Integer(lblSeq.Text) Then
+            NewRecord = True
+            _Edit_ItemCode = ""
+        End If
+        IsModified = True
+        gbStockStatus.Enabled = False
+        lblSeq.Text = Convert.ToString(DetailGrid.Rows.Count - 1)
+        SumVolume()
+    End Sub
+
+    Private Sub DetailGrid_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailGrid.Click
+    End Sub
+
+    Private Sub DetailGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailGrid.DoubleClick
+        If btnEditItem.Enabled Then btnEditItem.PerformClick()
+    End Sub
+
+    Private Sub btnApproved_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApproved.Click
+        If IsLoading Then Exit Sub
+        ' "New Document" stands for a document not saved yet, which cannot be approved.
+        If lblDocNo.Text.Trim = "" OrElse lblDocNo.Text = "New Document" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "DocNo", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+        Try
+            If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to approve the data?") + vbCrLf + mFunction.CSQ(lblDocNo.Text), "Approved confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.No Then
+                Exit Sub
+            End If
+            If TransacObj.Approved_Document(lblDocNo.Text, varTransacType) Then
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Tha data have been successfully approved."), "Approved Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                gbStockStatus.Enabled = True
+                btnUpdateStk.Enabled = True
+                btnApproved.Enabled = False
+                btnApproved.Visible = False
+            End If
+            lblLastModified.Text = TransacObj.GetTransac_Modified(lblDocNo.Text, varTransacType)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnApproved", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub btnUpdateStk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateStk.Click
+        If IsLoading Then Exit Sub
+
+        If lblUpdateStk.Text = "Yes" Or lblUpdateStk.Text = "" Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The stock can not be updated becasue they have been updated already."), "UpdateStk", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+        ' Another machine may have updated the stock since this document was read.
+        If TransacObj.GetUpdateStockFlag(lblDocNo.Text, varTransacType) Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The stock can not be updated becasue they have been updated already."), "UpdateStk", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+        ' The stock moves by the grid lines, which must be the saved ones.
+        If IsModified Then
+            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Please save the data."), "Modified", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
+        If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to update stock?") + vbNewLine + CSQ(lblDocNo.Text), "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = DialogResult.No Then Exit Sub
+
+        Dim StkObj As New StockOnVan
+        Dim FromVanNo As String = Source_VanNo()
+        Dim ToVanNo As String = Destination_VanNo()
+        Dim Qty As Integer
+        Dim ItemCode As String = ""
+        Dim Success As Boolean = True
+
+        IsLoading = True
+        Cursor.Current = Cursors.WaitCursor
+        TransacObj.BEGIN_TRANS()
+        Try
+            With DetailGrid
+                For j As Integer = 1 To .Rows.Count - 2
+                    ' ColStockQty is in stock units (quantity times unit factor).
+                    Qty = CV.Integer(.Item(j, "ColStockQty"))
+                    ItemCode = CV.String(.Item(j, "ColItemCode"))
+                    ' Damaged goods move between the damaged balances, normal goods between the
+                    ' on-hand ones: out of the source, into the destination.
+                    If rdoTransferDamage.Checked Then
+                        Success = StkObj.Update_DamageQty(FromVanNo, ItemCode, Qty, False, True) AndAlso
+                                  StkObj.Update_DamageQty(ToVanNo, ItemCode, Qty, True, True)
+                    Else
+                        Success = StkObj.Update_OnhandQty(FromVanNo, ItemCode, Qty, False, True) AndAlso
+                                  StkObj.Update_OnhandQty(ToVanNo, ItemCode, Qty, True, True)
+                    End If
+                    If Not Success Then Exit For
+                Next
+            End With
+
+            If Success Then Success = TransacObj.UpdateStock_Document(lblDocNo.Text, varTransacType)
+
+            If Success Then
+                TransacObj.COMMIT_TRANS()
+                lblUpdateStk.Text = "Yes"
+                gbStockStatus.Enabled = False
+                btnUpdateStk.Enabled = False
+                gbProduct.Enabled = False
+                btnEditItem.Enabled = False
+                btnDeleteItem.Enabled = False
+                lblLastModified.Text = TransacObj.GetTransac_Modified(lblDocNo.Text, varTransacType)
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The stock has been successfully updated."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            Else
+                TransacObj.ROLLBACK_TRANS()
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Cannot update the stock data.") & vbCrLf & ItemCode, "Rollback", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            End If
+        Catch ex As Exception
+            TransacObj.ROLLBACK_TRANS()
+            MessageBox.Show("Can not update stock!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            IsLoading = False
+            Cursor.Current = Cursors.Default
+        End Try
+    End Sub
+
+#End Region
 End Class
