@@ -3763,3 +3763,14 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `NetTotalOfTax` DOUBLE NUL
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photocomment` VARCHAR(100) NULL;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `seq` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
+-- inventory
+-- Menu 4's stock documents (frmGoodsReceivedSupplier, frmGoodsReturnSupplier, frmTransferToVan,
+-- frmTransferBetweenVan, frmReturnFromVan, frmAdjustStock*, frmListStockOnWarehouse) read the
+-- warehouse and van of a document from Van: whether it is a warehouse, its warehouse, branch,
+-- company and volume (Van.Get_WarehouseName, Get_BranchCode, Get_CompanyID, Get_Van). An earlier
+-- block makes Van with its code and name only, so these columns are added to it here.
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS IsWarehouse SMALLINT NULL DEFAULT 0;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS WHCode VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Volume DOUBLE NULL DEFAULT 0;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS branchCode VARCHAR(100) NULL;
