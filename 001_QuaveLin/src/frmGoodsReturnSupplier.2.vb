@@ -339,7 +339,7 @@ Partial Public Class frmGoodsReturnSupplier
             Do
                 i = i + 1
                 DocNo = DocNumberBO.GenDocNo(VanBranch, DocNumber.TransactionType.Return_Supplier, True, i)
-            Loop While TransacObj.DocumentExist(DocNo, CStr(21))
+            Loop While TransacObj.DocumentExist(DocNo, "B")
             Me.lblDocNo.Text = DocNo
             If DocNo = "" Then
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("You must to assign 'Back Office Document Format'."), "Document Format", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -442,7 +442,7 @@ Partial Public Class frmGoodsReturnSupplier
         End If
         ' Ask the database as well, because another machine may have updated the stock since this
         ' screen was loaded.
-        If TransacObj.GetUpdateStockFlag(Me.lblDocNo.Text, "1") = True Then
+        If TransacObj.GetUpdateStockFlag(Me.lblDocNo.Text, "B") = True Then
             msg = "The stock can not be updated becasue they have been updated already."
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg), "UpdateStk", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
