@@ -216,6 +216,60 @@ Public Class PdaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GPSApprovedConfirm_GivesTheCodeThatTheApprovalStoresForTheVisit()
+        Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Remind, Approved) VALUES" &
+             " ('S1', 'C1', 1, '" & Now.ToString("yyyy\/MM\/dd") & "', '10:00', '0', 0)")
+        Using boxes As New YesBoxes
+            Dim frm = Open(New frmGPSApproved With {.GroupID = "ADMIN", .TaskID = "58"}, "58.GPS Approved")
+            frm.chbAllSales.Checked = True
+            frm.chbAllCustomer.Checked = True
+            frm.chbNotApproved.Checked = True
+            frm.dtDateFrom.Value = Today
+            Click(frm.btnViewData)
+            Click(frm.chbSelectAll)
+            Click(frm.btnApprovedAll)
+            frm.Close()
+            ' Asked by telephone: the code for the salesman, customer and time of today's visit.
+            Dim confirm = Open(New frmGPSApprovedConfirm, "58.GPS Approved")
+            confirm.lblSalesNo.Text = "S1" : confirm.lblSalesDesc.Text = "Salesman 1"
+            confirm.lblCustNo.Text = "C1" : confirm.lblCustName.Text = "Shop 1"
+            confirm.dtTimeFrom.Value = Today.AddHours(10)
+            Click(confirm.btnApproved)
+            Assert.Equal(Scalar("SELECT Passwd FROM CustomerGPS WHERE CustNo = 'C1'"), confirm.lblPassword.Text)
+            confirm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GPSApproved_RefusesToApproveWhenNoVisitIsChosen()
+        Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Remind, Approved) VALUES ('S1', 'C1', 1, '" & Day & "', '10:00', '0', 0)")
+        Using boxes As New YesBoxes
+            Dim frm = Open(New frmGPSApproved With {.GroupID = "ADMIN", .TaskID = "58"}, "58.GPS Approved")
+            frm.chbAllSales.Checked = True
+            frm.chbAllCustomer.Checked = True
+            frm.chbNotApproved.Checked = True
+            frm.dtDateFrom.Value = New Date(2020, 11, 5)
+            Click(frm.btnViewData)
+            Click(frm.btnApprovedAll)
+            frm.Close()
+            Assert.Equal({"Do you want to approve the data?", "Invalid data."}, boxes.Texts)
+        End Using
+        Assert.Equal("0", Scalar("SELECT Approved FROM CustomerGPS WHERE CustNo = 'C1'"))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCountStockOnVan_AsksForAVanBeforeUpdating()
+        Exec("INSERT INTO CountStkHeader (CountNo, CountDate, VanNo, SalesNo, CountStatus) VALUES ('K1', '" & Day & "', 'V1', 'S1', 'N')")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmUpdateCountStockOnVan With {.GroupID = "ADMIN", .TaskID = "55"}, "55.Update Count Stock On Van")
+            Click(frm.btnUpdate)
+            frm.Close()
+            Assert.Equal({"Please select the van."}, boxes.Texts)
+        End Using
+        Assert.Equal("N", Scalar("SELECT CountStatus FROM CountStkHeader WHERE CountNo = 'K1'"))
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
