@@ -3882,3 +3882,12 @@ ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `Document_Modified` DATETIME 
 -- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
 -- beside those of the blocks above.
 ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;
+
+-- system
+-- System setting and security screens (frmSysConfig, frmMaintainRunning, frmGroupAccount,
+-- frmTaskProgram, frmUserAccount, frmUserProperty): columns their SQL reads that the blocks above
+-- leave out. frmMaintainRunning and frmUserProperty list a company's branches by Branch.CompanyID.
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+-- Menu.MainMenu holds the section as two digits ("01" master data ... "09" system), as
+-- Menu.Select_Menu is called by frmTaskProgram and frmMelveRoVisible; the seed above gives one.
+UPDATE Menu SET MainMenu = CONCAT('0', MainMenu) WHERE CHAR_LENGTH(MainMenu) = 1;
