@@ -3857,3 +3857,11 @@ ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NUL
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+-- system
+-- System setting and security screens (frmSysConfig, frmMaintainRunning, frmGroupAccount,
+-- frmTaskProgram, frmUserAccount, frmUserProperty): columns their SQL reads that the blocks above
+-- leave out. frmMaintainRunning and frmUserProperty list a company's branches by Branch.CompanyID.
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+-- Menu.MainMenu holds the section as two digits ("01" master data ... "09" system), as
+-- Menu.Select_Menu is called by frmTaskProgram and frmMelveRoVisible; the seed above gives one.
+UPDATE Menu SET MainMenu = CONCAT('0', MainMenu) WHERE CHAR_LENGTH(MainMenu) = 1;
