@@ -3763,3 +3763,10 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `NetTotalOfTax` DOUBLE NUL
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photocomment` VARCHAR(100) NULL;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `seq` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
+
+-- promotions
+-- Columns that the operation setting and promotion screens of menu 2 read beside those of the
+-- blocks above (the price list header of frmNewPriceList and frmGroupPriceList).
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS Alway SMALLINT NULL DEFAULT 0;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS StartDate VARCHAR(30) NULL;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS EndDate VARCHAR(30) NULL;
