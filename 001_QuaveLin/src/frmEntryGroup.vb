@@ -710,7 +710,7 @@ Public Class frmEntryGroup
     ''' </summary>
     Private Sub txtMinimum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinimumSKU.KeyPress
         If Asc(e.KeyChar) <> Keys.Enter Then
-            mFunction.FilterNumeric(txtMinimumSKU, e)
+            mFunction.FilterNumeric(txtMinimumSKU, e, False)
         End If
     End Sub
 
@@ -740,7 +740,7 @@ Public Class frmEntryGroup
     Private Sub btnLookupClass_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookupClass.Click
 
         If CheckValidHeader() Then
-            Dim dlg As New frmLookupClass
+            Dim dlg As New frmLookupClass_New
 
             If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtClassCode.Text = dlg.ClassCode
@@ -780,7 +780,7 @@ Public Class frmEntryGroup
 
     Private Sub btnLookupCategory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookupCategory.Click
         If CheckValidHeader() Then
-            Dim dlg As New frmLookupCategory
+            Dim dlg As New frmLookupCategory_New
 
             ' The category lookup is limited to the class currently entered.
             dlg.ClassCode = txtClassCode.Text
@@ -851,7 +851,7 @@ Public Class frmEntryGroup
                 ComboItemUnit.DroppedDown = True
             End If
         Else
-            mFunction.FilterNumeric(txtMinimumOrder, e)
+            mFunction.FilterNumeric(txtMinimumOrder, e, False)
         End If
     End Sub
 

@@ -203,7 +203,7 @@ Partial Public Class frmViewTransaction
 
         ' The cancel button for order bookings is shown only to groups with the Modified
         ' permission on this task.
-        rGroupPermission = GroupPermissionObj.Get_GroupPermission(mDeclaration._GroupID, _TaskID)
+        rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         If rGroupPermission.Modified Then
             btnCancel_OrderBooking.Visible = True
         Else
@@ -441,7 +441,7 @@ Partial Public Class frmViewTransaction
 
 #Region "Return"
 
-    Private Sub ReturnHeaderGrid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub ReturnHeaderGrid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ReturnHeaderGrid.CellClick
         If e.RowIndex <> -1 Then
             With ReturnHeaderGrid
                 ShowRefund_Detail(.Item("colRefundNo1", e.RowIndex).Value)
