@@ -442,21 +442,20 @@ Public Class Amphur
     End Function
 
     ''' <summary>
-    ''' Turns a comma list of CSQ-quoted codes into " WHERE iField IN (?,?...)" with one command
-    ''' parameter a code; an empty list gives "".
+    ''' The sub-districts the customers of a district use, after a first " #0Select" row.
     ''' </summary>
-    Private Function Where_In_Parameters(ByVal iField As String, ByVal iQuotedList As String) As String
-        Dim Marks As String = ""
-        ODBC_Command.Parameters.Clear()
-        If iQuotedList Is Nothing OrElse iQuotedList.Trim = "" Then Return ""
-        For Each Code As String In System.Text.RegularExpressions.Regex.Split(iQuotedList.Trim, "'\s*,\s*'")
-            If Code.StartsWith("'") Then Code = Code.Substring(1)
-            If Code.EndsWith("'") Then Code = Code.Substring(0, Code.Length - 1)
-            If Marks.Length > 0 Then Marks &= ","
-            Marks &= "?"
-            ODBC_Command.Parameters.AddWithValue("@p" & ODBC_Command.Parameters.Count, Code.Replace("''", "'"))
-        Next
-        Return " WHERE " & iField & " IN (" & Marks & ")"
+    Friend Function Select_Tumbol_Combobox_Select(ByRef dsData As DataSet, ByVal iAmphurCode As String) As DataSet
+        Try
+            sSqlCmdText = " SELECT ' #0Select' AS Tumbol UNION SELECT DISTINCT Tumbol FROM Customer WHERE AmphurCode = ? AND IFNULL(Tumbol,'') <> '' ORDER BY Tumbol"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("@a", iAmphurCode)
+            Fill_DataSet(dsData, "Tumbol")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Tumbol_Combobox_Select", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
     End Function
 
 End Class

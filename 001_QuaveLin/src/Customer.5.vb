@@ -354,6 +354,100 @@ Partial Public Class Customer
         Return ret
     End Function
 
+    ''' <summary>
+    ''' Moves every customer of the province (and, when given, district and sub-district) to the
+    ''' trip group. An empty province moves none.
+    ''' </summary>
+    Friend Function Update_TripGroup(ByVal iTripGroupCode As String, ByVal iProvCode As String, ByVal iAmphurCode As String, ByVal iTumbol As String) As Boolean
+        If iProvCode = "" Then Return False
+        Try
+            SQL = " UPDATE Customer SET GroupCode = ? WHERE ProvCode = ?"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("@g", iTripGroupCode.Trim)
+            ODBC_Command.Parameters.AddWithValue("@p", iProvCode)
+            If iAmphurCode <> "" Then SQL &= " AND AmphurCode = ?" : ODBC_Command.Parameters.AddWithValue("@a", iAmphurCode)
+            If iTumbol <> "" Then SQL &= " AND Tumbol = ?" : ODBC_Command.Parameters.AddWithValue("@t", iTumbol)
+            ret = Execute_NonQuery(False) >= 0
+        Catch ex As Exception
+            ret = False
+            MessageBox.Show(ex.Message, "Update_TripGroup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return ret
+    End Function
+
+    ''' <summary>
+    ''' Puts the customers of a comma list of CSQ-quoted numbers into the trip group.
+    ''' </summary>
+    Friend Function Update_TripGroup_byCustNo(ByVal iTripGroupCode As String, ByVal iQuotedCustNos As String) As Boolean
+        Try
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("@g", iTripGroupCode.Trim)
+            SQL = " UPDATE Customer SET GroupCode = ? WHERE" & In_Parameters("CustNo", iQuotedCustNos)
+            ret = Execute_NonQuery(False) > 0
+        Catch ex As Exception
+            ret = False
+            MessageBox.Show(ex.Message, "Update_TripGroup_byCustNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return ret
+    End Function
+
+    Friend Function Delete_TripGroupMember_byCustNo(ByVal iQuotedCustNos As String) As Boolean
+        Try
+            SQL = " DELETE FROM TripGroupMember" & Where_In_Parameters("CustNo", iQuotedCustNos)
+            ret = Execute_NonQuery(False) >= 0
+        Catch ex As Exception
+            ret = False
+            MessageBox.Show(ex.Message, "Delete_TripGroupMember_byCustNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return ret
+    End Function
+
+    Private Const Select_Customer_Place As String = " SELECT c.CustNo, c.CustName, c.GroupCode, p.ProvDesc, a.AmphurDesc, c.Tumbol FROM Customer c" &
+        " LEFT JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode LEFT JOIN Province p ON c.ProvCode = p.ProvCode"
+
+    Friend Function Select_Customer_by_TripGroup(ByRef dsData As DataSet, ByVal iTripGroupCode As String) As DataSet
+        Try
+            SQL = Select_Customer_Place & " WHERE c.GroupCode = ? ORDER BY c.CustNo"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("@g", iTripGroupCode)
+            Fill_DataSet(dsData, "Customer")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Customer_by_TripGroup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
+    End Function
+
+    ''' <summary>
+    ''' Customers of the branch, narrowed by the comma lists of CSQ-quoted provinces, districts and
+    ''' sub-districts that are not empty.
+    ''' </summary>
+    Friend Function Select_Customer_by_Province(ByRef dsData As DataSet, ByVal iBranchCode As String, ByVal iProvCodes As String, ByVal iAmphurCodes As String, ByVal iTumbols As String) As DataSet
+        Try
+            ODBC_Command.Parameters.Clear()
+            SQL = Select_Customer_Place & " WHERE (? = '' OR c.BranchCode = ?)"
+            ODBC_Command.Parameters.AddWithValue("@b1", iBranchCode)
+            ODBC_Command.Parameters.AddWithValue("@b2", iBranchCode)
+            If iProvCodes <> "" Then SQL &= " AND" & In_Parameters("c.ProvCode", iProvCodes)
+            If iAmphurCodes <> "" Then SQL &= " AND" & In_Parameters("c.AmphurCode", iAmphurCodes)
+            If iTumbols <> "" Then SQL &= " AND" & In_Parameters("c.Tumbol", iTumbols)
+            SQL &= " ORDER BY c.CustNo"
+            Fill_DataSet(dsData, "Customer")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Select_Customer_by_Province", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return dsData
+    End Function
+
     '================================================================ Update_TripGroup_Import()
     Friend Function Update_TripGroup_Import(ByVal iCustNo As String, ByVal iTripGroupCode As String) As Boolean
         ' This is the same update as Update_TripGroup but without a message box or log entry. A

@@ -62,7 +62,7 @@ Public Class CustomerRoute
     'Neu So Luong Record xoa >0 thi la da xoa thanh cong
     Public Function DeleteCustomerRouteByCust(ByVal iCustNo As String) As Short
         Try
-            sSQL = "Delete CustomerRoute"
+            sSQL = "DELETE FROM CustomerRoute"
             sSQL &= (" WHERE CustNo = " & CSQ(iCustNo))
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
@@ -133,6 +133,37 @@ Public Class CustomerRoute
             MessageBox.Show("Could not read CustomerRoute data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return Nothing
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The customer's visit pattern (its first route row). With none, VisitPattern is "N".
+    ''' </summary>
+    Public Function Get_CustomerRoute(ByVal iCustNo As String) As CustRouteType
+        Dim r As New CustRouteType
+        r.CustNo = iCustNo
+        r.VisitPattern = "N"
+        Try
+            sSQL = "SELECT * FROM CustomerRoute WHERE CustNo = ? ORDER BY RouteNo"
+            ODBC_Command.Parameters.Clear()
+            ODBC_Command.Parameters.AddWithValue("?", iCustNo)
+            Dim ds As New DataSet
+            Fill_DataSet(ds, "CustomerRoute")
+            If ds.Tables("CustomerRoute").Rows.Count > 0 Then
+                With ds.Tables("CustomerRoute").Rows(0)
+                    r.RouteNo = CV.String(.Item("RouteNo")) : r.VisitPattern = CV.String(.Item("VisitPattern"))
+                    r.OftenPattern = CV.String(.Item("OftenPattern")) : r.OftenNum = CV.Short(.Item("OftenNum"))
+                    r.VisitDayOfWeek = CV.Short(.Item("VisitDayOfWeek")) : r.VisitDaySeq = CV.Short(.Item("VisitDaySeq"))
+                    r.Sunday = CV.Short(.Item("Sunday")) : r.Monday = CV.Short(.Item("Monday")) : r.Tuesday = CV.Short(.Item("Tuesday"))
+                    r.Wednesday = CV.Short(.Item("Wednesday")) : r.Thursday = CV.Short(.Item("Thursday"))
+                    r.Friday = CV.Short(.Item("Friday")) : r.Saturday = CV.Short(.Item("Saturday"))
+                End With
+            End If
+        Catch ex As Exception
+            MessageBox.Show("Could not read CustomerRoute data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ODBC_Command.Parameters.Clear()
+        End Try
+        Return r
     End Function
 
 End Class

@@ -1148,4 +1148,33 @@ Public Class Database
 
     End Function
 #End Region
+
+    ''' <summary>
+    ''' Turns a comma list of CSQ-quoted codes into " WHERE iField IN (?,?...)" with one command
+    ''' parameter a code; an empty list gives "".
+    ''' </summary>
+    Protected Function Where_In_Parameters(ByVal iField As String, ByVal iQuotedList As String) As String
+        ODBC_Command.Parameters.Clear()
+        Dim Marks As String = In_Parameters(iField, iQuotedList)
+        If Marks = "" Then Return ""
+        Return " WHERE " & Marks
+    End Function
+
+    ''' <summary>
+    ''' " iField IN (?,?...)" for a comma list of CSQ-quoted codes, adding one command parameter a
+    ''' code after those already set; an empty list gives "".
+    ''' </summary>
+    Protected Function In_Parameters(ByVal iField As String, ByVal iQuotedList As String) As String
+        Dim Marks As String = ""
+        If iQuotedList Is Nothing OrElse iQuotedList.Trim = "" Then Return ""
+        For Each Code As String In System.Text.RegularExpressions.Regex.Split(iQuotedList.Trim, "'\s*,\s*'")
+            If Code.StartsWith("'") Then Code = Code.Substring(1)
+            If Code.EndsWith("'") Then Code = Code.Substring(0, Code.Length - 1)
+            If Marks.Length > 0 Then Marks &= ","
+            Marks &= "?"
+            ODBC_Command.Parameters.AddWithValue("@p" & ODBC_Command.Parameters.Count, Code.Replace("''", "'"))
+        Next
+        Return " " & iField & " IN (" & Marks & ")"
+    End Function
+
 End Class

@@ -230,17 +230,17 @@ Public Class frmMoveTripGroup
                 xAmphurCode = ""
                 xTumbol = ""
 
-                ' Empty cells skip CSQ and are passed as empty strings.
+                ' Empty cells are passed as empty strings.
                 If (row.Cells("ColProvCode").Value.ToString.Length > 0) Then
-                    xProvCode = CSQ(row.Cells("ColProvCode").Value)
+                    xProvCode = CStr(row.Cells("ColProvCode").Value)
                 End If
 
                 If (row.Cells("ColAmphurCode").Value.ToString.Length > 0) Then
-                    xAmphurCode = CSQ(row.Cells("ColAmphurCode").Value)
+                    xAmphurCode = CStr(row.Cells("ColAmphurCode").Value)
                 End If
 
                 If (row.Cells("ColTumbol").Value.ToString.Length > 0) Then
-                    xTumbol = CSQ(row.Cells("ColTumbol").Value)
+                    xTumbol = CStr(row.Cells("ColTumbol").Value)
                 End If
 
                 result = CustObj.Update_TripGroup(_groupcode, xProvCode, xAmphurCode, xTumbol)

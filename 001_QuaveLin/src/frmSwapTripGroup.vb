@@ -101,10 +101,9 @@ Public Class frmSwapTripGroup
     Private Sub btnBrowseTripGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseTripGroup.Click
         Try
             Dim frm As New frmLookupTripGroup()
-            frm.BranchCode = _branchcode
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 lblFromTripGroupCode.Text = frm.GroupCode
-                lblFromTripGroupName.Text = frm.GroupName
+                lblFromTripGroupName.Text = frm.TripGroupObj.GetGroupName(frm.GroupCode)
                 Show_Customer()
             End If
             frm.Dispose()
