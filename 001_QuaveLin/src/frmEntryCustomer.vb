@@ -166,10 +166,13 @@ Partial Public Class frmEntryCustomer
 
     Private Sub Show_Company()
         Try
+            CompanyObj.Select_Company_Show(dsComBranch)
             With cboCompany
                 .DisplayMember = "CompanyName"
                 .ValueMember = "CompanyID"
-                .DataSource = CompanyObj.Select_Company()
+                .DataSource = dsComBranch.Tables("Company").DefaultView
+                ' Row 0 is the "Select Company" prompt: the first company is taken.
+                If .Items.Count > 1 Then .SelectedIndex = 1
             End With
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Company", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -182,11 +185,14 @@ Partial Public Class frmEntryCustomer
         Catch ex As Exception
         End Try
         Try
-            BranchObj.Select_Branch_Combobox(dsComBranch, iCompanyID)
+            ' Unbound while the table refills, so no branch change runs a query meanwhile.
+            cboBranch.DataSource = Nothing
+            BranchObj.Select_Branch_Combobox_Select(dsComBranch, iCompanyID)
             With cboBranch
                 .DisplayMember = "BranchName"
                 .ValueMember = "BranchCode"
                 .DataSource = dsComBranch.Tables("Branch").DefaultView
+                If .Items.Count > 1 Then .SelectedIndex = 1
             End With
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Branch", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -554,6 +560,8 @@ Partial Public Class frmEntryCustomer
                 cboBranch_SelectedIndexChanged(cboBranch, EventArgs.Empty)
             Else
                 Me.Text = "Customer - Edit"
+                ' The branch of a numbered customer stays: a branch change would number it anew.
+                cboBranch.Enabled = False
                 GetCustomerRecord(_custno)
                 txtCode.Enabled = False
                 ShowShippingAddress()

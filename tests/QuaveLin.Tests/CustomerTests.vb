@@ -1,0 +1,198 @@
+Imports System.Reflection
+
+''' <summary>
+''' The customer master (menu 1A7): a customer entered through the Customer list and its entry
+''' screen, edited again, and the visit-pattern and credit rules the entry screen keeps.
+''' </summary>
+<Collection("Database")>
+Public Class CustomerTests
+    Private Class Db
+        Inherits Database
+        Public Sub Run(ByVal sql As String)
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            sSqlCmdText = sql
+            Execute_NonQuery()
+        End Sub
+        Public Function Value(ByVal sql As String) As Object
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            Dim dt As New DataTable
+            sSqlCmdText = sql
+            Fill_DataTable(dt, "T")
+            Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+        End Function
+    End Class
+
+    Private Shared ReadOnly _Db As New Db
+
+    Public Sub New(ByVal fixture As DatabaseFixture)
+        If mDeclaration.FormMDIMain Is Nothing Then mDeclaration.FormMDIMain = New frmMDIMain With {.UserID = "admin", .GroupID = "ADMIN"}
+        If mDeclaration.UserLOGObj Is Nothing Then mDeclaration.UserLOGObj = New UserLog
+        If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
+        Login_Account.GroupID = "ADMIN"
+        Login_Account.UserID = "admin"
+        For Each t As String In {"Customer", "CustomerPromotion", "CustomerRoute", "TripGroupMember", "TripGroup", "ShopType", "Company", "Branch"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+        _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('00','Head office','01')")
+        _Db.Run("INSERT INTO TripGroup(GroupCode,GroupName,BranchCode) VALUES('T1','Trip one','00')")
+        _Db.Run("INSERT INTO ShopType(ShopTypeCode,ShopTypeName) VALUES('S1','Grocery')")
+    End Sub
+
+    ''' <summary>
+    ''' Fills the entry screen that the list opens as a dialog once it shows, and presses its Save.
+    ''' </summary>
+    Private Class Dialogs
+        Implements IDisposable
+        Private WithEvents _Timer As New Timer With {.Interval = 50}
+        Public Fill As Action(Of frmEntryCustomer)
+
+        Public Sub New()
+            _Timer.Start()
+        End Sub
+
+        Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                ' The screen's caption is set last in its Load: it is filled only once loaded.
+                If f.Modal AndAlso f.Visible AndAlso TypeOf f Is frmEntryCustomer AndAlso f.Text.StartsWith("Customer -") AndAlso Fill IsNot Nothing Then
+                    Dim act = Fill : Fill = Nothing
+                    f.BeginInvoke(Sub()
+                                      act(CType(f, frmEntryCustomer))
+                                      Click(f.Controls.Find("btnSave", True)(0))
+                                  End Sub)
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Stop()
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>The Customer list (1A7) as the main window opens it.</summary>
+    Private Shared Function CustomerList() As frmListView
+        gListViewName = "Customer"
+        Dim lv As New frmListView With {.Text = "1A7. Customer", .Tag = "Customer", .GroupID = "ADMIN", .TaskID = "1A7"}
+        lv.Show()
+        ' The customer list loads on its Load button, not on opening.
+        Click(lv.Controls.Find("btnLoadData", True)(0))
+        Return lv
+    End Function
+
+    Private Shared Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The entry screen as the Customer list opens it, loaded but not shown.</summary>
+    Private Shared Function Entry(ByVal newRow As Boolean, ByVal custNo As String) As frmEntryCustomer
+        Dim frm As New frmEntryCustomer With {.NewRow = newRow, .CustNo = custNo}
+        GetType(Form).GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {EventArgs.Empty})
+        Return frm
+    End Function
+
+    Private Shared Function NewCustomer(ByVal custNo As String) As frmEntryCustomer
+        Dim frm = Entry(True, "")
+        frm.txtCode.Text = custNo
+        frm.txtDesc.Text = "Corner shop"
+        frm.txtGroupCode.Text = "T1" : frm.lbGroupName.Text = "Trip one"
+        frm.txtShopType.Text = "S1"
+        frm.txtAddress1.Text = "1 Main road"
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub Customer_entered_from_the_list_is_saved_with_its_trip_group_and_visit_days_and_edited_again()
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            Dim lv = CustomerList()
+            dlg.Fill = Sub(frm As frmEntryCustomer)
+                           frm.txtCode.Text = "C001"
+                           frm.txtDesc.Text = "Corner shop"
+                           frm.txtGroupCode.Text = "T1" : frm.lbGroupName.Text = "Trip one"
+                           frm.txtShopType.Text = "S1"
+                           frm.txtAddress1.Text = "1 Main road"
+                           frm.RadioWeekly.Checked = True
+                           frm.txtEveryWeeks.Text = "2"
+                           frm.chkMonday.Checked = True : frm.chkThursday.Checked = True
+                       End Sub
+            lv.NewEntry("New")
+            Assert.Equal("C001", CStr(lv.ViewGrid(lv.ViewGrid.Rows.Count - 1, "CustNo")))
+            lv.Close()
+        End Using
+        Assert.Equal("Corner shop/1/00", CStr(_Db.Value("SELECT concat(CustName,'/',Status,'/',BranchCode) FROM Customer WHERE CustNo = 'C001'")))
+        Assert.Equal("T1", CStr(_Db.Value("SELECT GroupCode FROM TripGroupMember WHERE CustNo = 'C001'")))
+        Assert.Equal("W", CStr(_Db.Value("SELECT VisitPattern FROM CustomerRoute WHERE CustNo = 'C001' AND Monday = 1 AND Thursday = 1 AND Friday = 0 AND OftenNum = 2")))
+
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            Dim lv = CustomerList()
+            lv.ViewGrid.Row = lv.ViewGrid.Rows.Count - 1
+            Dim shown As Boolean
+            dlg.Fill = Sub(frm As frmEntryCustomer)
+                           shown = frm.RadioWeekly.Checked AndAlso frm.chkThursday.Checked AndAlso Not frm.txtCode.Enabled
+                           frm.txtDesc.Text = "Corner shop 2"
+                           frm.RadioNoUse.Checked = True
+                       End Sub
+            lv.NewEntry("Edit")
+            Assert.True(shown)
+            lv.Close()
+        End Using
+        Assert.Equal("Corner shop 2", CStr(_Db.Value("SELECT CustName FROM Customer WHERE CustNo = 'C001'")))
+        Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM CustomerRoute WHERE CustNo = 'C001'")))
+    End Sub
+
+    <Fact>
+    Public Sub Weekly_visit_without_a_day_is_refused_and_nothing_is_saved()
+        Using boxes As New MessageBoxes
+            Dim frm = NewCustomer("C002")
+            frm.RadioWeekly.Checked = True
+            Click(frm.Controls.Find("btnSave", True)(0))
+            Assert.Contains(boxes.Texts, Function(t) t.Contains("Please select a day."))
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM Customer WHERE CustNo = 'C002'")))
+    End Sub
+
+    <Fact>
+    Public Sub Monthly_visit_on_a_weekday_keeps_its_week_and_day_and_work_days_are_monday_to_friday()
+        Using boxes As New MessageBoxes
+            Dim frm = NewCustomer("C003")
+            frm.RadioMonthly.Checked = True
+            frm.RadioDayOfWeek.Checked = True
+            frm.ComboDaySeq.SelectedIndex = 4
+            frm.ComboDay.SelectedIndex = 5
+            Dim r = frm.Get_VisitPattern()
+            Assert.Equal("DayOfWeek", r.OftenPattern)
+            Assert.Equal(5S, r.VisitDaySeq)
+            Assert.Equal(6S, r.VisitDayOfWeek)
+            frm.RadioDaily.Checked = True
+            frm.RadioEveryWorkDays.Checked = True
+            r = frm.Get_VisitPattern()
+            Assert.Equal(5, r.Sunday + r.Monday + r.Tuesday + r.Wednesday + r.Thursday + r.Friday + r.Saturday + 0)
+            Assert.Equal(0S, r.Saturday)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customer_number_already_used_is_refused()
+        _Db.Run("INSERT INTO Customer(CustNo,CustName) VALUES('C004','Taken')")
+        Using boxes As New MessageBoxes
+            Dim frm = NewCustomer("C004")
+            Click(frm.Controls.Find("btnSave", True)(0))
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal("Taken", CStr(_Db.Value("SELECT CustName FROM Customer WHERE CustNo = 'C004'")))
+    End Sub
+
+    <Fact>
+    Public Sub Credit_limit_that_is_no_number_is_refused_and_the_last_value_comes_back()
+        Using boxes As New MessageBoxes
+            Dim frm = NewCustomer("C005")
+            frm.txtLimit.Text = "5000"
+            GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtLimit, {EventArgs.Empty})
+            frm.txtLimit.Text = "5x"
+            GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtLimit, {EventArgs.Empty})
+            Assert.Contains(boxes.Texts, Function(t) t.Contains("Invalid data."))
+            Assert.Equal("5000.00", frm.txtLimit.Text)
+        End Using
+    End Sub
+End Class
