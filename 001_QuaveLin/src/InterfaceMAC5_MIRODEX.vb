@@ -157,7 +157,7 @@ Public Class InterfaceMAC5_MIRODEX
                 If AR.Count > 0 Then
                     'File /CASH//IV_20140902_1130.txt/CREDIT//IR_20140902_1130.txt
                     Dim FileName As String
-                    If xExportType.Equals("CASH") Then
+                    If xExportType.StartsWith("CASH") Then
                         FileName = "IV_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
                     Else
                         FileName = "IR_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"

@@ -218,6 +218,86 @@ Public Class InterfaceMAC5_MPN
 
 #End Region
 
+#Region "Customer OneTime"
+
+    ''' <summary>
+    ''' Exports the one-time customers of the date range (with no range, those not yet exported) into
+    ''' C_&lt;yymmdd&gt;_&lt;hhmm&gt;.txt, one pipe-delimited line each, and marks each one exported.
+    ''' </summary>
+    Friend Shared Function Customer_OneTime(ByRef iProgress As ProgressBar, ByRef iWork As Label, ByVal xFromDate As String, ByVal xToDate As String) As ExportData.AffectRow
+
+        Dim objMAC5_MPN As New MAC5_MPN
+        Dim AffRowReturn As New ExportData.AffectRow
+        Dim dsData As New DataSet
+        Dim sb As New StringBuilder("")
+
+        Try
+            objMAC5_MPN.Select_Customer_OneTime(dsData, xFromDate, xToDate)
+
+            AffRowReturn.Total = dsData.Tables("Customer_OneTime").Rows.Count
+            AffRowReturn.Result = True
+
+            If AffRowReturn.Total = 0 Then Exit Try
+
+            iProgress.Maximum = AffRowReturn.Total
+            iProgress.Value = AffRowReturn.Count
+            iWork.Text = "Customer OneTime : "
+
+            objMAC5_MPN.BEGIN_TRANS()
+
+            For Each dr As DataRow In dsData.Tables("Customer_OneTime").Rows
+                With sb
+                    .Append(CV.String(dr("SalesNo")))
+                    .Append("|" & CV.String(dr("DocNo")))
+                    .Append("|" & CV.StringDDMMYYYY(dr("DocDate")))
+                    .Append("|" & CV.String(dr("CustName")))
+                    .Append("|" & CV.String(dr("Addr1")))
+                    .Append("|" & CV.String(dr("Addr2")))
+                    .Append("|" & CV.String(dr("Tumbol")))
+                    .Append("|" & CV.String(dr("AmphurDesc")))
+                    .Append("|" & CV.String(dr("ProvDesc")))
+                    .Append("|" & CV.String(dr("Postcode")))
+                    .Append(vbCrLf)
+                End With
+                objMAC5_MPN.Update_Customer_OneTime_Export(CV.String(dr("SalesNo")), CV.String(dr("DocNo")))
+                AffRowReturn.Count += 1
+                iProgress.Value = AffRowReturn.Count
+
+                Application.DoEvents()
+            Next
+
+            Try
+                Dim _FileName As String = "C_" & LANRERO.CurrentDate_YYMMDD("") & "_" & LANRERO.CurrentTime_HHmm.Replace(":", "") & ".txt"
+
+                Using sw As New StreamWriter(Path.Combine(_Export_InterfacePath, _FileName), True, Encoding.Default)
+                    sw.Write(sb.ToString)
+                End Using
+                AffRowReturn.Result = True
+            Catch ex As Exception
+                AffRowReturn.Result = False
+            End Try
+
+            If AffRowReturn.Result Then
+                objMAC5_MPN.COMMIT_TRANS()
+            Else
+                objMAC5_MPN.ROLLBACK_TRANS()
+            End If
+        Catch ex As Exception
+            objMAC5_MPN.ROLLBACK_TRANS()
+            AffRowReturn.Result = False
+            MessageBox.Show(ex.Message, "Customer_OneTime", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+        Finally
+            If objMAC5_MPN.Exist_Transaction Then
+                objMAC5_MPN.ROLLBACK_TRANS()
+                AffRowReturn.Result = False
+            End If
+        End Try
+
+        Return AffRowReturn
+
+    End Function
+#End Region
+
 #Region "Return Transaction"
 
     ''' <summary>

@@ -81,7 +81,7 @@ Public Class frmInterface_MAC5
             _interIni.FileName = Application.StartupPath & "\Interface.ini"
             _InterfaceINI_Import = _interIni.ReadINIFile("Import", "Text", "")
             ' A missing Import path returns before the Export key is read. In that case neither
-            ' path is handed to InterfaceMAC5.
+            ' path is handed to the interface classes.
             If _InterfaceINI_Import.Trim = "" Then
                 MessageBox.Show("Interface path not found.!!!", "Import")
                 btnImport.Enabled = False
@@ -93,9 +93,10 @@ Public Class frmInterface_MAC5
                 btnExport.Enabled = False
                 Return
             End If
-            ' The paths are handed to InterfaceMAC5 only when both keys hold a non-blank value.
-            InterfaceMAC5.Import_InterfacePath = _InterfaceINI_Import
-            InterfaceMAC5.Export_InterfacePath = _InterfaceINI_Export
+            ' The paths are handed to the interface classes only when both keys hold a non-blank value.
+            InterfaceMAC5_MPN.Import_InterfacePath = _InterfaceINI_Import
+            InterfaceMAC5_MPN.Export_InterfacePath = _InterfaceINI_Export
+            InterfaceMAC5_MIRODEX.Export_InterfacePath = _InterfaceINI_Export
 
             ' Missing folders are created, so a configured path that does not exist yet still
             ' gives an empty folder to scan.
@@ -208,7 +209,7 @@ Public Class frmInterface_MAC5
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Product Data>"
                         pgbProduct.Visible = True
-                        rAffectRows = InterfaceMAC5.Import_Product(pgbProduct, lblWork, objFile)
+                        rAffectRows = InterfaceMAC5_MPN.Import_Product(pgbProduct, lblWork, objFile)
                     Next
                 End If
             End If
@@ -219,7 +220,7 @@ Public Class frmInterface_MAC5
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Area Data>"
                         pgbArea.Visible = True
-                        rAffectRows = InterfaceMAC5.Import_Area(pgbArea, lblWork, objFile)
+                        rAffectRows = InterfaceMAC5_MPN.Import_Area(pgbArea, lblWork, objFile)
                     Next
                 End If
             End If
@@ -230,7 +231,7 @@ Public Class frmInterface_MAC5
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Van Data>"
                         pgbVan.Visible = True
-                        rAffectRows = InterfaceMAC5.Import_Van(pgbVan, lblWork, objFile)
+                        rAffectRows = InterfaceMAC5_MPN.Import_Van(pgbVan, lblWork, objFile)
                     Next
                 End If
             End If
@@ -241,7 +242,7 @@ Public Class frmInterface_MAC5
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Sales Data>"
                         pgbSales.Visible = True
-                        rAffectRows = InterfaceMAC5.Import_Sales(pgbSales, lblWork, objFile)
+                        rAffectRows = InterfaceMAC5_MPN.Import_Sales(pgbSales, lblWork, objFile)
                     Next
                 End If
             End If
@@ -251,7 +252,7 @@ Public Class frmInterface_MAC5
                 If _objFiles.Count > 0 Then
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Goods Received Data>"
-                        rAffectRows = InterfaceMAC5.Import_GoodsReceived(pgbGoodsReceived, lblWork, objFile)
+                        rAffectRows = InterfaceMAC5_MPN.Import_GoodsReceived(pgbGoodsReceived, lblWork, objFile)
                     Next
                 End If
             End If
@@ -261,7 +262,7 @@ Public Class frmInterface_MAC5
             If rAffectRows.Result Then
                 ' The backup runs only after the import reports success, and it covers every file
                 ' ("*.*").
-                rAffectRows = InterfaceMAC5.Backup_File_Import("*.*")
+                rAffectRows = InterfaceMAC5_MPN.Backup_File_Import("*.*")
                 If rAffectRows.Result Then
 
                 Else
@@ -331,29 +332,29 @@ Public Class frmInterface_MAC5
 
             If chbCustomerOneTime.Checked Then
                 pgbCustOneTime.Visible = True
-                rAffectRows = InterfaceMAC5.Customer_OneTime(pgbCustOneTime, lblWork, _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MPN.Customer_OneTime(pgbCustOneTime, lblWork, _dateFrom, _dateTo)
             End If
 
             If chbSalesCA.Checked Then
                 pgbSales.Visible = True
                 ' Sales are exported twice, once with each document code, into the same progress
                 ' bar. The second result replaces the first.
-                rAffectRows = InterfaceMAC5.Sales_Transaction(pgbSales, lblWork, "CASH-IV", _dateFrom, _dateTo)
-                rAffectRows = InterfaceMAC5.Sales_Transaction(pgbSales, lblWork, "CREDIT-IR-IFO", _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MIRODEX.Sales_Transaction(pgbSales, lblWork, "CASH-IV", _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MIRODEX.Sales_Transaction(pgbSales, lblWork, "CREDIT-IR-IFO", _dateFrom, _dateTo)
             End If
 
             If chbCreditNote.Checked Then
                 pgbReturn.Visible = True
-                rAffectRows = InterfaceMAC5.Return_Transaction(pgbReturn, lblWork, _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MPN.Return_Transaction(pgbReturn, lblWork, _dateFrom, _dateTo)
             End If
 
             If chbTransfer.Checked Then
                 pgbTransfer.Visible = True
                 ' Transfers are exported once for each of the codes "1", "2" and "B". Only the
                 ' last result is kept in rAffectRows.
-                rAffectRows = InterfaceMAC5.Transfer_Transaction(pgbTransfer, lblWork, "1", _dateFrom, _dateTo)
-                rAffectRows = InterfaceMAC5.Transfer_Transaction(pgbTransfer, lblWork, "2", _dateFrom, _dateTo)
-                rAffectRows = InterfaceMAC5.Transfer_Transaction(pgbTransfer, lblWork, "B", _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "1", _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "2", _dateFrom, _dateTo)
+                rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "B", _dateFrom, _dateTo)
 
             End If
 
