@@ -3860,11 +3860,8 @@ ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100)
 
 -- io-screens
 -- The text export in its own columns (frmExportText_Epicor): document flags of the invoice and
--- order booking headers, and the order booking's export flag, PO number and ship-to branch.
+-- order booking headers.
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
-ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Export SMALLINT NOT NULL DEFAULT 0;
-ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS PONo VARCHAR(50) NULL;
-ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS BranchNo VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
