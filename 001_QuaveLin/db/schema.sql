@@ -3871,3 +3871,11 @@ UPDATE Menu SET MainMenu = CONCAT('0', MainMenu) WHERE CHAR_LENGTH(MainMenu) = 1
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS Alway SMALLINT NULL DEFAULT 0;
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS StartDate VARCHAR(30) NULL;
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS EndDate VARCHAR(30) NULL;
+
+-- io-screens
+-- The text export in its own columns (frmExportText_Epicor): document flags of the invoice and
+-- order booking headers.
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
