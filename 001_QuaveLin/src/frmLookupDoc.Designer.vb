@@ -30,6 +30,9 @@ Partial Class frmLookupDoc
         Me.dgDocument = New System.Windows.Forms.DataGridView()
         Me.ColDocNo = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColRefer = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.ColCustName = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.rdoPreCN = New System.Windows.Forms.RadioButton()
+        Me.rdoInvoice = New System.Windows.Forms.RadioButton()
         Me.ColDocDate = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColSalesNo = New System.Windows.Forms.DataGridViewTextBoxColumn()
         CType(Me.dgDocument, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -54,6 +57,30 @@ Partial Class frmLookupDoc
         Me.Label1.Size = New System.Drawing.Size(45, 13)
         Me.Label1.TabIndex = 10
         Me.Label1.Text = "Search :"
+        '
+        'rdoPreCN
+        '
+        Me.rdoPreCN.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.rdoPreCN.AutoSize = True
+        Me.rdoPreCN.Checked = True
+        Me.rdoPreCN.Location = New System.Drawing.Point(272, 339)
+        Me.rdoPreCN.Name = "rdoPreCN"
+        Me.rdoPreCN.Size = New System.Drawing.Size(70, 17)
+        Me.rdoPreCN.TabIndex = 11
+        Me.rdoPreCN.TabStop = True
+        Me.rdoPreCN.Text = "Return"
+        Me.rdoPreCN.Visible = False
+        '
+        'rdoInvoice
+        '
+        Me.rdoInvoice.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.rdoInvoice.AutoSize = True
+        Me.rdoInvoice.Location = New System.Drawing.Point(350, 339)
+        Me.rdoInvoice.Name = "rdoInvoice"
+        Me.rdoInvoice.Size = New System.Drawing.Size(70, 17)
+        Me.rdoInvoice.TabIndex = 12
+        Me.rdoInvoice.Text = "Invoice"
+        Me.rdoInvoice.Visible = False
         '
         'txtSearch
         '
@@ -93,7 +120,7 @@ Partial Class frmLookupDoc
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.dgDocument.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgDocument.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColDocNo, Me.ColDocDate, Me.ColSalesNo, Me.ColRefer})
+        Me.dgDocument.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColDocNo, Me.ColDocDate, Me.ColSalesNo, Me.ColRefer, Me.ColCustName})
         Me.dgDocument.Location = New System.Drawing.Point(2, 36)
         Me.dgDocument.Name = "dgDocument"
         Me.dgDocument.ReadOnly = True
@@ -108,7 +135,7 @@ Partial Class frmLookupDoc
         '
         'ColDocNo
         '
-        Me.ColDocNo.DataPropertyName = "DocNo"
+        Me.ColDocNo.DataPropertyName = "ReqNo"
         Me.ColDocNo.HeaderText = "Document No."
         Me.ColDocNo.Name = "ColDocNo"
         Me.ColDocNo.ReadOnly = True
@@ -116,11 +143,19 @@ Partial Class frmLookupDoc
         '
         'ColRefer
         '
-        Me.ColRefer.DataPropertyName = "Refer"
-        Me.ColRefer.HeaderText = "Van / Customer"
+        Me.ColRefer.DataPropertyName = "VanNo"
+        Me.ColRefer.HeaderText = "Van"
         Me.ColRefer.Name = "ColRefer"
         Me.ColRefer.ReadOnly = True
-        Me.ColRefer.Width = 200
+        Me.ColRefer.Width = 80
+        '
+        'ColCustName
+        '
+        Me.ColCustName.DataPropertyName = "custname"
+        Me.ColCustName.HeaderText = "Customer"
+        Me.ColCustName.Name = "ColCustName"
+        Me.ColCustName.ReadOnly = True
+        Me.ColCustName.Width = 200
         '
         'ColDocDate
         '
@@ -147,6 +182,8 @@ Partial Class frmLookupDoc
         Me.ClientSize = New System.Drawing.Size(644, 376)
         Me.Controls.Add(Me.dgDocument)
         Me.Controls.Add(Me.txtSearch)
+        Me.Controls.Add(Me.rdoPreCN)
+        Me.Controls.Add(Me.rdoInvoice)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnSelect)
@@ -172,6 +209,9 @@ Partial Class frmLookupDoc
     Friend WithEvents dgDocument As System.Windows.Forms.DataGridView
     Friend WithEvents ColDocNo As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ColRefer As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColCustName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents rdoPreCN As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoInvoice As System.Windows.Forms.RadioButton
     Friend WithEvents ColDocDate As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ColSalesNo As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

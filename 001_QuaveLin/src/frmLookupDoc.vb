@@ -1,17 +1,18 @@
 ''' <summary>
 ''' Reference document lookup, written from its callers (transfer to van, transfer between vans,
-''' invoice and invoice from order booking, credit note) and the document lookups beside it. The
-''' kind given to New chooses the documents: none for the vans' open requests (ReqHeader, 'N'),
-''' "OB" and "ORDERBOOKING_35" for the pending order bookings (OrderHeader, 'P'), "CN" for the
-''' pending refunds (RefundHeader, 'P') and the invoices a credit note may return (CN_Invoice).
-''' What is typed in the search box narrows the list by document or sales number; the chosen
-''' number is handed back in DocNo.
+''' invoice and invoice from order booking, credit note) on the lookups of Request that nothing
+''' else calls. The kind given to New chooses the list: none for the vans' open requests
+''' (Select_Request_Lookup), "OB" for the pending order bookings (Select_OrderBooking_Lookup),
+''' "ORDERBOOKING_35" for those not yet invoiced (Select_OrderBooking_35_Lookup), "CN" for the
+''' pending returns or, with Invoice chosen, the invoices a credit note may return
+''' (Select_PreCN_Lookup; CN_Invoice tells which). What is typed in the search box narrows the
+''' list by document or sales number; the chosen number is handed back in DocNo.
 ''' </summary>
 Public Class frmLookupDoc
     Private _kind As String = ""
     Private _docno As String = ""
     Private _cn_invoice As Boolean = False
-    Private DocObj As New RefDocument
+    Private RequestObj As New Request
     Private dsDoc As New DataSet
 
     Public Sub New()
@@ -35,7 +36,7 @@ Public Class frmLookupDoc
     End Property
 
     ''' <summary>
-    ''' True when the chosen "CN" reference is an invoice rather than a refund document.
+    ''' True when the chosen "CN" reference is an invoice rather than a return document.
     ''' </summary>
     Friend ReadOnly Property CN_Invoice() As Boolean
         Get
@@ -46,31 +47,49 @@ Public Class frmLookupDoc
     Private Sub frmLookupDoc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         LanguageRM.Set_Language(Me)
+        ' Only a credit note chooses between its returns and its invoices.
+        rdoPreCN.Visible = (_kind = "CN")
+        rdoInvoice.Visible = (_kind = "CN")
         Show_Document()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub Show_Document()
         Try
-            DocObj.Lookup_RefDocument(dsDoc, _kind)
+            dsDoc = New DataSet
+            Select Case _kind
+                Case "CN" : RequestObj.Select_PreCN_Lookup(dsDoc, rdoInvoice.Checked)
+                Case "ORDERBOOKING_35" : RequestObj.Select_OrderBooking_35_Lookup(dsDoc)
+                Case "OB" : RequestObj.Select_OrderBooking_Lookup(dsDoc)
+                Case Else : RequestObj.Select_Request_Lookup(dsDoc)
+            End Select
             dgDocument.AutoGenerateColumns = False
-            dgDocument.DataSource = dsDoc.Tables("RefDocument").DefaultView
+            dgDocument.DataSource = dsDoc.Tables("ReqHeader").DefaultView
+            Filter_Document()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
+    Private Sub Filter_Document()
+        Dim Word As String = txtSearch.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
+        If Word = "" Then
+            dsDoc.Tables("ReqHeader").DefaultView.RowFilter = ""
+        Else
+            dsDoc.Tables("ReqHeader").DefaultView.RowFilter = "ReqNo LIKE '%" & Word & "%' OR SalesNo LIKE '%" & Word & "%'"
+        End If
+    End Sub
+
     Private Sub txtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.TextChanged
         Try
-            Dim Word As String = txtSearch.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
-            If Word = "" Then
-                dsDoc.Tables("RefDocument").DefaultView.RowFilter = ""
-            Else
-                dsDoc.Tables("RefDocument").DefaultView.RowFilter = "DocNo LIKE '%" & Word & "%' OR SalesNo LIKE '%" & Word & "%'"
-            End If
+            Filter_Document()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "txtSearch", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    Private Sub rdoInvoice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoInvoice.CheckedChanged
+        If Me.Visible Then Show_Document()
     End Sub
 
     Private Sub dgDocument_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDocument.DoubleClick
@@ -81,9 +100,8 @@ Public Class frmLookupDoc
         Try
             With dgDocument
                 If .RowCount > 0 AndAlso .CurrentRow IsNot Nothing Then
-                    Dim Row As DataRowView = CType(.CurrentRow.DataBoundItem, DataRowView)
-                    _docno = CV.String(Row("DocNo"))
-                    _cn_invoice = (CV.String(Row("IsInvoice")) = "1")
+                    _docno = CV.String(.Item("ColDocNo", .CurrentRow.Index).Value)
+                    _cn_invoice = (_kind = "CN" AndAlso rdoInvoice.Checked)
                 Else
                     ' With an empty list the dialog stays open.
                     _docno = ""
@@ -99,58 +117,4 @@ Public Class frmLookupDoc
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
-
-    ''' <summary>
-    ''' The reference documents of each kind, in one table "RefDocument" with the columns DocNo,
-    ''' DateDisplay, SalesNo, Refer and IsInvoice.
-    ''' </summary>
-    Private Class RefDocument
-        Inherits Database
-
-        Friend Function Lookup_RefDocument(ByRef dsData As DataSet, ByVal iKind As String) As DataSet
-            Try
-                Select Case iKind
-                    Case "OB", "ORDERBOOKING_35"
-                        sSqlCmdText = " SELECT OrderNo AS DocNo, " & Date_Display("OrderDate") & " AS DateDisplay, SalesNo, CustNo AS Refer, '0' AS IsInvoice" & _
-                                      " FROM OrderHeader WHERE OrderStatus = ? ORDER BY OrderDate, OrderNo"
-                        ODBC_Command.Parameters.Clear()
-                        ODBC_Command.Parameters.AddWithValue("@OrderStatus", "P")
-                    Case "CN"
-                        sSqlCmdText = " SELECT RefundNo AS DocNo, " & Date_Display("RefundDate") & " AS DateDisplay, SalesNo, CustNo AS Refer, '0' AS IsInvoice" & _
-                                      " FROM RefundHeader WHERE RefundStatus = ?" & _
-                                      " UNION ALL" & _
-                                      " SELECT DocNo, " & Date_Display("DocDate") & " AS DateDisplay, SalesNo, CustNo AS Refer, '1' AS IsInvoice" & _
-                                      " FROM Transac_Header WHERE TransacType = ? AND UpdateStk = 1 AND Flag1 = ?" & _
-                                      " ORDER BY DocNo"
-                        ODBC_Command.Parameters.Clear()
-                        ODBC_Command.Parameters.AddWithValue("@RefundStatus", "P")
-                        ODBC_Command.Parameters.AddWithValue("@TransacType", "3")
-                        ODBC_Command.Parameters.AddWithValue("@Flag1", "PC")
-                    Case Else
-                        sSqlCmdText = " SELECT ReqNo AS DocNo, " & Date_Display("ReqDate") & " AS DateDisplay, SalesNo, VanNo AS Refer, '0' AS IsInvoice" & _
-                                      " FROM ReqHeader WHERE ReqStatus = ? ORDER BY ReqDate, ReqNo"
-                        ODBC_Command.Parameters.Clear()
-                        ODBC_Command.Parameters.AddWithValue("@ReqStatus", "N")
-                End Select
-                Fill_DataSet(dsData, "RefDocument")
-            Catch ex As Exception
-                MessageBox.Show(ex.Message, "Lookup_RefDocument", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Finally
-                ODBC_Command.Parameters.Clear()
-            End Try
-            Return dsData
-        End Function
-
-        ''' <summary>
-        ''' A yyyy/mm/dd text column shown as dd/mm/yyyy, as the other lookups show dates.
-        ''' </summary>
-        Private Function Date_Display(ByVal iColumn As String) As String
-            Select Case LANRERO.DB_DRIVER
-                Case "MySQL ODBC"
-                    Return "concat(substring(" & iColumn & ",9,2) ,'/' , substring(" & iColumn & ",6,2) ,'/', substring(" & iColumn & ",1,4))"
-                Case Else
-                    Return "CONVERT(VARCHAR(10), CAST(" & iColumn & " AS DATETIME), 103)"
-            End Select
-        End Function
-    End Class
 End Class

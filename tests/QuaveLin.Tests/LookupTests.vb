@@ -18,6 +18,9 @@ Public Class LookupTests
     Private Shared ReadOnly _Db As New Db
 
     Public Sub New(ByVal fixture As DatabaseFixture)
+        ' The seeded user's group, as the login leaves it (the lists' branch filter reads it).
+        Login_Account.GroupID = "ADMIN"
+        Login_Account.UserID = "admin"
     End Sub
 
     ''' <summary>Raises a control's event as a user's action does, without a modal loop.</summary>
@@ -54,14 +57,20 @@ Public Class LookupTests
     <Fact>
     Public Sub Reference_document_lookup_filters_on_typed_text_and_hands_back_the_invoice()
         _Db.Run("DELETE FROM RefundHeader")
-        _Db.Run("DELETE FROM Transac_Header WHERE DocNo IN ('INV9','INV8')")
+        _Db.Run("DELETE FROM Transac_Header WHERE DocNo IN ('INV9','INV8','INV7','CN1')")
         _Db.Run("INSERT INTO RefundHeader(RefundNo,RefundDate,SalesNo,CustNo,RefundStatus) VALUES('RF1','2026/12/01','S01','C001','P'),('RF2','2026/12/01','S01','C001','F')")
-        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocDate,SalesNo,CustNo,UpdateStk,Flag1) VALUES('INV9','3','2026/12/02','S02','C001',1,'PC'),('INV8','3','2026/12/02','S02','C001',0,'PC')")
+        ' A posted invoice each for S02 and S03, one not posted, and one that a credit note already returns.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocDate,DocStatus,SalesNo,CustNo,UpdateStk,Flag1,RefNo) VALUES" &
+                "('INV9','3','2026/12/02','P','S02','C001',1,'PC',''),('INV8','3','2026/12/02','P','S03','C001',1,'PC','')," &
+                "('INV7','3','2026/12/02','P','S02','C001',0,'PC',''),('CN1','4','2026/12/03','N','S02','C001',0,'PC','INV8')")
         Using boxes As New MessageBoxes, frm As New frmLookupDoc("CN")
             frm.Show()
             Dim dgv = Grid(frm, "dgDocument")
-            ' The pending refund and the posted invoice; the finished refund and the unposted invoice stay out.
-            Assert.Equal(2, dgv.RowCount)
+            Assert.Equal(1, dgv.RowCount)
+            frm.rdoInvoice.Checked = True
+            Assert.Equal(1, dgv.RowCount)
+            frm.txtSearch.Text = "s03"
+            Assert.Equal(0, dgv.RowCount)
             frm.txtSearch.Text = "inv"
             Assert.Equal(1, dgv.RowCount)
             Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
