@@ -3879,3 +3879,9 @@ ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
+
+-- lookups
+-- The trip group lookup (TripGroup.Lookup_TripGroup) reads GroupName unqualified over TripGroup
+-- LEFT JOIN Branch; no code reads a Branch.GroupName, and with one there the read fails as
+-- ambiguous, so Branch holds none.
+ALTER TABLE `branch` DROP COLUMN IF EXISTS `GroupName`;
