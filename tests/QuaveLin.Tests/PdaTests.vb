@@ -270,6 +270,22 @@ Public Class PdaTests
         Assert.Equal("N", Scalar("SELECT CountStatus FROM CountStkHeader WHERE CountNo = 'K1'"))
     End Sub
 
+    <Fact>
+    Public Sub SalesMessageMenu_OpensTheMessageViewInTheMainWindow()
+        Using boxes As New MessageBoxes
+            Dim main As New frmMDIMain With {.GroupID = "ADMIN", .UserID = "admin"}
+            Try
+                Dim item = CType(main.GetType().GetField("_menuViewSalesMessage", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(main), ToolStripMenuItem)
+                item.PerformClick()
+                Dim frm = main.MdiChildren.OfType(Of frmSalesMsg).Single()
+                Assert.Equal(item.Text, frm.XpCaption1.Text)
+                Assert.Empty(boxes.Texts)
+            Finally
+                main.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
