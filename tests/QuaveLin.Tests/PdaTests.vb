@@ -286,6 +286,29 @@ Public Class PdaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ViewPhoto_ShowsTheVisitPhotoFromTheSalesmansFolder()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "pda_photos")
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "sales", "S1"))
+        Using bmp As New Drawing.Bitmap(4, 4)
+            bmp.Save(IO.Path.Combine(folder, "sales", "S1", "p1.png"), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Exec("DELETE FROM CustomerPhoto; DELETE FROM SystemConf WHERE PropertyName = 'PhotoPath_BackOffice';" &
+             " INSERT INTO SystemConf (PropertyName, Value1, Value3) VALUES ('PhotoPath_BackOffice', '" & folder & "', '');" &
+             " INSERT INTO CustomerPhoto (SalesNo, CustNo, PhotoDate, PhotoTime, PhotoName) VALUES ('S1', 'C1', '" & Day & "', '10:00', 'p1.png')")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewPhoto With {.GroupID = "ADMIN", .TaskID = "57"}, "57.View Photo")
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            Click(frm.chkAllSales)
+            Assert.Equal(1, frm.OBHeaderGrid.Rows.Count)
+            Run(frm, "OBHeaderGrid_CellClick", frm.OBHeaderGrid, New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(4, frm.PictureBox1.Image.Width)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
     ' ---- helpers ----
     Private Shared Function Open(Of T As Form)(ByVal frm As T, ByVal title As String) As T
         frm.Text = title
