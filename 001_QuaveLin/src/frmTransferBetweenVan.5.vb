@@ -709,7 +709,74 @@ Partial Public Class frmTransferBetweenVan
     End Sub
 
     Private Sub chbAllProduct_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbAllProduct.Click
-        IsModified = True
+        ' As on the return from van screen: checking or unchecking drops the lines, and a check
+        ' takes every item the source holds.
+        Cursor.Current = Cursors.WaitCursor
+        Try
+            ClearDetailGrid()
+            If chbAllProduct.Checked Then Transfer_AllProduct()
+            SumVolume()
+            lblSeq.Text = Convert.ToString(DetailGrid.Rows.Count - 1)
+            IsModified = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "chbAllProduct")
+        Finally
+            Cursor.Current = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' One line per item and unit for the whole on-hand (or damaged) stock of the source, the units
+    ''' taken largest first as Select_UnitOfItem returns them: 30 with factors 12 and 1 gives 2 x 12
+    ''' and 6 x 1.
+    ''' </summary>
+    Private Sub Transfer_AllProduct()
+        Dim IVDS, UnitDS As DataSet
+        Dim Seq As Integer = 1
+        Dim StockQty, Qty As Integer
+        Dim UnitFactor, Price As Double
+        Try
+            IVDS = New DataSet
+            ProdObj.Select_Product_by_Stock(IVDS, Source_VanNo())
+            For Each row As DataRow In IVDS.Tables("ProductStock").Rows
+                If rdoTransferDamage.Checked Then StockQty = CV.Integer(row("DamageQty")) Else StockQty = CV.Integer(row("OnhandQty"))
+                UnitDS = New DataSet
+                UnitItemObj.Select_UnitOfItem(UnitDS, CV.String(row("ItemCode")))
+                For Each dr As DataRow In UnitDS.Tables("UnitOfItem").Rows
+                    UnitFactor = CV.Double(dr("UnitFactor"))
+                    If UnitFactor > 0 AndAlso StockQty >= UnitFactor Then
+                        Qty = CInt(StockQty \ UnitFactor)
+                        StockQty = StockQty - CInt(Qty * UnitFactor)
+                        Price = CV.Double(dr("UnitPrice"))
+                        With DetailGrid
+                            .Rows.Insert(Seq)
+                            .Item(Seq, "ColSeq") = Seq
+                            .Item(Seq, "ColItemCode") = CV.String(row("ItemCode"))
+                            .Item(Seq, "ColDescription") = CV.String(row("ItemDesc"))
+                            .Item(Seq, "ColCurrentStock") = ""
+                            .Item(Seq, "ColSuggestQty") = 0
+                            .Item(Seq, "ColQty") = Qty
+                            .Item(Seq, "ColStockQty") = CInt(Qty * UnitFactor)
+                            .Item(Seq, "ColUnitCode") = CV.String(dr("UnitCode"))
+                            .Item(Seq, "ColUnitFactor") = UnitFactor
+                            .Item(Seq, "ColUnitName") = CV.String(dr("UnitName"))
+                            .Item(Seq, "ColCost") = CV.Double(dr("UnitCost"))
+                            .Item(Seq, "ColPrice") = Price
+                            .Item(Seq, "ColAmount") = Price * Qty
+                            .Item(Seq, "ColCurrentStockVolume") = 0
+                            .Item(Seq, "ColRequisVolume") = 0
+                            .Item(Seq, "ColTotalVolume") = 0
+                            .Item(Seq, "ColCurrentStockWeight") = 0
+                            .Item(Seq, "ColRequisWeight") = 0
+                            .Item(Seq, "ColTotalWeight") = 0
+                        End With
+                        Seq += 1
+                    End If
+                Next
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Transfer_AllProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub txtItemCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtItemCode.KeyDown
