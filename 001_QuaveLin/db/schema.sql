@@ -3560,7 +3560,6 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `NetTotalOfTax` DOUBLE NUL
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photocomment` VARCHAR(100) NULL;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `seq` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
-ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
 
 -- sales
 -- The reserve order's running number (frmMaintainReserveOrder through DocNumber.GenDocNo and
@@ -3857,3 +3856,26 @@ ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NUL
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
 ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+-- system
+-- System setting and security screens (frmSysConfig, frmMaintainRunning, frmGroupAccount,
+-- frmTaskProgram, frmUserAccount, frmUserProperty): columns their SQL reads that the blocks above
+-- leave out. frmMaintainRunning and frmUserProperty list a company's branches by Branch.CompanyID.
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+-- Menu.MainMenu holds the section as two digits ("01" master data ... "09" system), as
+-- Menu.Select_Menu is called by frmTaskProgram and frmMelveRoVisible; the seed above gives one.
+UPDATE Menu SET MainMenu = CONCAT('0', MainMenu) WHERE CHAR_LENGTH(MainMenu) = 1;
+
+-- promotions
+-- Columns that the operation setting and promotion screens of menu 2 read beside those of the
+-- blocks above (the price list header of frmNewPriceList and frmGroupPriceList).
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS Alway SMALLINT NULL DEFAULT 0;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS StartDate VARCHAR(30) NULL;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS EndDate VARCHAR(30) NULL;
+
+-- io-screens
+-- The text export in its own columns (frmExportText_Epicor): document flags of the invoice and
+-- order booking headers.
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
