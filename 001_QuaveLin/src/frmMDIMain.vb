@@ -272,6 +272,7 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).NewEntry("New")
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).Create_NewDoc()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).Create_NewDoc()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).Create_NewDoc()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).Create_NewDoc()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).Create_NewDoc()
@@ -371,6 +372,8 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).SearchFilterListView(True)
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).LookUp_Document()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).LookUp_Document()
+                Case "frmListStockOnWarehouse" : CType(ActiveMdiChild, frmListStockOnWarehouse).Search_Stock()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).LookUp_Document()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).LookUp_Document()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).LookUp_Document()
