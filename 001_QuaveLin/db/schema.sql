@@ -607,7 +607,6 @@ CREATE TABLE IF NOT EXISTS `branch` (
   `PositionName` VARCHAR(200) NULL,
   `ManagerNo` VARCHAR(100) NULL,
   `EmpStatus` VARCHAR(10) NULL,
-  `GroupName` VARCHAR(200) NULL,
   `addr2` VARCHAR(200) NULL,
   `tel` VARCHAR(100) NULL,
   `Addr1` VARCHAR(200) NULL,
@@ -3879,9 +3878,3 @@ ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
 ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
-
--- lookups
--- The trip group lookup (TripGroup.Lookup_TripGroup) reads GroupName unqualified over TripGroup
--- LEFT JOIN Branch; no code reads a Branch.GroupName, and with one there the read fails as
--- ambiguous, so Branch holds none.
-ALTER TABLE `branch` DROP COLUMN IF EXISTS `GroupName`;
