@@ -1181,7 +1181,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmSetupProm With {.GroupID = _GroupID, .TaskID = "253", .PromotionType = "DCI", .Parent_Menu = _OwnerText(sender)}
                     iTaskID = "253"
                 Case "menuDiscountSetting"
-                    If FormDiscMaintain Is Nothing OrElse FormDiscMaintain.IsDisposed Then FormDiscMaintain = New frmBillDiscountMaintain
+                    If FormDiscMaintain Is Nothing OrElse FormDiscMaintain.IsDisposed Then FormDiscMaintain = New frmBillDiscountMaintain With {.GroupID = _GroupID, .TaskID = "27"}
                     frmChild = FormDiscMaintain
                     iTaskID = "27"
                 Case "menuFreeByGroup"
@@ -1254,7 +1254,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmMaintainRunning With {.GroupID = _GroupID, .TaskID = "92"}
                     iTaskID = "92"
                 Case "menuGroupAccount"
-                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.TaskID = "931", .Parent_Menu = _OwnerText(sender)}
+                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.LoginGroupID = _GroupID, .TaskID = "931", .Parent_Menu = _OwnerText(sender)}
                     frmChild = FormGroupAccount
                     iTaskID = "931"
                 Case "menuUserAccount"
