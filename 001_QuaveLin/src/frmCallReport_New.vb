@@ -588,7 +588,7 @@ Public Class frmCallReport_New
 
             ' Thai text needs this embedded Tahoma with Identity-H encoding. The font path is
             ' fixed, and a missing file throws into the Catch.
-            Dim basefont As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
+            Dim basefont As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
             ' Only these two fonts use the embedded base font, so any cell with Thai text, such as
             ' the salesman name and the last two headers, has to use them.

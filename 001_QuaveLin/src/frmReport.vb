@@ -608,7 +608,7 @@ Public Class frmReport
     Private Function Generate_PDF_ShopType() As Boolean
         Dim ds As New DataSet
         Dim ds_ShopType As New DataSet
-        Dim strFont As String = "C:\Windows\Fonts\Tahoma.TTF"
+        Dim strFont As String = Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF"
 
         Dim _FromDate As String = CV.StringDateEN(dtFromDate.Value)
         Dim _ToDate As String = CV.StringDateEN(dtToDate.Value)

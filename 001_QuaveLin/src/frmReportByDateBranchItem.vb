@@ -1416,9 +1416,9 @@ Cancel:
             Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
             Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
-            ' Embeds Tahoma from the Windows font folder with Identity-H encoding. If the file is
+            ' Embeds Tahoma from the system font folder with Identity-H encoding. If the file is
             ' absent, CreateFont throws before any PDF file is created.
-            Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
             Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
             Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
@@ -1509,6 +1509,7 @@ Cancel:
                 table.HeaderRows = 1
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.Colspan = 1
+                table.DefaultCell.Rowspan = 1
 
                 '** Sales
                 dsSales = New DataSet
@@ -1759,7 +1760,7 @@ Cancel:
             Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
 
-            Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
             Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
             Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
@@ -1846,6 +1847,7 @@ Cancel:
                 table.HeaderRows = 1
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.Colspan = 1
+                table.DefaultCell.Rowspan = 1
 
                 '** Sales
                 dsSales = New DataSet

@@ -51,7 +51,7 @@ Public Class frmReportPDF
         Try
             Dim PDFDOC As New Document
             ' Embeds Tahoma with Identity-H encoding so Thai characters render in the PDF.
-            Dim BF_Tahoma As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, True)
+            Dim BF_Tahoma As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, True)
             Dim Font_Tahoma As New Font(BF_Tahoma, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
 
             PdfWriter.GetInstance(PDFDOC, New FileStream("E:\test_PDF.PDF", FileMode.Create))
