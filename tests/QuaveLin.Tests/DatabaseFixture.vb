@@ -15,7 +15,7 @@ Public Class DatabaseFixture
         RunSql("", "DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
         RunSql(DBName, "source " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql"))
         LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
-            "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";"
+            "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";Option=3;"
         LANRERO.DB_DRIVER = "MySQL ODBC"
     End Sub
 
