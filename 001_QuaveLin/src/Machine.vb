@@ -79,6 +79,19 @@ Public Class Machine
             Get_Win32(_MB_SN, "Win32_BaseBoard", "SerialNumber")
             Get_Win32(_HDD_SN, "Win32_DiskDrive", "SerialNumber")
             If _HDD_SN.Equals("") Then Get_Win32(_HDD_SN, "Win32_PhysicalMedia", "SerialNumber")
+            ' Where WMI answers nothing (Mono has none), the names the runtime itself knows.
+            If _PCName.Equals("") Then _PCName = Environment.MachineName
+            If _UserName.Equals("") Then _UserName = Environment.UserName
+            If _OS.Equals("") Then _OS = Environment.OSVersion.VersionString
+            If _SystemType.Equals("") Then _SystemType = If(Environment.Is64BitOperatingSystem, "x64-based PC", "X86-based PC")
+            If _Mac_Address.Equals("") Then
+                For Each nic As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+                    If nic.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback AndAlso nic.GetPhysicalAddress().GetAddressBytes().Length > 0 Then
+                        _Mac_Address = BitConverter.ToString(nic.GetPhysicalAddress().GetAddressBytes()).Replace("-", ":")
+                        Exit For
+                    End If
+                Next
+            End If
 
             _UserName = _UserName.Replace(_PCName & "\", "")
             If _HDD_SN.Equals("") Then

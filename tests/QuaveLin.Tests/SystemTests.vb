@@ -210,6 +210,17 @@ Public Class SystemTests
         frm.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub PC_Information_shows_this_machine()
+        Using boxes As New MessageBoxes
+            Dim main As New frmMDIMain With {.GroupID = "ADMIN", .UserID = "admin"}
+            ' The menu item's handler, as its click runs it.
+            GetType(frmMDIMain).GetMethod("menuPCInformation_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.menuPCInformation, EventArgs.Empty})
+            Assert.Contains(boxes.Texts, Function(t) t.Contains("PC Name : " & Environment.MachineName))
+            main.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Register posts to the server that App.config's ServerURL names: the registration server's
     ''' stand-in (stubs/RegistrationServer), started here unless one already listens, refuses.
