@@ -222,6 +222,33 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' A lost connection: the next read opens the reconnect login (DataModule.Re_Connect_Login),
+    ''' the logged-in user gives the password again, and the read goes on.
+    ''' </summary>
+    <Fact>
+    Public Sub Closed_connection_logs_in_again_and_reads_on()
+        Call New Database().Close_Connection()
+        Dim asked As Integer = 0
+        Using boxes As New MessageBoxes, reconnect As New Timer With {.Interval = 100}
+            AddHandler reconnect.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If f.Modal AndAlso f.GetType() Is GetType(frmLogin_ReConnection) Then
+                            Dim frm As frmLogin_ReConnection = CType(f, frmLogin_ReConnection)
+                            asked += 1
+                            frm.txtPassword.Text = "admin"
+                            Click(frm.btnLogin)
+                        End If
+                    Next
+                End Sub
+            reconnect.Start()
+            Dim group As GroupAccount.GroupAccountRecord = New GroupAccount().Get_GroupAccount("ADMIN")
+            Assert.Equal(1, asked)
+            Assert.True(group.IsRecord)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Register posts to the server that App.config's ServerURL names: the registration server's
     ''' stand-in (stubs/RegistrationServer), started here unless one already listens, refuses.
     ''' </summary>
