@@ -248,6 +248,33 @@ Public Class SystemTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Log_off_returns_to_the_login_window()
+        Dim asked As Integer = 0
+        Using boxes As New MessageBoxes, login As New Timer With {.Interval = 100}
+            AddHandler login.Tick,
+                Sub()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If f.Modal AndAlso f.GetType() Is GetType(frmLogin) Then
+                            Dim frm As frmLogin = CType(f, frmLogin)
+                            asked += 1
+                            frm.txtUserID.Text = "admin"
+                            frm.txtPassword.Text = "admin"
+                            Click(frm.btnLogin)
+                        End If
+                    Next
+                End Sub
+            login.Start()
+            Dim main As New frmMDIMain With {.GroupID = "", .UserID = ""}
+            main.Show()
+            ' The menu item's handler, as its click runs it.
+            GetType(frmMDIMain).GetMethod("menuLogOff_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {main.menuLogOff, EventArgs.Empty})
+            Assert.Equal(1, asked)
+            Assert.Equal("ADMIN", main.GroupID)
+            main.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Register posts to the server that App.config's ServerURL names: the registration server's
     ''' stand-in (stubs/RegistrationServer), started here unless one already listens, refuses.
