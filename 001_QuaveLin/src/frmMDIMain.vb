@@ -509,7 +509,7 @@ Partial Public Class frmMDIMain
 #Region "Menu, side bar: each item opens its screen"
 
     Private Sub Screen_Support_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click
+            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click, menuMelveRo.Click, menuLANREROSystemConfig.Click
         Dim frmChild As Form = Nothing
         Dim iTaskID As String = ""
         Try
@@ -518,6 +518,10 @@ Partial Public Class frmMDIMain
                     frmChild = New frmAdjustManua_FollowByStockCard
                 Case "menuAdjustManualFollowByStockOnVan"
                     frmChild = New frmAdjustManual_FollowByStockOnVan
+                Case "menuMelveRo"
+                    frmChild = New frmMelveRoVisible
+                Case "menuLANREROSystemConfig"
+                    frmChild = New frmLANREROSystemConfig
             End Select
             If frmChild IsNot Nothing Then Show_MDIChild(frmChild, sender.Text, iTaskID)
         Catch ex As Exception
@@ -1254,7 +1258,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmMaintainRunning With {.GroupID = _GroupID, .TaskID = "92"}
                     iTaskID = "92"
                 Case "menuGroupAccount"
-                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.TaskID = "931", .Parent_Menu = _OwnerText(sender)}
+                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.LoginGroupID = _GroupID, .TaskID = "931", .Parent_Menu = _OwnerText(sender)}
                     frmChild = FormGroupAccount
                     iTaskID = "931"
                 Case "menuUserAccount"
