@@ -139,70 +139,10 @@ Public Class frmComboSet_Step
         FilterNumeric(sender, e, True)
     End Sub
 
-    ''' <summary>
-    ''' A discount needs an amount; a free group needs a code and a quantity; each free item given
-    ''' needs a quantity and a unit. The set's break is the total QtyPerSet of its groups.
-    ''' </summary>
     Friend Function Fill_Detail(ByRef xDetail As ComboSet.Detail) As Boolean
-        Dim strMsgID As String = "Invalid data."
-        With xDetail
-            .CSetNo = lblCSetNo.Text.Trim
-            .StepNo = 1
-            .BreakByQty = ComboSetObj.Get_QtyPerSet_Sum(.CSetNo)
-            .DiscBaht = 0 : .FreeGroup = 0
-            .FreeCode = "" : .FreeQty = 0 : .FreeUnitCode = "" : .FreeUnitFactor = 0 : .FreeGLAccount = ""
-            .FreeCode2 = "" : .FreeQty2 = 0 : .FreeUnitCode2 = "" : .FreeUnitFactor2 = 0 : .FreeGLAccount2 = ""
-            .FreeCode3 = "" : .FreeQty3 = 0 : .FreeUnitCode3 = "" : .FreeUnitFactor3 = 0 : .FreeGLAccount3 = ""
-            .FreeCode4 = "" : .FreeQty4 = 0 : .FreeUnitCode4 = "" : .FreeUnitFactor4 = 0 : .FreeGLAccount4 = ""
-            If rdoDiscount.Checked Then
-                If CV.Double(txtDiscBaht.Text) <= 0 Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(strMsgID), "Discount", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    txtDiscBaht.Focus()
-                    Return False
-                End If
-                .DiscBaht = CV.Double(txtDiscBaht.Text)
-                Return True
-            End If
-            If chbFreeGroup.Checked Then
-                If txtFreeGroupCode.Text.Trim = "" OrElse CV.Integer(txtFreeGroupQty.Text) <= 0 Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(strMsgID), "Free Group", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    txtFreeGroupCode.Focus()
-                    Return False
-                End If
-                .FreeGroup = 1
-                .FreeCode = txtFreeGroupCode.Text.Trim
-                .FreeQty = CV.Integer(txtFreeGroupQty.Text)
-                .FreeUnitFactor = 1
-                .FreeGLAccount = txtFreeGroupGLAccount.Text.Trim
-                Return True
-            End If
-            Dim count As Integer = 0
-            For i As Integer = 1 To 4
-                If FreeCode(i).Text.Trim = "" Then Continue For
-                If CV.Integer(FreeQty(i).Text) <= 0 OrElse FreeUnit(i).SelectedValue Is Nothing Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(strMsgID), "Free " & i, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    FreeQty(i).Focus()
-                    Return False
-                End If
-                Dim xCode As String = FreeCode(i).Text.Trim
-                Dim xUnit As String = CStr(FreeUnit(i).SelectedValue)
-                Dim xFactor As Integer = CV.Integer(UnitOfItemObj.GetUnitFactor(xCode, xUnit))
-                Dim xQty As Integer = CV.Integer(FreeQty(i).Text) * xFactor
-                Select Case i
-                    Case 1 : .FreeCode = xCode : .FreeQty = xQty : .FreeUnitCode = xUnit : .FreeUnitFactor = xFactor : .FreeGLAccount = FreeGL(i).Text.Trim
-                    Case 2 : .FreeCode2 = xCode : .FreeQty2 = xQty : .FreeUnitCode2 = xUnit : .FreeUnitFactor2 = xFactor : .FreeGLAccount2 = FreeGL(i).Text.Trim
-                    Case 3 : .FreeCode3 = xCode : .FreeQty3 = xQty : .FreeUnitCode3 = xUnit : .FreeUnitFactor3 = xFactor : .FreeGLAccount3 = FreeGL(i).Text.Trim
-                    Case 4 : .FreeCode4 = xCode : .FreeQty4 = xQty : .FreeUnitCode4 = xUnit : .FreeUnitFactor4 = xFactor : .FreeGLAccount4 = FreeGL(i).Text.Trim
-                End Select
-                count += 1
-            Next
-            If count = 0 Then
-                MessageAlert.Show_NoHeader(LanguageRM.Get_Language(strMsgID), "Free Item", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                FreeCode(1).Focus()
-                Return False
-            End If
-        End With
-        Return True
+        ' The set's break is the total QtyPerSet of its groups.
+        Return ComboSetStep.Fill_ComboSetDetail(xDetail, lblCSetNo.Text.Trim, ComboSetObj.Get_QtyPerSet_Sum(lblCSetNo.Text.Trim), rdoDiscount.Checked, txtDiscBaht, _
+                                                chbFreeGroup.Checked, txtFreeGroupCode, txtFreeGroupQty, txtFreeGroupGLAccount, gbFreeItem)
     End Function
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

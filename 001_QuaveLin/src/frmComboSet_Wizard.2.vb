@@ -181,63 +181,14 @@ Partial Public Class frmComboSet_Wizard
         Return True
     End Function
     Friend Function Fill_Detail(ByRef xDetail As ComboSet.Detail) As Boolean
-        Dim xMsg As String = "Invalid data."
-        With xDetail
-            .is_record = False
-            .CSetNo = txtCSetNo.Text.Trim
-            .StepNo = 1
-            .BreakByQty = 0
-            For Each row As DataRow In dsData.Tables("ComboSetGroup").Rows
-                .BreakByQty += CV.Integer(row("QtyPerSet"))
-            Next
-            .DiscBaht = 0 : .FreeGroup = 0
-            .FreeCode = "" : .FreeQty = 0 : .FreeUnitCode = "" : .FreeUnitFactor = 0 : .FreeGLAccount = ""
-            .FreeCode2 = "" : .FreeQty2 = 0 : .FreeUnitCode2 = "" : .FreeUnitFactor2 = 0 : .FreeGLAccount2 = ""
-            .FreeCode3 = "" : .FreeQty3 = 0 : .FreeUnitCode3 = "" : .FreeUnitFactor3 = 0 : .FreeGLAccount3 = ""
-            .FreeCode4 = "" : .FreeQty4 = 0 : .FreeUnitCode4 = "" : .FreeUnitFactor4 = 0 : .FreeGLAccount4 = ""
-            If rdoDiscount.Checked Then
-                If CV.Double(txtDiscountBaht.Text) <= 0 Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(xMsg), "Discount", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    txtDiscountBaht.Focus() : Return False
-                End If
-                .DiscBaht = CV.Double(txtDiscountBaht.Text)
-                Return True
-            End If
-            If chbFreeGroup.Checked Then
-                If txtFreeCode.Text.Trim = "" OrElse CV.Integer(txtFreeQty.Text) <= 0 Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(xMsg), "Free Group", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    txtFreeQty.Focus() : Return False
-                End If
-                .FreeGroup = 1
-                .FreeCode = txtFreeCode.Text.Trim : .FreeQty = CV.Integer(txtFreeQty.Text) : .FreeUnitFactor = 1
-                .FreeGLAccount = txtFreeGLAccount.Text.Trim
-                Return True
-            End If
-            Dim count As Integer = 0
-            For i As Integer = 1 To 4
-                If FreeCode(i).Text.Trim = "" Then Continue For
-                If CV.Integer(FreeQty(i).Text) <= 0 OrElse FreeUnit(i).SelectedValue Is Nothing Then
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(xMsg), "Free " & i, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    FreeQty(i).Focus() : Return False
-                End If
-                Dim xCode As String = FreeCode(i).Text.Trim
-                Dim xUnit As String = CStr(FreeUnit(i).SelectedValue)
-                Dim xFactor As Integer = UnitOfItemObj.GetUnitFactor(xCode, xUnit)
-                Dim xQty As Integer = CV.Integer(FreeQty(i).Text) * xFactor
-                Select Case i
-                    Case 1 : .FreeCode = xCode : .FreeQty = xQty : .FreeUnitCode = xUnit : .FreeUnitFactor = xFactor : .FreeGLAccount = FreeGL(i).Text.Trim
-                    Case 2 : .FreeCode2 = xCode : .FreeQty2 = xQty : .FreeUnitCode2 = xUnit : .FreeUnitFactor2 = xFactor : .FreeGLAccount2 = FreeGL(i).Text.Trim
-                    Case 3 : .FreeCode3 = xCode : .FreeQty3 = xQty : .FreeUnitCode3 = xUnit : .FreeUnitFactor3 = xFactor : .FreeGLAccount3 = FreeGL(i).Text.Trim
-                    Case 4 : .FreeCode4 = xCode : .FreeQty4 = xQty : .FreeUnitCode4 = xUnit : .FreeUnitFactor4 = xFactor : .FreeGLAccount4 = FreeGL(i).Text.Trim
-                End Select
-                count += 1
-            Next
-            If count = 0 Then
-                MessageAlert.Show_NoHeader(LanguageRM.Get_Language(xMsg), "Free Item", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                txtFreeCode1.Focus() : Return False
-            End If
-        End With
-        Return True
+        ' The set's break is the total QtyPerSet of the groups on the groups page.
+        Dim xBreakByQty As Integer = 0
+        For Each row As DataRow In dsData.Tables("ComboSetGroup").Rows
+            xBreakByQty += CV.Integer(row("QtyPerSet"))
+        Next
+        xDetail.is_record = False
+        Return ComboSetStep.Fill_ComboSetDetail(xDetail, txtCSetNo.Text.Trim, xBreakByQty, rdoDiscount.Checked, txtDiscountBaht, _
+                                                chbFreeGroup.Checked, txtFreeCode, txtFreeQty, txtFreeGLAccount, gbFreeItem)
     End Function
     ''' <summary>
     ''' Saves header, groups and step in one transaction; any failure rolls all of it back.
