@@ -151,10 +151,10 @@ Partial Public Class frmEntryCustomer
             GetPromInfo("FRG", txtFreePromByGroupNo1.Text, lbFreePromByGroupDesc1, lblFreePromByGroupDate1, chkFreeGroup1Alway)
 
             txtFreePromByGroupNo2.Text = cp.FreeGroup2
-            GetPromInfo("FRG", txtFreePromByGroupNo2.Text, lbFreePromByGroupDesc2, lblFreePromByGroupDate2, chkFreeGroup1Alway)
+            GetPromInfo("FRG", txtFreePromByGroupNo2.Text, lbFreePromByGroupDesc2, lblFreePromByGroupDate2, chkFreeGroup2Alway)
 
             txtFreePromByGroupNo3.Text = cp.FreeGroup3
-            GetPromInfo("FRG", txtFreePromByGroupNo3.Text, lbFreePromByGroupDesc3, lblFreePromByGroupDate3, chkFreeGroup1Alway)
+            GetPromInfo("FRG", txtFreePromByGroupNo3.Text, lbFreePromByGroupDesc3, lblFreePromByGroupDate3, chkFreeGroup3Alway)
 
             txtDirectShipPromByItemNo1.Text = cp.DirectShipItem1
             GetPromInfo("DSI", txtDirectShipPromByItemNo1.Text, lbDirectShipPromByItemDesc1, lbDirectShipPromByItemDate1, chkDSI1Alway)

@@ -521,7 +521,6 @@ Partial Public Class frmEntryCustomer
         Cursor.Current = Cursors.WaitCursor
         Try
             LanguageRM.Set_Language(Me)
-            Dim SysConfObj As New SysConf
             SysConfObj.Get_SystemConfig_Value1_String("PhotoPath_BackOffice", PhotoPath_BackOffice)
             SysConfObj.Get_SystemConfig_Value3_String("PhotoPath_BackOffice", PhotoPath_BackOffice_value3)
             Use_PriceList_From = CV.String(SysConfObj.Get_SystemConfig_Value1_NoEncypt("Use_PriceList_From"))
