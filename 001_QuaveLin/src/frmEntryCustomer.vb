@@ -564,9 +564,9 @@ Partial Public Class frmEntryCustomer
                 GetCustomerRecord(_custno)
                 txtCode.Enabled = False
                 ShowShippingAddress()
-                If Use_PriceList_From.ToUpper = "CustomerPromotion".ToUpper Then
-                    ShowCustomerPromotion()
-                Else
+                ' The promotion slots always show what is stored, so a save keeps them.
+                ShowCustomerPromotion()
+                If Use_PriceList_From.ToUpper <> "CustomerPromotion".ToUpper Then
                     Show_PriceList_Attribute()
                     cmbPriceList.Enabled = False
                     chkDefault.Enabled = False
