@@ -607,7 +607,6 @@ CREATE TABLE IF NOT EXISTS `branch` (
   `PositionName` VARCHAR(200) NULL,
   `ManagerNo` VARCHAR(100) NULL,
   `EmpStatus` VARCHAR(10) NULL,
-  `GroupName` VARCHAR(200) NULL,
   `addr2` VARCHAR(200) NULL,
   `tel` VARCHAR(100) NULL,
   `Addr1` VARCHAR(200) NULL,
