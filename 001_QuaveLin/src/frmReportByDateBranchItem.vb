@@ -1474,7 +1474,6 @@ Cancel:
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
-                table.DefaultCell.Rowspan = 2
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 ' AddCell copies DefaultCell, so Colspan, alignment and background act as a
@@ -1509,7 +1508,6 @@ Cancel:
                 table.HeaderRows = 1
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.Colspan = 1
-                table.DefaultCell.Rowspan = 1
 
                 '** Sales
                 dsSales = New DataSet
@@ -1812,7 +1810,6 @@ Cancel:
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
-                table.DefaultCell.Rowspan = 2
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 table.DefaultCell.Colspan = 2
@@ -1847,7 +1844,6 @@ Cancel:
                 table.HeaderRows = 1
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.Colspan = 1
-                table.DefaultCell.Rowspan = 1
 
                 '** Sales
                 dsSales = New DataSet
