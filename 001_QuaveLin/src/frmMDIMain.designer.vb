@@ -2486,7 +2486,7 @@ Partial Class frmMDIMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.AutoSize = True
+        Me.AutoSize = False
         Me.ClientSize = New System.Drawing.Size(1184, 561)
         Me.ContextMenuStrip = Me.ContextMenuStrip1
         Me.Controls.Add(Me.ToolStripButton)
