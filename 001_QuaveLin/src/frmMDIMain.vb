@@ -272,6 +272,7 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).NewEntry("New")
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).Create_NewDoc()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).Create_NewDoc()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).Create_NewDoc()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).Create_NewDoc()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).Create_NewDoc()
@@ -371,6 +372,8 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).SearchFilterListView(True)
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).LookUp_Document()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).LookUp_Document()
+                Case "frmListStockOnWarehouse" : CType(ActiveMdiChild, frmListStockOnWarehouse).Search_Stock()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).LookUp_Document()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).LookUp_Document()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).LookUp_Document()
@@ -506,7 +509,7 @@ Partial Public Class frmMDIMain
 #Region "Menu, side bar: each item opens its screen"
 
     Private Sub Screen_Support_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click
+            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click, menuMelveRo.Click, menuLANREROSystemConfig.Click
         Dim frmChild As Form = Nothing
         Dim iTaskID As String = ""
         Try
@@ -515,6 +518,10 @@ Partial Public Class frmMDIMain
                     frmChild = New frmAdjustManua_FollowByStockCard
                 Case "menuAdjustManualFollowByStockOnVan"
                     frmChild = New frmAdjustManual_FollowByStockOnVan
+                Case "menuMelveRo"
+                    frmChild = New frmMelveRoVisible
+                Case "menuLANREROSystemConfig"
+                    frmChild = New frmLANREROSystemConfig
             End Select
             If frmChild IsNot Nothing Then Show_MDIChild(frmChild, sender.Text, iTaskID)
         Catch ex As Exception
@@ -1251,7 +1258,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmMaintainRunning With {.GroupID = _GroupID, .TaskID = "92"}
                     iTaskID = "92"
                 Case "menuGroupAccount"
-                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.TaskID = "931", .Parent_Menu = _OwnerText(sender)}
+                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.LoginGroupID = _GroupID, .TaskID = "931", .Parent_Menu = _OwnerText(sender)}
                     frmChild = FormGroupAccount
                     iTaskID = "931"
                 Case "menuUserAccount"

@@ -1416,9 +1416,9 @@ Cancel:
             Dim Font10_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
             Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
-            ' Embeds Tahoma from the Windows font folder with Identity-H encoding. If the file is
+            ' Embeds Tahoma from the system font folder with Identity-H encoding. If the file is
             ' absent, CreateFont throws before any PDF file is created.
-            Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
             Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
             Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
@@ -1474,7 +1474,6 @@ Cancel:
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
-                table.DefaultCell.Rowspan = 2
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 ' AddCell copies DefaultCell, so Colspan, alignment and background act as a
@@ -1759,7 +1758,7 @@ Cancel:
             Dim Font12_bold As Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
 
 
-            Dim bf As BaseFont = BaseFont.CreateFont("C:\Windows\Fonts\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
             Dim fontNormal As Font = New Font(bf, 7, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
             Dim fontBold As Font = New Font(bf, 7, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
@@ -1811,7 +1810,6 @@ Cancel:
                 table.DefaultCell.BorderWidth = 1
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
-                table.DefaultCell.Rowspan = 2
                 table.DefaultCell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 table.DefaultCell.Colspan = 2
