@@ -521,7 +521,6 @@ Partial Public Class frmEntryCustomer
         Cursor.Current = Cursors.WaitCursor
         Try
             LanguageRM.Set_Language(Me)
-            Dim SysConfObj As New SysConf
             SysConfObj.Get_SystemConfig_Value1_String("PhotoPath_BackOffice", PhotoPath_BackOffice)
             SysConfObj.Get_SystemConfig_Value3_String("PhotoPath_BackOffice", PhotoPath_BackOffice_value3)
             Use_PriceList_From = CV.String(SysConfObj.Get_SystemConfig_Value1_NoEncypt("Use_PriceList_From"))
@@ -565,9 +564,9 @@ Partial Public Class frmEntryCustomer
                 GetCustomerRecord(_custno)
                 txtCode.Enabled = False
                 ShowShippingAddress()
-                If Use_PriceList_From.ToUpper = "CustomerPromotion".ToUpper Then
-                    ShowCustomerPromotion()
-                Else
+                ' The promotion slots always show what is stored, so a save keeps them.
+                ShowCustomerPromotion()
+                If Use_PriceList_From.ToUpper <> "CustomerPromotion".ToUpper Then
                     Show_PriceList_Attribute()
                     cmbPriceList.Enabled = False
                     chkDefault.Enabled = False
