@@ -20,8 +20,12 @@ Public Class MainWindowTests
             Dim login As New frmLogin
             login.txtUserID.Text = "admin"
             login.txtPassword.Text = "admin"
-            login.btnLogin.PerformClick()
+            ' Raises btnLogin.Click as a press does (PerformClick does nothing on a window not shown).
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
+            Assert.Equal("ADMIN", login.GroupID)
+            ' As DataModule.Main has it: the screens log under FormMDIMain.UserID.
             Dim main As New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
+            FormMDIMain = main
             Try
                 Dim menuItem = CType(main.GetType().GetField("_" & item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(main), ToolStripMenuItem)
                 menuItem.PerformClick()
