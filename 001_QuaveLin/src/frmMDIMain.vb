@@ -962,24 +962,37 @@ Partial Public Class frmMDIMain
             cmdViewPDATrans.Click
         Try
             Select Case True
-                Case sender Is c1cmdRFS : menuReceivedFromSupplier.PerformClick()
-                Case sender Is c1cmdRFV : menuReturnFromVan.PerformClick()
-                Case sender Is c1cmdRTS : menuReturnToSupplier.PerformClick()
-                Case sender Is c1cmdStockOnWarehouse : menuStockWarehouse.PerformClick()
-                Case sender Is c1cmdTBV : menuTransferBetweenVan.PerformClick()
-                Case sender Is c1cmdTTV : menuTransferToVan.PerformClick()
-                Case sender Is cmdClearMessage : menuClearMessage.PerformClick()
-                Case sender Is cmdCreateMessage : menuCreateMessage.PerformClick()
-                Case sender Is cmdDiscountMaintain : menuDiscountSetting.PerformClick()
-                Case sender Is cmdMaintainOutstanding : menuMaintainOutstandingInvoice.PerformClick()
-                Case sender Is cmdSalesTarget : menuSalesTarget.PerformClick()
-                Case sender Is cmdSyncInfo : menuSyncInfo.PerformClick()
-                Case sender Is cmdUpdateCountStk : menuUpdateCountStockOnVan.PerformClick()
-                Case sender Is cmdViewPDATrans : menuViewPDATrans.PerformClick()
+                Case sender Is c1cmdRFS : SideBar_Run(menuReceivedFromSupplier)
+                Case sender Is c1cmdRFV : SideBar_Run(menuReturnFromVan)
+                Case sender Is c1cmdRTS : SideBar_Run(menuReturnToSupplier)
+                Case sender Is c1cmdStockOnWarehouse : SideBar_Run(menuStockWarehouse)
+                Case sender Is c1cmdTBV : SideBar_Run(menuTransferBetweenVan)
+                Case sender Is c1cmdTTV : SideBar_Run(menuTransferToVan)
+                Case sender Is cmdClearMessage : SideBar_Run(menuClearMessage)
+                Case sender Is cmdCreateMessage : SideBar_Run(menuCreateMessage)
+                Case sender Is cmdDiscountMaintain : SideBar_Run(menuDiscountSetting)
+                Case sender Is cmdMaintainOutstanding : SideBar_Run(menuMaintainOutstandingInvoice)
+                Case sender Is cmdSalesTarget : SideBar_Run(menuSalesTarget)
+                Case sender Is cmdSyncInfo : SideBar_Run(menuSyncInfo)
+                Case sender Is cmdUpdateCountStk : SideBar_Run(menuUpdateCountStockOnVan)
+                Case sender Is cmdViewPDATrans : SideBar_Run(menuViewPDATrans)
             End Select
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SideBar", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs a menu item for the side bar only while it and every menu above it are enabled: the
+    ''' registration lock disables the top menus, not their items.
+    ''' </summary>
+    Private Sub SideBar_Run(ByVal item As ToolStripItem)
+        Dim menuOwner As ToolStripItem = item
+        While menuOwner IsNot Nothing
+            If Not menuOwner.Enabled Then Exit Sub
+            menuOwner = menuOwner.OwnerItem
+        End While
+        item.PerformClick()
     End Sub
 
     Private Sub Screen_MasterData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
