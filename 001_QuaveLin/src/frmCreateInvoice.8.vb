@@ -188,7 +188,7 @@ Partial Public Class frmCreateInvoice
         Try
             ' The label and button change only when the status change reports success. Disabling
             ' the button stops a second change.
-            If TransacObj.ChangeStatus_D_to_N(lblDocNo.Text.Trim, "1") = True Then
+            If TransacObj.ChangeStatus_D_to_N(lblDocNo.Text.Trim, varTransacType) = True Then
                 lblDocStatus.Text = DataModule.ShowDocStatusDesc("N"c)
                 btnChangeStatus.Enabled = False
             End If
