@@ -411,7 +411,7 @@ Public Class frmCreateIR
             Next i
 
             'Insert Items Qty Detail
-            For i As Integer = 1 To dgItems.Rows.Count - 1
+            For i As Integer = 0 To dgItems.Rows.Count - 1
                 If TransacObj.Insert_IRDetail_Qty(lblDocNo.Text, CStr(dgItems.Rows(i).Cells("colItemCode").Value), _
                                                   CInt(dgItems.Rows(i).Cells("colQty").Value)) <= 0 Then
                     TransacObj.ROLLBACK_TRANS()
@@ -425,13 +425,13 @@ Public Class frmCreateIR
 
             ' The document counter is advanced only for a new document and only when every item
             ' row loop step succeeded.
-            If NewDocument And ret And (iCont = dgItems.Rows.Count - 1) Then
+            If NewDocument And ret And (iCont = dgItems.Rows.Count) Then
                 ret = DocObj.UpdateDocNo(TransacObj.Get_BranchCode(txtSalesNo.Text), lblDocNo.Text, DocNumber.TransactionType.CreateIR)
             End If
 
             Cursor.Current = Cursors.Default
 
-            If ret And (iCont = dgItems.Rows.Count - 1) Then
+            If ret And (iCont = dgItems.Rows.Count) Then
                 TransacObj.COMMIT_TRANS()
                 ' The stamp is refreshed after commit so the next save compares against this save,
                 ' not the loaded version.
