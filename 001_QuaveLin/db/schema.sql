@@ -10,7 +10,7 @@
 -- (UserLog, LANRERO.Save_Log_Login), the system settings (SysConf, SystemConf) and the branch
 -- lookups of frmMDIMain.New_Request (Employee, EmpOfBranch, ReqHeader).
 
-CREATE TABLE IF NOT EXISTS UserAccount (
+CREATE TABLE IF NOT EXISTS `UserAccount` (
   UserID VARCHAR(20) NOT NULL,
   UserName VARCHAR(100) NULL,
   Password VARCHAR(100) NULL,
@@ -23,14 +23,14 @@ CREATE TABLE IF NOT EXISTS UserAccount (
   PRIMARY KEY (UserID)
 );
 
-CREATE TABLE IF NOT EXISTS GroupAccount (
+CREATE TABLE IF NOT EXISTS `GroupAccount` (
   GroupID VARCHAR(20) NOT NULL,
   GroupName VARCHAR(100) NULL,
   Active SMALLINT NOT NULL DEFAULT 1,
   PRIMARY KEY (GroupID)
 );
 
-CREATE TABLE IF NOT EXISTS Menu (
+CREATE TABLE IF NOT EXISTS `Menu` (
   MenuID VARCHAR(10) NOT NULL,
   MenuName VARCHAR(200) NULL,
   MainMenu VARCHAR(10) NULL,
@@ -40,7 +40,7 @@ CREATE TABLE IF NOT EXISTS Menu (
   PRIMARY KEY (MenuID)
 );
 
-CREATE TABLE IF NOT EXISTS TaskProgram (
+CREATE TABLE IF NOT EXISTS `TaskProgram` (
   TaskID VARCHAR(10) NOT NULL,
   TaskName VARCHAR(200) NULL,
   TaskDesc VARCHAR(200) NULL,
@@ -54,7 +54,7 @@ CREATE TABLE IF NOT EXISTS TaskProgram (
   PRIMARY KEY (TaskID)
 );
 
-CREATE TABLE IF NOT EXISTS GroupPermission (
+CREATE TABLE IF NOT EXISTS `GroupPermission` (
   GroupID VARCHAR(20) NOT NULL,
   MenuID VARCHAR(10) NOT NULL DEFAULT '',
   TaskID VARCHAR(10) NOT NULL DEFAULT '',
@@ -68,7 +68,7 @@ CREATE TABLE IF NOT EXISTS GroupPermission (
   KEY IX_GroupPermission_Task (GroupID, TaskID)
 );
 
-CREATE TABLE IF NOT EXISTS UserLOG (
+CREATE TABLE IF NOT EXISTS `UserLOG` (
   Seq INT NOT NULL AUTO_INCREMENT,
   UserID VARCHAR(20) NULL,
   LogDate VARCHAR(10) NULL,
@@ -88,7 +88,7 @@ CREATE TABLE IF NOT EXISTS UserLOG (
   KEY IX_UserLOG_User (UserID, LogDate)
 );
 
-CREATE TABLE IF NOT EXISTS SysConf (
+CREATE TABLE IF NOT EXISTS `SysConf` (
   VATTYPE VARCHAR(10) NULL,
   TaxRate FLOAT NULL,
   SaftyFactor FLOAT NULL,
@@ -117,7 +117,7 @@ CREATE TABLE IF NOT EXISTS SysConf (
   IsHeadOffice SMALLINT NULL
 );
 
-CREATE TABLE IF NOT EXISTS SystemConf (
+CREATE TABLE IF NOT EXISTS `SystemConf` (
   Seq INT NOT NULL DEFAULT 0,
   PropertyName VARCHAR(100) NOT NULL,
   Value1 VARCHAR(255) NULL,
@@ -126,7 +126,7 @@ CREATE TABLE IF NOT EXISTS SystemConf (
   PRIMARY KEY (PropertyName)
 );
 
-CREATE TABLE IF NOT EXISTS Employee (
+CREATE TABLE IF NOT EXISTS `Employee` (
   EmpCode VARCHAR(20) NOT NULL,
   EmpName VARCHAR(100) NULL,
   EmpStatus VARCHAR(10) NULL,
@@ -149,14 +149,14 @@ CREATE TABLE IF NOT EXISTS Employee (
   PRIMARY KEY (EmpCode)
 );
 
-CREATE TABLE IF NOT EXISTS EmpOfBranch (
+CREATE TABLE IF NOT EXISTS `EmpOfBranch` (
   EmpCode VARCHAR(20) NOT NULL,
   BranchCode VARCHAR(20) NOT NULL,
   PRIMARY KEY (EmpCode, BranchCode)
 );
 
 -- The branch's open stock requests that the main window counts (Request.Exist_Request).
-CREATE TABLE IF NOT EXISTS ReqHeader (
+CREATE TABLE IF NOT EXISTS `ReqHeader` (
   ReqNo VARCHAR(20) NOT NULL,
   SalesNo VARCHAR(20) NULL,
   VanNo VARCHAR(20) NULL,
@@ -177,220 +177,220 @@ INSERT IGNORE INTO UserAccount (UserID, UserName, Password, GroupID, PwdNeverExp
   VALUES ('admin', 'Administrator', 'YBxunIA4nj9pAJzkgreoXlFMdjc=', 'ADMIN', 1, 1, '', 0, '');
 
 INSERT IGNORE INTO Menu (MenuID, MenuName, MainMenu, SubMenu, Visible) VALUES
-  ('11', '11.Company', '1', '', 1),
-  ('12', '12.Company Bank Account', '1', '', 1),
-  ('13', '13.Branch', '1', '', 1),
-  ('14', '14.Warehouse', '1', '', 1),
-  ('15', '15.Van', '1', '', 1),
-  ('16', '16.Supplier', '1', '', 1),
-  ('17', '17.Product...', '1', '', 1),
-  ('171', '171.Class', '1', '17', 1),
-  ('172', '172.Category', '1', '17', 1),
-  ('173', '173.Unit', '1', '17', 1),
-  ('174', '174.Product', '1', '17', 1),
-  ('175', '175.Super SKU', '1', '17', 1),
-  ('176', '176.Group of Sales Product', '1', '17', 1),
-  ('18', '18.Sales Department...', '1', '', 1),
-  ('181', '181.Position Master', '1', '18', 1),
-  ('182', '182.Salesman Team', '1', '18', 1),
-  ('183', '183.Salesman', '1', '18', 1),
-  ('19', '19.Attribute Group', '1', '', 1),
-  ('1A', '1A.Customer...', '1', '', 1),
-  ('1A1', '1A1.Shop Type', '1', '1A', 1),
-  ('1A2', '1A2.Region', '1', '1A', 1),
-  ('1A3', '1A3.Area', '1', '1A', 1),
-  ('1A4', '1A4.Province', '1', '1A', 1),
-  ('1A5', '1A5.Amphur', '1', '1A', 1),
-  ('1A6', '1A6.Trip Group', '1', '1A', 1),
-  ('1A7', '1A7.Customer', '1', '1A', 1),
-  ('1B', '1B.Return Types', '1', '', 1),
-  ('1C', '1C.Reason...', '1', '', 1),
-  ('1C1', '1C1.For Non-Visit', '1', '1C', 1),
-  ('1C2', '1C2.For Must-Sell Product', '1', '1C', 1),
-  ('1D', '1D.Bank', '1', '', 1),
-  ('1E', '1E.Activity', '1', '', 1),
-  ('1F', '1F.Coupon', '1', '', 1),
-  ('1G', '1G.Expense', '1', '', 1),
-  ('1H', '1H.Sales Volume Range for Report', '1', '', 1),
-  ('1I', '1I.Survey', '1', '', 1),
-  ('1J', '1J.Issue Master', '1', '', 1),
-  ('1K', '1K.Transport', '1', '', 1),
-  ('21', '21.Trip Schedule', '2', '', 1),
-  ('22', '22.Price List Group', '2', '', 1),
-  ('23', '23.Sales Target', '2', '', 1),
-  ('24', '24.Broadcast', '2', '', 1),
-  ('241', '241.Create Message', '2', '24', 1),
-  ('242', '242.Clear Message', '2', '24', 1),
-  ('25', '25.Promotion...', '2', '', 1),
-  ('251', '251.Budget', '2', '25', 1),
-  ('252', '252.Group Of Product', '2', '25', 1),
-  ('253', '253.Item Promotion Set I', '2', '25', 1),
-  ('254', '254.Item Promotion Set II', '2', '25', 1),
-  ('255', '255.Product Group for Promotion Set I', '2', '25', 1),
-  ('256', '256.Product Group for Promotion Set II', '2', '25', 1),
-  ('257', '257.Direct Ship By Item', '2', '25', 1),
-  ('258', '258.Direct Ship By Group', '2', '25', 1),
-  ('259', '259.Price List Promotion', '2', '25', 1),
-  ('26', '26.Accumulated Purchase Promotion...', '2', '', 1),
-  ('261', '261.Accumulated Purchase By Item', '2', '26', 1),
-  ('262', '262.Accumulated Purchase By Product Group', '2', '26', 1),
-  ('263', '263.Accumulated Point By Item', '2', '26', 1),
-  ('264', '264.Accumulated Point By Product Group', '2', '26', 1),
-  ('27', '27.Bill Discount', '2', '', 1),
-  ('28', '28.Special Free Item', '2', '', 1),
-  ('29', '29.Reward Item', '2', '', 1),
-  ('2A', '2A.View Accumulate', '2', '', 1),
-  ('31', '31.Maintain Outstanding Invoice', '3', '', 1),
-  ('32', '32.Maintain Invoice From Order Booking', '3', '', 1),
-  ('33', '33.Maintain Credit Note', '3', '', 1),
-  ('34', '34.Maintain Purchase Order', '3', '', 1),
-  ('35', '35.Maintain Invoice', '3', '', 1),
-  ('36', '36.Maintain Transport', '3', '', 1),
-  ('41', '41.Goods Received From Supplier [Supplier -> Warehouse]', '4', '', 1),
-  ('42', '42.Goods Returned To Supplier [Warehouse -> Supplier]', '4', '', 1),
-  ('43', '43.Goods Transferred To Van [Warehouse -> Van]', '4', '', 1),
-  ('44', '44.Goods Transferred Between Van [Van -> Van] / Warehouse', '4', '', 1),
-  ('45', '45.Goods Returned From Van [Van -> Warehouse]', '4', '', 1),
-  ('46', '46.Stock Adjustment', '4', '', 1),
-  ('47', '47.Stock Adjustment (Warehouse)', '4', '', 1),
-  ('48', '48.Stock Balance View', '4', '', 1),
-  ('51', '51.View General Transaction', '5', '', 1),
-  ('52', '52.View Price List Request', '5', '', 1),
-  ('53', '53.View Salesman Message', '5', '', 1),
-  ('54', '54.View and Update New Customer''s GPS Location', '5', '', 1),
-  ('55', '55.View and Update Stock Count on Van', '5', '', 1),
-  ('56', '56.Synchronization Information', '5', '', 1),
-  ('57', '57.View Photo', '5', '', 1),
-  ('58', '58.GPS Approved', '5', '', 1),
-  ('61', '61.Day-end Data Processing ', '6', '', 1),
-  ('71', '71.Master Report', '7', '', 1),
-  ('711', '711.Product', '7', '71', 1),
-  ('712', '712.Customer', '7', '71', 1),
-  ('72', '72.Sales Report', '7', '', 1),
-  ('721', '721.Summary Sales Report By Salesman', '7', '72', 1),
-  ('722', '722.Summary Sales Report By Salesman / Class / Category', '7', '72', 1),
-  ('723', '723.Summary Sales Report By Category / Item', '7', '72', 1),
-  ('724', '724.Sales Report By Salesman / Customer', '7', '72', 1),
-  ('725', '725.Summary Sales && Free Report By Salesman / Customer / Item', '7', '72', 1),
-  ('726', '726.Sales Report By Salesman / Date / Sales Order', '7', '72', 1),
-  ('727', '727.Summary Sales Report By Date / Salesman / Category / Item', '7', '72', 1),
-  ('728', '728.Sales Order Document <Cash / Cheque Customer>', '7', '72', 1),
-  ('729', '729.Sales Order Document <Credit Customer>', '7', '72', 1),
-  ('72A', '72A.Sales Order Document <Order Booking Customer>', '7', '72', 1),
-  ('72B', '72B.Sales Report By Salesman / Shop Type', '7', '72', 1),
-  ('72C', '72C.Days Sales Of Inventory (DSI)', '7', '72', 1),
-  ('72D', '72D.Number of Invoice Report By Shop Type', '7', '72', 1),
-  ('72E', '72E.Month to Date Sales Report By Branch / Item', '7', '72', 1),
-  ('72F', '72F.Sales & Stock On Van Report By Van / Sales Order / Item', '7', '72', 1),
-  ('72G', '7K.Tax Report', '7', '72', 1),
-  ('72H', '72H.Customer Got Free Item In Each Month Report By Salesman', '7', '72', 1),
-  ('72I', '72I.Customer Bought  Item In Each Month Report By Salesman', '7', '72', 1),
-  ('72J', '72J.Summary Sales Order In Each Month Report By Salesman', '7', '72', 1),
-  ('72K', '72K.Daily Sales On Time Report By Customer / Item', '7', '72', 1),
-  ('72L', '72L.Daily Sales And Free Report By Customer / Date ', '7', '72', 1),
-  ('72M', '72M.Summary Sales By Branch / Visited / Effectived', '7', '72', 1),
-  ('72N', '72M.Summary Sales By Branch / Visited / Effectived', '7', '72', 1),
-  ('73', '73.Goods Returned Report', '7', '', 1),
-  ('731', '731.Goods Returned Document <Cash / Cheque Customer>', '7', '73', 1),
-  ('732', '732.Goods Returned Document <Credit Customer>', '7', '73', 1),
-  ('733', '733.Goods Returned Document <Order Booking Customer>', '7', '73', 1),
-  ('734', '734.Summary Goods Returned Report By Date / Salesman', '7', '73', 1),
-  ('735', '735.Summary Goods Returned Report By Date / Item', '7', '73', 1),
-  ('736', '736.Summary Goods Returned Report By Date / Customer / Item', '7', '73', 1),
-  ('74', '74.Case And Bottle Guarantee Report ', '7', '', 1),
-  ('741', '741.Summary Case Guarantee Report By Date / Salesman', '7', '74', 1),
-  ('742', '742.Summary Case Guarantee Report By Customer / Sales Order <Credit Customer>', '7', '74', 1),
-  ('743', '743.Summary Case Guarantee Report By Date / Salesman', '7', '74', 1),
-  ('744', '744.Summary Bottle Buy Back Report By Date / Salesman', '7', '74', 1),
-  ('75', '75.Money Collection Report', '7', '', 1),
-  ('751', '751.Daily Money Collection Report By Salesman', '7', '75', 1),
-  ('752', '752.Daily Money Collection By Salesman / Date / Invoice', '7', '75', 1),
-  ('753', '753.Summary Money Collection Report By Salesman', '7', '75', 1),
-  ('754', '754.Summary Money Collection Report By Salesman / Date / Customer', '7', '75', 1),
-  ('755', '755.Daily Cheque Collection Report By Salesman', '7', '75', 1),
-  ('756', '756.Outstanding Report By Trip Group / Customer / Invoice', '7', '75', 1),
-  ('76', '76.Stock Report', '7', '', 1),
-  ('761', '761.Van', '7', '76', 1),
-  ('7611', '7611.Stock Transferred To Van Report', '7', '761', 1),
-  ('7612', '7612.Stock Returned From Van Report', '7', '761', 1),
-  ('7613', '7613.Stock On Van Adjustment (Manual) Report', '7', '761', 1),
-  ('7614', '7614.Stock Balance (Van) Report By Van', '7', '761', 1),
-  ('7615', '7615.Summary Stock Balance (Van) Report', '7', '761', 1),
-  ('7616', '7616.Stock Card (Van )Report', '7', '761', 1),
-  ('7617', '7617.Stock Movement (Van) Report', '7', '761', 1),
-  ('7618', '7618.Stock Discrepancy (From PDA) Report', '7', '761', 1),
-  ('7619', '7619.Stock Adjustment (From PDA) Report', '7', '761', 1),
-  ('762', '762.Warehouse', '7', '76', 1),
-  ('7621', '7621.Goods Received From Supplier Report', '7', '762', 1),
-  ('7622', '7622.Goods Returned To Supplier Report', '7', '762', 1),
-  ('7623', '7623.Stock In Warehouse Adjustment (Manual) Report', '7', '762', 1),
-  ('7624', '7624.Stock Balance (Warehouse) Report By Warehouse', '7', '762', 1),
-  ('7625', '7625.Summary Stock Balance (Warehouse) Report', '7', '762', 1),
-  ('7626', '7626.Stock Card (Warehouse) Report', '7', '762', 1),
-  ('7627', '7627.Stock Movement (Warehouse) Report', '7', '762', 1),
-  ('763', '763.Branch', '7', '76', 1),
-  ('7631', '7631.Stock Balance (Branch) Report By Branch', '7', '763', 1),
-  ('7632', '7632.Summary Stock Balance (Branch) Report', '7', '763', 1),
-  ('77', '77.Coupon Report', '7', '', 1),
-  ('78', '78.Customer Visit Report', '7', '', 1),
-  ('781', '781.Customer Visit Report By Salesman', '7', '78', 1),
-  ('782', '782.Customer Visit Analysis Report', '7', '78', 1),
-  ('79', '79.Sales Target Report', '7', '', 1),
-  ('7A', '7A.Special Free Item Quota Report', '7', '', 1),
-  ('7B', '7B.Summary Goods Exchanged Report By Salesman / Item', '7', '', 1),
-  ('7C', '7C.Daily Expense and Other Income Report', '7', '', 1),
-  ('7D', '7D.Customer Stock Report', '7', '', 1),
-  ('7E', '7E.GIS Report <Google Earth>', '7', '', 1),
-  ('7E1', '7E1.Salesman Movement Tracking (Online)', '7', '7E', 1),
-  ('7E2', '7E2.Salesman Movement Tracking (Offline)', '7', '7E', 1),
-  ('7E3', '7E3.Salesman Daily Operation Tracking', '7', '7E', 1),
-  ('7E4', '7E4.Customer Location', '7', '7E', 1),
-  ('7E5', '7E5.Customer Location Based On Sales Volume', '7', '7E', 1),
-  ('7F', '7F.GIS Report <Google Map>', '7', '', 1),
-  ('7F1', '7F1.Salesman Movement Tracking (Online)', '7', '7F', 1),
-  ('7F2', '7F2.Salesman Movement Tracking (Offline)', '7', '7F', 1),
-  ('7F3', '7F3.Salesman Daily Operation Tracking', '7', '7F', 1),
-  ('7F4', '7F4.Customer Location', '7', '7F', 1),
-  ('7F5', '7F5.Customer Location Based On Sales Volume', '7', '7F', 1),
-  ('7G', '7G.Last Synchronized Report', '7', '', 1),
-  ('7H', '7H.View User Log', '7', '', 1),
-  ('7I', '7I.Distribution Report', '7', '', 1),
-  ('7I1', '7I1.Distribution By Call Card', '7', '7I', 1),
-  ('7I2', '7I2.Distribution By Sales', '7', '7I', 1),
-  ('7I3', '7I3.Distribution By All', '7', '7I', 1),
-  ('7J', '7J.Consolidate Report', '7', '', 1),
-  ('7J1', '7J1.Stock Balance Report', '7', '7J', 1),
-  ('7J2', '7J2.Summary Report By Class / Category', '7', '7J', 1),
-  ('7J3', '7J3.Summary Report By Category / Item', '7', '7J', 1),
-  ('7J4', '7J4.Summary Goods Return Report By Class / Category', '7', '7J', 1),
-  ('7J5', '7J5.Summary Goods Return Report By Category / Item', '7', '7J', 1),
-  ('7J6', '7J6.Customer Location', '7', '7J', 1),
-  ('7J7', '7J7.Customer Location Based On Sales Volume', '7', '7J', 1),
-  ('7K', '7K.Tax Report', '7', '', 1),
-  ('7K1', '7K1.Sales Tax Report', '7', '7K', 1),
-  ('7K2', '7K2.Purchase Tax Report', '7', '7K', 1),
-  ('7K3', '7K3.Sales Tax Report <Full>', '7', '7K', 1),
-  ('7Z', '7Z.Custom Report', '7', '', 1),
-  ('7Z1', '7Z1.Sales Working', '7', '7Z', 1),
-  ('7Z2', '7Z2.Summary Transfer and Collection', '7', '7Z', 1),
-  ('81', '81.Import Master Data <Text>', '8', '', 1),
-  ('82', '82.Export Transaction Data <Text>', '8', '', 1),
-  ('83', '83.Import Master Data <SQL>', '8', '', 1),
-  ('84', '84.Export Transaction Data <SQL>', '8', '', 1),
-  ('85', '85.Import Master Data <Excel xlsx>', '8', '', 1),
-  ('86', '86.Receive Data From Head Office', '8', '', 1),
-  ('87', '87.Set Path', '8', '', 1),
-  ('88', '88.Cooperate Update', '8', '', 1),
-  ('89', '89.Export Transaction Data <Text-QAD>', '8', '', 1),
-  ('8A', '8A.Export Transaction Data <Excel Pivot>', '8', '', 1),
-  ('8B', '8B.Interface Data with MAC5', '8', '', 1),
-  ('8C', '8C.Export Invoice Transaction To TL<Excel .xlsx>', '8', '', 1),
-  ('8D', '8D.Export Transaction Data <Excel .xlsx>', '8', '', 1),
-  ('91', '91.System Configuration', '9', '', 1),
-  ('92', '92.Back Office Document Format', '9', '', 1),
-  ('93', '93.Security...', '9', '', 1),
-  ('931', '931.Group Account', '9', '93', 1),
-  ('932', '932.User Account', '9', '93', 1);
+  ('11', '11.Company', '01', '', 1),
+  ('12', '12.Company Bank Account', '01', '', 1),
+  ('13', '13.Branch', '01', '', 1),
+  ('14', '14.Warehouse', '01', '', 1),
+  ('15', '15.Van', '01', '', 1),
+  ('16', '16.Supplier', '01', '', 1),
+  ('17', '17.Product...', '01', '', 1),
+  ('171', '171.Class', '01', '17', 1),
+  ('172', '172.Category', '01', '17', 1),
+  ('173', '173.Unit', '01', '17', 1),
+  ('174', '174.Product', '01', '17', 1),
+  ('175', '175.Super SKU', '01', '17', 1),
+  ('176', '176.Group of Sales Product', '01', '17', 1),
+  ('18', '18.Sales Department...', '01', '', 1),
+  ('181', '181.Position Master', '01', '18', 1),
+  ('182', '182.Salesman Team', '01', '18', 1),
+  ('183', '183.Salesman', '01', '18', 1),
+  ('19', '19.Attribute Group', '01', '', 1),
+  ('1A', '1A.Customer...', '01', '', 1),
+  ('1A1', '1A1.Shop Type', '01', '1A', 1),
+  ('1A2', '1A2.Region', '01', '1A', 1),
+  ('1A3', '1A3.Area', '01', '1A', 1),
+  ('1A4', '1A4.Province', '01', '1A', 1),
+  ('1A5', '1A5.Amphur', '01', '1A', 1),
+  ('1A6', '1A6.Trip Group', '01', '1A', 1),
+  ('1A7', '1A7.Customer', '01', '1A', 1),
+  ('1B', '1B.Return Types', '01', '', 1),
+  ('1C', '1C.Reason...', '01', '', 1),
+  ('1C1', '1C1.For Non-Visit', '01', '1C', 1),
+  ('1C2', '1C2.For Must-Sell Product', '01', '1C', 1),
+  ('1D', '1D.Bank', '01', '', 1),
+  ('1E', '1E.Activity', '01', '', 1),
+  ('1F', '1F.Coupon', '01', '', 1),
+  ('1G', '1G.Expense', '01', '', 1),
+  ('1H', '1H.Sales Volume Range for Report', '01', '', 1),
+  ('1I', '1I.Survey', '01', '', 1),
+  ('1J', '1J.Issue Master', '01', '', 1),
+  ('1K', '1K.Transport', '01', '', 1),
+  ('21', '21.Trip Schedule', '02', '', 1),
+  ('22', '22.Price List Group', '02', '', 1),
+  ('23', '23.Sales Target', '02', '', 1),
+  ('24', '24.Broadcast', '02', '', 1),
+  ('241', '241.Create Message', '02', '24', 1),
+  ('242', '242.Clear Message', '02', '24', 1),
+  ('25', '25.Promotion...', '02', '', 1),
+  ('251', '251.Budget', '02', '25', 1),
+  ('252', '252.Group Of Product', '02', '25', 1),
+  ('253', '253.Item Promotion Set I', '02', '25', 1),
+  ('254', '254.Item Promotion Set II', '02', '25', 1),
+  ('255', '255.Product Group for Promotion Set I', '02', '25', 1),
+  ('256', '256.Product Group for Promotion Set II', '02', '25', 1),
+  ('257', '257.Direct Ship By Item', '02', '25', 1),
+  ('258', '258.Direct Ship By Group', '02', '25', 1),
+  ('259', '259.Price List Promotion', '02', '25', 1),
+  ('26', '26.Accumulated Purchase Promotion...', '02', '', 1),
+  ('261', '261.Accumulated Purchase By Item', '02', '26', 1),
+  ('262', '262.Accumulated Purchase By Product Group', '02', '26', 1),
+  ('263', '263.Accumulated Point By Item', '02', '26', 1),
+  ('264', '264.Accumulated Point By Product Group', '02', '26', 1),
+  ('27', '27.Bill Discount', '02', '', 1),
+  ('28', '28.Special Free Item', '02', '', 1),
+  ('29', '29.Reward Item', '02', '', 1),
+  ('2A', '2A.View Accumulate', '02', '', 1),
+  ('31', '31.Maintain Outstanding Invoice', '03', '', 1),
+  ('32', '32.Maintain Invoice From Order Booking', '03', '', 1),
+  ('33', '33.Maintain Credit Note', '03', '', 1),
+  ('34', '34.Maintain Purchase Order', '03', '', 1),
+  ('35', '35.Maintain Invoice', '03', '', 1),
+  ('36', '36.Maintain Transport', '03', '', 1),
+  ('41', '41.Goods Received From Supplier [Supplier -> Warehouse]', '04', '', 1),
+  ('42', '42.Goods Returned To Supplier [Warehouse -> Supplier]', '04', '', 1),
+  ('43', '43.Goods Transferred To Van [Warehouse -> Van]', '04', '', 1),
+  ('44', '44.Goods Transferred Between Van [Van -> Van] / Warehouse', '04', '', 1),
+  ('45', '45.Goods Returned From Van [Van -> Warehouse]', '04', '', 1),
+  ('46', '46.Stock Adjustment', '04', '', 1),
+  ('47', '47.Stock Adjustment (Warehouse)', '04', '', 1),
+  ('48', '48.Stock Balance View', '04', '', 1),
+  ('51', '51.View General Transaction', '05', '', 1),
+  ('52', '52.View Price List Request', '05', '', 1),
+  ('53', '53.View Salesman Message', '05', '', 1),
+  ('54', '54.View and Update New Customer''s GPS Location', '05', '', 1),
+  ('55', '55.View and Update Stock Count on Van', '05', '', 1),
+  ('56', '56.Synchronization Information', '05', '', 1),
+  ('57', '57.View Photo', '05', '', 1),
+  ('58', '58.GPS Approved', '05', '', 1),
+  ('61', '61.Day-end Data Processing ', '06', '', 1),
+  ('71', '71.Master Report', '07', '', 1),
+  ('711', '711.Product', '07', '71', 1),
+  ('712', '712.Customer', '07', '71', 1),
+  ('72', '72.Sales Report', '07', '', 1),
+  ('721', '721.Summary Sales Report By Salesman', '07', '72', 1),
+  ('722', '722.Summary Sales Report By Salesman / Class / Category', '07', '72', 1),
+  ('723', '723.Summary Sales Report By Category / Item', '07', '72', 1),
+  ('724', '724.Sales Report By Salesman / Customer', '07', '72', 1),
+  ('725', '725.Summary Sales && Free Report By Salesman / Customer / Item', '07', '72', 1),
+  ('726', '726.Sales Report By Salesman / Date / Sales Order', '07', '72', 1),
+  ('727', '727.Summary Sales Report By Date / Salesman / Category / Item', '07', '72', 1),
+  ('728', '728.Sales Order Document <Cash / Cheque Customer>', '07', '72', 1),
+  ('729', '729.Sales Order Document <Credit Customer>', '07', '72', 1),
+  ('72A', '72A.Sales Order Document <Order Booking Customer>', '07', '72', 1),
+  ('72B', '72B.Sales Report By Salesman / Shop Type', '07', '72', 1),
+  ('72C', '72C.Days Sales Of Inventory (DSI)', '07', '72', 1),
+  ('72D', '72D.Number of Invoice Report By Shop Type', '07', '72', 1),
+  ('72E', '72E.Month to Date Sales Report By Branch / Item', '07', '72', 1),
+  ('72F', '72F.Sales & Stock On Van Report By Van / Sales Order / Item', '07', '72', 1),
+  ('72G', '7K.Tax Report', '07', '72', 1),
+  ('72H', '72H.Customer Got Free Item In Each Month Report By Salesman', '07', '72', 1),
+  ('72I', '72I.Customer Bought  Item In Each Month Report By Salesman', '07', '72', 1),
+  ('72J', '72J.Summary Sales Order In Each Month Report By Salesman', '07', '72', 1),
+  ('72K', '72K.Daily Sales On Time Report By Customer / Item', '07', '72', 1),
+  ('72L', '72L.Daily Sales And Free Report By Customer / Date ', '07', '72', 1),
+  ('72M', '72M.Summary Sales By Branch / Visited / Effectived', '07', '72', 1),
+  ('72N', '72M.Summary Sales By Branch / Visited / Effectived', '07', '72', 1),
+  ('73', '73.Goods Returned Report', '07', '', 1),
+  ('731', '731.Goods Returned Document <Cash / Cheque Customer>', '07', '73', 1),
+  ('732', '732.Goods Returned Document <Credit Customer>', '07', '73', 1),
+  ('733', '733.Goods Returned Document <Order Booking Customer>', '07', '73', 1),
+  ('734', '734.Summary Goods Returned Report By Date / Salesman', '07', '73', 1),
+  ('735', '735.Summary Goods Returned Report By Date / Item', '07', '73', 1),
+  ('736', '736.Summary Goods Returned Report By Date / Customer / Item', '07', '73', 1),
+  ('74', '74.Case And Bottle Guarantee Report ', '07', '', 1),
+  ('741', '741.Summary Case Guarantee Report By Date / Salesman', '07', '74', 1),
+  ('742', '742.Summary Case Guarantee Report By Customer / Sales Order <Credit Customer>', '07', '74', 1),
+  ('743', '743.Summary Case Guarantee Report By Date / Salesman', '07', '74', 1),
+  ('744', '744.Summary Bottle Buy Back Report By Date / Salesman', '07', '74', 1),
+  ('75', '75.Money Collection Report', '07', '', 1),
+  ('751', '751.Daily Money Collection Report By Salesman', '07', '75', 1),
+  ('752', '752.Daily Money Collection By Salesman / Date / Invoice', '07', '75', 1),
+  ('753', '753.Summary Money Collection Report By Salesman', '07', '75', 1),
+  ('754', '754.Summary Money Collection Report By Salesman / Date / Customer', '07', '75', 1),
+  ('755', '755.Daily Cheque Collection Report By Salesman', '07', '75', 1),
+  ('756', '756.Outstanding Report By Trip Group / Customer / Invoice', '07', '75', 1),
+  ('76', '76.Stock Report', '07', '', 1),
+  ('761', '761.Van', '07', '76', 1),
+  ('7611', '7611.Stock Transferred To Van Report', '07', '761', 1),
+  ('7612', '7612.Stock Returned From Van Report', '07', '761', 1),
+  ('7613', '7613.Stock On Van Adjustment (Manual) Report', '07', '761', 1),
+  ('7614', '7614.Stock Balance (Van) Report By Van', '07', '761', 1),
+  ('7615', '7615.Summary Stock Balance (Van) Report', '07', '761', 1),
+  ('7616', '7616.Stock Card (Van )Report', '07', '761', 1),
+  ('7617', '7617.Stock Movement (Van) Report', '07', '761', 1),
+  ('7618', '7618.Stock Discrepancy (From PDA) Report', '07', '761', 1),
+  ('7619', '7619.Stock Adjustment (From PDA) Report', '07', '761', 1),
+  ('762', '762.Warehouse', '07', '76', 1),
+  ('7621', '7621.Goods Received From Supplier Report', '07', '762', 1),
+  ('7622', '7622.Goods Returned To Supplier Report', '07', '762', 1),
+  ('7623', '7623.Stock In Warehouse Adjustment (Manual) Report', '07', '762', 1),
+  ('7624', '7624.Stock Balance (Warehouse) Report By Warehouse', '07', '762', 1),
+  ('7625', '7625.Summary Stock Balance (Warehouse) Report', '07', '762', 1),
+  ('7626', '7626.Stock Card (Warehouse) Report', '07', '762', 1),
+  ('7627', '7627.Stock Movement (Warehouse) Report', '07', '762', 1),
+  ('763', '763.Branch', '07', '76', 1),
+  ('7631', '7631.Stock Balance (Branch) Report By Branch', '07', '763', 1),
+  ('7632', '7632.Summary Stock Balance (Branch) Report', '07', '763', 1),
+  ('77', '77.Coupon Report', '07', '', 1),
+  ('78', '78.Customer Visit Report', '07', '', 1),
+  ('781', '781.Customer Visit Report By Salesman', '07', '78', 1),
+  ('782', '782.Customer Visit Analysis Report', '07', '78', 1),
+  ('79', '79.Sales Target Report', '07', '', 1),
+  ('7A', '7A.Special Free Item Quota Report', '07', '', 1),
+  ('7B', '7B.Summary Goods Exchanged Report By Salesman / Item', '07', '', 1),
+  ('7C', '7C.Daily Expense and Other Income Report', '07', '', 1),
+  ('7D', '7D.Customer Stock Report', '07', '', 1),
+  ('7E', '7E.GIS Report <Google Earth>', '07', '', 1),
+  ('7E1', '7E1.Salesman Movement Tracking (Online)', '07', '7E', 1),
+  ('7E2', '7E2.Salesman Movement Tracking (Offline)', '07', '7E', 1),
+  ('7E3', '7E3.Salesman Daily Operation Tracking', '07', '7E', 1),
+  ('7E4', '7E4.Customer Location', '07', '7E', 1),
+  ('7E5', '7E5.Customer Location Based On Sales Volume', '07', '7E', 1),
+  ('7F', '7F.GIS Report <Google Map>', '07', '', 1),
+  ('7F1', '7F1.Salesman Movement Tracking (Online)', '07', '7F', 1),
+  ('7F2', '7F2.Salesman Movement Tracking (Offline)', '07', '7F', 1),
+  ('7F3', '7F3.Salesman Daily Operation Tracking', '07', '7F', 1),
+  ('7F4', '7F4.Customer Location', '07', '7F', 1),
+  ('7F5', '7F5.Customer Location Based On Sales Volume', '07', '7F', 1),
+  ('7G', '7G.Last Synchronized Report', '07', '', 1),
+  ('7H', '7H.View User Log', '07', '', 1),
+  ('7I', '7I.Distribution Report', '07', '', 1),
+  ('7I1', '7I1.Distribution By Call Card', '07', '7I', 1),
+  ('7I2', '7I2.Distribution By Sales', '07', '7I', 1),
+  ('7I3', '7I3.Distribution By All', '07', '7I', 1),
+  ('7J', '7J.Consolidate Report', '07', '', 1),
+  ('7J1', '7J1.Stock Balance Report', '07', '7J', 1),
+  ('7J2', '7J2.Summary Report By Class / Category', '07', '7J', 1),
+  ('7J3', '7J3.Summary Report By Category / Item', '07', '7J', 1),
+  ('7J4', '7J4.Summary Goods Return Report By Class / Category', '07', '7J', 1),
+  ('7J5', '7J5.Summary Goods Return Report By Category / Item', '07', '7J', 1),
+  ('7J6', '7J6.Customer Location', '07', '7J', 1),
+  ('7J7', '7J7.Customer Location Based On Sales Volume', '07', '7J', 1),
+  ('7K', '7K.Tax Report', '07', '', 1),
+  ('7K1', '7K1.Sales Tax Report', '07', '7K', 1),
+  ('7K2', '7K2.Purchase Tax Report', '07', '7K', 1),
+  ('7K3', '7K3.Sales Tax Report <Full>', '07', '7K', 1),
+  ('7Z', '7Z.Custom Report', '07', '', 1),
+  ('7Z1', '7Z1.Sales Working', '07', '7Z', 1),
+  ('7Z2', '7Z2.Summary Transfer and Collection', '07', '7Z', 1),
+  ('81', '81.Import Master Data <Text>', '08', '', 1),
+  ('82', '82.Export Transaction Data <Text>', '08', '', 1),
+  ('83', '83.Import Master Data <SQL>', '08', '', 1),
+  ('84', '84.Export Transaction Data <SQL>', '08', '', 1),
+  ('85', '85.Import Master Data <Excel xlsx>', '08', '', 1),
+  ('86', '86.Receive Data From Head Office', '08', '', 1),
+  ('87', '87.Set Path', '08', '', 1),
+  ('88', '88.Cooperate Update', '08', '', 1),
+  ('89', '89.Export Transaction Data <Text-QAD>', '08', '', 1),
+  ('8A', '8A.Export Transaction Data <Excel Pivot>', '08', '', 1),
+  ('8B', '8B.Interface Data with MAC5', '08', '', 1),
+  ('8C', '8C.Export Invoice Transaction To TL<Excel .xlsx>', '08', '', 1),
+  ('8D', '8D.Export Transaction Data <Excel .xlsx>', '08', '', 1),
+  ('91', '91.System Configuration', '09', '', 1),
+  ('92', '92.Back Office Document Format', '09', '', 1),
+  ('93', '93.Security...', '09', '', 1),
+  ('931', '931.Group Account', '09', '93', 1),
+  ('932', '932.User Account', '09', '93', 1);
 
 INSERT IGNORE INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Modified, Deleted, Approved, Printed)
   SELECT 'ADMIN', MenuID, MenuID, 1, 1, 1, 1, 1, 1 FROM Menu
@@ -401,44 +401,21 @@ INSERT IGNORE INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Mo
 -- (Transac_Header/Detail, MonthlyStkBal, SystemConf, RefundType), call card (OrderHistory,
 -- OrderHistory_del, Customer averages, CustStockHeader/Detail, Item), special free item targets
 -- (PromTarget*) and the log (UserLOG). Dates the code compares as text are 'yyyy/mm/dd'.
-CREATE TABLE IF NOT EXISTS SystemConf (
-  PropertyName VARCHAR(50) NOT NULL PRIMARY KEY,
-  Value1 VARCHAR(255) NULL,
-  Value2 VARCHAR(255) NULL,
-  Value3 VARCHAR(255) NULL
-);
 
-CREATE TABLE IF NOT EXISTS UserLOG (
-  Seq INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
-  UserID VARCHAR(20) NULL,
-  LogDate VARCHAR(10) NULL,
-  LogTime VARCHAR(8) NULL,
-  MainMenu VARCHAR(100) NULL,
-  TaskID VARCHAR(50) NULL,
-  ScreenName VARCHAR(100) NULL,
-  ChangeData TEXT NULL,
-  CmdText TEXT NULL,
-  Viewed SMALLINT NULL,
-  Created SMALLINT NULL,
-  Modified SMALLINT NULL,
-  Deleted SMALLINT NULL,
-  Approved SMALLINT NULL,
-  Status VARCHAR(2) NULL
-);
-
-CREATE TABLE IF NOT EXISTS Item (
+CREATE TABLE IF NOT EXISTS `Item` (
   ItemCode VARCHAR(20) NOT NULL PRIMARY KEY,
   ItemDesc VARCHAR(100) NULL
 );
 
-CREATE TABLE IF NOT EXISTS Customer (
+CREATE TABLE IF NOT EXISTS `Customer` (
   CustNo VARCHAR(20) NOT NULL PRIMARY KEY,
   CustName VARCHAR(100) NULL,
   AvgItem INT NULL DEFAULT 0,
-  AvgSale DECIMAL(19,4) NULL DEFAULT 0
+  AvgSale DECIMAL(19,4) NULL DEFAULT 0,
+  DocNo VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS Transac_Header (
+CREATE TABLE IF NOT EXISTS `Transac_Header` (
   DocNo VARCHAR(20) NOT NULL,
   TransacType VARCHAR(2) NOT NULL,
   DocDate VARCHAR(10) NULL,
@@ -457,7 +434,7 @@ CREATE TABLE IF NOT EXISTS Transac_Header (
   PRIMARY KEY (DocNo, TransacType)
 );
 
-CREATE TABLE IF NOT EXISTS Transac_Detail (
+CREATE TABLE IF NOT EXISTS `Transac_Detail` (
   DocNo VARCHAR(20) NOT NULL,
   TransacType VARCHAR(2) NOT NULL,
   Seq INT NOT NULL DEFAULT 0,
@@ -481,13 +458,13 @@ CREATE TABLE IF NOT EXISTS Transac_Detail (
   PRIMARY KEY (DocNo, TransacType, Seq, ItemCode)
 );
 
-CREATE TABLE IF NOT EXISTS RefundType (
+CREATE TABLE IF NOT EXISTS `RefundType` (
   RTypeCode VARCHAR(5) NOT NULL PRIMARY KEY,
   RTypeDesc VARCHAR(100) NULL,
   IsIncrement INT NULL DEFAULT 0
 );
 
-CREATE TABLE IF NOT EXISTS MonthlyStkBal (
+CREATE TABLE IF NOT EXISTS `MonthlyStkBal` (
   VanNo VARCHAR(10) NOT NULL,
   ItemCode VARCHAR(20) NOT NULL,
   Period VARCHAR(7) NOT NULL,
@@ -512,21 +489,21 @@ CREATE TABLE IF NOT EXISTS MonthlyStkBal (
   PRIMARY KEY (VanNo, ItemCode, Period)
 );
 
-CREATE TABLE IF NOT EXISTS CustStockHeader (
+CREATE TABLE IF NOT EXISTS `CustStockHeader` (
   CountNo VARCHAR(20) NOT NULL PRIMARY KEY,
   CountDate VARCHAR(10) NULL,
   SalesNo VARCHAR(10) NULL,
   CustNo VARCHAR(20) NULL
 );
 
-CREATE TABLE IF NOT EXISTS CustStockDetail (
+CREATE TABLE IF NOT EXISTS `CustStockDetail` (
   CountNo VARCHAR(20) NOT NULL,
   ItemCode VARCHAR(20) NOT NULL,
   CountQty INT NULL DEFAULT 0,
   PRIMARY KEY (CountNo, ItemCode)
 );
 
-CREATE TABLE IF NOT EXISTS OrderHistory (
+CREATE TABLE IF NOT EXISTS `OrderHistory` (
   SalesNo VARCHAR(10) NOT NULL,
   CustNo VARCHAR(20) NOT NULL,
   InvDate VARCHAR(10) NOT NULL,
@@ -539,7 +516,7 @@ CREATE TABLE IF NOT EXISTS OrderHistory (
 
 CREATE TABLE IF NOT EXISTS OrderHistory_del LIKE OrderHistory;
 
-CREATE TABLE IF NOT EXISTS PromTargetHeader (
+CREATE TABLE IF NOT EXISTS `PromTargetHeader` (
   TargetCode VARCHAR(20) NOT NULL PRIMARY KEY,
   TargetDesc VARCHAR(100) NULL,
   CreatedDate VARCHAR(10) NULL,
@@ -561,7 +538,7 @@ CREATE TABLE IF NOT EXISTS PromTargetHeader (
   CostCenterCode VARCHAR(20) NULL
 );
 
-CREATE TABLE IF NOT EXISTS PromTargetDetail (
+CREATE TABLE IF NOT EXISTS `PromTargetDetail` (
   TargetCode VARCHAR(20) NOT NULL,
   ItemCode VARCHAR(20) NOT NULL,
   TargetAmt DECIMAL(19,4) NULL DEFAULT 0,
@@ -571,7 +548,7 @@ CREATE TABLE IF NOT EXISTS PromTargetDetail (
   PRIMARY KEY (TargetCode, ItemCode)
 );
 
-CREATE TABLE IF NOT EXISTS PromTargetSales (
+CREATE TABLE IF NOT EXISTS `PromTargetSales` (
   TargetCode VARCHAR(20) NOT NULL,
   SalesNo VARCHAR(10) NOT NULL,
   ItemCode VARCHAR(20) NOT NULL,
@@ -588,34 +565,62 @@ CREATE TABLE IF NOT EXISTS PromTargetSales (
 -- DailySalesReport). A table that another block already makes keeps its definition: the ALTERs
 -- only add the columns that these classes use and it lacks.
 
-CREATE TABLE IF NOT EXISTS Amphur (
-  ProvCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Amphur` (
+  ProvCode VARCHAR(50) NULL,
+  `AmphurDesc` VARCHAR(200) NULL,
+  `AmphurCode` VARCHAR(100) NULL,
+  `Seq` SMALLINT NULL DEFAULT 0
 );
 ALTER TABLE Amphur ADD COLUMN IF NOT EXISTS AmphurCode VARCHAR(50) NULL;
 ALTER TABLE Amphur ADD COLUMN IF NOT EXISTS AmphurDesc VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS Amphur_del (
+CREATE TABLE IF NOT EXISTS `Amphur_del` (
   ProvCode VARCHAR(50) NULL
 );
 ALTER TABLE Amphur_del ADD COLUMN IF NOT EXISTS AmphurCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Area (
-  AreaCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Area` (
+  AreaCode VARCHAR(50) NULL,
+  `AreaDesc` VARCHAR(200) NULL,
+  `RegionCode` VARCHAR(100) NULL,
+  `CompanyID` VARCHAR(100) NULL
 );
 ALTER TABLE Area ADD COLUMN IF NOT EXISTS AreaDesc VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS Barcode (
-  ItemCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Barcode` (
+  ItemCode VARCHAR(50) NULL,
+  `ItemBarcode` VARCHAR(100) NULL
 );
 ALTER TABLE Barcode ADD COLUMN IF NOT EXISTS ItemBarcode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Barcode_del (
+CREATE TABLE IF NOT EXISTS `Barcode_del` (
   ItemCode VARCHAR(50) NULL
 );
 ALTER TABLE Barcode_del ADD COLUMN IF NOT EXISTS ItemBarcode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS branch (
-  BranchCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `branch` (
+  BranchCode VARCHAR(50) NULL,
+  `BranchName` VARCHAR(200) NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `EmpCode` VARCHAR(100) NULL,
+  `EmpName` VARCHAR(200) NULL,
+  `PositionName` VARCHAR(200) NULL,
+  `ManagerNo` VARCHAR(100) NULL,
+  `EmpStatus` VARCHAR(10) NULL,
+  `addr2` VARCHAR(200) NULL,
+  `tel` VARCHAR(100) NULL,
+  `Addr1` VARCHAR(200) NULL,
+  `Fax` VARCHAR(100) NULL,
+  `Website` VARCHAR(100) NULL,
+  `TaxID` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `Person1` VARCHAR(100) NULL,
+  `Person2` VARCHAR(100) NULL,
+  `Person3` VARCHAR(100) NULL,
+  `Person4` VARCHAR(100) NULL,
+  `LinkMap` VARCHAR(100) NULL,
+  `TaxBranchID` VARCHAR(100) NULL
 );
 ALTER TABLE branch ADD COLUMN IF NOT EXISTS Addr2 VARCHAR(200) NULL;
 ALTER TABLE branch ADD COLUMN IF NOT EXISTS branchname VARCHAR(200) NULL;
@@ -623,29 +628,58 @@ ALTER TABLE branch ADD COLUMN IF NOT EXISTS taxbranchid VARCHAR(50) NULL;
 ALTER TABLE branch ADD COLUMN IF NOT EXISTS taxid VARCHAR(50) NULL;
 ALTER TABLE branch ADD COLUMN IF NOT EXISTS tel VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Category (
-  ClassCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Category` (
+  ClassCode VARCHAR(50) NULL,
+  `CategoryName` VARCHAR(200) NULL,
+  `CategoryCode` VARCHAR(100) NULL
 );
 ALTER TABLE Category ADD COLUMN IF NOT EXISTS CategoryCode VARCHAR(50) NULL;
 ALTER TABLE Category ADD COLUMN IF NOT EXISTS CategoryName VARCHAR(200) NULL;
 ALTER TABLE Category ADD COLUMN IF NOT EXISTS Target VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Category_del (
+CREATE TABLE IF NOT EXISTS `Category_del` (
   CategoryCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS Class (
-  ClassCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Class` (
+  ClassCode VARCHAR(50) NULL,
+  `ClassName` VARCHAR(200) NULL,
+  `Seq` SMALLINT NULL DEFAULT 0,
+  `GroupCode` VARCHAR(100) NULL
 );
 ALTER TABLE Class ADD COLUMN IF NOT EXISTS ClassName VARCHAR(200) NULL;
 ALTER TABLE Class ADD COLUMN IF NOT EXISTS Target VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Class_del (
+CREATE TABLE IF NOT EXISTS `Class_del` (
   ClassCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS combosetdetail (
-  CSetNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `combosetdetail` (
+  CSetNo VARCHAR(50) NULL,
+  `StepNo` SMALLINT NULL DEFAULT 0,
+  `BreakByQty` DOUBLE NULL DEFAULT 0,
+  `DiscBaht` DOUBLE NULL DEFAULT 0,
+  `FreeGroup` VARCHAR(100) NULL,
+  `FreeCode` VARCHAR(100) NULL,
+  `FreeQty` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode` VARCHAR(100) NULL,
+  `FreeUnitFactor` DOUBLE NULL DEFAULT 0,
+  `FreeGLAccount` VARCHAR(100) NULL,
+  `FreeCode2` VARCHAR(100) NULL,
+  `FreeQty2` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode2` VARCHAR(100) NULL,
+  `FreeUnitFactor2` DOUBLE NULL DEFAULT 0,
+  `FreeGLAccount2` VARCHAR(100) NULL,
+  `FreeCode3` VARCHAR(100) NULL,
+  `FreeQty3` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode3` VARCHAR(100) NULL,
+  `FreeUnitFactor3` DOUBLE NULL DEFAULT 0,
+  `FreeGLAccount3` VARCHAR(100) NULL,
+  `FreeCode4` VARCHAR(100) NULL,
+  `FreeQty4` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode4` VARCHAR(100) NULL,
+  `FreeUnitFactor4` DOUBLE NULL DEFAULT 0,
+  `FreeGLAccount4` VARCHAR(100) NULL
 );
 ALTER TABLE combosetdetail ADD COLUMN IF NOT EXISTS BreakByQty DOUBLE NULL;
 ALTER TABLE combosetdetail ADD COLUMN IF NOT EXISTS DiscBaht DOUBLE NULL;
@@ -672,24 +706,38 @@ ALTER TABLE combosetdetail ADD COLUMN IF NOT EXISTS FreeUnitFactor3 DOUBLE NULL;
 ALTER TABLE combosetdetail ADD COLUMN IF NOT EXISTS FreeUnitFactor4 DOUBLE NULL;
 ALTER TABLE combosetdetail ADD COLUMN IF NOT EXISTS StepNo INT NULL;
 
-CREATE TABLE IF NOT EXISTS combosetdetail_del (
+CREATE TABLE IF NOT EXISTS `combosetdetail_del` (
   CSetNo VARCHAR(50) NULL
 );
 ALTER TABLE combosetdetail_del ADD COLUMN IF NOT EXISTS StepNo INT NULL;
 
-CREATE TABLE IF NOT EXISTS combosetgroup (
-  GroupCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `combosetgroup` (
+  GroupCode VARCHAR(50) NULL,
+  `CSetNo` VARCHAR(100) NULL,
+  `QtyPerSet` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE combosetgroup ADD COLUMN IF NOT EXISTS CSetNo VARCHAR(50) NULL;
 ALTER TABLE combosetgroup ADD COLUMN IF NOT EXISTS QtyPerSet DOUBLE NULL;
 
-CREATE TABLE IF NOT EXISTS combosetgroup_del (
+CREATE TABLE IF NOT EXISTS `combosetgroup_del` (
   GroupCode VARCHAR(50) NULL
 );
 ALTER TABLE combosetgroup_del ADD COLUMN IF NOT EXISTS CSetNo VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS combosetheader (
-  CSetNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `combosetheader` (
+  CSetNo VARCHAR(50) NULL,
+  `CSetDesc` VARCHAR(200) NULL,
+  `Alway` SMALLINT NULL DEFAULT 0,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
+  `MaximumSet` VARCHAR(100) NULL,
+  `MultiGroup` SMALLINT NULL DEFAULT 0,
+  `Ordering` SMALLINT NULL DEFAULT 0,
+  `Approved` SMALLINT NULL DEFAULT 0,
+  `Note` TEXT NULL,
+  `CreatedDate` VARCHAR(30) NULL,
+  `ModifiedDate` VARCHAR(30) NULL,
+  `ApprovedDate` VARCHAR(30) NULL
 );
 ALTER TABLE combosetheader ADD COLUMN IF NOT EXISTS Alway VARCHAR(50) NULL;
 ALTER TABLE combosetheader ADD COLUMN IF NOT EXISTS Approved SMALLINT NOT NULL DEFAULT 0;
@@ -704,13 +752,10 @@ ALTER TABLE combosetheader ADD COLUMN IF NOT EXISTS Note VARCHAR(200) NULL;
 ALTER TABLE combosetheader ADD COLUMN IF NOT EXISTS Ordering VARCHAR(50) NULL;
 ALTER TABLE combosetheader ADD COLUMN IF NOT EXISTS StartDate VARCHAR(10) NULL;
 
-CREATE TABLE IF NOT EXISTS combosetheader_del (
+CREATE TABLE IF NOT EXISTS `combosetheader_del` (
   CSetNo VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS Customer (
-  DocNo VARCHAR(50) NULL
-);
 ALTER TABLE Customer ADD COLUMN IF NOT EXISTS Addr1 VARCHAR(200) NULL;
 ALTER TABLE Customer ADD COLUMN IF NOT EXISTS Addr2 VARCHAR(200) NULL;
 ALTER TABLE Customer ADD COLUMN IF NOT EXISTS AmphurCode VARCHAR(50) NULL;
@@ -735,8 +780,21 @@ ALTER TABLE Customer ADD COLUMN IF NOT EXISTS Term INT NULL;
 ALTER TABLE Customer ADD COLUMN IF NOT EXISTS ToCustomer SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE Customer ADD COLUMN IF NOT EXISTS Tumbol VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS customeraddress (
-  CustNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `customeraddress` (
+  CustNo VARCHAR(50) NULL,
+  `BranchName` VARCHAR(200) NULL,
+  `Addr1` VARCHAR(200) NULL,
+  `Addr2` VARCHAR(200) NULL,
+  `BranchNo` VARCHAR(100) NULL,
+  `Tumbol` VARCHAR(100) NULL,
+  `AmphurCode` VARCHAR(100) NULL,
+  `ProvCode` VARCHAR(100) NULL,
+  `Postcode` VARCHAR(100) NULL,
+  `Phone` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `Addr3` VARCHAR(200) NULL,
+  `longtitude` VARCHAR(100) NULL
 );
 ALTER TABLE customeraddress ADD COLUMN IF NOT EXISTS Addr1 VARCHAR(200) NULL;
 ALTER TABLE customeraddress ADD COLUMN IF NOT EXISTS Addr2 VARCHAR(200) NULL;
@@ -749,8 +807,31 @@ ALTER TABLE customeraddress ADD COLUMN IF NOT EXISTS Postcode VARCHAR(50) NULL;
 ALTER TABLE customeraddress ADD COLUMN IF NOT EXISTS ProvCode VARCHAR(50) NULL;
 ALTER TABLE customeraddress ADD COLUMN IF NOT EXISTS Tumbol VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS custonetime (
-  DocNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `custonetime` (
+  DocNo VARCHAR(50) NULL,
+  `SalesNo` VARCHAR(100) NULL,
+  `CustName` VARCHAR(200) NULL,
+  `Addr1` VARCHAR(200) NULL,
+  `Addr2` VARCHAR(200) NULL,
+  `Tumbol` VARCHAR(100) NULL,
+  `AmphurCode` VARCHAR(100) NULL,
+  `ProvCode` VARCHAR(100) NULL,
+  `Postcode` VARCHAR(100) NULL,
+  `ShopTypeCode` VARCHAR(100) NULL,
+  `Tel` VARCHAR(100) NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `NewOneTime` VARCHAR(8) NULL,
+  `TripGroupCode` VARCHAR(100) NULL,
+  `Export` SMALLINT NULL DEFAULT 0,
+  `last_modified` DATETIME NULL,
+  `TaxID` VARCHAR(100) NULL,
+  `TaxBranchID` VARCHAR(100) NULL,
+  `ToCustomer` VARCHAR(100) NULL,
+  `RefCustNo` VARCHAR(100) NULL,
+  `Data` VARCHAR(100) NULL
 );
 ALTER TABLE custonetime ADD COLUMN IF NOT EXISTS Addr1 VARCHAR(200) NULL;
 ALTER TABLE custonetime ADD COLUMN IF NOT EXISTS Addr2 VARCHAR(200) NULL;
@@ -767,7 +848,7 @@ ALTER TABLE custonetime ADD COLUMN IF NOT EXISTS SalesNo VARCHAR(50) NULL;
 ALTER TABLE custonetime ADD COLUMN IF NOT EXISTS ToCustomer SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE custonetime ADD COLUMN IF NOT EXISTS Tumbol VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS DailySalesReport (
+CREATE TABLE IF NOT EXISTS `DailySalesReport` (
   CustNo VARCHAR(50) NULL
 );
 ALTER TABLE DailySalesReport ADD COLUMN IF NOT EXISTS Amount DOUBLE NULL;
@@ -785,8 +866,18 @@ ALTER TABLE DailySalesReport ADD COLUMN IF NOT EXISTS NetAmount DOUBLE NULL;
 ALTER TABLE DailySalesReport ADD COLUMN IF NOT EXISTS SalesNo VARCHAR(50) NULL;
 ALTER TABLE DailySalesReport ADD COLUMN IF NOT EXISTS Vat VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS discseqdetail (
-  BreakAmt DOUBLE NULL
+CREATE TABLE IF NOT EXISTS `discseqdetail` (
+  BreakAmt DOUBLE NULL,
+  `DiscSeq` VARCHAR(100) NULL,
+  `Promotion` VARCHAR(100) NULL,
+  `Step` SMALLINT NULL DEFAULT 0,
+  `BreakQty` DOUBLE NULL DEFAULT 0,
+  `DiscAmt` DOUBLE NULL DEFAULT 0,
+  `DiscPer` DOUBLE NULL DEFAULT 0,
+  `FreeQty` DOUBLE NULL DEFAULT 0,
+  `FreeItemCode` VARCHAR(100) NULL,
+  `FreeUnitCode` VARCHAR(100) NULL,
+  `FreeUnitFactor` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE discseqdetail ADD COLUMN IF NOT EXISTS BreakQty DOUBLE NULL;
 ALTER TABLE discseqdetail ADD COLUMN IF NOT EXISTS DiscAmt DOUBLE NULL;
@@ -799,14 +890,22 @@ ALTER TABLE discseqdetail ADD COLUMN IF NOT EXISTS FreeUnitFactor DOUBLE NULL;
 ALTER TABLE discseqdetail ADD COLUMN IF NOT EXISTS Promotion VARCHAR(50) NULL;
 ALTER TABLE discseqdetail ADD COLUMN IF NOT EXISTS Step INT NULL;
 
-CREATE TABLE IF NOT EXISTS discseqdetail_del (
+CREATE TABLE IF NOT EXISTS `discseqdetail_del` (
   DiscSeq DOUBLE NULL
 );
 ALTER TABLE discseqdetail_del ADD COLUMN IF NOT EXISTS Promotion VARCHAR(50) NULL;
 ALTER TABLE discseqdetail_del ADD COLUMN IF NOT EXISTS Step INT NULL;
 
-CREATE TABLE IF NOT EXISTS discseqheader (
-  Approved SMALLINT NOT NULL DEFAULT 0
+CREATE TABLE IF NOT EXISTS `discseqheader` (
+  Approved SMALLINT NOT NULL DEFAULT 0,
+  `DiscSeq` VARCHAR(100) NULL,
+  `FreeItemCode` VARCHAR(100) NULL,
+  `PromoStartDate` VARCHAR(30) NULL,
+  `PromoEndDate` VARCHAR(30) NULL,
+  `IsPromotion` SMALLINT NULL DEFAULT 0,
+  `DiscType` VARCHAR(100) NULL,
+  `BreakBy` VARCHAR(100) NULL,
+  `DiscFor` VARCHAR(100) NULL
 );
 ALTER TABLE discseqheader ADD COLUMN IF NOT EXISTS BreakBy VARCHAR(50) NULL;
 ALTER TABLE discseqheader ADD COLUMN IF NOT EXISTS Description VARCHAR(200) NULL;
@@ -819,13 +918,10 @@ ALTER TABLE discseqheader ADD COLUMN IF NOT EXISTS Priority VARCHAR(50) NULL;
 ALTER TABLE discseqheader ADD COLUMN IF NOT EXISTS PromoEndDate VARCHAR(10) NULL;
 ALTER TABLE discseqheader ADD COLUMN IF NOT EXISTS PromoStartDate VARCHAR(10) NULL;
 
-CREATE TABLE IF NOT EXISTS discseqheader_del (
+CREATE TABLE IF NOT EXISTS `discseqheader_del` (
   DiscSeq DOUBLE NULL
 );
 
-CREATE TABLE IF NOT EXISTS Employee (
-  EmpCode VARCHAR(50) NULL
-);
 ALTER TABLE Employee ADD COLUMN IF NOT EXISTS Address1 VARCHAR(50) NULL;
 ALTER TABLE Employee ADD COLUMN IF NOT EXISTS Address2 VARCHAR(50) NULL;
 ALTER TABLE Employee ADD COLUMN IF NOT EXISTS AmphurCode VARCHAR(50) NULL;
@@ -845,19 +941,35 @@ ALTER TABLE Employee ADD COLUMN IF NOT EXISTS Postcode VARCHAR(50) NULL;
 ALTER TABLE Employee ADD COLUMN IF NOT EXISTS ProvCode VARCHAR(50) NULL;
 ALTER TABLE Employee ADD COLUMN IF NOT EXISTS Tumbol VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS GroupPrice (
-  PriceListNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `GroupPrice` (
+  PriceListNo VARCHAR(50) NULL,
+  `PriceListDesc` VARCHAR(200) NULL,
+  `Approved` SMALLINT NULL DEFAULT 0,
+  `PriceRequest` SMALLINT NULL DEFAULT 0,
+  `Alway` SMALLINT NULL DEFAULT 0,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS Approved SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS PriceListDesc VARCHAR(200) NULL;
 ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS PriceRequest DOUBLE NULL;
 
-CREATE TABLE IF NOT EXISTS GroupPrice_del (
+CREATE TABLE IF NOT EXISTS `GroupPrice_del` (
   PriceListNo VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS GroupPriceList (
-  ItemCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `GroupPriceList` (
+  ItemCode VARCHAR(50) NULL,
+  `PriceListNo` VARCHAR(100) NULL,
+  `UnitCode` VARCHAR(100) NULL,
+  `UnitFactor` DOUBLE NULL DEFAULT 0,
+  `UnitPrice` DOUBLE NULL DEFAULT 0,
+  `UnitVat` DOUBLE NULL DEFAULT 0,
+  `Price` DOUBLE NULL DEFAULT 0,
+  `DiscLevel1` VARCHAR(100) NULL,
+  `DiscLevel2` VARCHAR(100) NULL,
+  `DiscLevel3` VARCHAR(100) NULL,
+  `DiscBaht` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE GroupPriceList ADD COLUMN IF NOT EXISTS PriceListNo VARCHAR(50) NULL;
 ALTER TABLE GroupPriceList ADD COLUMN IF NOT EXISTS UnitCode VARCHAR(50) NULL;
@@ -865,15 +977,12 @@ ALTER TABLE GroupPriceList ADD COLUMN IF NOT EXISTS UnitFactor DOUBLE NULL;
 ALTER TABLE GroupPriceList ADD COLUMN IF NOT EXISTS UnitPrice DOUBLE NULL;
 ALTER TABLE GroupPriceList ADD COLUMN IF NOT EXISTS UnitVat VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS GroupPriceList_del (
+CREATE TABLE IF NOT EXISTS `GroupPriceList_del` (
   ItemCode VARCHAR(50) NULL
 );
 ALTER TABLE GroupPriceList_del ADD COLUMN IF NOT EXISTS PriceListNo VARCHAR(50) NULL;
 ALTER TABLE GroupPriceList_del ADD COLUMN IF NOT EXISTS UnitCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Item (
-  ItemCode VARCHAR(50) NULL
-);
 ALTER TABLE Item ADD COLUMN IF NOT EXISTS Approved SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE Item ADD COLUMN IF NOT EXISTS CategoryCode VARCHAR(50) NULL;
 ALTER TABLE Item ADD COLUMN IF NOT EXISTS ClassCode VARCHAR(50) NULL;
@@ -907,16 +1016,60 @@ ALTER TABLE Item ADD COLUMN IF NOT EXISTS UnitName VARCHAR(200) NULL;
 ALTER TABLE Item ADD COLUMN IF NOT EXISTS VatStatus SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE Item ADD COLUMN IF NOT EXISTS Weight DOUBLE NULL;
 
-CREATE TABLE IF NOT EXISTS Item_del (
+CREATE TABLE IF NOT EXISTS `Item_del` (
   ItemCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS MonthlyStkBal (
-  Period VARCHAR(10) NULL
-);
-
-CREATE TABLE IF NOT EXISTS orderheader (
-  DocNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `orderheader` (
+  DocNo VARCHAR(50) NULL,
+  `OrderNo` VARCHAR(100) NULL,
+  `CustNo` VARCHAR(100) NULL,
+  `BranchNo` VARCHAR(100) NULL,
+  `OrderDate` VARCHAR(30) NULL,
+  `OrderStatus` VARCHAR(10) NULL,
+  `DirectShip` SMALLINT NULL DEFAULT 0,
+  `SlipNo` VARCHAR(100) NULL,
+  `PriceRequest` SMALLINT NULL DEFAULT 0,
+  `last_modified` DATETIME NULL,
+  `SalesNo` VARCHAR(100) NULL,
+  `VanNo` VARCHAR(100) NULL,
+  `ShipDate` VARCHAR(30) NULL,
+  `ShipAddr` VARCHAR(100) NULL,
+  `Note` TEXT NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `TotalBeforeDisc` DOUBLE NULL DEFAULT 0,
+  `DiscPer` DOUBLE NULL DEFAULT 0,
+  `DiscPerAmt` DOUBLE NULL DEFAULT 0,
+  `DiscBaht` DOUBLE NULL DEFAULT 0,
+  `TotalCoupon` DOUBLE NULL DEFAULT 0,
+  `TotalUseDisc` DOUBLE NULL DEFAULT 0,
+  `CustDisc` DOUBLE NULL DEFAULT 0,
+  `ShopTypeDisc` DOUBLE NULL DEFAULT 0,
+  `TotalAfterDisc` DOUBLE NULL DEFAULT 0,
+  `NetTotal` DOUBLE NULL DEFAULT 0,
+  `VatTotal` DOUBLE NULL DEFAULT 0,
+  `OverCreditAmt` DOUBLE NULL DEFAULT 0,
+  `DocDate` VARCHAR(30) NULL,
+  `ordertype` VARCHAR(100) NULL,
+  `OrderTime` VARCHAR(8) NULL,
+  `DiscComboSet` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longtitude` VARCHAR(100) NULL,
+  `SatelliteTime` VARCHAR(8) NULL,
+  `AccountNo` VARCHAR(100) NULL,
+  `TransferAmt` DOUBLE NULL DEFAULT 0,
+  `PriceListNo` VARCHAR(100) NULL,
+  `document_modified` VARCHAR(30) NULL,
+  `Export` SMALLINT NULL DEFAULT 0,
+  `ExportedDate` VARCHAR(30) NULL,
+  `CreditLimit` DOUBLE NULL DEFAULT 0,
+  `PONo` VARCHAR(100) NULL,
+  `VatType` VARCHAR(100) NULL,
+  `VDate` VARCHAR(30) NULL,
+  `OverCredit` VARCHAR(100) NULL,
+  `CreditBalance` DOUBLE NULL DEFAULT 0,
+  `SumNetTotal` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE orderheader ADD COLUMN IF NOT EXISTS CustNo VARCHAR(50) NULL;
 ALTER TABLE orderheader ADD COLUMN IF NOT EXISTS DocDate VARCHAR(10) NULL;
@@ -928,8 +1081,21 @@ ALTER TABLE orderheader ADD COLUMN IF NOT EXISTS orderstatus VARCHAR(50) NULL;
 ALTER TABLE orderheader ADD COLUMN IF NOT EXISTS SalesNo VARCHAR(50) NULL;
 ALTER TABLE orderheader ADD COLUMN IF NOT EXISTS TransacType VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Outstanding (
-  CustNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Outstanding` (
+  CustNo VARCHAR(50) NULL,
+  `invdate` VARCHAR(30) NULL,
+  `invnumber` VARCHAR(100) NULL,
+  `Balance` DOUBLE NULL DEFAULT 0,
+  `PayTotal` DOUBLE NULL DEFAULT 0,
+  `Completely` SMALLINT NULL DEFAULT 0,
+  `last_modified` DATETIME NULL,
+  `billingno` VARCHAR(100) NULL,
+  `TransferAmt` DOUBLE NULL DEFAULT 0,
+  `CompanyID` VARCHAR(100) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `IsTemporary` SMALLINT NULL DEFAULT 0,
+  `BillingDate` VARCHAR(30) NULL,
+  `InvoiceNo` VARCHAR(100) NULL
 );
 ALTER TABLE Outstanding ADD COLUMN IF NOT EXISTS Balance DOUBLE NULL;
 ALTER TABLE Outstanding ADD COLUMN IF NOT EXISTS billingdate VARCHAR(10) NULL;
@@ -942,8 +1108,16 @@ ALTER TABLE Outstanding ADD COLUMN IF NOT EXISTS IsTemporary SMALLINT NOT NULL D
 ALTER TABLE Outstanding ADD COLUMN IF NOT EXISTS PayTotal DOUBLE NULL;
 ALTER TABLE Outstanding ADD COLUMN IF NOT EXISTS Term INT NULL;
 
-CREATE TABLE IF NOT EXISTS paymentdetail (
-  bankcode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `paymentdetail` (
+  bankcode VARCHAR(50) NULL,
+  `InvNo` VARCHAR(100) NULL,
+  `PaymentType` VARCHAR(100) NULL,
+  `CheqNo` VARCHAR(100) NULL,
+  `CheqDate` VARCHAR(30) NULL,
+  `PaymentAmt` DOUBLE NULL DEFAULT 0,
+  `PaymentNo` VARCHAR(100) NULL,
+  `PayInBank` VARCHAR(100) NULL,
+  `billingno` VARCHAR(100) NULL
 );
 ALTER TABLE paymentdetail ADD COLUMN IF NOT EXISTS cheqdate VARCHAR(10) NULL;
 ALTER TABLE paymentdetail ADD COLUMN IF NOT EXISTS cheqno VARCHAR(50) NULL;
@@ -953,8 +1127,31 @@ ALTER TABLE paymentdetail ADD COLUMN IF NOT EXISTS paymentamt DOUBLE NULL;
 ALTER TABLE paymentdetail ADD COLUMN IF NOT EXISTS paymentno VARCHAR(50) NULL;
 ALTER TABLE paymentdetail ADD COLUMN IF NOT EXISTS paymenttype VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS paymentheader (
-  CustNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `paymentheader` (
+  CustNo VARCHAR(50) NULL,
+  `PaymentNo` VARCHAR(100) NULL,
+  `PaymentDate` VARCHAR(30) NULL,
+  `SalesNo` VARCHAR(100) NULL,
+  `TotalCash` DOUBLE NULL DEFAULT 0,
+  `TotalCheq` DOUBLE NULL DEFAULT 0,
+  `TotalDraff` DOUBLE NULL DEFAULT 0,
+  `TotalTransfer` DOUBLE NULL DEFAULT 0,
+  `TotalDisc` DOUBLE NULL DEFAULT 0,
+  `Export` SMALLINT NULL DEFAULT 0,
+  `last_modified` DATETIME NULL,
+  `ExportedDate` VARCHAR(30) NULL,
+  `PaymentStatus` VARCHAR(10) NULL,
+  `TotalCoupon` DOUBLE NULL DEFAULT 0,
+  `TotalDiscNote` DOUBLE NULL DEFAULT 0,
+  `TotalOther` DOUBLE NULL DEFAULT 0,
+  `PaymentCode` VARCHAR(100) NULL,
+  `Note` TEXT NULL,
+  `Flag1` VARCHAR(100) NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `IsTemporary` SMALLINT NULL DEFAULT 0,
+  `UniversalDateTime` VARCHAR(30) NULL,
+  `TimeZone` VARCHAR(100) NULL
 );
 ALTER TABLE paymentheader ADD COLUMN IF NOT EXISTS Export SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE paymentheader ADD COLUMN IF NOT EXISTS ExportedDate DATETIME NULL;
@@ -969,8 +1166,14 @@ ALTER TABLE paymentheader ADD COLUMN IF NOT EXISTS totaldisc DOUBLE NULL;
 ALTER TABLE paymentheader ADD COLUMN IF NOT EXISTS totaldraff DOUBLE NULL;
 ALTER TABLE paymentheader ADD COLUMN IF NOT EXISTS totaltransfer DOUBLE NULL;
 
-CREATE TABLE IF NOT EXISTS person_master (
-  SalesNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `person_master` (
+  SalesNo VARCHAR(50) NULL,
+  `branchcode` VARCHAR(100) NULL,
+  `vcode` VARCHAR(100) NULL,
+  `position` VARCHAR(100) NULL,
+  `vanno` VARCHAR(100) NULL,
+  `name` VARCHAR(200) NULL,
+  `d` VARCHAR(100) NULL
 );
 ALTER TABLE person_master ADD COLUMN IF NOT EXISTS BranchCode VARCHAR(50) NULL;
 ALTER TABLE person_master ADD COLUMN IF NOT EXISTS Name VARCHAR(200) NULL;
@@ -978,8 +1181,11 @@ ALTER TABLE person_master ADD COLUMN IF NOT EXISTS Position VARCHAR(50) NULL;
 ALTER TABLE person_master ADD COLUMN IF NOT EXISTS VanNo VARCHAR(50) NULL;
 ALTER TABLE person_master ADD COLUMN IF NOT EXISTS VCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS person_work (
-  BranchCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `person_work` (
+  BranchCode VARCHAR(50) NULL,
+  `period` VARCHAR(30) NULL,
+  `vcode` VARCHAR(100) NULL,
+  `d` VARCHAR(100) NULL
 );
 ALTER TABLE person_work ADD COLUMN IF NOT EXISTS D01 VARCHAR(20) NULL;
 ALTER TABLE person_work ADD COLUMN IF NOT EXISTS D02 VARCHAR(20) NULL;
@@ -1015,14 +1221,19 @@ ALTER TABLE person_work ADD COLUMN IF NOT EXISTS D31 VARCHAR(20) NULL;
 ALTER TABLE person_work ADD COLUMN IF NOT EXISTS Period VARCHAR(10) NULL;
 ALTER TABLE person_work ADD COLUMN IF NOT EXISTS VCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS ProductGroupItem (
+CREATE TABLE IF NOT EXISTS `ProductGroupItem` (
   ItemCode VARCHAR(50) NULL
 );
 ALTER TABLE ProductGroupItem ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(50) NULL;
 ALTER TABLE ProductGroupItem ADD COLUMN IF NOT EXISTS Type VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromGroup (
-  GroupCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `PromGroup` (
+  GroupCode VARCHAR(50) NULL,
+  `GroupDesc` VARCHAR(200) NULL,
+  `MinimumSKU` SMALLINT NULL DEFAULT 0,
+  `BigUnit` SMALLINT NULL DEFAULT 0,
+  `EqualPackSize` SMALLINT NULL DEFAULT 0,
+  `AllItem` SMALLINT NULL DEFAULT 0
 );
 ALTER TABLE PromGroup ADD COLUMN IF NOT EXISTS AllItem VARCHAR(50) NULL;
 ALTER TABLE PromGroup ADD COLUMN IF NOT EXISTS BigUnit VARCHAR(50) NULL;
@@ -1030,23 +1241,48 @@ ALTER TABLE PromGroup ADD COLUMN IF NOT EXISTS EqualPackSize VARCHAR(50) NULL;
 ALTER TABLE PromGroup ADD COLUMN IF NOT EXISTS GroupDesc VARCHAR(200) NULL;
 ALTER TABLE PromGroup ADD COLUMN IF NOT EXISTS MinimumSKU VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromGroup_del (
+CREATE TABLE IF NOT EXISTS `PromGroup_del` (
   GroupCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS PromGroupItem (
-  ItemCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `PromGroupItem` (
+  ItemCode VARCHAR(50) NULL,
+  `GroupCode` VARCHAR(100) NULL,
+  `MinimumOrder` VARCHAR(100) NULL,
+  `PromGroupItem` VARCHAR(100) NULL,
+  `CustNo` VARCHAR(100) NULL
 );
 ALTER TABLE PromGroupItem ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(50) NULL;
 ALTER TABLE PromGroupItem ADD COLUMN IF NOT EXISTS MinimumOrder DOUBLE NULL;
 
-CREATE TABLE IF NOT EXISTS PromGroupItem_del (
+CREATE TABLE IF NOT EXISTS `PromGroupItem_del` (
   ItemCode VARCHAR(50) NULL
 );
 ALTER TABLE PromGroupItem_del ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromHeader (
-  PromNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `PromHeader` (
+  PromNo VARCHAR(50) NULL,
+  `PromType` VARCHAR(100) NULL,
+  `PromDesc` VARCHAR(200) NULL,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL,
+  `Alway` SMALLINT NULL DEFAULT 0,
+  `Priority` SMALLINT NULL DEFAULT 0,
+  `Note` TEXT NULL,
+  `Approved` SMALLINT NULL DEFAULT 0,
+  `CreatedDate` VARCHAR(30) NULL,
+  `BudgetCode` VARCHAR(100) NULL,
+  `AccountCode` VARCHAR(100) NULL,
+  `SubAccountCode` VARCHAR(100) NULL,
+  `CostCenterCode` VARCHAR(100) NULL,
+  `UseAlway` VARCHAR(100) NULL,
+  `UseStartDate` VARCHAR(30) NULL,
+  `UseEndDate` VARCHAR(30) NULL,
+  `Ordering` SMALLINT NULL DEFAULT 0,
+  `TargetQty` DOUBLE NULL DEFAULT 0,
+  `TargetAmt` DOUBLE NULL DEFAULT 0,
+  `ActualQty` DOUBLE NULL DEFAULT 0,
+  `ActualAmt` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE PromHeader ADD COLUMN IF NOT EXISTS AccountCode VARCHAR(50) NULL;
 ALTER TABLE PromHeader ADD COLUMN IF NOT EXISTS ActualAmt DOUBLE NULL;
@@ -1072,13 +1308,23 @@ ALTER TABLE PromHeader ADD COLUMN IF NOT EXISTS UseAlway VARCHAR(50) NULL;
 ALTER TABLE PromHeader ADD COLUMN IF NOT EXISTS UseEndDate VARCHAR(10) NULL;
 ALTER TABLE PromHeader ADD COLUMN IF NOT EXISTS UseStartDate VARCHAR(10) NULL;
 
-CREATE TABLE IF NOT EXISTS PromHeader_del (
+CREATE TABLE IF NOT EXISTS `PromHeader_del` (
   PromNo VARCHAR(50) NULL
 );
 ALTER TABLE PromHeader_del ADD COLUMN IF NOT EXISTS PromType VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromItem (
-  PromNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `PromItem` (
+  PromNo VARCHAR(50) NULL,
+  `PromType` VARCHAR(100) NULL,
+  `PromCode` VARCHAR(100) NULL,
+  `BreakBy` VARCHAR(100) NULL,
+  `DiscFor` VARCHAR(100) NULL,
+  `PerPC` SMALLINT NULL DEFAULT 0,
+  `CustNo` VARCHAR(100) NULL,
+  `ItemCode` VARCHAR(100) NULL,
+  `GroupCode` VARCHAR(100) NULL,
+  `DocDate` VARCHAR(30) NULL,
+  `TransacType` VARCHAR(100) NULL
 );
 ALTER TABLE PromItem ADD COLUMN IF NOT EXISTS BreakBy VARCHAR(50) NULL;
 ALTER TABLE PromItem ADD COLUMN IF NOT EXISTS DiscFor DOUBLE NULL;
@@ -1086,14 +1332,51 @@ ALTER TABLE PromItem ADD COLUMN IF NOT EXISTS PerPC VARCHAR(50) NULL;
 ALTER TABLE PromItem ADD COLUMN IF NOT EXISTS PromCode VARCHAR(50) NULL;
 ALTER TABLE PromItem ADD COLUMN IF NOT EXISTS PromType VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromItem_del (
+CREATE TABLE IF NOT EXISTS `PromItem_del` (
   PromNo VARCHAR(50) NULL
 );
 ALTER TABLE PromItem_del ADD COLUMN IF NOT EXISTS PromCode VARCHAR(50) NULL;
 ALTER TABLE PromItem_del ADD COLUMN IF NOT EXISTS PromType VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS PromStep (
-  PromNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `PromStep` (
+  PromNo VARCHAR(50) NULL,
+  `FreeItemCode1` VARCHAR(100) NULL,
+  `PromType` VARCHAR(100) NULL,
+  `PromCode` VARCHAR(100) NULL,
+  `Step` SMALLINT NULL DEFAULT 0,
+  `BreakQty` DOUBLE NULL DEFAULT 0,
+  `BreakUnitCode` VARCHAR(100) NULL,
+  `BreakUnitFactor` DOUBLE NULL DEFAULT 0,
+  `BreakAmt` DOUBLE NULL DEFAULT 0,
+  `DiscPerLevel1` DOUBLE NULL DEFAULT 0,
+  `DiscPerLevel2` DOUBLE NULL DEFAULT 0,
+  `DiscPerLevel3` DOUBLE NULL DEFAULT 0,
+  `DiscBaht` DOUBLE NULL DEFAULT 0,
+  `FreeQty1` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode1` VARCHAR(100) NULL,
+  `FreeUnitFactor1` DOUBLE NULL DEFAULT 0,
+  `FreeItemCode2` VARCHAR(100) NULL,
+  `FreeQty2` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode2` VARCHAR(100) NULL,
+  `FreeUnitFactor2` DOUBLE NULL DEFAULT 0,
+  `FreeItemCode3` VARCHAR(100) NULL,
+  `FreeQty3` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode3` VARCHAR(100) NULL,
+  `FreeUnitFactor3` DOUBLE NULL DEFAULT 0,
+  `FreeItemCode4` VARCHAR(100) NULL,
+  `FreeQty4` DOUBLE NULL DEFAULT 0,
+  `FreeUnitCode4` VARCHAR(100) NULL,
+  `FreeUnitFactor4` DOUBLE NULL DEFAULT 0,
+  `Point` DOUBLE NULL DEFAULT 0,
+  `GLAccount1` VARCHAR(100) NULL,
+  `GLAccount2` VARCHAR(100) NULL,
+  `GLAccount3` VARCHAR(100) NULL,
+  `GLAccount4` VARCHAR(100) NULL,
+  `FreeGroup` VARCHAR(100) NULL,
+  `Free4Item` VARCHAR(100) NULL,
+  `Alway` SMALLINT NULL DEFAULT 0,
+  `StartDate` VARCHAR(30) NULL,
+  `EndDate` VARCHAR(30) NULL
 );
 ALTER TABLE PromStep ADD COLUMN IF NOT EXISTS BreakAmt DOUBLE NULL;
 ALTER TABLE PromStep ADD COLUMN IF NOT EXISTS BreakQty DOUBLE NULL;
@@ -1129,30 +1412,102 @@ ALTER TABLE PromStep ADD COLUMN IF NOT EXISTS PromCode VARCHAR(50) NULL;
 ALTER TABLE PromStep ADD COLUMN IF NOT EXISTS PromType VARCHAR(50) NULL;
 ALTER TABLE PromStep ADD COLUMN IF NOT EXISTS Step INT NULL;
 
-CREATE TABLE IF NOT EXISTS PromStep_del (
+CREATE TABLE IF NOT EXISTS `PromStep_del` (
   PromNo VARCHAR(50) NULL
 );
 ALTER TABLE PromStep_del ADD COLUMN IF NOT EXISTS PromCode VARCHAR(50) NULL;
 ALTER TABLE PromStep_del ADD COLUMN IF NOT EXISTS PromType VARCHAR(50) NULL;
 ALTER TABLE PromStep_del ADD COLUMN IF NOT EXISTS Step INT NULL;
 
-CREATE TABLE IF NOT EXISTS Province (
-  ProvCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Province` (
+  ProvCode VARCHAR(50) NULL,
+  `ProvDesc` VARCHAR(200) NULL,
+  `AreaCode` VARCHAR(100) NULL,
+  `Seq` SMALLINT NULL DEFAULT 0
 );
 ALTER TABLE Province ADD COLUMN IF NOT EXISTS AreaCode VARCHAR(50) NULL;
 ALTER TABLE Province ADD COLUMN IF NOT EXISTS ProvDesc VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS Province_del (
+CREATE TABLE IF NOT EXISTS `Province_del` (
   ProvCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS RefundType (
-  RTypeCode VARCHAR(50) NULL
-);
 ALTER TABLE RefundType ADD COLUMN IF NOT EXISTS RTypeDesc VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS Sales (
-  SalesNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Sales` (
+  SalesNo VARCHAR(50) NULL,
+  `GroupCode` VARCHAR(100) NULL,
+  `SalesName` VARCHAR(200) NULL,
+  `VanNo` VARCHAR(100) NULL,
+  `PaymentCode` VARCHAR(100) NULL,
+  `OrderFormat` VARCHAR(100) NULL,
+  `OrderNo` VARCHAR(100) NULL,
+  `RefundFormat` VARCHAR(100) NULL,
+  `RefundNo` VARCHAR(100) NULL,
+  `ReqFormat` VARCHAR(100) NULL,
+  `ReqNo` VARCHAR(100) NULL,
+  `CountFormat` VARCHAR(100) NULL,
+  `CountNo` VARCHAR(100) NULL,
+  `RewardFormat` VARCHAR(100) NULL,
+  `RewardNo` VARCHAR(100) NULL,
+  `PaymentFormat` VARCHAR(100) NULL,
+  `PaymentNo` VARCHAR(100) NULL,
+  `POrderFormat` VARCHAR(100) NULL,
+  `POrderNo` VARCHAR(100) NULL,
+  `BuyBottleFormat` VARCHAR(100) NULL,
+  `BuyBottleNo` VARCHAR(100) NULL,
+  `CaseInsuranceFormat` VARCHAR(100) NULL,
+  `CaseInsuranceNo` VARCHAR(100) NULL,
+  `CaseRefundFormat` VARCHAR(100) NULL,
+  `CaseRefundNo` VARCHAR(100) NULL,
+  `TempInvFormat` VARCHAR(100) NULL,
+  `TempInvNo` VARCHAR(100) NULL,
+  `TransferFormat` VARCHAR(100) NULL,
+  `TransferNo` VARCHAR(100) NULL,
+  `InvoiceTBFormat` VARCHAR(100) NULL,
+  `InvoiceTBNo` VARCHAR(100) NULL,
+  `InvCRTBFormat` VARCHAR(100) NULL,
+  `InvCRTBNo` VARCHAR(100) NULL,
+  `ReturnTBFormat` VARCHAR(100) NULL,
+  `ReturnTBNo` VARCHAR(100) NULL,
+  `ExchangeFormat` VARCHAR(100) NULL,
+  `ExchangeNo` VARCHAR(100) NULL,
+  `CustStockFormat` VARCHAR(100) NULL,
+  `CustStockNo` VARCHAR(100) NULL,
+  `SurveyFormat` VARCHAR(100) NULL,
+  `SurveyNo` VARCHAR(100) NULL,
+  `Passwd` VARCHAR(100) NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `SupNo` VARCHAR(100) NULL,
+  `WhsCode` VARCHAR(100) NULL,
+  `OrderType` VARCHAR(100) NULL,
+  `ItemDisc` DOUBLE NULL DEFAULT 0,
+  `GroupDisc` DOUBLE NULL DEFAULT 0,
+  `CustDisc` DOUBLE NULL DEFAULT 0,
+  `ShopTypeDisc` DOUBLE NULL DEFAULT 0,
+  `UseGPS` VARCHAR(100) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `PaymentTBFormat` VARCHAR(100) NULL,
+  `PaymentTBNo` VARCHAR(100) NULL,
+  `CustBillingFormat` VARCHAR(100) NULL,
+  `CustBillingNo` VARCHAR(100) NULL,
+  `CustBillingTBFormat` VARCHAR(100) NULL,
+  `CustBillingTBNo` VARCHAR(100) NULL,
+  `SalesInvoiceFormat` VARCHAR(100) NULL,
+  `SalesInvoiceNo` VARCHAR(100) NULL,
+  `PriceRequest` SMALLINT NULL DEFAULT 0,
+  `Active` SMALLINT NULL DEFAULT 0,
+  `GPSAutoApproved` VARCHAR(100) NULL,
+  `PrefixCode` VARCHAR(100) NULL,
+  `Volume` DOUBLE NULL DEFAULT 0,
+  `Exported` VARCHAR(100) NULL,
+  `ExportedDate` VARCHAR(30) NULL,
+  `ItemCode` VARCHAR(100) NULL,
+  `Approved` SMALLINT NULL DEFAULT 0,
+  `IsCancel` SMALLINT NULL DEFAULT 0,
+  `PositionLevel` SMALLINT NULL DEFAULT 0,
+  `EmpCode` VARCHAR(100) NULL,
+  `CountDate` VARCHAR(30) NULL
 );
 ALTER TABLE Sales ADD COLUMN IF NOT EXISTS Active SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE Sales ADD COLUMN IF NOT EXISTS BranchCode VARCHAR(50) NULL;
@@ -1161,8 +1516,29 @@ ALTER TABLE Sales ADD COLUMN IF NOT EXISTS SalesName VARCHAR(200) NULL;
 ALTER TABLE Sales ADD COLUMN IF NOT EXISTS supno VARCHAR(50) NULL;
 ALTER TABLE Sales ADD COLUMN IF NOT EXISTS VanNo VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS salesplan (
-  DocNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `salesplan` (
+  DocNo VARCHAR(50) NULL,
+  `CustNo` VARCHAR(100) NULL,
+  `SalesNo` VARCHAR(100) NULL,
+  `VisitDate` VARCHAR(30) NULL,
+  `Visit` SMALLINT NULL DEFAULT 0,
+  `VisitReason1` VARCHAR(100) NULL,
+  `PlanDate` VARCHAR(30) NULL,
+  `VisitReason2` VARCHAR(100) NULL,
+  `VisitReason3` VARCHAR(100) NULL,
+  `VisitReason4` VARCHAR(100) NULL,
+  `VisitReason5` VARCHAR(100) NULL,
+  `VisitReason6` VARCHAR(100) NULL,
+  `VisitReason7` VARCHAR(100) NULL,
+  `VisitReason8` VARCHAR(100) NULL,
+  `VisitReason9` VARCHAR(100) NULL,
+  `VisitReason10` VARCHAR(100) NULL,
+  `ReasonCode` VARCHAR(100) NULL,
+  `ReasonDesc` VARCHAR(200) NULL,
+  `last_modified` DATETIME NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `CustOneTime_DocNo` VARCHAR(100) NULL
 );
 ALTER TABLE salesplan ADD COLUMN IF NOT EXISTS BranchCode VARCHAR(50) NULL;
 ALTER TABLE salesplan ADD COLUMN IF NOT EXISTS CustNo VARCHAR(50) NULL;
@@ -1176,8 +1552,32 @@ ALTER TABLE salesplan ADD COLUMN IF NOT EXISTS TransacType VARCHAR(50) NULL;
 ALTER TABLE salesplan ADD COLUMN IF NOT EXISTS VisitDate VARCHAR(10) NULL;
 ALTER TABLE salesplan ADD COLUMN IF NOT EXISTS visittime VARCHAR(8) NULL;
 
-CREATE TABLE IF NOT EXISTS ShopType (
-  ShopTypeCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `ShopType` (
+  ShopTypeCode VARCHAR(50) NULL,
+  `GroupCode` VARCHAR(100) NULL,
+  `status` SMALLINT NULL DEFAULT 0,
+  `CustNo` VARCHAR(100) NULL,
+  `ShopTypeName` VARCHAR(200) NULL,
+  `DiscSeq` VARCHAR(100) NULL,
+  `DiscPromByItem1` VARCHAR(100) NULL,
+  `DiscPromByItem2` VARCHAR(100) NULL,
+  `DiscPromByItem3` VARCHAR(100) NULL,
+  `DiscPromByGroup1` VARCHAR(100) NULL,
+  `DiscPromByGroup2` VARCHAR(100) NULL,
+  `DiscPromByGroup3` VARCHAR(100) NULL,
+  `FreeItemPromByItem1` VARCHAR(100) NULL,
+  `FreeItemPromByItem2` VARCHAR(100) NULL,
+  `FreeItemPromByItem3` VARCHAR(100) NULL,
+  `FreeItemPromByGroup1` VARCHAR(100) NULL,
+  `FreeItemPromByGroup2` VARCHAR(100) NULL,
+  `FreeItemPromByGroup3` VARCHAR(100) NULL,
+  `DirectShipPromByItem1` VARCHAR(100) NULL,
+  `DirectShipPromByItem2` VARCHAR(100) NULL,
+  `DirectShipPromByItem3` VARCHAR(100) NULL,
+  `DirectShipPromByGroup1` VARCHAR(100) NULL,
+  `DirectShipPromByGroup2` VARCHAR(100) NULL,
+  `DirectShipPromByGroup3` VARCHAR(100) NULL,
+  `Seq` SMALLINT NULL DEFAULT 0
 );
 ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS DirectShipPromByGroup1 VARCHAR(50) NULL;
 ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS DirectShipPromByGroup2 VARCHAR(50) NULL;
@@ -1200,23 +1600,17 @@ ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS FreeItemPromByItem2 VARCHAR(50) NU
 ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS FreeItemPromByItem3 VARCHAR(50) NULL;
 ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS ShopTypeName VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS ShopType_del (
+CREATE TABLE IF NOT EXISTS `ShopType_del` (
   ShopTypeCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS SP_DBName (
+CREATE TABLE IF NOT EXISTS `SP_DBName` (
   DBNo INT NULL
 );
 ALTER TABLE SP_DBName ADD COLUMN IF NOT EXISTS DBName VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS SysConf (
-  TaxRate DOUBLE NULL
-);
 ALTER TABLE SysConf ADD COLUMN IF NOT EXISTS VatType VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Transac_Detail (
-  DocNo VARCHAR(50) NULL
-);
 ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS Amount DOUBLE NULL;
 ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS AvgCustDisc DOUBLE NULL;
 ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS AvgDiscBaht DOUBLE NULL;
@@ -1265,9 +1659,6 @@ ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS UnitFactor DOUBLE NULL;
 ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS VatAmount DOUBLE NULL;
 ALTER TABLE Transac_Detail ADD COLUMN IF NOT EXISTS WhsCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Transac_Header (
-  DocNo VARCHAR(50) NULL
-);
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Approved SMALLINT NOT NULL DEFAULT 0;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS ApprovedDate VARCHAR(10) NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS BranchCode VARCHAR(50) NULL;
@@ -1330,22 +1721,66 @@ ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS VatTotal DOUBLE NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS VatType VARCHAR(50) NULL;
 ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS VisitDate VARCHAR(10) NULL;
 
-CREATE TABLE IF NOT EXISTS transport (
-  code VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `transport` (
+  code VARCHAR(50) NULL,
+  `description` TEXT NULL,
+  `type` VARCHAR(100) NULL,
+  `addr1` VARCHAR(200) NULL,
+  `addr2` VARCHAR(200) NULL,
+  `contact1` VARCHAR(100) NULL,
+  `contact2` VARCHAR(100) NULL,
+  `tel` VARCHAR(100) NULL,
+  `taxid` VARCHAR(100) NULL,
+  `taxbranchid` VARCHAR(100) NULL
 );
 ALTER TABLE transport ADD COLUMN IF NOT EXISTS Description VARCHAR(200) NULL;
 ALTER TABLE transport ADD COLUMN IF NOT EXISTS Type VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS transportdetail (
-  DocNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `transportdetail` (
+  DocNo VARCHAR(50) NULL,
+  `refdocno` VARCHAR(100) NULL,
+  `shipdate` VARCHAR(30) NULL,
+  `shiptime` VARCHAR(8) NULL,
+  `note` TEXT NULL,
+  `transactype2` VARCHAR(100) NULL,
+  `isfree` SMALLINT NULL DEFAULT 0,
+  `itemcode` VARCHAR(100) NULL,
+  `itemdesc` TEXT NULL,
+  `unitname` VARCHAR(200) NULL
 );
 ALTER TABLE transportdetail ADD COLUMN IF NOT EXISTS Note VARCHAR(200) NULL;
 ALTER TABLE transportdetail ADD COLUMN IF NOT EXISTS refdocno VARCHAR(50) NULL;
 ALTER TABLE transportdetail ADD COLUMN IF NOT EXISTS ShipDate VARCHAR(10) NULL;
 ALTER TABLE transportdetail ADD COLUMN IF NOT EXISTS shiptime VARCHAR(8) NULL;
 
-CREATE TABLE IF NOT EXISTS transportheader (
-  DocNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `transportheader` (
+  DocNo VARCHAR(50) NULL,
+  `transportcode` VARCHAR(100) NULL,
+  `docdate` VARCHAR(30) NULL,
+  `doctime` VARCHAR(8) NULL,
+  `docstatus` VARCHAR(10) NULL,
+  `cartype1` VARCHAR(100) NULL,
+  `qty1` DOUBLE NULL DEFAULT 0,
+  `price1` DOUBLE NULL DEFAULT 0,
+  `amount1` DOUBLE NULL DEFAULT 0,
+  `cartype2` VARCHAR(100) NULL,
+  `qty2` DOUBLE NULL DEFAULT 0,
+  `price2` DOUBLE NULL DEFAULT 0,
+  `amount2` DOUBLE NULL DEFAULT 0,
+  `cartype3` VARCHAR(100) NULL,
+  `qty3` DOUBLE NULL DEFAULT 0,
+  `price3` DOUBLE NULL DEFAULT 0,
+  `amount3` DOUBLE NULL DEFAULT 0,
+  `driver` VARCHAR(100) NULL,
+  `porter` VARCHAR(100) NULL,
+  `factorycode` VARCHAR(100) NULL,
+  `pickupdate` VARCHAR(30) NULL,
+  `pickuptime` VARCHAR(8) NULL,
+  `note` TEXT NULL,
+  `finishdate` VARCHAR(30) NULL,
+  `finishtime` VARCHAR(8) NULL,
+  `companyid` VARCHAR(100) NULL,
+  `branchcode` VARCHAR(100) NULL
 );
 ALTER TABLE transportheader ADD COLUMN IF NOT EXISTS cartype1 VARCHAR(50) NULL;
 ALTER TABLE transportheader ADD COLUMN IF NOT EXISTS cartype2 VARCHAR(50) NULL;
@@ -1357,29 +1792,47 @@ ALTER TABLE transportheader ADD COLUMN IF NOT EXISTS pickupdate VARCHAR(10) NULL
 ALTER TABLE transportheader ADD COLUMN IF NOT EXISTS pickuptime VARCHAR(8) NULL;
 ALTER TABLE transportheader ADD COLUMN IF NOT EXISTS transportcode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Tripgroup (
-  GroupCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Tripgroup` (
+  GroupCode VARCHAR(50) NULL,
+  `ShopTypeCode` VARCHAR(100) NULL,
+  `status` SMALLINT NULL DEFAULT 0,
+  `CustNo` VARCHAR(100) NULL,
+  `GroupName` VARCHAR(200) NULL,
+  `BranchCode` VARCHAR(100) NULL,
+  `Seq` SMALLINT NULL DEFAULT 0
 );
 ALTER TABLE Tripgroup ADD COLUMN IF NOT EXISTS BranchCode VARCHAR(50) NULL;
 ALTER TABLE Tripgroup ADD COLUMN IF NOT EXISTS GroupName VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS TripSchedule (
-  SalesNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `TripSchedule` (
+  SalesNo VARCHAR(50) NULL,
+  `GroupCode` VARCHAR(100) NULL,
+  `VisitDate` VARCHAR(30) NULL,
+  `custno` VARCHAR(100) NULL,
+  `last_modified` DATETIME NULL,
+  `TripSchedule` VARCHAR(100) NULL
 );
 ALTER TABLE TripSchedule ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(50) NULL;
 ALTER TABLE TripSchedule ADD COLUMN IF NOT EXISTS VisitDate VARCHAR(10) NULL;
 
-CREATE TABLE IF NOT EXISTS Unit (
-  UnitCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Unit` (
+  UnitCode VARCHAR(50) NULL,
+  `UnitName` VARCHAR(200) NULL
 );
 ALTER TABLE Unit ADD COLUMN IF NOT EXISTS UnitName VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS Unit_del (
+CREATE TABLE IF NOT EXISTS `Unit_del` (
   UnitCode VARCHAR(50) NULL
 );
 
-CREATE TABLE IF NOT EXISTS UnitOfItem (
-  ItemCode VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `UnitOfItem` (
+  ItemCode VARCHAR(50) NULL,
+  `UnitPrice` DOUBLE NULL DEFAULT 0,
+  `UnitCode` VARCHAR(100) NULL,
+  `UnitStatus` VARCHAR(10) NULL,
+  `Barcode` VARCHAR(100) NULL,
+  `UnitFactor` DOUBLE NULL DEFAULT 0,
+  `UnitCost` DOUBLE NULL DEFAULT 0
 );
 ALTER TABLE UnitOfItem ADD COLUMN IF NOT EXISTS Barcode VARCHAR(50) NULL;
 ALTER TABLE UnitOfItem ADD COLUMN IF NOT EXISTS UnitCode VARCHAR(50) NULL;
@@ -1388,18 +1841,69 @@ ALTER TABLE UnitOfItem ADD COLUMN IF NOT EXISTS UnitFactor DOUBLE NULL;
 ALTER TABLE UnitOfItem ADD COLUMN IF NOT EXISTS UnitPrice DOUBLE NULL;
 ALTER TABLE UnitOfItem ADD COLUMN IF NOT EXISTS UnitStatus SMALLINT NOT NULL DEFAULT 0;
 
-CREATE TABLE IF NOT EXISTS UnitOfItem_del (
+CREATE TABLE IF NOT EXISTS `UnitOfItem_del` (
   ItemCode VARCHAR(50) NULL
 );
 ALTER TABLE UnitOfItem_del ADD COLUMN IF NOT EXISTS UnitCode VARCHAR(50) NULL;
 
-CREATE TABLE IF NOT EXISTS Van (
-  VanNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `Van` (
+  VanNo VARCHAR(50) NULL,
+  `IsWarehouse` SMALLINT NULL DEFAULT 0,
+  `WHCode` VARCHAR(100) NULL,
+  `VanDesc` VARCHAR(200) NULL,
+  `Volume` DOUBLE NULL DEFAULT 0,
+  `OnhandQty` DOUBLE NULL DEFAULT 0,
+  `DamageQty` DOUBLE NULL DEFAULT 0,
+  `ItemCode` VARCHAR(100) NULL,
+  `ItemDesc` TEXT NULL,
+  `CarLicense` VARCHAR(100) NULL,
+  `CompanyID` VARCHAR(100) NULL,
+  `branchCode` VARCHAR(100) NULL,
+  `vandd` VARCHAR(100) NULL,
+  `PrefixCode` VARCHAR(100) NULL,
+  `IsUpdateStock` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `Contact1` VARCHAR(100) NULL,
+  `Position1` VARCHAR(100) NULL,
+  `Tel1` VARCHAR(100) NULL,
+  `Email1` VARCHAR(100) NULL,
+  `Contact2` VARCHAR(100) NULL,
+  `Position2` VARCHAR(100) NULL,
+  `Tel2` VARCHAR(100) NULL,
+  `Email2` VARCHAR(100) NULL,
+  `Contact3` VARCHAR(100) NULL,
+  `Position3` VARCHAR(100) NULL,
+  `Tel3` VARCHAR(100) NULL,
+  `Email3` VARCHAR(100) NULL,
+  `Contact4` VARCHAR(100) NULL,
+  `Position4` VARCHAR(100) NULL,
+  `Tel4` VARCHAR(100) NULL,
+  `Email4` VARCHAR(100) NULL
 );
 ALTER TABLE Van ADD COLUMN IF NOT EXISTS VanDesc VARCHAR(200) NULL;
 
-CREATE TABLE IF NOT EXISTS workingtime (
-  SalesNo VARCHAR(50) NULL
+CREATE TABLE IF NOT EXISTS `workingtime` (
+  SalesNo VARCHAR(50) NULL,
+  `WorkDate` VARCHAR(30) NULL,
+  `TimeIn` VARCHAR(100) NULL,
+  `TimeOut` VARCHAR(100) NULL,
+  `CustNo` VARCHAR(100) NULL,
+  `Task1` VARCHAR(100) NULL,
+  `Task2` VARCHAR(100) NULL,
+  `Task3` VARCHAR(100) NULL,
+  `Task4` VARCHAR(100) NULL,
+  `Task5` VARCHAR(100) NULL,
+  `Task6` VARCHAR(100) NULL,
+  `Task7` VARCHAR(100) NULL,
+  `Task8` VARCHAR(100) NULL,
+  `Task9` VARCHAR(100) NULL,
+  `Task10` VARCHAR(100) NULL,
+  `Task11` VARCHAR(100) NULL,
+  `IsVerify` VARCHAR(100) NULL,
+  `Longitude` VARCHAR(100) NULL,
+  `Latitude` VARCHAR(100) NULL,
+  `last_modified` DATETIME NULL
 );
 ALTER TABLE workingtime ADD COLUMN IF NOT EXISTS workdate VARCHAR(10) NULL;
 
@@ -1467,13 +1971,6 @@ CREATE TABLE IF NOT EXISTS `Activity` (
   `ActDesc` VARCHAR(200) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `Amphur` (
-  `AmphurDesc` VARCHAR(200) NULL,
-  `AmphurCode` VARCHAR(100) NULL,
-  `ProvCode` VARCHAR(100) NULL,
-  `Seq` SMALLINT NULL DEFAULT 0
-);
-
 CREATE TABLE IF NOT EXISTS `ARDetail` (
   `DocNo` VARCHAR(100) NULL,
   `TransacType` VARCHAR(100) NULL,
@@ -1492,13 +1989,6 @@ CREATE TABLE IF NOT EXISTS `ARDetail` (
   `AvgShopTypeDisc` DOUBLE NULL DEFAULT 0,
   `NetAmount` DOUBLE NULL DEFAULT 0,
   `VatAmount` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `area` (
-  `AreaCode` VARCHAR(100) NULL,
-  `AreaDesc` VARCHAR(200) NULL,
-  `RegionCode` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `ARHeader` (
@@ -1556,11 +2046,6 @@ CREATE TABLE IF NOT EXISTS `BankBranch` (
   `BranchName` VARCHAR(200) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `Barcode` (
-  `ItemBarcode` VARCHAR(100) NULL,
-  `ItemCode` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `BottleDetail` (
   `DocNo` VARCHAR(100) NULL,
   `Seq` SMALLINT NULL DEFAULT 0,
@@ -1581,32 +2066,6 @@ CREATE TABLE IF NOT EXISTS `BottleHeader` (
   `DocStatus` VARCHAR(10) NULL,
   `last_modified` DATETIME NULL,
   `EndPeriod` SMALLINT NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `Branch` (
-  `BranchName` VARCHAR(200) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `EmpCode` VARCHAR(100) NULL,
-  `EmpName` VARCHAR(200) NULL,
-  `PositionName` VARCHAR(200) NULL,
-  `ManagerNo` VARCHAR(100) NULL,
-  `EmpStatus` VARCHAR(10) NULL,
-  `GroupName` VARCHAR(200) NULL,
-  `addr2` VARCHAR(200) NULL,
-  `tel` VARCHAR(100) NULL,
-  `Addr1` VARCHAR(200) NULL,
-  `Fax` VARCHAR(100) NULL,
-  `Website` VARCHAR(100) NULL,
-  `TaxID` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `Person1` VARCHAR(100) NULL,
-  `Person2` VARCHAR(100) NULL,
-  `Person3` VARCHAR(100) NULL,
-  `Person4` VARCHAR(100) NULL,
-  `LinkMap` VARCHAR(100) NULL,
-  `TaxBranchID` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Brand` (
@@ -1681,69 +2140,6 @@ CREATE TABLE IF NOT EXISTS `CashDisc` (
   `CreditTerm` SMALLINT NULL DEFAULT 0
 );
 
-CREATE TABLE IF NOT EXISTS `Category` (
-  `CategoryName` VARCHAR(200) NULL,
-  `CategoryCode` VARCHAR(100) NULL,
-  `ClassCode` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `Class` (
-  `ClassName` VARCHAR(200) NULL,
-  `ClassCode` VARCHAR(100) NULL,
-  `Seq` SMALLINT NULL DEFAULT 0,
-  `GroupCode` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `ComboSetDetail` (
-  `CSetNo` VARCHAR(100) NULL,
-  `StepNo` SMALLINT NULL DEFAULT 0,
-  `BreakByQty` DOUBLE NULL DEFAULT 0,
-  `DiscBaht` DOUBLE NULL DEFAULT 0,
-  `FreeGroup` VARCHAR(100) NULL,
-  `FreeCode` VARCHAR(100) NULL,
-  `FreeQty` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode` VARCHAR(100) NULL,
-  `FreeUnitFactor` DOUBLE NULL DEFAULT 0,
-  `FreeGLAccount` VARCHAR(100) NULL,
-  `FreeCode2` VARCHAR(100) NULL,
-  `FreeQty2` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode2` VARCHAR(100) NULL,
-  `FreeUnitFactor2` DOUBLE NULL DEFAULT 0,
-  `FreeGLAccount2` VARCHAR(100) NULL,
-  `FreeCode3` VARCHAR(100) NULL,
-  `FreeQty3` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode3` VARCHAR(100) NULL,
-  `FreeUnitFactor3` DOUBLE NULL DEFAULT 0,
-  `FreeGLAccount3` VARCHAR(100) NULL,
-  `FreeCode4` VARCHAR(100) NULL,
-  `FreeQty4` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode4` VARCHAR(100) NULL,
-  `FreeUnitFactor4` DOUBLE NULL DEFAULT 0,
-  `FreeGLAccount4` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `ComboSetGroup` (
-  `CSetNo` VARCHAR(100) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `QtyPerSet` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `ComboSetHeader` (
-  `CSetNo` VARCHAR(100) NULL,
-  `CSetDesc` VARCHAR(200) NULL,
-  `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(30) NULL,
-  `EndDate` VARCHAR(30) NULL,
-  `MaximumSet` VARCHAR(100) NULL,
-  `MultiGroup` SMALLINT NULL DEFAULT 0,
-  `Ordering` SMALLINT NULL DEFAULT 0,
-  `Approved` SMALLINT NULL DEFAULT 0,
-  `Note` TEXT NULL,
-  `CreatedDate` VARCHAR(30) NULL,
-  `ModifiedDate` VARCHAR(30) NULL,
-  `ApprovedDate` VARCHAR(30) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `Company` (
   `CompanyID` VARCHAR(100) NULL,
   `CompanyName` VARCHAR(200) NULL,
@@ -1791,23 +2187,6 @@ CREATE TABLE IF NOT EXISTS `Coupon` (
   `Value` DOUBLE NULL DEFAULT 0,
   `StartDate` VARCHAR(30) NULL,
   `EndDate` VARCHAR(30) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `CustomerAddress` (
-  `BranchName` VARCHAR(200) NULL,
-  `Addr1` VARCHAR(200) NULL,
-  `Addr2` VARCHAR(200) NULL,
-  `CustNo` VARCHAR(100) NULL,
-  `BranchNo` VARCHAR(100) NULL,
-  `Tumbol` VARCHAR(100) NULL,
-  `AmphurCode` VARCHAR(100) NULL,
-  `ProvCode` VARCHAR(100) NULL,
-  `Postcode` VARCHAR(100) NULL,
-  `Phone` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `Addr3` VARCHAR(200) NULL,
-  `longtitude` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `CustomerAttribute` (
@@ -1957,33 +2336,6 @@ CREATE TABLE IF NOT EXISTS `CustomerStock` (
   `NumFacing` DOUBLE NULL DEFAULT 0
 );
 
-CREATE TABLE IF NOT EXISTS `CustOneTime` (
-  `SalesNo` VARCHAR(100) NULL,
-  `DocNo` VARCHAR(100) NULL,
-  `CustName` VARCHAR(200) NULL,
-  `Addr1` VARCHAR(200) NULL,
-  `Addr2` VARCHAR(200) NULL,
-  `Tumbol` VARCHAR(100) NULL,
-  `AmphurCode` VARCHAR(100) NULL,
-  `ProvCode` VARCHAR(100) NULL,
-  `Postcode` VARCHAR(100) NULL,
-  `ShopTypeCode` VARCHAR(100) NULL,
-  `Tel` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `NewOneTime` VARCHAR(8) NULL,
-  `TripGroupCode` VARCHAR(100) NULL,
-  `Export` SMALLINT NULL DEFAULT 0,
-  `last_modified` DATETIME NULL,
-  `TaxID` VARCHAR(100) NULL,
-  `TaxBranchID` VARCHAR(100) NULL,
-  `ToCustomer` VARCHAR(100) NULL,
-  `RefCustNo` VARCHAR(100) NULL,
-  `Data` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `CustPromotion` (
   `PromType` VARCHAR(100) NULL,
   `PromNo` VARCHAR(100) NULL,
@@ -2001,32 +2353,6 @@ CREATE TABLE IF NOT EXISTS `CustVisited` (
   `VisitDate` VARCHAR(30) NULL,
   `ReasonCode` VARCHAR(100) NULL,
   `last_modified` DATETIME NULL
-);
-
-CREATE TABLE IF NOT EXISTS `DiscSeqDetail` (
-  `DiscSeq` VARCHAR(100) NULL,
-  `Promotion` VARCHAR(100) NULL,
-  `Step` SMALLINT NULL DEFAULT 0,
-  `BreakAmt` DOUBLE NULL DEFAULT 0,
-  `BreakQty` DOUBLE NULL DEFAULT 0,
-  `DiscAmt` DOUBLE NULL DEFAULT 0,
-  `DiscPer` DOUBLE NULL DEFAULT 0,
-  `FreeQty` DOUBLE NULL DEFAULT 0,
-  `FreeItemCode` VARCHAR(100) NULL,
-  `FreeUnitCode` VARCHAR(100) NULL,
-  `FreeUnitFactor` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `DiscSeqHeader` (
-  `DiscSeq` VARCHAR(100) NULL,
-  `FreeItemCode` VARCHAR(100) NULL,
-  `PromoStartDate` VARCHAR(30) NULL,
-  `PromoEndDate` VARCHAR(30) NULL,
-  `IsPromotion` SMALLINT NULL DEFAULT 0,
-  `DiscType` VARCHAR(100) NULL,
-  `Approved` SMALLINT NULL DEFAULT 0,
-  `BreakBy` VARCHAR(100) NULL,
-  `DiscFor` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `EndDaily` (
@@ -2111,30 +2437,6 @@ CREATE TABLE IF NOT EXISTS `GPSTracking` (
   `branchno` VARCHAR(100) NULL,
   `VisitedDate` VARCHAR(30) NULL,
   `last_modified` DATETIME NULL
-);
-
-CREATE TABLE IF NOT EXISTS `GroupPrice` (
-  `PriceListNo` VARCHAR(100) NULL,
-  `PriceListDesc` VARCHAR(200) NULL,
-  `Approved` SMALLINT NULL DEFAULT 0,
-  `PriceRequest` SMALLINT NULL DEFAULT 0,
-  `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(30) NULL,
-  `EndDate` VARCHAR(30) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `GroupPriceList` (
-  `PriceListNo` VARCHAR(100) NULL,
-  `ItemCode` VARCHAR(100) NULL,
-  `UnitCode` VARCHAR(100) NULL,
-  `UnitFactor` DOUBLE NULL DEFAULT 0,
-  `UnitPrice` DOUBLE NULL DEFAULT 0,
-  `UnitVat` DOUBLE NULL DEFAULT 0,
-  `Price` DOUBLE NULL DEFAULT 0,
-  `DiscLevel1` VARCHAR(100) NULL,
-  `DiscLevel2` VARCHAR(100) NULL,
-  `DiscLevel3` VARCHAR(100) NULL,
-  `DiscBaht` DOUBLE NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `GroupTaskList` (
@@ -2289,75 +2591,6 @@ CREATE TABLE IF NOT EXISTS `OrderDetailCoupon` (
   `OrderType` VARCHAR(100) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `OrderHeader` (
-  `OrderNo` VARCHAR(100) NULL,
-  `CustNo` VARCHAR(100) NULL,
-  `BranchNo` VARCHAR(100) NULL,
-  `DocNo` VARCHAR(100) NULL,
-  `OrderDate` VARCHAR(30) NULL,
-  `OrderStatus` VARCHAR(10) NULL,
-  `DirectShip` SMALLINT NULL DEFAULT 0,
-  `SlipNo` VARCHAR(100) NULL,
-  `PriceRequest` SMALLINT NULL DEFAULT 0,
-  `last_modified` DATETIME NULL,
-  `SalesNo` VARCHAR(100) NULL,
-  `VanNo` VARCHAR(100) NULL,
-  `ShipDate` VARCHAR(30) NULL,
-  `ShipAddr` VARCHAR(100) NULL,
-  `Note` TEXT NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `TotalBeforeDisc` DOUBLE NULL DEFAULT 0,
-  `DiscPer` DOUBLE NULL DEFAULT 0,
-  `DiscPerAmt` DOUBLE NULL DEFAULT 0,
-  `DiscBaht` DOUBLE NULL DEFAULT 0,
-  `TotalCoupon` DOUBLE NULL DEFAULT 0,
-  `TotalUseDisc` DOUBLE NULL DEFAULT 0,
-  `CustDisc` DOUBLE NULL DEFAULT 0,
-  `ShopTypeDisc` DOUBLE NULL DEFAULT 0,
-  `TotalAfterDisc` DOUBLE NULL DEFAULT 0,
-  `NetTotal` DOUBLE NULL DEFAULT 0,
-  `VatTotal` DOUBLE NULL DEFAULT 0,
-  `OverCreditAmt` DOUBLE NULL DEFAULT 0,
-  `DocDate` VARCHAR(30) NULL,
-  `ordertype` VARCHAR(100) NULL,
-  `OrderTime` VARCHAR(8) NULL,
-  `DiscComboSet` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longtitude` VARCHAR(100) NULL,
-  `SatelliteTime` VARCHAR(8) NULL,
-  `AccountNo` VARCHAR(100) NULL,
-  `TransferAmt` DOUBLE NULL DEFAULT 0,
-  `PriceListNo` VARCHAR(100) NULL,
-  `document_modified` VARCHAR(30) NULL,
-  `Export` SMALLINT NULL DEFAULT 0,
-  `ExportedDate` VARCHAR(30) NULL,
-  `CreditLimit` DOUBLE NULL DEFAULT 0,
-  `PONo` VARCHAR(100) NULL,
-  `VatType` VARCHAR(100) NULL,
-  `VDate` VARCHAR(30) NULL,
-  `OverCredit` VARCHAR(100) NULL,
-  `CreditBalance` DOUBLE NULL DEFAULT 0,
-  `SumNetTotal` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `outstanding` (
-  `invdate` VARCHAR(30) NULL,
-  `invnumber` VARCHAR(100) NULL,
-  `custno` VARCHAR(100) NULL,
-  `Balance` DOUBLE NULL DEFAULT 0,
-  `PayTotal` DOUBLE NULL DEFAULT 0,
-  `Completely` SMALLINT NULL DEFAULT 0,
-  `last_modified` DATETIME NULL,
-  `billingno` VARCHAR(100) NULL,
-  `TransferAmt` DOUBLE NULL DEFAULT 0,
-  `CompanyID` VARCHAR(100) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `IsTemporary` SMALLINT NULL DEFAULT 0,
-  `BillingDate` VARCHAR(30) NULL,
-  `InvoiceNo` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `Payment` (
   `CustNo` VARCHAR(100) NULL,
   `InvNumber` VARCHAR(100) NULL,
@@ -2379,66 +2612,10 @@ CREATE TABLE IF NOT EXISTS `Payment` (
   `Export` SMALLINT NULL DEFAULT 0
 );
 
-CREATE TABLE IF NOT EXISTS `PaymentDetail` (
-  `InvNo` VARCHAR(100) NULL,
-  `PaymentType` VARCHAR(100) NULL,
-  `CheqNo` VARCHAR(100) NULL,
-  `CheqDate` VARCHAR(30) NULL,
-  `BankCode` VARCHAR(100) NULL,
-  `PaymentAmt` DOUBLE NULL DEFAULT 0,
-  `PaymentNo` VARCHAR(100) NULL,
-  `PayInBank` VARCHAR(100) NULL,
-  `billingno` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `PaymentHeader` (
-  `PaymentNo` VARCHAR(100) NULL,
-  `PaymentDate` VARCHAR(30) NULL,
-  `SalesNo` VARCHAR(100) NULL,
-  `CustNo` VARCHAR(100) NULL,
-  `TotalCash` DOUBLE NULL DEFAULT 0,
-  `TotalCheq` DOUBLE NULL DEFAULT 0,
-  `TotalDraff` DOUBLE NULL DEFAULT 0,
-  `TotalTransfer` DOUBLE NULL DEFAULT 0,
-  `TotalDisc` DOUBLE NULL DEFAULT 0,
-  `Export` SMALLINT NULL DEFAULT 0,
-  `last_modified` DATETIME NULL,
-  `ExportedDate` VARCHAR(30) NULL,
-  `PaymentStatus` VARCHAR(10) NULL,
-  `TotalCoupon` DOUBLE NULL DEFAULT 0,
-  `TotalDiscNote` DOUBLE NULL DEFAULT 0,
-  `TotalOther` DOUBLE NULL DEFAULT 0,
-  `PaymentCode` VARCHAR(100) NULL,
-  `Note` TEXT NULL,
-  `Flag1` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `IsTemporary` SMALLINT NULL DEFAULT 0,
-  `UniversalDateTime` VARCHAR(30) NULL,
-  `TimeZone` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `Period` (
   `PeriodNo` VARCHAR(100) NULL,
   `StartDate` VARCHAR(30) NULL,
   `EndDate` VARCHAR(30) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `person_master` (
-  `branchcode` VARCHAR(100) NULL,
-  `vcode` VARCHAR(100) NULL,
-  `position` VARCHAR(100) NULL,
-  `salesno` VARCHAR(100) NULL,
-  `vanno` VARCHAR(100) NULL,
-  `name` VARCHAR(200) NULL,
-  `d` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `person_work` (
-  `period` VARCHAR(30) NULL,
-  `vcode` VARCHAR(100) NULL,
-  `branchcode` VARCHAR(100) NULL,
-  `d` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `PODetail` (
@@ -2539,65 +2716,9 @@ CREATE TABLE IF NOT EXISTS `PromExclude` (
   `CustName` VARCHAR(200) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `PromGroup` (
-  `GroupDesc` VARCHAR(200) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `MinimumSKU` SMALLINT NULL DEFAULT 0,
-  `BigUnit` SMALLINT NULL DEFAULT 0,
-  `EqualPackSize` SMALLINT NULL DEFAULT 0,
-  `AllItem` SMALLINT NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `PromGroupItem` (
-  `GroupCode` VARCHAR(100) NULL,
-  `ItemCode` VARCHAR(100) NULL,
-  `MinimumOrder` VARCHAR(100) NULL,
-  `PromGroupItem` VARCHAR(100) NULL,
-  `CustNo` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `PromGroupItemView` (
   `BigUnit` SMALLINT NULL DEFAULT 0,
   `GroupCode` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `PromHeader` (
-  `PromType` VARCHAR(100) NULL,
-  `PromNo` VARCHAR(100) NULL,
-  `PromDesc` VARCHAR(200) NULL,
-  `StartDate` VARCHAR(30) NULL,
-  `EndDate` VARCHAR(30) NULL,
-  `Alway` SMALLINT NULL DEFAULT 0,
-  `Priority` SMALLINT NULL DEFAULT 0,
-  `Note` TEXT NULL,
-  `Approved` SMALLINT NULL DEFAULT 0,
-  `CreatedDate` VARCHAR(30) NULL,
-  `BudgetCode` VARCHAR(100) NULL,
-  `AccountCode` VARCHAR(100) NULL,
-  `SubAccountCode` VARCHAR(100) NULL,
-  `CostCenterCode` VARCHAR(100) NULL,
-  `UseAlway` VARCHAR(100) NULL,
-  `UseStartDate` VARCHAR(30) NULL,
-  `UseEndDate` VARCHAR(30) NULL,
-  `Ordering` SMALLINT NULL DEFAULT 0,
-  `TargetQty` DOUBLE NULL DEFAULT 0,
-  `TargetAmt` DOUBLE NULL DEFAULT 0,
-  `ActualQty` DOUBLE NULL DEFAULT 0,
-  `ActualAmt` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `PromItem` (
-  `PromType` VARCHAR(100) NULL,
-  `PromNo` VARCHAR(100) NULL,
-  `PromCode` VARCHAR(100) NULL,
-  `BreakBy` VARCHAR(100) NULL,
-  `DiscFor` VARCHAR(100) NULL,
-  `PerPC` SMALLINT NULL DEFAULT 0,
-  `CustNo` VARCHAR(100) NULL,
-  `ItemCode` VARCHAR(100) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `DocDate` VARCHAR(30) NULL,
-  `TransacType` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `PromOfBranch` (
@@ -2626,54 +2747,6 @@ CREATE TABLE IF NOT EXISTS `PromProperty` (
   `Priority` SMALLINT NULL DEFAULT 0,
   `Alway` SMALLINT NULL DEFAULT 0,
   `Ordering` SMALLINT NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `PromStep` (
-  `FreeItemCode1` VARCHAR(100) NULL,
-  `PromType` VARCHAR(100) NULL,
-  `PromNo` VARCHAR(100) NULL,
-  `PromCode` VARCHAR(100) NULL,
-  `Step` SMALLINT NULL DEFAULT 0,
-  `BreakQty` DOUBLE NULL DEFAULT 0,
-  `BreakUnitCode` VARCHAR(100) NULL,
-  `BreakUnitFactor` DOUBLE NULL DEFAULT 0,
-  `BreakAmt` DOUBLE NULL DEFAULT 0,
-  `DiscPerLevel1` DOUBLE NULL DEFAULT 0,
-  `DiscPerLevel2` DOUBLE NULL DEFAULT 0,
-  `DiscPerLevel3` DOUBLE NULL DEFAULT 0,
-  `DiscBaht` DOUBLE NULL DEFAULT 0,
-  `FreeQty1` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode1` VARCHAR(100) NULL,
-  `FreeUnitFactor1` DOUBLE NULL DEFAULT 0,
-  `FreeItemCode2` VARCHAR(100) NULL,
-  `FreeQty2` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode2` VARCHAR(100) NULL,
-  `FreeUnitFactor2` DOUBLE NULL DEFAULT 0,
-  `FreeItemCode3` VARCHAR(100) NULL,
-  `FreeQty3` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode3` VARCHAR(100) NULL,
-  `FreeUnitFactor3` DOUBLE NULL DEFAULT 0,
-  `FreeItemCode4` VARCHAR(100) NULL,
-  `FreeQty4` DOUBLE NULL DEFAULT 0,
-  `FreeUnitCode4` VARCHAR(100) NULL,
-  `FreeUnitFactor4` DOUBLE NULL DEFAULT 0,
-  `Point` DOUBLE NULL DEFAULT 0,
-  `GLAccount1` VARCHAR(100) NULL,
-  `GLAccount2` VARCHAR(100) NULL,
-  `GLAccount3` VARCHAR(100) NULL,
-  `GLAccount4` VARCHAR(100) NULL,
-  `FreeGroup` VARCHAR(100) NULL,
-  `Free4Item` VARCHAR(100) NULL,
-  `Alway` SMALLINT NULL DEFAULT 0,
-  `StartDate` VARCHAR(30) NULL,
-  `EndDate` VARCHAR(30) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `Province` (
-  `ProvDesc` VARCHAR(200) NULL,
-  `ProvCode` VARCHAR(100) NULL,
-  `AreaCode` VARCHAR(100) NULL,
-  `Seq` SMALLINT NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `Purchase` (
@@ -2931,82 +3004,6 @@ CREATE TABLE IF NOT EXISTS `RunningNumber` (
   `TempPaymentNo` VARCHAR(100) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `Sales` (
-  `SalesNo` VARCHAR(100) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `SalesName` VARCHAR(200) NULL,
-  `VanNo` VARCHAR(100) NULL,
-  `PaymentCode` VARCHAR(100) NULL,
-  `OrderFormat` VARCHAR(100) NULL,
-  `OrderNo` VARCHAR(100) NULL,
-  `RefundFormat` VARCHAR(100) NULL,
-  `RefundNo` VARCHAR(100) NULL,
-  `ReqFormat` VARCHAR(100) NULL,
-  `ReqNo` VARCHAR(100) NULL,
-  `CountFormat` VARCHAR(100) NULL,
-  `CountNo` VARCHAR(100) NULL,
-  `RewardFormat` VARCHAR(100) NULL,
-  `RewardNo` VARCHAR(100) NULL,
-  `PaymentFormat` VARCHAR(100) NULL,
-  `PaymentNo` VARCHAR(100) NULL,
-  `POrderFormat` VARCHAR(100) NULL,
-  `POrderNo` VARCHAR(100) NULL,
-  `BuyBottleFormat` VARCHAR(100) NULL,
-  `BuyBottleNo` VARCHAR(100) NULL,
-  `CaseInsuranceFormat` VARCHAR(100) NULL,
-  `CaseInsuranceNo` VARCHAR(100) NULL,
-  `CaseRefundFormat` VARCHAR(100) NULL,
-  `CaseRefundNo` VARCHAR(100) NULL,
-  `TempInvFormat` VARCHAR(100) NULL,
-  `TempInvNo` VARCHAR(100) NULL,
-  `TransferFormat` VARCHAR(100) NULL,
-  `TransferNo` VARCHAR(100) NULL,
-  `InvoiceTBFormat` VARCHAR(100) NULL,
-  `InvoiceTBNo` VARCHAR(100) NULL,
-  `InvCRTBFormat` VARCHAR(100) NULL,
-  `InvCRTBNo` VARCHAR(100) NULL,
-  `ReturnTBFormat` VARCHAR(100) NULL,
-  `ReturnTBNo` VARCHAR(100) NULL,
-  `ExchangeFormat` VARCHAR(100) NULL,
-  `ExchangeNo` VARCHAR(100) NULL,
-  `CustStockFormat` VARCHAR(100) NULL,
-  `CustStockNo` VARCHAR(100) NULL,
-  `SurveyFormat` VARCHAR(100) NULL,
-  `SurveyNo` VARCHAR(100) NULL,
-  `Passwd` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `SupNo` VARCHAR(100) NULL,
-  `WhsCode` VARCHAR(100) NULL,
-  `OrderType` VARCHAR(100) NULL,
-  `ItemDisc` DOUBLE NULL DEFAULT 0,
-  `GroupDisc` DOUBLE NULL DEFAULT 0,
-  `CustDisc` DOUBLE NULL DEFAULT 0,
-  `ShopTypeDisc` DOUBLE NULL DEFAULT 0,
-  `UseGPS` VARCHAR(100) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `PaymentTBFormat` VARCHAR(100) NULL,
-  `PaymentTBNo` VARCHAR(100) NULL,
-  `CustBillingFormat` VARCHAR(100) NULL,
-  `CustBillingNo` VARCHAR(100) NULL,
-  `CustBillingTBFormat` VARCHAR(100) NULL,
-  `CustBillingTBNo` VARCHAR(100) NULL,
-  `SalesInvoiceFormat` VARCHAR(100) NULL,
-  `SalesInvoiceNo` VARCHAR(100) NULL,
-  `PriceRequest` SMALLINT NULL DEFAULT 0,
-  `Active` SMALLINT NULL DEFAULT 0,
-  `GPSAutoApproved` VARCHAR(100) NULL,
-  `PrefixCode` VARCHAR(100) NULL,
-  `Volume` DOUBLE NULL DEFAULT 0,
-  `Exported` VARCHAR(100) NULL,
-  `ExportedDate` VARCHAR(30) NULL,
-  `ItemCode` VARCHAR(100) NULL,
-  `Approved` SMALLINT NULL DEFAULT 0,
-  `IsCancel` SMALLINT NULL DEFAULT 0,
-  `PositionLevel` SMALLINT NULL DEFAULT 0,
-  `EmpCode` VARCHAR(100) NULL,
-  `CountDate` VARCHAR(30) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `SalesArea` (
   `AreaCode` VARCHAR(100) NULL,
   `AreaDesc` VARCHAR(200) NULL
@@ -3022,30 +3019,6 @@ CREATE TABLE IF NOT EXISTS `SalesOrderHistory` (
   `TargetAmt` DOUBLE NULL DEFAULT 0,
   `ActualAmt` DOUBLE NULL DEFAULT 0,
   `Progressive` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `salesplan` (
-  `CustNo` VARCHAR(100) NULL,
-  `SalesNo` VARCHAR(100) NULL,
-  `VisitDate` VARCHAR(30) NULL,
-  `Visit` SMALLINT NULL DEFAULT 0,
-  `VisitReason1` VARCHAR(100) NULL,
-  `PlanDate` VARCHAR(30) NULL,
-  `VisitReason2` VARCHAR(100) NULL,
-  `VisitReason3` VARCHAR(100) NULL,
-  `VisitReason4` VARCHAR(100) NULL,
-  `VisitReason5` VARCHAR(100) NULL,
-  `VisitReason6` VARCHAR(100) NULL,
-  `VisitReason7` VARCHAR(100) NULL,
-  `VisitReason8` VARCHAR(100) NULL,
-  `VisitReason9` VARCHAR(100) NULL,
-  `VisitReason10` VARCHAR(100) NULL,
-  `ReasonCode` VARCHAR(100) NULL,
-  `ReasonDesc` VARCHAR(200) NULL,
-  `last_modified` DATETIME NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `CustOneTime_DocNo` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `SalesPlan_Tran` (
@@ -3070,34 +3043,6 @@ CREATE TABLE IF NOT EXISTS `SalesPlan_Tran` (
 CREATE TABLE IF NOT EXISTS `SalesProduct` (
   `SalesNo` VARCHAR(100) NULL,
   `ItemCode` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `ShopType` (
-  `ShopTypeCode` VARCHAR(100) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `status` SMALLINT NULL DEFAULT 0,
-  `CustNo` VARCHAR(100) NULL,
-  `ShopTypeName` VARCHAR(200) NULL,
-  `DiscSeq` VARCHAR(100) NULL,
-  `DiscPromByItem1` VARCHAR(100) NULL,
-  `DiscPromByItem2` VARCHAR(100) NULL,
-  `DiscPromByItem3` VARCHAR(100) NULL,
-  `DiscPromByGroup1` VARCHAR(100) NULL,
-  `DiscPromByGroup2` VARCHAR(100) NULL,
-  `DiscPromByGroup3` VARCHAR(100) NULL,
-  `FreeItemPromByItem1` VARCHAR(100) NULL,
-  `FreeItemPromByItem2` VARCHAR(100) NULL,
-  `FreeItemPromByItem3` VARCHAR(100) NULL,
-  `FreeItemPromByGroup1` VARCHAR(100) NULL,
-  `FreeItemPromByGroup2` VARCHAR(100) NULL,
-  `FreeItemPromByGroup3` VARCHAR(100) NULL,
-  `DirectShipPromByItem1` VARCHAR(100) NULL,
-  `DirectShipPromByItem2` VARCHAR(100) NULL,
-  `DirectShipPromByItem3` VARCHAR(100) NULL,
-  `DirectShipPromByGroup1` VARCHAR(100) NULL,
-  `DirectShipPromByGroup2` VARCHAR(100) NULL,
-  `DirectShipPromByGroup3` VARCHAR(100) NULL,
-  `Seq` SMALLINT NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS `Signature` (
@@ -3321,72 +3266,6 @@ CREATE TABLE IF NOT EXISTS `TransMoneyHeader` (
   `Export` SMALLINT NULL DEFAULT 0
 );
 
-CREATE TABLE IF NOT EXISTS `transport` (
-  `description` TEXT NULL,
-  `type` VARCHAR(100) NULL,
-  `code` VARCHAR(100) NULL,
-  `addr1` VARCHAR(200) NULL,
-  `addr2` VARCHAR(200) NULL,
-  `contact1` VARCHAR(100) NULL,
-  `contact2` VARCHAR(100) NULL,
-  `tel` VARCHAR(100) NULL,
-  `taxid` VARCHAR(100) NULL,
-  `taxbranchid` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `transportdetail` (
-  `refdocno` VARCHAR(100) NULL,
-  `shipdate` VARCHAR(30) NULL,
-  `docno` VARCHAR(100) NULL,
-  `shiptime` VARCHAR(8) NULL,
-  `note` TEXT NULL,
-  `transactype2` VARCHAR(100) NULL,
-  `isfree` SMALLINT NULL DEFAULT 0,
-  `itemcode` VARCHAR(100) NULL,
-  `itemdesc` TEXT NULL,
-  `unitname` VARCHAR(200) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `transportheader` (
-  `transportcode` VARCHAR(100) NULL,
-  `docno` VARCHAR(100) NULL,
-  `docdate` VARCHAR(30) NULL,
-  `doctime` VARCHAR(8) NULL,
-  `docstatus` VARCHAR(10) NULL,
-  `cartype1` VARCHAR(100) NULL,
-  `qty1` DOUBLE NULL DEFAULT 0,
-  `price1` DOUBLE NULL DEFAULT 0,
-  `amount1` DOUBLE NULL DEFAULT 0,
-  `cartype2` VARCHAR(100) NULL,
-  `qty2` DOUBLE NULL DEFAULT 0,
-  `price2` DOUBLE NULL DEFAULT 0,
-  `amount2` DOUBLE NULL DEFAULT 0,
-  `cartype3` VARCHAR(100) NULL,
-  `qty3` DOUBLE NULL DEFAULT 0,
-  `price3` DOUBLE NULL DEFAULT 0,
-  `amount3` DOUBLE NULL DEFAULT 0,
-  `driver` VARCHAR(100) NULL,
-  `porter` VARCHAR(100) NULL,
-  `factorycode` VARCHAR(100) NULL,
-  `pickupdate` VARCHAR(30) NULL,
-  `pickuptime` VARCHAR(8) NULL,
-  `note` TEXT NULL,
-  `finishdate` VARCHAR(30) NULL,
-  `finishtime` VARCHAR(8) NULL,
-  `companyid` VARCHAR(100) NULL,
-  `branchcode` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `TripGroup` (
-  `GroupCode` VARCHAR(100) NULL,
-  `ShopTypeCode` VARCHAR(100) NULL,
-  `status` SMALLINT NULL DEFAULT 0,
-  `CustNo` VARCHAR(100) NULL,
-  `GroupName` VARCHAR(200) NULL,
-  `BranchCode` VARCHAR(100) NULL,
-  `Seq` SMALLINT NULL DEFAULT 0
-);
-
 CREATE TABLE IF NOT EXISTS `TripGroupMember` (
   `GroupCode` VARCHAR(100) NULL,
   `CustNo` VARCHAR(100) NULL,
@@ -3394,71 +3273,11 @@ CREATE TABLE IF NOT EXISTS `TripGroupMember` (
   `last_modified` DATETIME NULL
 );
 
-CREATE TABLE IF NOT EXISTS `TripSchedule` (
-  `SalesNo` VARCHAR(100) NULL,
-  `GroupCode` VARCHAR(100) NULL,
-  `VisitDate` VARCHAR(30) NULL,
-  `custno` VARCHAR(100) NULL,
-  `last_modified` DATETIME NULL,
-  `TripSchedule` VARCHAR(100) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `Unit` (
-  `UnitName` VARCHAR(200) NULL,
-  `UnitCode` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `UnitOfGroup` (
   `GroupCode` VARCHAR(100) NULL,
   `UnitCode` VARCHAR(100) NULL,
   `UnitFactor` DOUBLE NULL DEFAULT 0,
   `UnitPrice` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `UnitOfItem` (
-  `UnitPrice` DOUBLE NULL DEFAULT 0,
-  `ItemCode` VARCHAR(100) NULL,
-  `UnitCode` VARCHAR(100) NULL,
-  `UnitStatus` VARCHAR(10) NULL,
-  `Barcode` VARCHAR(100) NULL,
-  `UnitFactor` DOUBLE NULL DEFAULT 0,
-  `UnitCost` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `Van` (
-  `IsWarehouse` SMALLINT NULL DEFAULT 0,
-  `WHCode` VARCHAR(100) NULL,
-  `VanNo` VARCHAR(100) NULL,
-  `VanDesc` VARCHAR(200) NULL,
-  `Volume` DOUBLE NULL DEFAULT 0,
-  `OnhandQty` DOUBLE NULL DEFAULT 0,
-  `DamageQty` DOUBLE NULL DEFAULT 0,
-  `ItemCode` VARCHAR(100) NULL,
-  `ItemDesc` TEXT NULL,
-  `CarLicense` VARCHAR(100) NULL,
-  `CompanyID` VARCHAR(100) NULL,
-  `branchCode` VARCHAR(100) NULL,
-  `vandd` VARCHAR(100) NULL,
-  `PrefixCode` VARCHAR(100) NULL,
-  `IsUpdateStock` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `Contact1` VARCHAR(100) NULL,
-  `Position1` VARCHAR(100) NULL,
-  `Tel1` VARCHAR(100) NULL,
-  `Email1` VARCHAR(100) NULL,
-  `Contact2` VARCHAR(100) NULL,
-  `Position2` VARCHAR(100) NULL,
-  `Tel2` VARCHAR(100) NULL,
-  `Email2` VARCHAR(100) NULL,
-  `Contact3` VARCHAR(100) NULL,
-  `Position3` VARCHAR(100) NULL,
-  `Tel3` VARCHAR(100) NULL,
-  `Email3` VARCHAR(100) NULL,
-  `Contact4` VARCHAR(100) NULL,
-  `Position4` VARCHAR(100) NULL,
-  `Tel4` VARCHAR(100) NULL,
-  `Email4` VARCHAR(100) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `Vann` (
@@ -3491,29 +3310,6 @@ CREATE TABLE IF NOT EXISTS `View_CustShopType` (
 CREATE TABLE IF NOT EXISTS `Warehouse` (
   `WhsCode` VARCHAR(100) NULL,
   `WhsDesc` VARCHAR(200) NULL
-);
-
-CREATE TABLE IF NOT EXISTS `WorkingTime` (
-  `SalesNo` VARCHAR(100) NULL,
-  `WorkDate` VARCHAR(30) NULL,
-  `TimeIn` VARCHAR(100) NULL,
-  `TimeOut` VARCHAR(100) NULL,
-  `CustNo` VARCHAR(100) NULL,
-  `Task1` VARCHAR(100) NULL,
-  `Task2` VARCHAR(100) NULL,
-  `Task3` VARCHAR(100) NULL,
-  `Task4` VARCHAR(100) NULL,
-  `Task5` VARCHAR(100) NULL,
-  `Task6` VARCHAR(100) NULL,
-  `Task7` VARCHAR(100) NULL,
-  `Task8` VARCHAR(100) NULL,
-  `Task9` VARCHAR(100) NULL,
-  `Task10` VARCHAR(100) NULL,
-  `Task11` VARCHAR(100) NULL,
-  `IsVerify` VARCHAR(100) NULL,
-  `Longitude` VARCHAR(100) NULL,
-  `Latitude` VARCHAR(100) NULL,
-  `last_modified` DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS `YearMonthBySales` (
@@ -3763,7 +3559,6 @@ ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `NetTotalOfTax` DOUBLE NUL
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photocomment` VARCHAR(100) NULL;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `seq` SMALLINT NULL DEFAULT 0;
 ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
-ALTER TABLE `Transac_Header` ADD COLUMN IF NOT EXISTS `photoexport` SMALLINT NULL DEFAULT 0;
 
 -- sales
 -- The reserve order's running number (frmMaintainReserveOrder through DocNumber.GenDocNo and
@@ -3774,8 +3569,8 @@ ALTER TABLE IF EXISTS RunningNumber ADD COLUMN IF NOT EXISTS ReserveNo VARCHAR(1
 -- The two menu 3 items the main window shows beside 31..36 (37 collection, 39 IR), allowed to
 -- the first login's group ADMIN as the start-main seed allows the others.
 INSERT IGNORE INTO Menu (MenuID, MenuName, MainMenu, SubMenu, Visible) VALUES
-  ('37', '37.Maintain Collection', '3', '', 1),
-  ('39', '39.Maintain Create IR', '3', '', 1);
+  ('37', '37.Maintain Collection', '03', '', 1),
+  ('39', '39.Maintain Create IR', '03', '', 1);
 INSERT INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Modified, Deleted, Approved, Printed)
   SELECT 'ADMIN', MenuID, MenuID, 1, 1, 1, 1, 1, 1 FROM Menu
   WHERE MenuID IN ('37', '39')
@@ -3897,3 +3692,186 @@ ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `Document_Modified` DATETIME 
 -- Columns that the report screens of menus 71 to 7Z (and the members written for them) read
 -- beside those of the blocks above.
 ALTER TABLE `Branch` ADD COLUMN IF NOT EXISTS `IsNew` VARCHAR(10) NULL;
+
+-- master-data
+-- The components of a mix product (frmEntryMixProduct, Product.Select/Save/Delete_MixProduct; the
+-- reserve order expands a mix into them), and the columns that the master-data screens (frmListView
+-- and the entry screens of menu 1) read and write where another block made the table without them.
+CREATE TABLE IF NOT EXISTS `MixItem` (
+  `MixCode` VARCHAR(100) NOT NULL,
+  `SeqNo` INT NOT NULL DEFAULT 0,
+  `ItemCode` VARCHAR(100) NULL,
+  `Qty` INT NULL DEFAULT 0,
+  `UnitCode` VARCHAR(100) NULL,
+  `UnitFactor` DOUBLE NULL DEFAULT 0,
+  PRIMARY KEY (`MixCode`, `SeqNo`)
+);
+ALTER TABLE Area ADD COLUMN IF NOT EXISTS RegionCode VARCHAR(100) NULL;
+ALTER TABLE Area ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS Passwd VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS CarLicense VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+ALTER TABLE ProductGroup ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(100) NULL;
+-- ShopType.DiscSeq and the promotion numbers are strings in the code (ShopType.ShopTypeType, written
+-- with CSQ).
+ALTER TABLE ShopType MODIFY COLUMN DiscSeq VARCHAR(100) NULL;
+ALTER TABLE Amphur ADD COLUMN IF NOT EXISTS Seq SMALLINT NULL DEFAULT 0;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Addr1 VARCHAR(200) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Fax VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Website VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Latitude VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Longitude VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Person1 VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Person2 VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Person3 VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS Person4 VARCHAR(100) NULL;
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS LinkMap VARCHAR(100) NULL;
+ALTER TABLE Class ADD COLUMN IF NOT EXISTS Seq SMALLINT NULL DEFAULT 0;
+ALTER TABLE Class ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(100) NULL;
+ALTER TABLE Province ADD COLUMN IF NOT EXISTS Seq SMALLINT NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PaymentCode VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS OrderFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS OrderNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS RefundFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS RefundNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ReqFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ReqNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CountFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CountNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS RewardFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS RewardNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PaymentFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PaymentNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS POrderFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS POrderNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS BuyBottleFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS BuyBottleNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CaseInsuranceFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CaseInsuranceNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CaseRefundFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CaseRefundNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS TempInvFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS TempInvNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS TransferFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS TransferNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS InvoiceTBFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS InvoiceTBNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS InvCRTBFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS InvCRTBNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ReturnTBFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ReturnTBNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ExchangeFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ExchangeNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustStockFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustStockNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS SurveyFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS SurveyNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS WhsCode VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS OrderType VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ItemDisc DOUBLE NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS GroupDisc DOUBLE NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustDisc DOUBLE NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ShopTypeDisc DOUBLE NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS UseGPS VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PaymentTBFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PaymentTBNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustBillingFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustBillingNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustBillingTBFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CustBillingTBNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS SalesInvoiceFormat VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS SalesInvoiceNo VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PriceRequest SMALLINT NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS GPSAutoApproved VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PrefixCode VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS Volume DOUBLE NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS Exported VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS ExportedDate VARCHAR(30) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS Approved SMALLINT NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS IsCancel SMALLINT NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS PositionLevel SMALLINT NULL DEFAULT 0;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS EmpCode VARCHAR(100) NULL;
+ALTER TABLE Sales ADD COLUMN IF NOT EXISTS CountDate VARCHAR(30) NULL;
+ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS GroupCode VARCHAR(100) NULL;
+ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS status SMALLINT NULL DEFAULT 0;
+ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS CustNo VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByItem1 VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByItem2 VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByItem3 VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByGroup1 VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByGroup2 VARCHAR(100) NULL;
+ALTER TABLE ShopType MODIFY COLUMN DiscPromByGroup3 VARCHAR(100) NULL;
+ALTER TABLE ShopType ADD COLUMN IF NOT EXISTS Seq SMALLINT NULL DEFAULT 0;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS IsWarehouse SMALLINT NULL DEFAULT 0;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS WHCode VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Volume DOUBLE NULL DEFAULT 0;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS PrefixCode VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS IsUpdateStock VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Latitude VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Longitude VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Contact1 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Position1 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Tel1 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Email1 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Contact2 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Position2 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Tel2 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Email2 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Contact3 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Position3 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Tel3 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Email3 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Contact4 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Position4 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Tel4 VARCHAR(100) NULL;
+ALTER TABLE Van ADD COLUMN IF NOT EXISTS Email4 VARCHAR(100) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS addr1 VARCHAR(200) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS addr2 VARCHAR(200) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS contact1 VARCHAR(100) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS contact2 VARCHAR(100) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS tel VARCHAR(100) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS taxid VARCHAR(100) NULL;
+ALTER TABLE transport ADD COLUMN IF NOT EXISTS taxbranchid VARCHAR(100) NULL;
+-- The transport summary (7O2) reads these of transportheader beside those of the blocks above.
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `branchcode` VARCHAR(100) NULL;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty1` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty2` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `qty3` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount1` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount2` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `amount3` DOUBLE NULL DEFAULT 0;
+ALTER TABLE `transportheader` ADD COLUMN IF NOT EXISTS `finishdate` VARCHAR(30) NULL;
+-- The stock and warehouse reports (76) pick the branch's warehouses from Van.
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `IsWarehouse` SMALLINT NULL DEFAULT 0;
+ALTER TABLE `Van` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+-- The GIS reports (7E, 7F) read the position and origin of each visit document.
+ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `OrderHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `RefundTime` VARCHAR(8) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
+ALTER TABLE `RefundHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `SatelliteTime` VARCHAR(8) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `CompanyID` VARCHAR(100) NULL;
+ALTER TABLE `CustStockHeader` ADD COLUMN IF NOT EXISTS `BranchCode` VARCHAR(100) NULL;
+-- system
+-- System setting and security screens (frmSysConfig, frmMaintainRunning, frmGroupAccount,
+-- frmTaskProgram, frmUserAccount, frmUserProperty): columns their SQL reads that the blocks above
+-- leave out. frmMaintainRunning and frmUserProperty list a company's branches by Branch.CompanyID.
+ALTER TABLE Branch ADD COLUMN IF NOT EXISTS CompanyID VARCHAR(100) NULL;
+
+-- promotions
+-- Columns that the operation setting and promotion screens of menu 2 read beside those of the
+-- blocks above (the price list header of frmNewPriceList and frmGroupPriceList).
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS Alway SMALLINT NULL DEFAULT 0;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS StartDate VARCHAR(30) NULL;
+ALTER TABLE GroupPrice ADD COLUMN IF NOT EXISTS EndDate VARCHAR(30) NULL;
+
+-- io-screens
+-- The text export in its own columns (frmExportText_Epicor): document flags of the invoice and
+-- order booking headers.
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE Transac_Header ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag2 VARCHAR(50) NULL;
+ALTER TABLE OrderHeader ADD COLUMN IF NOT EXISTS Flag3 VARCHAR(50) NULL;

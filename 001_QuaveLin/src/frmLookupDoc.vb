@@ -1,139 +1,120 @@
 ''' <summary>
-''' Lookup of the reference document a document screen is made from, by the kind its caller names:
-''' "CN" the pending returns or the invoices a credit note is made against (CN_Invoice tells
-''' which was chosen), "ORDERBOOKING_35" the order bookings not yet invoiced, "ORDERBOOKING" every
-''' pending order booking, and no kind the open stock requests. The caller reads DocNo after an
-''' OK result.
+''' Reference document lookup, written from its callers (transfer to van, transfer between vans,
+''' invoice and invoice from order booking, credit note) on the lookups of Request that nothing
+''' else calls. The kind given to New chooses the list: none for the vans' open requests
+''' (Select_Request_Lookup), "OB" for the pending order bookings (Select_OrderBooking_Lookup),
+''' "ORDERBOOKING_35" for those not yet invoiced (Select_OrderBooking_35_Lookup), "CN" for the
+''' pending returns or, with Invoice chosen, the invoices a credit note may return
+''' (Select_PreCN_Lookup; CN_Invoice tells which). What is typed in the search box narrows the
+''' list by document or sales number; the chosen number is handed back in DocNo.
 ''' </summary>
 Public Class frmLookupDoc
-
-    Private _DocType As String = ""
+    Private _kind As String = ""
     Private _docno As String = ""
-    Private _CN_Invoice As Boolean = False
-
-    Private dsData As DataSet
+    Private _cn_invoice As Boolean = False
     Private RequestObj As New Request
-    Private Loaded As Boolean = False
+    Private dsDoc As New DataSet
 
     Public Sub New()
+        MyBase.New()
         InitializeComponent()
     End Sub
 
-    Public Sub New(ByVal xDocType As String)
+    Public Sub New(ByVal iKind As String)
+        MyBase.New()
         InitializeComponent()
-        _DocType = xDocType
+        _kind = iKind
     End Sub
 
     ''' <summary>
-    ''' Empty until a document is chosen with OK.
+    ''' Empty until a row is chosen; read it only after DialogResult.OK.
     ''' </summary>
     Friend ReadOnly Property DocNo() As String
         Get
             Return _docno
         End Get
     End Property
+
     ''' <summary>
-    ''' For "CN": True when the chosen document is an invoice, False when it is a pending return.
+    ''' True when the chosen "CN" reference is an invoice rather than a return document.
     ''' </summary>
     Friend ReadOnly Property CN_Invoice() As Boolean
         Get
-            Return _CN_Invoice
+            Return _cn_invoice
         End Get
     End Property
 
-    Private Sub frmLookupDoc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Cursor.Current = Cursors.WaitCursor
+    Private Sub frmLookupDoc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         LanguageRM.Set_Language(Me)
-        ' Only a credit note chooses between pending returns and invoices.
-        pnlCN.Visible = (_DocType = "CN")
-        Call Show_Document()
-        Loaded = True
-        Cursor.Current = Cursors.Default
+        ' Only a credit note chooses between its returns and its invoices.
+        rdoPreCN.Visible = (_kind = "CN")
+        rdoInvoice.Visible = (_kind = "CN")
+        Show_Document()
+        System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub Show_Document()
         Try
-            dsData = New DataSet
-            Select Case _DocType
-                Case "CN"
-                    RequestObj.Select_PreCN_Lookup(dsData, rdoInvoice.Checked)
-                Case "ORDERBOOKING_35"
-                    RequestObj.Select_OrderBooking_35_Lookup(dsData)
-                Case "ORDERBOOKING"
-                    RequestObj.Select_OrderBooking_Lookup(dsData)
-                Case Else
-                    RequestObj.Select_Request_Lookup(dsData)
+            dsDoc = New DataSet
+            Select Case _kind
+                Case "CN" : RequestObj.Select_PreCN_Lookup(dsDoc, rdoInvoice.Checked)
+                Case "ORDERBOOKING_35" : RequestObj.Select_OrderBooking_35_Lookup(dsDoc)
+                Case "OB" : RequestObj.Select_OrderBooking_Lookup(dsDoc)
+                Case Else : RequestObj.Select_Request_Lookup(dsDoc)
             End Select
-            dgLookup.AutoGenerateColumns = False
-            If dsData.Tables.Contains("ReqHeader") Then
-                dgLookup.DataSource = dsData.Tables("ReqHeader").DefaultView
-                ColCustName.Visible = dsData.Tables("ReqHeader").Columns.Contains("custname")
-            Else
-                dgLookup.DataSource = Nothing
-            End If
-            Call Filter_Document()
+            dgDocument.AutoGenerateColumns = False
+            dgDocument.DataSource = dsDoc.Tables("ReqHeader").DefaultView
+            Filter_Document()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Keeps the documents whose number (or customer name, where listed) holds the typed text.
-    ''' </summary>
     Private Sub Filter_Document()
-        If dsData Is Nothing OrElse Not dsData.Tables.Contains("ReqHeader") Then Exit Sub
-        Dim dt As DataTable = dsData.Tables("ReqHeader")
-        Dim xText As String = txtFilter.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]")
-        If xText = "" Then
-            dt.DefaultView.RowFilter = ""
-        ElseIf dt.Columns.Contains("custname") Then
-            dt.DefaultView.RowFilter = "ReqNo LIKE '%" & xText & "%' OR custname LIKE '%" & xText & "%'"
+        Dim Word As String = txtSearch.Text.Trim.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
+        If Word = "" Then
+            dsDoc.Tables("ReqHeader").DefaultView.RowFilter = ""
         Else
-            dt.DefaultView.RowFilter = "ReqNo LIKE '%" & xText & "%'"
+            dsDoc.Tables("ReqHeader").DefaultView.RowFilter = "ReqNo LIKE '%" & Word & "%' OR SalesNo LIKE '%" & Word & "%'"
         End If
     End Sub
 
-    Private Sub txtFilter_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFilter.TextChanged
-        If Loaded Then Call Filter_Document()
-    End Sub
-
-    Private Sub rdoInvoice_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoInvoice.CheckedChanged
-        If Loaded Then Call Show_Document()
-    End Sub
-
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+    Private Sub txtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.TextChanged
         Try
-            With dgLookup
-                ' On an empty list no document is chosen and the dialog stays open.
+            Filter_Document()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "txtSearch", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub rdoInvoice_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoInvoice.CheckedChanged
+        If Me.Visible Then Show_Document()
+    End Sub
+
+    Private Sub dgDocument_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDocument.DoubleClick
+        btnSelect.PerformClick()
+    End Sub
+
+    Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
+        Try
+            With dgDocument
                 If .RowCount > 0 AndAlso .CurrentRow IsNot Nothing Then
                     _docno = CV.String(.Item("ColDocNo", .CurrentRow.Index).Value)
-                    _CN_Invoice = (_DocType = "CN" AndAlso rdoInvoice.Checked)
+                    _cn_invoice = (_kind = "CN" AndAlso rdoInvoice.Checked)
                 Else
+                    ' With an empty list the dialog stays open.
                     _docno = ""
                     Exit Sub
                 End If
             End With
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+            DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "btnSelect")
+            MessageBox.Show(ex.Message, "btnSelect", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Close()
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
-
-    Private Sub dgLookup_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgLookup.CellDoubleClick
-        If e.RowIndex >= 0 Then OK_Button.PerformClick()
-    End Sub
-
-    Private Sub frmLookupDoc_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        Select Case Asc(e.KeyChar)
-            Case 27
-                e.Handled = True
-                Cancel_Button.PerformClick()
-        End Select
-    End Sub
-
 End Class

@@ -272,6 +272,7 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).NewEntry("New")
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).Create_NewDoc()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).Create_NewDoc()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).Create_NewDoc()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).Create_NewDoc()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).Create_NewDoc()
@@ -371,6 +372,8 @@ Partial Public Class frmMDIMain
             Select Case ActiveMdiChild.Name
                 Case "frmListView" : CType(ActiveMdiChild, frmListView).SearchFilterListView(True)
                 Case "frmGoodsReceivedSupplier" : CType(ActiveMdiChild, frmGoodsReceivedSupplier).LookUp_Document()
+                Case "frmGoodsReturnSupplier" : CType(ActiveMdiChild, frmGoodsReturnSupplier).LookUp_Document()
+                Case "frmListStockOnWarehouse" : CType(ActiveMdiChild, frmListStockOnWarehouse).Search_Stock()
                 Case "frmTransferToVan" : CType(ActiveMdiChild, frmTransferToVan).LookUp_Document()
                 Case "frmReturnFromVan" : CType(ActiveMdiChild, frmReturnFromVan).LookUp_Document()
                 Case "frmTransferBetweenVan" : CType(ActiveMdiChild, frmTransferBetweenVan).LookUp_Document()
@@ -506,7 +509,7 @@ Partial Public Class frmMDIMain
 #Region "Menu, side bar: each item opens its screen"
 
     Private Sub Screen_Support_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click
+            AdjustManualFollowByStockCardToolStripMenuItem.Click, menuAdjustManualFollowByStockOnVan.Click, menuMelveRo.Click, menuLANREROSystemConfig.Click
         Dim frmChild As Form = Nothing
         Dim iTaskID As String = ""
         Try
@@ -515,6 +518,10 @@ Partial Public Class frmMDIMain
                     frmChild = New frmAdjustManua_FollowByStockCard
                 Case "menuAdjustManualFollowByStockOnVan"
                     frmChild = New frmAdjustManual_FollowByStockOnVan
+                Case "menuMelveRo"
+                    frmChild = New frmMelveRoVisible
+                Case "menuLANREROSystemConfig"
+                    frmChild = New frmLANREROSystemConfig
             End Select
             If frmChild IsNot Nothing Then Show_MDIChild(frmChild, sender.Text, iTaskID)
         Catch ex As Exception
@@ -565,10 +572,10 @@ Partial Public Class frmMDIMain
                     frmChild = New frmCustomerVisitReport_New With {.RptName = "783"}
                     iTaskID = "783"
                 Case "CustomerVisitInEachMonthBySalesman"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "784"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 2}
                     iTaskID = "784"
                 Case "F1SalesmanMovementTrackingonLineToolStripMenuItem"
-                    frmChild = New frmReportGISGoogleMapsSales
+                    frmChild = New frmReportGISGoogleMapsSalesTracking
                     iTaskID = "7F1"
                 Case "F2SalesmanMovementTrackingOffLineToolStripMenuItem"
                     frmChild = New frmReportGISSales
@@ -583,7 +590,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmReportGISGoogleMApsCustomerShopType
                     iTaskID = "7F5"
                 Case "GFreeItemInEachMonthReportBySalesmanToolStripMenuItem"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72G"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 6}
                     iTaskID = "72G"
                 Case "GoodsReturnedTemporaryDocumentToolStripMenuItem"
                     frmChild = New frmRptSummaryGoodsReturn With {.RptName = "737"}
@@ -604,7 +611,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptSummarySalesByCustomer With {.RptName = "EXCHANGE_BY_Customer_Item"}
                     iTaskID = "7M3"
                 Case "SalesmanWorkingDateToolStripMenuItem"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "786"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 1}
                     iTaskID = "786"
                 Case "ToolStripMenuItem4"
                     frmChild = New frmReportGISGoogleMapsSales
@@ -736,13 +743,13 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptPurchaseOrder With {.RptName = "7628"}
                     iTaskID = "7628"
                 Case "menuReport72H"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72H"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 5}
                     iTaskID = "72H"
                 Case "menuReport72I"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72I"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 7}
                     iTaskID = "72I"
                 Case "menuReport72J"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "72J"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 8}
                     iTaskID = "72J"
                 Case "menuReport72K"
                     frmChild = New frmCustomerVisitReport_New With {.RptName = "72K"}
@@ -751,7 +758,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptSaleOrderByItem_New With {.RptName = "72L"}
                     iTaskID = "72L"
                 Case "menuReport72M"
-                    frmChild = New frmReport_YH With {.RptName = "72N"}
+                    frmChild = New frmReportByMonthBranch With {.RptName = "72M"}
                     iTaskID = "72N"
                 Case "menuReportTransport"
                     frmChild = New frmReportTransportSummary_Month With {.RptName = "7O2"}
@@ -802,7 +809,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "STK_CARD_VANITEM"}
                     iTaskID = "7616"
                 Case "menuStockCardWarehouseReport_Warehouse"
-                    frmChild = New frmStockCardByWarehouse With {.RptName = "stockcardbywarehouse"}
+                    frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7626"
                 Case "menuStockDiscrepancyByVan"
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "7618"}
@@ -817,7 +824,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "STK_MOVEMENT_VANITEM"}
                     iTaskID = "7617"
                 Case "menuStockMovementWarehouseReport_Warehouse"
-                    frmChild = New frmStockCardByWarehouse With {.RptName = "stockmovementbywarehouse"}
+                    frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7627"
                 Case "menuStockReturnFromVan"
                     frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "B"}
@@ -874,7 +881,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmViewUserLog
                     iTaskID = "7H"
                 Case "mnuCustomerNameSoldInEachMonthReportBySalesman"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "785"}
+                    frmChild = New frmCustomSalesReportVisitting With {.OptionSelected = 3}
                     iTaskID = "785"
             End Select
             If frmChild IsNot Nothing Then Show_MDIChild(frmChild, sender.Text, iTaskID)
@@ -1251,7 +1258,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmMaintainRunning With {.GroupID = _GroupID, .TaskID = "92"}
                     iTaskID = "92"
                 Case "menuGroupAccount"
-                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.TaskID = "931", .Parent_Menu = _OwnerText(sender)}
+                    If FormGroupAccount Is Nothing OrElse FormGroupAccount.IsDisposed Then FormGroupAccount = New frmGroupAccount With {.LoginGroupID = _GroupID, .TaskID = "931", .Parent_Menu = _OwnerText(sender)}
                     frmChild = FormGroupAccount
                     iTaskID = "931"
                 Case "menuUserAccount"
