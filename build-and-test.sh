@@ -10,7 +10,7 @@ RESULTS="tests/QuaveLin.Tests/TestResults"
 rm -rf "$RESULTS"
 
 rc=0
-xvfb-run -a dotnet test tests/QuaveLin.Tests/QuaveLin.Tests.vbproj \
+timeout 2700 xvfb-run -a dotnet test tests/QuaveLin.Tests/QuaveLin.Tests.vbproj \
     --logger "console;verbosity=normal" --logger "trx;LogFileName=results.trx" \
     --results-directory "$RESULTS" || rc=$?
 

@@ -49,6 +49,8 @@ Public Class MasterDataTests
                     f.BeginInvoke(Sub()
                                       act(f)
                                       CType(f.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                                      ' A save that did not go through leaves the dialog open: close it, so the test fails rather than waits.
+                                      If f.Visible Then f.Close()
                                   End Sub)
                 End If
             Next
