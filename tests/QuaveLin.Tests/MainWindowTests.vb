@@ -16,16 +16,7 @@ Public Class MainWindowTests
     <InlineData("menuGroupAccount", "frmGroupAccount")>
     Public Sub Menu_item_opens_its_screen(ByVal item As String, ByVal screen As String)
         Using boxes As New MessageBoxes
-            ' The seeded user logs in first, as DataModule.Main has it before the main window.
-            Dim login As New frmLogin
-            login.txtUserID.Text = "admin"
-            login.txtPassword.Text = "admin"
-            ' Raises btnLogin.Click as a press does (PerformClick does nothing on a window not shown).
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
-            Assert.Equal("ADMIN", login.GroupID)
-            ' As DataModule.Main has it: the screens log under FormMDIMain.UserID.
-            Dim main As New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
-            FormMDIMain = main
+            Dim main = LoggedInMainWindow()
             Try
                 Dim menuItem = CType(main.GetType().GetField("_" & item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(main), ToolStripMenuItem)
                 menuItem.PerformClick()
@@ -35,4 +26,41 @@ Public Class MainWindowTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A side-bar command runs its menu item, and not while the registration lock has locked the
+    ''' item's top menu.
+    ''' </summary>
+    <Fact>
+    Public Sub Side_bar_command_keeps_to_the_registration_lock()
+        Using boxes As New MessageBoxes
+            Dim main = LoggedInMainWindow()
+            Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Try
+                main.GetType().GetMethod("Disable_MainMenu_by_Register", flags).Invoke(main, Nothing)
+                main.GetType().GetMethod("SideBar_Click", flags).Invoke(main, {main.c1cmdRFS, EventArgs.Empty})
+                Assert.Empty(main.MdiChildren)
+                main.MainMenuInventory.Enabled = True
+                main.GetType().GetMethod("SideBar_Click", flags).Invoke(main, {main.c1cmdRFS, EventArgs.Empty})
+                Assert.True(main.MdiChildren.Any(Function(f) TypeOf f Is frmGoodsReceivedSupplier), String.Join(" | ", boxes.Texts))
+            Finally
+                main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The seeded user logs in through frmLogin, and the main window takes the login's group and
+    ''' user, as DataModule.Main has it (the screens log under FormMDIMain.UserID).
+    ''' </summary>
+    Private Shared Function LoggedInMainWindow() As frmMDIMain
+        Dim login As New frmLogin
+        login.txtUserID.Text = "admin"
+        login.txtPassword.Text = "admin"
+        ' Raises btnLogin.Click as a press does (PerformClick does nothing on a window not shown).
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
+        Assert.Equal("ADMIN", login.GroupID)
+        FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
+        Return FormMDIMain
+    End Function
 End Class
