@@ -18,9 +18,15 @@ Public Class MainWindowTests
         Using boxes As New MessageBoxes
             Dim main = LoggedInMainWindow()
             Try
+                ' Shown, so that the screen's Load runs too (behind the registration lock, which
+                ' locks the top menus and not their items).
+                main.Show()
+                boxes.Texts.Clear()
                 Dim menuItem = CType(main.GetType().GetField("_" & item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(main), ToolStripMenuItem)
                 menuItem.PerformClick()
                 Assert.True(main.MdiChildren.Any(Function(f) f.GetType().Name = screen), String.Join(" | ", boxes.Texts))
+                Application.DoEvents()
+                Assert.Empty(boxes.Texts)
             Finally
                 main.Dispose()
             End Try
