@@ -24,7 +24,8 @@ Public Class InterfaceTests
     Public Sub New(ByVal fixture As DatabaseFixture)
     End Sub
 
-    Private Shared ReadOnly Temp As String = IO.Path.GetTempPath()
+    ' A folder of this run's own, so that no earlier run's files are counted.
+    Private Shared ReadOnly Temp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "quavelin-tests-" & Guid.NewGuid().ToString("N"))).FullName
 
     ''' <summary>An empty export folder. The code joins its paths with "\", which without MONO_IOMAP
     ''' names a file beside the folder: those go too.</summary>
