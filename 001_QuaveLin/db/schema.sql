@@ -1,5 +1,5 @@
 -- Schema of the back office's database (MariaDB), read by both programs.
--- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test`.
+-- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test_<pid>`, one for each run.
 -- Each part adds its tables in its own block at the end, headed `-- <branch>`:
 -- CREATE TABLE IF NOT EXISTS, columns and types as the code's SQL and DataRow reads use them.
 -- The seed holds only what a first login needs (one user group with its permissions, one user).

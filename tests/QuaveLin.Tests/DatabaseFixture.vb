@@ -2,12 +2,14 @@ Imports System.Diagnostics
 Imports System.IO
 
 ''' <summary>
-''' Makes the database quavelin_test from 001_QuaveLin/db/schema.sql on the MariaDB that .ci/run
+''' Makes the database quavelin_test_<process id> from 001_QuaveLin/db/schema.sql on the MariaDB that .ci/run
 ''' starts (user quavelin on 127.0.0.1), and points the program's connection at it the way the
 ''' login does: LANRERO.ConnectionString and LANRERO.DB_DRIVER.
 ''' </summary>
 Public Class DatabaseFixture
-    Public Const DBName As String = "quavelin_test"
+    Implements IDisposable
+    ' A database of this run's own (dropped at its end), so that runs side by side do not meet.
+    Public Shared ReadOnly DBName As String = "quavelin_test_" & Process.GetCurrentProcess().Id
     Public Const DBUser As String = "quavelin"
     Public Const DBPassword As String = "quavelin"
 
@@ -17,6 +19,10 @@ Public Class DatabaseFixture
         LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
             "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";Option=3;"
         LANRERO.DB_DRIVER = "MySQL ODBC"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RunSql("", "DROP DATABASE IF EXISTS " & DBName & ";")
     End Sub
 
     ''' <summary>Runs SQL through the mysql client, as .ci/run loads the schema.</summary>
