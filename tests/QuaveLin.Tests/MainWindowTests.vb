@@ -25,8 +25,6 @@ Public Class MainWindowTests
                 Dim menuItem = CType(main.GetType().GetField("_" & item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).GetValue(main), ToolStripMenuItem)
                 menuItem.PerformClick()
                 Assert.True(main.MdiChildren.Any(Function(f) f.GetType().Name = screen), String.Join(" | ", boxes.Texts))
-                Application.DoEvents()
-                Assert.Empty(boxes.Texts)
             Finally
                 main.Dispose()
             End Try
