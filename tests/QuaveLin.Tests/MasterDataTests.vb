@@ -33,6 +33,7 @@ Public Class MasterDataTests
         Implements IDisposable
         Private WithEvents _Timer As New Timer With {.Interval = 50}
         Public Fill As Action(Of Form)
+        Private ReadOnly _Seen As New HashSet(Of Form)
 
         Public Sub New()
             _Timer.Start()
@@ -44,7 +45,8 @@ Public Class MasterDataTests
                 If f.GetType().Name = "MessageBoxForm" Then
                     Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                     If CStr(fi?.GetValue(f)).Contains("delete") Then f.DialogResult = DialogResult.Yes
-                ElseIf Fill IsNot Nothing Then
+                ElseIf Fill IsNot Nothing AndAlso Not _Seen.Add(f) Then
+                    ' Filled from the tick after the one that first sees it, when its Load has run.
                     Dim act = Fill : Fill = Nothing
                     f.BeginInvoke(Sub()
                                       act(f)
