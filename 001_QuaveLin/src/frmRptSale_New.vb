@@ -259,6 +259,7 @@ Public Class frmRptSale_New
     End Sub
     Private Sub LoadClassShow()
         Dim sClsCode As String
+        Lp_ClassCode = ""
         dt = ClassObj.Select_ClassLookup()
         For i As Integer = 0 To dt.Rows.Count - 1
             sClsCode = dt.Rows(i).Item("ClassCode")
