@@ -1,0 +1,289 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Reflection
+Imports ClosedXML.Excel
+Imports CrystalDecisions.CrystalReports.Engine
+
+''' <summary>
+''' The workbooks and PDF of the sales reports of menu 72 (ReportTests has 72B's workbook,
+''' ExportTests 72E's PDF) over seeded invoices, a credit note and a free item of two salesmen
+''' and two days, through each screen's own Preview button; the Crystal previews of 721/722 one
+''' after the other; and the refusals of 72D, 72I and 72M.
+''' </summary>
+<Collection("Database")>
+Public Class SalesReportTests
+    Private Class Db
+        Inherits Database
+        Public Sub Run(ByVal sql As String)
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            sSqlCmdText = sql
+            Execute_NonQuery()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly _Db As New Db
+    ' The year of the seeded invoices: the monthly reports of 72G/72J list this year by default.
+    Private Shared ReadOnly Y As Integer = Now.Year
+
+    Public Sub New(ByVal fixture As DatabaseFixture)
+        If mDeclaration.UserLOGObj Is Nothing Then mDeclaration.UserLOGObj = New UserLog
+        If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
+        Login_Account.GroupID = "ADMIN"
+        Seed()
+    End Sub
+
+    Private Shared Sub Click(ByVal b As Button)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
+        Dim dir As String = Path.Combine(Application.StartupPath, folder)
+        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
+    End Function
+
+    Private Shared Function Day(ByVal d As Integer) As Date
+        Return New Date(Y, 12, d)
+    End Function
+
+    ''' <summary>
+    ''' S01 sells 24 water (100) to C01 on the 1st with 6 soda free, and 6 soda (50) to C02 on the
+    ''' 2nd; S02 sells 12 water (70) to C01 on the 2nd and takes back 3 water (20) from C02. A draft
+    ''' of the 2nd does not count.
+    ''' </summary>
+    Private Shared Sub Seed()
+        For Each t As String In {"Company", "Branch", "Employee", "EmpOfBranch", "Sales", "ShopType", "Customer", "Class", "Category",
+                                 "Item", "unitofitem", "Transac_Header", "Transac_Detail", "workingtime", "`Range`"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+        Dim d1 As String = Y & "/12/01", d2 As String = Y & "/12/02"
+        _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('CO1','Water Co')")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
+        _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode,BranchCode) VALUES('S01','Somchai','P01','B01'),('S02','Suda','P01','B01')")
+        _Db.Run("INSERT INTO EmpOfBranch(EmpCode,BranchCode) VALUES('S01','B01'),('S02','B01')")
+        _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode,VanNo,Active) VALUES('S01','Somchai','B01','V01',1),('S02','Suda','B01','V02',1)")
+        _Db.Run("INSERT INTO ShopType(ShopTypeCode,ShopTypeName) VALUES('ST1','Grocery')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,ShopTypeCode,GroupCode) VALUES('C01','Shop one','ST1','G1'),('C02','Shop two','ST1','G1')")
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('1','Drinks')")
+        _Db.Run("INSERT INTO Category(ClassCode,CategoryCode,CategoryName) VALUES('1','CA1','Bottled')")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,ClassCode,CategoryCode,Approved) VALUES('W1','Water','1','CA1',1),('W2','Soda','1','CA1',1)")
+        _Db.Run("INSERT INTO unitofitem(ItemCode,UnitCode,UnitFactor,UnitStatus) VALUES('W1','CS',12,'2'),('W2','CS',6,'2')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,TotalBeforeDisc) VALUES" &
+                "('IV1','3','P','S01','C01','B01','V01','" & d1 & "',100,100),('IV2','3','P','S01','C02','B01','V01','" & d2 & "',50,50)," &
+                "('IV3','3','P','S02','C01','B01','V02','" & d2 & "',70,70),('RT1','4','P','S02','C02','B01','V02','" & d2 & "',20,20)," &
+                "('IV9','3','N','S02','C02','B01','V02','" & d2 & "',999,999)")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES" &
+                "('IV1','3',1,'W1',24,12,50,100,100,0),('IV1','3',2,'W2',6,6,0,0,0,1),('IV2','3',1,'W2',6,6,50,50,50,0)," &
+                "('IV3','3',1,'W1',12,12,70,70,70,0),('RT1','4',1,'W1',3,12,20,20,20,0),('IV9','3',1,'W1',99,12,999,999,999,0)")
+        _Db.Run("INSERT INTO workingtime(SalesNo,WorkDate,CustNo) VALUES('S01','" & d1 & "','C01'),('S02','" & d2 & "','C01')")
+    End Sub
+
+    ''' <summary>Opens the screen, sets its range and clicks Preview, keeping the message boxes.</summary>
+    Private Shared Function Run(ByVal frm As Form, ByVal setup As Action) As List(Of String)
+        Using boxes As New MessageBoxes
+            frm.Show()
+            setup()
+            Click(CType(frm.GetType().GetField("_btnPreview", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), Button))
+            frm.Close()
+            Return boxes.Texts.ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Sales_report_screens_opened_one_after_another_preview_with_the_class_list()
+        ' The second screen builds its class list afresh (it was appended to the first one's, so
+        ' the category lookup found none and the preview failed).
+        Dim previews As New List(Of ReportDocument)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                       previews.Add(CType(f.CRViewer1.ReportSource, ReportDocument))
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            For Each rpt As String In {"SUMSALES_DATE_SALES", "SUMSALES_CLASS_CATE"}
+                Dim frm As New frmRptSale_New With {.RptName = rpt}
+                Dim boxes = Run(frm, Sub()
+                                         frm.DTPFromDate.Value = Day(1)
+                                         frm.DTPToDate.Value = Day(2)
+                                     End Sub)
+                Assert.Empty(boxes)
+            Next
+        End Using
+        Assert.Equal(2, previews.Count)
+        Assert.Equal("'1'", previews(1).DataDefinition.FormulaFields("ClassNo").Text)
+    End Sub
+
+    <Fact>
+    Public Sub Month_to_date_workbook_totals_each_items_month_over_both_salesmen()
+        Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.chkExcelRpt.Checked = True
+                                 frm.chkPDFRpt.Checked = False
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "MonthToDateSalesReportByBranch_Item.xlsx"))
+            ' Row per item: cases in D, amount in F (the credit note and the draft are left out).
+            Dim ws = wb.Worksheet("Total Product")
+            Assert.Equal("Water", ws.Cell(8, 3).GetString())
+            Assert.Equal(3, ws.Cell(8, 4).GetValue(Of Integer)())
+            Assert.Equal(170.0, ws.Cell(8, 6).GetValue(Of Double)())
+            Assert.Equal("Soda", ws.Cell(9, 3).GetString())
+            Assert.Equal(50.0, ws.Cell(9, 6).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sales_and_stock_on_van_workbook_lists_each_salesmans_orders_and_returns()
+        Dim frm As New frmSalesReportByStock With {.RptName = "Sales By Stock"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.dtToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "SalesAndStockOnVanReportByVan_SalesOrder_Item.xlsx"))
+            ' One row per document: water in E, soda in F, amount in I.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal("IV1", s1.Cell(8, 4).GetString())
+            Assert.Equal(24, s1.Cell(8, 5).GetValue(Of Integer)())
+            Assert.Equal(100.0, s1.Cell(8, 9).GetValue(Of Double)())
+            Assert.Equal(6, s1.Cell(9, 6).GetValue(Of Integer)())
+            Dim s2 = wb.Worksheet("S02")
+            Assert.Equal("RT1", s2.Cell(9, 4).GetString())
+            Assert.Equal(-3, s2.Cell(9, 5).GetValue(Of Integer)())
+            Assert.Equal(-20.0, s2.Cell(9, 9).GetValue(Of Double)())
+            Assert.Equal(2, s2.RowsUsed(Function(r) r.Cell(4).GetString().StartsWith("IV") OrElse r.Cell(4).GetString().StartsWith("RT")).Count())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Free_items_by_month_workbook_holds_each_salesmans_free_cases_and_pieces()
+        Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 6}
+        Dim boxes = Run(frm, Sub() frm.cmbYear.SelectedItem = Y)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", frm.xpcReportName.Text & ".xlsx"))
+            ' December (N): 6 soda free = 1 case of 6.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal("W2:Soda", s1.Cell(7, 2).GetString())
+            Assert.Equal("1 / 0", s1.Cell(7, 14).GetString())
+            Assert.Equal(6, s1.Cell(10, 14).GetValue(Of Integer)())
+            Assert.Equal(0, wb.Worksheet("S02").Cell(9, 14).GetValue(Of Integer)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sales_orders_by_month_workbook_nets_the_credit_note_off_the_month()
+        Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 8}
+        Dim boxes = Run(frm, Sub() frm.cmbYear.SelectedItem = Y)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", frm.xpcReportName.Text & "_*.xlsx"))
+            Dim ws = wb.Worksheet("Main")
+            ' December is column M: S02's 70 less the 20 returned.
+            Assert.Equal("S01", ws.Cell(7, 1).GetString())
+            Assert.Equal(150.0, ws.Cell(7, 13).GetValue(Of Double)())
+            Assert.Equal("S02", ws.Cell(8, 1).GetString())
+            Assert.Equal(50.0, ws.Cell(8, 13).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Daily_sales_on_time_workbook_totals_each_document_and_salesman()
+        Dim frm As New frmCustomerVisitReport_New With {.RptName = "72K"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.DTPFromDate.Value = Day(1)
+                                 frm.DTPToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "frmCustomerVisitReport_New_*.xlsx"))
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal("Total Net of Customer C01 (IV1)", s1.Cell(13, 4).GetString())
+            Assert.Equal(100.0, s1.Cell(13, 6).GetValue(Of Double)())
+            Assert.Equal(150.0, s1.Cell(26, 6).GetValue(Of Double)())
+            ' S02: 70 sold, 20 taken back, 50 net.
+            Dim s2 = wb.Worksheet("S02")
+            Assert.Equal(70.0, s2.Cell(24, 6).GetValue(Of Double)())
+            Assert.Equal(20.0, s2.Cell(29, 6).GetValue(Of Double)())
+            Assert.Equal(50.0, s2.Cell(34, 6).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Daily_sales_and_free_workbook_lists_each_customers_items_by_date()
+        Dim frm As New frmRptSaleOrderByItem_New With {.RptName = "72L"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.DTPFromDate.Value = Day(1)
+                                 frm.DTPToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "Summary Sales Order Report_*.xlsx"))
+            Dim ws = wb.Worksheet("72L")
+            ' C01: 24 + 12 water sold, 6 soda free, 170 net.
+            Assert.Equal("Customer : C01 - Shop one", ws.Cell(7, 1).GetString())
+            Assert.Equal(24, ws.Cell(9, 5).GetValue(Of Integer)())
+            Assert.Equal(6, ws.Cell(10, 7).GetValue(Of Integer)())
+            Assert.Equal(36, ws.Cell(12, 5).GetValue(Of Integer)())
+            Assert.Equal(170.0, ws.Cell(14, 6).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Summary_by_branch_workbook_holds_each_salesmans_bills_and_sales()
+        Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.cboBranch.SelectedIndex = 1
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.dtToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("Generate report success."))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
+            ' Bills in G (less returns), sales in I (net of the credit note).
+            Dim ws = wb.Worksheet("Branch B01")
+            Assert.Equal("S01", ws.Cell(8, 2).GetString())
+            Assert.Equal(2, ws.Cell(8, 7).GetValue(Of Integer)())
+            Assert.Equal(150.0, ws.Cell(8, 9).GetValue(Of Double)())
+            Assert.Equal("S02", ws.Cell(9, 2).GetString())
+            Assert.Equal(50.0, ws.Cell(9, 9).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sales_by_shop_type_pdf_holds_each_salesmans_orders_and_amount()
+        Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "SalesByShopType.PDF")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim frm As New frmReport With {.RptName = "Sales By ShopType"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.dtToDate.Value = Day(2)
+                                 frm.chkExcelRpt.Checked = False
+                                 frm.chkPDFRpt.Checked = True
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim text As String
+        Using p As Process = Process.Start(psi)
+            text = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+        End Using
+        Dim lines = text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Trim()).ToList()
+        ' A page per salesman: S01's two orders of 150, S02's one of 70 (not the draft).
+        Assert.Contains("SalesNo. : S01 Somchai", lines)
+        Assert.Contains("150.00", lines)
+        Assert.Contains("SalesNo. : S02 Suda", lines)
+        Assert.Contains("70.00", lines)
+        Assert.DoesNotContain("1,069.00", lines)
+    End Sub
+
+    <Fact>
+    Public Sub Reports_refuse_a_missing_branch_product_or_range()
+        ' 72M: the branch list's first row is no branch.
+        Dim m As New frmReportByMonthBranch With {.RptName = "72M"}
+        Assert.Equal({"Invalid data."}, Run(m, Sub() m.cboBranch.SelectedIndex = 0))
+        ' 72I: no product picked.
+        Dim v As New frmCustomSalesReportVisitting With {.OptionSelected = 7}
+        Assert.Equal({"Please select some product"}, Run(v, Sub() v.cmbYear.SelectedItem = Y))
+        ' 72D: no invoice range set up.
+        Dim r As New frmReport With {.RptName = "Summary Invoice"}
+        Assert.Equal({"Invalid range "}, Run(r, Sub() r.Refresh()))
+    End Sub
+End Class
