@@ -85,13 +85,13 @@ Public Class frmRptSummaryGoodsReturn
 
         Dim idx As Integer
         Dim str_classcode As String
+        Lp_ClassCode = ""
 
         For idx = 0 To dt.Rows.Count - 1
 
             str_classcode = dt.Rows(idx).Item("ClassCode")
 
-            ' Lp_ClassCode is appended to, not reset here. Each code goes through CSQ and then a
-            ' comma.
+            ' Each code goes through CSQ and then a comma.
             Lp_ClassCode = Lp_ClassCode & CSQ(str_classcode) & ","
 
         Next
