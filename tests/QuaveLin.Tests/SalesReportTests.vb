@@ -7,8 +7,8 @@ Imports CrystalDecisions.CrystalReports.Engine
 ''' <summary>
 ''' The workbooks and PDF of the sales reports of menu 72 (ReportTests has 72B's workbook,
 ''' ExportTests 72E's PDF) over seeded invoices, a credit note and a free item of two salesmen
-''' and two days, through each screen's own Preview button; the Crystal previews of 721/722 one
-''' after the other; and the refusals of 72D, 72I and 72M.
+''' and two days, through each screen's own Preview button; the Crystal previews of 721/722 and
+''' the goods returned screen one after the other; and the refusals of 72D, 72I and 72M.
 ''' </summary>
 <Collection("Database")>
 Public Class SalesReportTests
@@ -89,7 +89,7 @@ Public Class SalesReportTests
     End Function
 
     <Fact>
-    Public Sub Sales_report_screens_opened_one_after_another_preview_with_the_class_list()
+    Public Sub Report_screens_opened_one_after_another_build_their_class_lists_afresh()
         ' The second screen builds its class list afresh (it was appended to the first one's, so
         ' the category lookup found none and the preview failed).
         Dim previews As New List(Of ReportDocument)
@@ -112,6 +112,10 @@ Public Class SalesReportTests
         End Using
         Assert.Equal(2, previews.Count)
         Assert.Equal("'1'", previews(1).DataDefinition.FormulaFields("ClassNo").Text)
+        ' The goods returned screen after them finds its categories too (its company list is
+        ' read by SQL Server-only SQL, whose error shows on loading).
+        Dim g As New frmRptSummaryGoodsReturn With {.RptName = "734"}
+        Assert.DoesNotContain(Run(g, Sub() g.DTPFromDate.Value = Day(1)), Function(t) t.Contains("Length cannot be less than zero"))
     End Sub
 
     <Fact>
