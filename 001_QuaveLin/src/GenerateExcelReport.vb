@@ -193,6 +193,9 @@ Public Class GenerateExcelReport
             ' With alerts off, SaveAs replaces an existing 72N.xlsx without asking.
             excelApp.DisplayAlerts = False
 
+            If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
+            End If
             excelWorkbook.SaveAs(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
 
             result = True
@@ -229,10 +232,6 @@ QuitExcel:
             releaseObject(excelApp)
 
             '---------------------------------
-            If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
-                IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
-            End If
-
             ' The workbook is opened with the program associated with .xlsx, and only after the
             ' SaveAs above succeeded.
             If result = True Then
@@ -1796,6 +1795,9 @@ QuitExcel:
 
             excelApp.DisplayAlerts = False
 
+            If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
+            End If
             excelWorkbook.SaveAs(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
 
 DeletePath:
@@ -1813,10 +1815,6 @@ QuitExcel:
         Finally
 
             If result = True Then
-                If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
-                    IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
-                End If
-
                 If result = True Then
                     System.Diagnostics.Process.Start(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
                 End If
@@ -1965,6 +1963,9 @@ QuitExcel:
             '-----------------------------------------------------------------------------------------------------------------------
             excelApp.DisplayAlerts = False
 
+            If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
+            End If
             ' As above, alerts off lets SaveAs replace an existing file of the same name without
             ' asking.
             excelWorkbook.SaveAs(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
@@ -1984,10 +1985,6 @@ QuitExcel:
         Finally
 
             If result = True Then
-                If Not (IO.Directory.Exists(Application.StartupPath & "\REPORT_EXCEL")) Then
-                    IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
-                End If
-
                 If result = True Then
                     System.Diagnostics.Process.Start(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
                 End If
