@@ -148,8 +148,10 @@ Namespace Microsoft.Office.Interop.Excel
             If _wholeRows AndAlso ColumnIndex Is Nothing Then
                 Dim s As String = CStr(RowIndex)
                 Dim parts() As String = s.Split(":"c)
-                Dim first As Integer = _r1 + CInt(parts(0)) - 1
-                Dim last As Integer = _r1 + CInt(parts(parts.Length - 1)) - 1
+                ' As in Excel, "8:7" is the same rows as "7:8".
+                Dim a As Integer = CInt(parts(0)), b As Integer = CInt(parts(parts.Length - 1))
+                Dim first As Integer = _r1 + Math.Min(a, b) - 1
+                Dim last As Integer = _r1 + Math.Max(a, b) - 1
                 Return New Range(_sheet, first, 1, last, XLHelper.MaxColumnNumber, True)
             End If
             Dim r As Integer = _r1 + CInt(RowIndex) - 1
