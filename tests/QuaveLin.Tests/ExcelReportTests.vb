@@ -56,7 +56,8 @@ Public Class ExcelReportTests
         Directory.CreateDirectory(tpl)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Template", "8_template.xlsx"), Path.Combine(tpl, "8_template.xlsx"), True)
         Dim xlsx As String = Path.Combine(Application.StartupPath, "REPORT_EXCEL", "72N.xlsx")
-        If File.Exists(xlsx) Then File.Delete(xlsx)
+        ' As on a new install, there is no REPORT_EXCEL folder yet.
+        If Directory.Exists(Path.GetDirectoryName(xlsx)) Then Directory.Delete(Path.GetDirectoryName(xlsx), True)
         Using boxes As New MessageBoxes
             Dim frm As New frmReport_YH With {.RptName = "72N"}
             frm.Show()
