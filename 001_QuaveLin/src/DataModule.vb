@@ -142,6 +142,7 @@ Module DataModule
 
     Public Sub Main()
         Dim p_ErrorOnDecrypt = False
+        LANRERO.GET_CALENDAR_TYPE()
         Try
             Dim ini As clsReadWriteINI
             ' Non-empty only so the loop is entered. Keys DBName1, DBName2, and so on are read
