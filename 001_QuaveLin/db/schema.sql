@@ -695,6 +695,12 @@ CREATE TABLE IF NOT EXISTS `Transac_Detail` (
   PRIMARY KEY (DocNo, TransacType, Seq, ItemCode)
 );
 
+-- A document's lines follow its header when the header is renumbered (Transac.Update_LANRERONo_to_DocNo:
+-- an invoice's first print gives it its final number, then marks its lines by that number).
+CREATE TRIGGER IF NOT EXISTS `Transac_Header_DocNo` AFTER UPDATE ON `Transac_Header` FOR EACH ROW
+  UPDATE Transac_Detail SET DocNo = NEW.DocNo
+  WHERE NEW.DocNo <> OLD.DocNo AND DocNo = OLD.DocNo AND TransacType = OLD.TransacType;
+
 CREATE TABLE IF NOT EXISTS `RefundType` (
   RTypeCode VARCHAR(5) NOT NULL PRIMARY KEY,
   RTypeDesc VARCHAR(100) NULL,
