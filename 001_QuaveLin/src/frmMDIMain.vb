@@ -914,7 +914,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmExport_SQL With {.GroupID = _GroupID, .TaskID = "84"}
                     iTaskID = "84"
                 Case "menuExportTransText"
-                    frmChild = New frmExportTextEpicor With {.GroupID = _GroupID, .TaskID = "82"}
+                    frmChild = New frmExportText_Epicor With {.GroupID = _GroupID, .TaskID = "82"}
                     iTaskID = "82"
                 Case "menuGBExport"
                     frmChild = New frmExportGB With {.GroupID = _GroupID, .TaskID = "8D"}
