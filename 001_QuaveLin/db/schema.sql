@@ -3104,7 +3104,8 @@ CREATE TABLE IF NOT EXISTS `TransMoneyHeader` (
   `last_modified` DATETIME NULL,
   `Note` TEXT NULL,
   `PaymentCode` VARCHAR(100) NULL,
-  `Export` SMALLINT NULL DEFAULT 0
+  `Export` SMALLINT NULL DEFAULT 0,
+  `ExportedDate` VARCHAR(30) NULL
 );
 
 CREATE TABLE IF NOT EXISTS `TripGroupMember` (
