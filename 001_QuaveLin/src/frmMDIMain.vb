@@ -931,7 +931,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmImport_SQL With {.GroupID = _GroupID, .TaskID = "83"}
                     iTaskID = "83"
                 Case "menuImportMasterText"
-                    frmChild = New frmImport_SQL With {.GroupID = _GroupID, .TaskID = "81"}
+                    frmChild = New frmImport_Text With {.GroupID = _GroupID, .TaskID = "81"}
                     iTaskID = "81"
                 Case "menuReceiveHeadOffice"
                     frmChild = New frmImport_SQL With {.GroupID = _GroupID, .TaskID = "86"}
