@@ -1,0 +1,49 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' 81, the import of master data from text files: the main window's menu item opens frmImport_Text,
+''' whose Import button reads the interface folder through Import over DatabaseText. That reader is
+''' the Jet text OLE DB provider, which Mono has not: the import stops where Initial_DatabaseText
+''' reports it, and nothing is imported.
+''' </summary>
+<Collection("Database")>
+Public Class TextImportTests
+    Public Sub New(ByVal fixture As DatabaseFixture)
+    End Sub
+
+    <Fact>
+    Public Sub Menu_81_opens_the_text_import_which_reports_the_missing_text_driver()
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "quavelin-textimport-" & Guid.NewGuid().ToString("N"))).FullName
+        File.WriteAllText(Path.Combine(folder, "Van.txt"), "VanNo,VanDesc,CarLicense" & vbCrLf & "V81,Van 81,8181" & vbCrLf)
+        Using boxes As New MessageBoxes
+            Dim main = LoggedInMainWindow()
+            Try
+                main.Show()
+                main.menuImportMasterText.PerformClick()
+                Dim frm = main.MdiChildren.OfType(Of frmImport_Text)().Single()
+                ' The folder of Interface.ini's [Import] Text, which the test host has not beside it.
+                GetType(frmImport_Text).GetField("_InterfaceINI_Import", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, folder)
+                boxes.Texts.Clear()
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnImport, {EventArgs.Empty})
+                Assert.Equal({"OleDb is not implemented.", "Cannot import the master data."}, boxes.Texts)
+                Assert.Equal(0, frm.lsvInfo.Items.Count)
+                Assert.False(New Van().Exist_Van("V81"))
+                frm.Close()
+            Finally
+                main.Dispose()
+                Directory.Delete(folder, True)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>The seeded user logged in through frmLogin, as MainWindowTests has it.</summary>
+    Private Shared Function LoggedInMainWindow() As frmMDIMain
+        Dim login As New frmLogin
+        login.txtUserID.Text = "admin"
+        login.txtPassword.Text = "admin"
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
+        FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
+        Return FormMDIMain
+    End Function
+End Class
