@@ -94,8 +94,8 @@ Public Class frmNewPriceList
                 _exist_pricelistno = .Item("Column1", .CurrentRow.Index).Value
             Else
                 _exist_pricelistno = ""
-                ' With no rows, the dialog stays open whichever option is chosen.
-                Exit Sub
+                ' With no rows there is no list to copy; a blank list needs none.
+                If rdoTemplate.Checked Then Exit Sub
             End If
         End With
 
