@@ -6,21 +6,6 @@ Imports System.Reflection
 ''' </summary>
 <Collection("Database")>
 Public Class CustomerTests
-    Private Class Db
-        Inherits Database
-        Public Sub Run(ByVal sql As String)
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Execute_NonQuery()
-        End Sub
-        Public Function Value(ByVal sql As String) As Object
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            Dim dt As New DataTable
-            sSqlCmdText = sql
-            Fill_DataTable(dt, "T")
-            Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
-        End Function
-    End Class
 
     Private Shared ReadOnly _Db As New Db
 

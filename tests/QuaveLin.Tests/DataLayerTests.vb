@@ -6,14 +6,6 @@
 <Collection("Database")>
 Public Class DataLayerTests
     ''' <summary>Opens the shared connection once and runs the fixture rows in.</summary>
-    Private Class Db
-        Inherits Database
-        Public Sub Run(ByVal sql As String)
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Execute_NonQuery()
-        End Sub
-    End Class
 
     Private Shared ReadOnly _Db As New Db
 

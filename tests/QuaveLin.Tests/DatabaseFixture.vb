@@ -43,3 +43,30 @@ End Class
 Public Class DatabaseCollection
     Implements ICollectionFixture(Of DatabaseFixture)
 End Class
+
+''' <summary>The tests' own SQL on the program's connection (the fixture's database).</summary>
+Public Class Db
+    Inherits Database
+    Public Sub Open()
+        If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+    End Sub
+    Public Sub Run(ByVal sql As String)
+        Open()
+        sSqlCmdText = sql
+        Execute_NonQuery()
+    End Sub
+    ''' <summary>The first column of the first row, or Nothing when there is none.</summary>
+    Public Function Value(ByVal sql As String) As Object
+        Open()
+        Dim dt As New DataTable
+        sSqlCmdText = sql
+        Fill_DataTable(dt, "T")
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
+    End Function
+    ''' <summary>The first value as the program's Execute_Scalar_String reads it.</summary>
+    Public Function Text(ByVal sql As String) As String
+        Open()
+        sSqlCmdText = sql
+        Return Execute_Scalar_String()
+    End Function
+End Class

@@ -5,19 +5,6 @@
 ''' </summary>
 <Collection("Database")>
 Public Class InterfaceTests
-    Private Class Db
-        Inherits Database
-        Public Sub Run(ByVal sql As String)
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Execute_NonQuery()
-        End Sub
-        Public Function Value(ByVal sql As String) As String
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Return Execute_Scalar_String()
-        End Function
-    End Class
 
     Private Shared ReadOnly _Db As New Db
 
@@ -71,7 +58,7 @@ Public Class InterfaceTests
         ' 2 cases and 6 pieces are 30 pieces: 2.5 of the largest unit, the case.
         Assert.Equal(2, detail.Length)
         Assert.StartsWith("IV01|D|1|I01|Water|2.50000|CS|", detail(1))
-        Assert.Equal("1", _Db.Value("SELECT Export FROM Transac_Header WHERE DocNo = 'IV01'"))
+        Assert.Equal("1", _Db.Text("SELECT Export FROM Transac_Header WHERE DocNo = 'IV01'"))
     End Sub
 
     <Fact>

@@ -4,7 +4,7 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Closes the message boxes that the code under test shows (each runs its own modal loop, in
+''' Closes (or answers) the message boxes that the code under test shows (each runs its own modal loop, in
 ''' which this timer ticks) and keeps their texts.
 ''' </summary>
 Public Class MessageBoxes
@@ -12,7 +12,11 @@ Public Class MessageBoxes
     Public ReadOnly Texts As New List(Of String)
     Private WithEvents _Timer As New Timer With {.Interval = 50}
 
-    Public Sub New()
+    Private ReadOnly _Answer As DialogResult
+
+    ''' <param name="answer">The button pressed on each box; by default the box is closed.</param>
+    Public Sub New(Optional ByVal answer As DialogResult = DialogResult.None)
+        _Answer = answer
         _Timer.Start()
     End Sub
 
@@ -21,7 +25,7 @@ Public Class MessageBoxes
             If f.Modal AndAlso f.GetType().Name = "MessageBoxForm" Then
                 Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                 Texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
-                f.Close()
+                If _Answer = DialogResult.None Then f.Close() Else f.DialogResult = _Answer
             End If
         Next
     End Sub

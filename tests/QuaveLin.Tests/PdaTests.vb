@@ -98,7 +98,7 @@ Public Class PdaTests
         Exec("INSERT INTO CountStkHeader (CountNo, CountDate, VanNo, SalesNo, CountStatus) VALUES ('K1', '" & Day & "', 'V1', 'S1', 'N');" &
              " INSERT INTO CountStkDetail (CountNo, ItemCode, PackSize, OnhandQty, CountQty, DiffQty) VALUES ('K1', 'A', 1, 10, 8, -2);" &
              " INSERT INTO StockOnVan (VanNo, ItemCode, OnhandQty) VALUES ('V1', 'A', 10)")
-        Using boxes As New YesBoxes
+        Using boxes As New MessageBoxes(DialogResult.Yes)
             Dim frm = Open(New frmUpdateCountStockOnVan With {.GroupID = "ADMIN", .TaskID = "55"}, "55.Update Count Stock On Van")
             Click(frm.chkAllSales)
             Assert.Equal(1, frm.GridCountStkHeader.Rows.Count)
@@ -220,7 +220,7 @@ Public Class PdaTests
     Public Sub GPSApprovedConfirm_GivesTheCodeThatTheApprovalStoresForTheVisit()
         Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Remind, Approved) VALUES" &
              " ('S1', 'C1', 1, '" & Now.ToString("yyyy\/MM\/dd") & "', '10:00', '0', 0)")
-        Using boxes As New YesBoxes
+        Using boxes As New MessageBoxes(DialogResult.Yes)
             Dim frm = Open(New frmGPSApproved With {.GroupID = "ADMIN", .TaskID = "58"}, "58.GPS Approved")
             frm.chbAllSales.Checked = True
             frm.chbAllCustomer.Checked = True
@@ -244,7 +244,7 @@ Public Class PdaTests
     <Fact>
     Public Sub GPSApproved_RefusesToApproveWhenNoVisitIsChosen()
         Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Remind, Approved) VALUES ('S1', 'C1', 1, '" & Day & "', '10:00', '0', 0)")
-        Using boxes As New YesBoxes
+        Using boxes As New MessageBoxes(DialogResult.Yes)
             Dim frm = Open(New frmGPSApproved With {.GroupID = "ADMIN", .TaskID = "58"}, "58.GPS Approved")
             frm.chbAllSales.Checked = True
             frm.chbAllCustomer.Checked = True
@@ -356,30 +356,4 @@ Public Class PdaTests
             End Using
         End Using
     End Function
-End Class
-
-''' <summary>Answers Yes to the message boxes that the code under test asks, and keeps their texts.</summary>
-Friend Class YesBoxes
-    Implements IDisposable
-    Public ReadOnly Texts As New List(Of String)
-    Private WithEvents _Timer As New Timer With {.Interval = 50}
-
-    Public Sub New()
-        _Timer.Start()
-    End Sub
-
-    Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Modal AndAlso f.GetType().Name = "MessageBoxForm" Then
-                Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
-                f.DialogResult = DialogResult.Yes
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        _Timer.Stop()
-        _Timer.Dispose()
-    End Sub
 End Class

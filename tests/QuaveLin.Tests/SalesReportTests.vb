@@ -12,14 +12,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 ''' </summary>
 <Collection("Database")>
 Public Class SalesReportTests
-    Private Class Db
-        Inherits Database
-        Public Sub Run(ByVal sql As String)
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Execute_NonQuery()
-        End Sub
-    End Class
 
     Private Shared ReadOnly _Db As New Db
     ' The year of the seeded invoices: the monthly reports of 72G/72J list this year by default.
