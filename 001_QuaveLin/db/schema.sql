@@ -3139,15 +3139,6 @@ CREATE TABLE IF NOT EXISTS `vGISCustomer` (
   `AreaName` VARCHAR(200) NULL
 );
 
-CREATE TABLE IF NOT EXISTS `View_CustomerVolume` (
-  `NetTotal` DOUBLE NULL DEFAULT 0
-);
-
-CREATE TABLE IF NOT EXISTS `View_CustShopType` (
-  `RegionCode` VARCHAR(100) NULL,
-  `ShopTypeCode` VARCHAR(100) NULL
-);
-
 CREATE TABLE IF NOT EXISTS `Warehouse` (
   `WhsCode` VARCHAR(100) NULL,
   `WhsDesc` VARCHAR(200) NULL
