@@ -1,0 +1,339 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml.Linq
+
+''' <summary>
+''' The report items of menus 76 to 7O that write their own files, over seeded invoices, orders
+''' and GPS points of one salesman: the KML of the GIS reports (7E, 7J6/7J7) and the map pages of
+''' the Google Maps reports (7E1, 7F4, 7F5), with the refusals of their screens.
+''' </summary>
+<Collection("Database")>
+Public Class StockReportTests
+    Private Class Db
+        Inherits Database
+        Public Sub Run(ByVal sql As String)
+            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
+            sSqlCmdText = sql
+            Execute_NonQuery()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly _Db As New Db
+    Private Shared ReadOnly OutDir As String = Path.Combine(Path.GetTempPath(), "stockreport_" & Process.GetCurrentProcess().Id)
+
+    ''' <summary>Answers the screens' save dialog (a modal DialogForm under Mono) with a file name.</summary>
+    Private Class SaveDialogs
+        Implements IDisposable
+        Private ReadOnly _File As String
+        Private WithEvents _Timer As New Timer With {.Interval = 50}
+        Public Sub New(ByVal file As String)
+            _File = file
+            _Timer.Start()
+        End Sub
+        Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.Modal AndAlso f.GetType().Name = "DialogForm" Then
+                    f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = _File
+                    CType(f.AcceptButton, Button).PerformClick()
+                ElseIf f.Modal AndAlso TypeOf f Is frmGoogleMaps Then
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Stop()
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    Public Sub New(ByVal fixture As DatabaseFixture)
+        Login_Account.GroupID = "ADMIN"
+        Directory.CreateDirectory(OutDir)
+    End Sub
+
+    Private Shared Sub Click(ByVal b As Button)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Salesman S01 of branch B01 visits C01 and C02 on 1 December (two invoices and an
+    ''' order, each with its GPS point) and C01 on the 2nd; a day outside the range does not count.</summary>
+    Private Shared Sub Seed_Visits()
+        For Each t As String In {"Company", "Branch", "Sales", "Area", "Region", "ShopType", "Customer", "Transac_Header", "OrderHeader", "SP_DBName"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+        _Db.Run("INSERT INTO SP_DBName(DBNo,DBName) VALUES(1,'" & DatabaseFixture.DBName & "')")
+        _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('B01','Main','01')")
+        _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S01','Somchai','B01')")
+        _Db.Run("INSERT INTO Area(AreaCode,AreaDesc,RegionCode) VALUES('A1','North','R1')")
+        _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R1','Region one')")
+        _Db.Run("INSERT INTO ShopType(ShopTypeCode,ShopTypeName) VALUES('ST1','Grocery')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,ShopTypeCode,AreaCode,RegionCode,BranchCode,SalesNo,Latitude,Longtitude) VALUES" &
+                "('C01','Shop one','ST1','A1','R1','B01','S01','13.70','100.50'),('C02','Shop two','ST1','A1','R1','B01','S01','13.75','100.55')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,VanNo,CustNo,BranchCode,DocDate,DocTime,NetTotal,Latitude,Longtitude) VALUES" &
+                "('IV1','3','P','S01','V01','C01','B01','2026/12/01','08:00:00',100,'13.70','100.50'),('IV2','3','P','S01','V01','C02','B01','2026/12/01','09:00:00',250,'13.75','100.55')," &
+                "('IV3','3','P','S01','V01','C01','B01','2026/12/02','08:30:00',80,'13.71','100.51'),('IV4','3','P','S01','V01','C02','B01','2026/12/09','08:00:00',999,'13.90','100.90')")
+        _Db.Run("INSERT INTO OrderHeader(OrderNo,SalesNo,VanNo,CustNo,BranchCode,OrderDate,OrderTime,OrderStatus,NetTotal,Latitude,Longtitude) VALUES" &
+                "('OR1','S01','V01','C02','B01','2026/12/01','10:00:00','N',300,'13.76','100.56')")
+    End Sub
+
+    Private Shared Function Placemarks(ByVal kml As String) As List(Of XElement)
+        Return XDocument.Load(kml).Descendants().Where(Function(x) x.Name.LocalName = "Placemark").ToList()
+    End Function
+
+    Private Shared Function Child(ByVal x As XElement, ByVal name As String) As String
+        Dim c = x.Descendants().FirstOrDefault(Function(d) d.Name.LocalName = name)
+        Return If(c Is Nothing, Nothing, c.Value.Trim())
+    End Function
+
+    ''' <summary>Each band folder's name with the customers (CustNo:NetTotal) placed in it.</summary>
+    Private Shared Function Bands(ByVal kml As String) As Dictionary(Of String, String())
+        Dim folders = XDocument.Load(kml).Descendants().Where(Function(x) x.Name.LocalName = "Folder" AndAlso
+            x.Elements().Any(Function(e) e.Name.LocalName = "open")).ToList()
+        Return folders.ToDictionary(Function(f) Child(f, "name"), Function(f) f.Elements().Where(Function(e) e.Name.LocalName = "Placemark").
+            Select(Function(m) Child(m, "name") & ":" & Child(m, "description").Split(":"c).Last().Trim()).OrderBy(Function(x) x).ToArray())
+    End Function
+
+    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
+        Dim dir As String = Path.Combine(Application.StartupPath, folder)
+        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
+    End Function
+
+    Private Shared Function Workbook(ByVal file As String) As ClosedXML.Excel.XLWorkbook
+        ' The stand-in writes an .xlsx workbook also under the code's .xls names.
+        Return New ClosedXML.Excel.XLWorkbook(New MemoryStream(IO.File.ReadAllBytes(file)))
+    End Function
+
+    <Fact>
+    Public Sub Salesman_tracking_kml_numbers_each_days_documents_and_draws_their_route()
+        Seed_Visits()
+        Dim kml As String = Path.Combine(OutDir, "tracking.kml")
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
+            Dim frm As New frmReportGISSales
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            For Each it As ListViewItem In frm.ListView1.Items : it.Checked = True : Next
+            Click(frm.OK_Button)
+            frm.Close()
+        End Using
+        Dim marks = Placemarks(kml)
+        ' 1 December: IV1, IV2 and the order OR1 in time order, then their route; 2 December: IV3.
+        Dim points = marks.Where(Function(m) Child(m, "Point") IsNot Nothing).ToList()
+        Assert.Equal({"#1", "#2", "#3", "#1"}, points.Select(Function(m) Child(m, "name")).ToArray())
+        Assert.Contains("OR1", Child(points(2), "description"))
+        Assert.Equal("100.56,13.76", Child(points(2), "coordinates"))
+        Assert.Contains("IV3", Child(points(3), "description"))
+        Dim routes = marks.Where(Function(m) Child(m, "LineString") IsNot Nothing).ToList()
+        Assert.Equal(2, routes.Count)
+        Assert.Equal(3, Child(routes(0), "coordinates").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
+    End Sub
+
+    <Fact>
+    Public Sub Customer_location_kml_puts_invoices_and_orders_in_eight_bands_up_to_the_largest()
+        Seed_Visits()
+        Dim kml As String = Path.Combine(OutDir, "location.kml")
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
+            Dim frm As New frmReportGISCustomer
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            Click(frm.OK_Button)
+            frm.Close()
+        End Using
+        ' The largest document (order OR1, 300) cuts 0-300 into bands of 37.5; each band ends 1 below the next.
+        Dim b = Bands(kml)
+        Assert.Equal(8, b.Count)
+        Assert.Equal({"C01:100.00", "C01:80.00"}, b("75.00 - 111.50"))
+        Assert.Equal({"C02:250.00"}, b("225.00 - 261.50"))
+        Assert.Empty(b("0.00 - 36.50"))
+    End Sub
+
+    <Fact>
+    Public Sub Sales_volume_kml_reads_the_invoices_of_each_company_database_through_its_view()
+        Seed_Visits()
+        Dim kml As String = Path.Combine(OutDir, "volume.kml")
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
+            Dim frm As New frmRptGISCustomer
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            For Each r As DataGridViewRow In frm.dgvArea.Rows : r.Cells("ColAreaSeq").Value = True : Next
+            Click(frm.btnOK)
+            frm.Close()
+        End Using
+        ' The view of the invoices (largest 250) gives bands of 31.25.
+        Dim b = Bands(kml)
+        Assert.Equal(8, b.Count)
+        Assert.Equal({"C01:80.00"}, b("62.50 - 92.75"))
+        Assert.Equal({"C01:100.00"}, b("93.75 - 124.00"))
+    End Sub
+
+    <Fact>
+    Public Sub Shop_type_kml_places_the_customers_of_each_region_and_shop_type()
+        Seed_Visits()
+        Dim kml As String = Path.Combine(OutDir, "shoptype.kml")
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
+            Dim frm As New frmRptGISCustShopType
+            frm.Show()
+            For Each r As DataGridViewRow In frm.dgvRegion.Rows : r.Cells("ColRegionSeq").Value = True : Next
+            Click(frm.btnOK)
+            frm.Close()
+        End Using
+        Dim marks = Placemarks(kml)
+        Assert.Equal({"C01", "C02"}, marks.Select(Function(m) Child(m, "name")).ToArray())
+        Assert.Equal("100.55, 13.75", Child(marks(1), "coordinates"))
+    End Sub
+
+    <Fact>
+    Public Sub Sales_volume_kml_is_refused_without_an_area()
+        Seed_Visits()
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(Path.Combine(OutDir, "none.kml"))
+            Dim f1 As New frmRptGISCustomer
+            f1.Show()
+            For Each r As DataGridViewRow In f1.dgvArea.Rows : r.Cells("ColAreaSeq").Value = False : Next
+            Click(f1.btnOK)
+            f1.Close()
+            Assert.Equal({"The report can not generated because no area has selected."}, boxes.Texts.ToArray())
+        End Using
+    End Sub
+
+    Private Shared Function GisPage(ByVal name As String) As String
+        Return File.ReadAllText(Path.Combine(Application.StartupPath, "GIS", name))
+    End Function
+
+    <Fact>
+    Public Sub Daily_tracking_map_page_lists_each_document_with_its_point_and_amount()
+        Seed_Visits()
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs("")
+            Dim frm As New frmReportGISGoogleMapsSales
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            For Each it As ListViewItem In frm.ListView1.Items : it.Checked = True : Next
+            Click(frm.OK_Button)
+            frm.Close()
+        End Using
+        Dim page As String = GisPage("salesmandailytracking.html")
+        Assert.Contains("var categorys = [[1,'2026/12/01','S01','2026/12/01S01'],[2,'2026/12/02','S01','2026/12/02S01']]", page)
+        Assert.Contains("['DocNo: OR1','13.76','100.56',3,1,'Date: 2026/12/01  10:00:00','Type: Order','CustNo: C02  Shop two','Amount: 300.00','2026/12/01S01']", page)
+        Assert.Contains("['DocNo: IV3','13.71','100.51',1,2,", page)
+        Assert.DoesNotContain("IV4", page)
+    End Sub
+
+    <Fact>
+    Public Sub Salesman_map_page_shows_the_days_customers_and_refuses_the_select_line()
+        Seed_Visits()
+        Using boxes As New MessageBoxes
+            Dim frm As New frmReportGIS_BySalesman
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            Click(frm.btnView)
+            Assert.Equal({"Invalid data."}, boxes.Texts.ToArray())
+            frm.cboBranch.SelectedIndex = 1
+            frm.cboSales.SelectedIndex = 1
+            Click(frm.btnView)
+            frm.Close()
+        End Using
+        Dim page As String = GisPage("salesman_tracking.html")
+        Assert.Contains("var locations = [['C01 : Shop one','13.7','100.5','C01 : Shop one<br>Invoice : IV1 : 100.00'], ['C02 : Shop two','13.75','100.55','C02 : Shop two<br>Invoice : IV2 : 250.00'], ];", page)
+    End Sub
+
+    <Fact>
+    Public Sub Customer_location_map_page_lists_the_customers_of_the_shop_types()
+        Seed_Visits()
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs("")
+            Dim frm As New frmReportGISGoogleMApsCustomerShopType
+            frm.Show()
+            Click(frm.OK_Button)
+            frm.Close()
+        End Using
+        Assert.Contains("var locations = [['CustNo: C01','13.7','100.5',1,1,'CustName: Shop one','ST1R1'],['CustNo: C02','13.75','100.55',2,2,'CustName: Shop two','ST1R1']];", GisPage("customerlocation.html"))
+    End Sub
+
+    Private Shared Sub Seed_Salesman()
+        Seed_Visits()
+        For Each t As String In {"Employee", "EmpOfBranch", "Van", "Item", "Transac_Detail", "TripSchedule", "salesplan", "ProductGroupItem"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+        _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode) VALUES('S01','Somchai','P01')")
+        _Db.Run("INSERT INTO EmpOfBranch(EmpCode,BranchCode) VALUES('S01','B01')")
+        _Db.Run("INSERT INTO Van(VanNo,VanDesc,branchCode,IsWarehouse) VALUES('W1','Store','B01',1)")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,Approved) VALUES('W1','Water',1),('W2','Soda',1)")
+        _Db.Run("UPDATE Customer SET GroupCode='G1'")
+        _Db.Run("INSERT INTO TripSchedule(GroupCode,SalesNo) VALUES('G1','S01')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,IsFree) VALUES('IV1','3','W1',5,50,0),('IV2','3','W1',2,20,0),('IV3','3','W1',1,10,0),('IV3','3','W2',4,80,0),('IV4','3','W2',9,180,0)")
+        _Db.Run("INSERT INTO salesplan(SalesNo,CustNo,VisitDate) VALUES('S01','C01','2026/11/03'),('S01','C01','2026/12/01'),('S01','C02','2026/12/01')")
+    End Sub
+
+    <Fact>
+    Public Sub Distribution_by_sales_workbook_counts_each_items_buyers_against_the_trip_customers()
+        Seed_Salesman()
+        Using boxes As New MessageBoxes
+            Dim frm As New frmReportDistributionCoverage With {.ReportName = "SALES"}
+            frm.Show()
+            frm.dtFromDate.Value = New Date(2026, 12, 1)
+            frm.dtToDate.Value = New Date(2026, 12, 2)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("Generate Excel Report Success.", boxes.Texts)
+        End Using
+        Using wb = Workbook(Path.Combine(Application.StartupPath, "Excel Report", "Distribution_Coverage_Report_Sales.xls"))
+            Dim ws = wb.Worksheet("W1")
+            ' Rows 8 and 9: the item, then Dist., Target, % of the branch and of salesman S01.
+            Assert.Equal("Water", ws.Cell(8, 1).GetString())
+            Assert.Equal({"2", "2", "100%", "2", "2", "100%"}, Enumerable.Range(2, 6).Select(Function(c) ws.Cell(8, c).GetFormattedString()).ToArray())
+            Assert.Equal("Soda", ws.Cell(9, 1).GetString())
+            Assert.Equal({"1", "2", "50%"}, Enumerable.Range(5, 3).Select(Function(c) ws.Cell(9, c).GetFormattedString()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Salesman_working_workbook_counts_each_months_visit_days()
+        Seed_Salesman()
+        Using boxes As New MessageBoxes
+            Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 1}
+            frm.Show()
+            frm.xpcReportName.Text = "786.Salesman working date"
+            frm.cmbYear.SelectedItem = 2026
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("The report has been successfully generated.", boxes.Texts)
+        End Using
+        Using wb = Workbook(Output("REPORT_EXCEL", "786.Salesman working date_*.xlsx"))
+            Dim ws = wb.Worksheet("Main")
+            Assert.Equal("S01", ws.Cell(7, 1).GetString())
+            Assert.Equal("November", ws.Cell(6, 13).GetString())
+            Assert.Equal(1, ws.Cell(7, 13).GetValue(Of Integer)())
+            Assert.Equal(1, ws.Cell(7, 14).GetValue(Of Integer)())
+            Assert.Equal(0, ws.Cell(7, 12).GetValue(Of Integer)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Exchange_by_shop_type_workbook_sums_each_days_exchanged_items()
+        Seed_Salesman()
+        _Db.Run("UPDATE ShopType SET DirectShipPromByItem1='PG1'")
+        _Db.Run("INSERT INTO ProductGroupItem(ItemCode,GroupCode,Type) VALUES('W1','PG1','SH_Product'),('W2','PG1','SH_Product')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,DocDate) VALUES" &
+                "('EX1','6','P','S01','C01','B01','2026/12/01'),('EX2','6','P','S01','C02','B01','2026/12/01'),('EX3','6','N','S01','C02','B01','2026/12/01')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,IsFree) VALUES('EX1','6','W1',3,30,0),('EX2','6','W1',2,20,0),('EX2','6','W2',1,15,0),('EX3','6','W1',50,500,0)")
+        Using boxes As New MessageBoxes
+            Dim frm As New frmReportByShoptype_New With {.RptName = "EXCHANGE_BY_ShopType"}
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("The report has been succesfully genetated.", boxes.Texts)
+        End Using
+        Using wb = Workbook(Output("REPORT_EXCEL", "Exchange Report By Salesman Shop Type(Date)*.xlsx"))
+            Dim ws = wb.Worksheet("Exchange")
+            ' Posted exchanges of 1 December by item (the unposted EX3 left out), then the totals.
+            Assert.Equal("Shop Type : ST1 - Grocery", ws.Cell(9, 1).GetString())
+            Assert.Equal({"01/12/2026", "W1", "Water", "5", "50.00"}, Enumerable.Range(1, 5).Select(Function(c) ws.Cell(10, c).GetFormattedString()).ToArray())
+            Assert.Equal({"W2", "1", "15.00"}, {ws.Cell(11, 2).GetString(), ws.Cell(11, 4).GetFormattedString(), ws.Cell(11, 5).GetFormattedString()})
+            Assert.Equal({"Summary of All ShopType", "6", "65.00"}, {ws.Cell(13, 3).GetString().Trim(), ws.Cell(13, 4).GetFormattedString(), ws.Cell(13, 5).GetFormattedString()})
+        End Using
+    End Sub
+End Class
