@@ -5,7 +5,8 @@ Imports System.Xml.Linq
 ''' <summary>
 ''' The report items of menus 76 to 7O that write their own files, over seeded invoices, orders
 ''' and GPS points of one salesman: the KML of the GIS reports (7E, 7J6/7J7) and the map pages of
-''' the Google Maps reports (7E1, 7F4, 7F5), with the refusals of their screens.
+''' the Google Maps reports (7E1, 7F4, 7F5), the workbooks of 7I2, 786 and 7M2, and the refusals of
+''' the 7E5 and 7F4 screens.
 ''' </summary>
 <Collection("Database")>
 Public Class StockReportTests
