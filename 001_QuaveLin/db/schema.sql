@@ -497,7 +497,6 @@ CREATE TABLE IF NOT EXISTS `Customer` (
   `Exported` VARCHAR(100) NULL,
   `ExportedDate` VARCHAR(30) NULL,
   `RouteNo` VARCHAR(100) NULL,
-  `SalesNo` VARCHAR(100) NULL,
   `InvDate` VARCHAR(30) NULL,
   `InvNumber` VARCHAR(100) NULL,
   `PriceListNo` VARCHAR(100) NULL,
@@ -2261,6 +2260,7 @@ CREATE TABLE IF NOT EXISTS `ExpenseTransac` (
 );
 
 CREATE TABLE IF NOT EXISTS `GPSTracking` (
+  `SalesNo` VARCHAR(100) NULL,
   `custno` VARCHAR(100) NULL,
   `branchno` VARCHAR(100) NULL,
   `VisitedDate` VARCHAR(30) NULL,

@@ -10,14 +10,6 @@ Imports System.Xml.Linq
 ''' </summary>
 <Collection("Database")>
 Public Class StockReportTests
-    Private Class Db
-        Inherits Database
-        Public Sub Run(ByVal sql As String)
-            If ODBC_Connection Is Nothing OrElse ODBC_Connection.State <> ConnectionState.Open Then Open_Connection()
-            sSqlCmdText = sql
-            Execute_NonQuery()
-        End Sub
-    End Class
 
     Private Shared ReadOnly _Db As New Db
     Private Shared ReadOnly OutDir As String = Path.Combine(Path.GetTempPath(), "stockreport_" & Process.GetCurrentProcess().Id)
@@ -69,8 +61,8 @@ Public Class StockReportTests
         _Db.Run("INSERT INTO Area(AreaCode,AreaDesc,RegionCode) VALUES('A1','North','R1')")
         _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R1','Region one')")
         _Db.Run("INSERT INTO ShopType(ShopTypeCode,ShopTypeName) VALUES('ST1','Grocery')")
-        _Db.Run("INSERT INTO Customer(CustNo,CustName,ShopTypeCode,AreaCode,RegionCode,BranchCode,SalesNo,Latitude,Longtitude) VALUES" &
-                "('C01','Shop one','ST1','A1','R1','B01','S01','13.70','100.50'),('C02','Shop two','ST1','A1','R1','B01','S01','13.75','100.55')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,ShopTypeCode,AreaCode,RegionCode,BranchCode,Latitude,Longtitude) VALUES" &
+                "('C01','Shop one','ST1','A1','R1','B01','13.70','100.50'),('C02','Shop two','ST1','A1','R1','B01','13.75','100.55')")
         _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,VanNo,CustNo,BranchCode,DocDate,DocTime,NetTotal,Latitude,Longtitude) VALUES" &
                 "('IV1','3','P','S01','V01','C01','B01','2026/12/01','08:00:00',100,'13.70','100.50'),('IV2','3','P','S01','V01','C02','B01','2026/12/01','09:00:00',250,'13.75','100.55')," &
                 "('IV3','3','P','S01','V01','C01','B01','2026/12/02','08:30:00',80,'13.71','100.51'),('IV4','3','P','S01','V01','C02','B01','2026/12/09','08:00:00',999,'13.90','100.90')")
