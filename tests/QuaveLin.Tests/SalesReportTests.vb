@@ -6,8 +6,8 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
 ''' The workbooks and PDF of the sales reports of menu 72 (ReportTests has 72B's workbook,
-''' ExportTests 72E's PDF) over seeded invoices, a credit note and a free item of two salesmen
-''' and two days, through each screen's own Preview button; the Crystal previews of 721/722 and
+''' ExportTests 72E's PDF; 72H and 72I list customers by month) over seeded invoices, a credit note
+''' and a free item of two salesmen and two days, through each screen's own Preview button; the Crystal previews of 721/722 and
 ''' the goods returned screen one after the other; and the refusals of 72D, 72I and 72M.
 ''' </summary>
 <Collection("Database")>
@@ -165,6 +165,49 @@ Public Class SalesReportTests
             Assert.Equal("1 / 0", s1.Cell(7, 14).GetString())
             Assert.Equal(6, s1.Cell(10, 14).GetValue(Of Integer)())
             Assert.Equal(0, wb.Worksheet("S02").Cell(9, 14).GetValue(Of Integer)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customers_free_items_workbook_lists_each_salesmans_month_by_customer()
+        ' S02 also gives C01 12 water free with the 12 sold.
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES('IV3','3',2,'W1',12,12,0,0,0,1)")
+        Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 5}
+        Dim boxes = Run(frm, Sub()
+                                 frm.xpcReportName.Text = "72H.Customer Got Free Item In Each Month Report By Salesman"
+                                 frm.cmbYear.SelectedItem = Y
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72H.*.xlsx"))
+            ' December's block: customer, product, sold and free in cases / pieces, free pieces, then the total.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal({"December", "C01:Shop one", "W2:Soda"}, {s1.Cell(6, 3).GetString(), s1.Cell(7, 3).GetString(), s1.Cell(7, 4).GetString()})
+            Assert.Equal({0, 0, 1, 0, 6}, Enumerable.Range(5, 5).Select(Function(c) s1.Cell(7, c).GetValue(Of Integer)()).ToArray())
+            Assert.Equal(6, s1.Cell(8, 9).GetValue(Of Integer)())
+            Dim s2 = wb.Worksheet("S02")
+            Assert.Equal({"C01:Shop one", "W1:Water"}, {s2.Cell(7, 3).GetString(), s2.Cell(7, 4).GetString()})
+            Assert.Equal({1, 0, 1, 0, 12}, Enumerable.Range(5, 5).Select(Function(c) s2.Cell(7, c).GetValue(Of Integer)()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customers_buying_a_product_workbook_counts_each_salesmans_buyers_by_month()
+        Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 7}
+        Dim boxes = Run(frm, Sub()
+                                 frm.xpcReportName.Text = "72I.Customer Bought  Item In Each Month Report By Salesman"
+                                 frm.cmbYear.SelectedItem = Y
+                                 ' As the product lookup leaves them.
+                                 frm.lbItem.Text = "W1"
+                                 frm.lbItem.Tag = "'W1'"
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72I.*.xlsx"))
+            ' December is column N: the count on the Total row, the buyers below (S02's draft to C02 left out).
+            For Each s As String In {"S01", "S02"}
+                Dim ws = wb.Worksheet(s)
+                Assert.Equal({"Total", "1", "C01:Shop one", ""}, {ws.Cell(7, 2).GetString(), ws.Cell(7, 14).GetString(), ws.Cell(8, 14).GetString(), ws.Cell(9, 14).GetString()})
+                Assert.Equal(0, ws.Cell(7, 13).GetValue(Of Integer)())
+            Next
         End Using
     End Sub
 

@@ -5,7 +5,7 @@ Imports System.Xml.Linq
 ''' <summary>
 ''' The report items of menus 76 to 7O that write their own files, over seeded invoices, orders
 ''' and GPS points of one salesman: the KML of the GIS reports (7E, 7J6/7J7) and the map pages of
-''' the Google Maps reports (7E1, 7F4, 7F5), the workbooks of 7I2, 786 and 7M2, and the refusals of
+''' the Google Maps reports (7E1, 7F4, 7F5), the workbooks of 7I2, 784, 785, 786 and 7M2, and the refusals of
 ''' the 7E5 and 7F4 screens.
 ''' </summary>
 <Collection("Database")>
@@ -300,6 +300,56 @@ Public Class StockReportTests
             Assert.Equal(1, ws.Cell(7, 13).GetValue(Of Integer)())
             Assert.Equal(1, ws.Cell(7, 14).GetValue(Of Integer)())
             Assert.Equal(0, ws.Cell(7, 12).GetValue(Of Integer)())
+        End Using
+    End Sub
+
+    ''' <summary>Salesman S02 of B01 too: a plan to visit C02 on 2 December, an invoice to C02 and a cancelled one to C01 in November.</summary>
+    Private Shared Sub Seed_Two_Salesmen()
+        Seed_Salesman()
+        _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode) VALUES('S02','Suda','P01')")
+        _Db.Run("INSERT INTO EmpOfBranch(EmpCode,BranchCode) VALUES('S02','B01')")
+        _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S02','Suda','B01')")
+        _Db.Run("INSERT INTO salesplan(SalesNo,CustNo,VisitDate) VALUES('S02','C02','2026/12/02')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,DocDate,NetTotal) VALUES" &
+                "('IV5','3','P','S02','C02','B01','2026/11/05',60),('IV6','3','C','S02','C01','B01','2026/11/06',70)")
+    End Sub
+
+    ''' <summary>Runs a report of frmCustomSalesReportVisitting for 2026 under its menu caption.</summary>
+    Private Shared Function Visitting(ByVal opt As Integer, ByVal caption As String, ByVal pattern As String) As ClosedXML.Excel.XLWorkbook
+        Using boxes As New MessageBoxes
+            Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = opt}
+            frm.Show()
+            frm.xpcReportName.Text = caption
+            frm.cmbYear.SelectedItem = 2026
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("The report has been successfully generated.", boxes.Texts)
+        End Using
+        Return Workbook(Output("REPORT_EXCEL", pattern))
+    End Function
+
+    <Fact>
+    Public Sub Customer_visit_workbook_lists_each_salesmans_planned_customers_by_month()
+        Seed_Two_Salesmen()
+        Using wb = Visitting(2, "784.Customer Visit In Each Month Report By Salesman", "784.*.xlsx")
+            ' November is column M, December N: the count on the Total row, the customers below.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal({"1", "C01:Shop one", "2", "C01:Shop one", "C02:Shop two"},
+                         {s1.Cell(7, 13).GetString(), s1.Cell(8, 13).GetString(), s1.Cell(7, 14).GetString(), s1.Cell(8, 14).GetString(), s1.Cell(9, 14).GetString()})
+            Dim s2 = wb.Worksheet("S02")
+            Assert.Equal({"0", "1", "C02:Shop two"}, {s2.Cell(7, 13).GetString(), s2.Cell(7, 14).GetString(), s2.Cell(8, 14).GetString()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customer_order_workbook_lists_each_salesmans_invoiced_customers_by_month()
+        Seed_Two_Salesmen()
+        Using wb = Visitting(3, "785.Customer Order Report By Customer / Salesman In Each Month", "785.Customer Order Report By Customer _ Salesman*.xlsx")
+            ' December (N): S01 invoiced both shops; November (M): S02 one, its cancelled invoice left out.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal({"2", "C01:Shop one", "C02:Shop two"}, {s1.Cell(7, 14).GetString(), s1.Cell(8, 14).GetString(), s1.Cell(9, 14).GetString()})
+            Dim s2 = wb.Worksheet("S02")
+            Assert.Equal({"1", "C02:Shop two", "", "0"}, {s2.Cell(7, 13).GetString(), s2.Cell(8, 13).GetString(), s2.Cell(9, 13).GetString(), s2.Cell(7, 14).GetString()})
         End Using
     End Sub
 
