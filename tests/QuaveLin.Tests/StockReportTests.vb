@@ -329,4 +329,72 @@ Public Class StockReportTests
             Assert.Equal({"Summary of All ShopType", "6", "65.00"}, {ws.Cell(13, 3).GetString().Trim(), ws.Cell(13, 4).GetFormattedString(), ws.Cell(13, 5).GetFormattedString()})
         End Using
     End Sub
+#Region "Tax reports 7K1-7K3"
+
+    ''' <summary>Company, branch B01, salesmen S01/S02, a class with its category, two items and a
+    ''' posted invoice with VAT of each salesman.</summary>
+    Private Shared Sub Seed_Tax()
+        For Each t As String In {"Company", "Branch", "Employee", "EmpOfBranch", "Sales", "Class", "Category", "Item", "Transac_Header", "Transac_Detail"}
+            _Db.Run("DELETE FROM " & t)
+        Next
+        _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('B01','Main','01')")
+        _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode,BranchCode) VALUES('S01','Somchai','P01','B01'),('S02','Suda','P01','B01')")
+        _Db.Run("INSERT INTO EmpOfBranch(EmpCode,BranchCode) VALUES('S01','B01'),('S02','B01')")
+        _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode,VanNo,Active) VALUES('S01','Somchai','B01','V01',1),('S02','Suda','B01','V02',1)")
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('1','Drinks')")
+        _Db.Run("INSERT INTO Category(ClassCode,CategoryCode,CategoryName) VALUES('1','CA1','Bottled')")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,ClassCode,CategoryCode,Approved) VALUES('W1','Water','1','CA1',1),('W2','Soda','1','CA1',1)")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,VatTotal,VatType) VALUES" &
+                "('IV1','3','P','S01','C01','B01','V01','2026/12/01',107,7,'IV'),('IV2','3','P','S02','C02','B01','V02','2026/12/02',214,14,'IV')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,NetAmount,IsFree) VALUES('IV1','3',1,'W1',10,107,0),('IV2','3',1,'W2',20,214,0)")
+    End Sub
+
+    ''' <summary>Opens the screen as the menu does, picks 1-2 December and previews: the report
+    ''' file's name and each field and parameter the preview shows (the stand-in has no layout).</summary>
+    Private Shared Function Preview(ByVal rpt As String) As Dictionary(Of String, String)
+        Dim shown As Dictionary(Of String, String) = Nothing
+        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each p As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                       Dim v As Control = p.CRViewer1
+                                       shown = v.Controls.OfType(Of DataGridView)().First(Function(g) g.Columns.Count = 2).Rows.Cast(Of DataGridViewRow)().
+                                           ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
+                                       shown("report") = v.Controls.OfType(Of Label)().First().Text
+                                       p.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Dim frm As New frmRptSale_New With {.RptName = rpt}
+            frm.Show()
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub Tax_reports_preview_their_file_with_the_chosen_range_branches_and_salesmen()
+        Seed_Tax()
+        ' 7K1: all branches and salesmen, credit notes included, VAT invoices, both sources.
+        Dim k1 = Preview("SALES_TAX")
+        Assert.Equal("SalesTax_New", k1("report"))
+        Assert.Equal({"'2026/12/01'", "'2026/12/02'", "'S01,S02'", "'B01'", "B01", "Y", "'IV,EV'", "'PC,PDA'"},
+                     {k1("FromDate"), k1("ToDate"), k1("SalesNo"), k1("BranchCode"), k1("R_BranchCode"), k1("Chk_CN"), k1("Chk_VAT"), k1("FFlag1")})
+        ' 7K2 hides the source and temporary bill panels: no FFlag1.
+        Dim k2 = Preview("Purchase_TAX")
+        Assert.Equal("SalesTax_New_Purchase", k2("report"))
+        Assert.Equal({"'2026/12/01'", "'2026/12/02'", "'S01,S02'", "B01"}, {k2("FromDate"), k2("ToDate"), k2("SalesNo"), k2("R_BranchCode")})
+        Assert.False(k2.ContainsKey("FFlag1"))
+        ' 7K3 within one month.
+        Dim k3 = Preview("SALES_TAX_FULL")
+        Assert.Equal("SalesTax_New_DORLEDEX", k3("report"))
+        Assert.Equal({"'2026/12/01'", "'2026/12/02'", "'S01,S02'", "'B01'", "Y", "'PC,PDA'"},
+                     {k3("FromDate"), k3("ToDate"), k3("SalesNo"), k3("BranchCode"), k3("Chk_CN"), k3("FFlag1")})
+    End Sub
+
+#End Region
 End Class
