@@ -6,19 +6,6 @@
 Partial Public Class Transac
 
     ''' <summary>
-    ''' Adds one parameter per value of a quoted, comma-separated list ("'3','4'") and returns the
-    ''' matching markers ("?,?") for an IN (...).
-    ''' </summary>
-    Private Function In_Parameters(ByVal iQuotedList As String) As String
-        Dim marks As New List(Of String)
-        For Each v As String In iQuotedList.Split(","c)
-            ODBC_Command.Parameters.AddWithValue("?", v.Trim.Trim("'"c))
-            marks.Add("?")
-        Next
-        Return String.Join(",", marks)
-    End Function
-
-    ''' <summary>
     ''' Header_SalesNo: each salesman with documents of the given types and statuses in iTable
     ''' (Transac_Header, or OrderHeader where the status is the OrderStatus), only those not yet
     ''' exported when iModifiedOnly.
@@ -27,10 +14,10 @@ Partial Public Class Transac
         Try
             ODBC_Command.Parameters.Clear()
             If iTable = "OrderHeader" Then
-                mySQL = " SELECT DISTINCT SalesNo FROM OrderHeader WHERE OrderStatus IN (" & In_Parameters(iStringDocStatus) & ")"
+                mySQL = " SELECT DISTINCT SalesNo FROM OrderHeader WHERE" & In_Parameters("OrderStatus", iStringDocStatus)
             Else
-                mySQL = " SELECT DISTINCT SalesNo FROM Transac_Header WHERE TransacType IN (" & In_Parameters(iStringTransacType) & ")"
-                mySQL &= " AND DocStatus IN (" & In_Parameters(iStringDocStatus) & ")"
+                mySQL = " SELECT DISTINCT SalesNo FROM Transac_Header WHERE" & In_Parameters("TransacType", iStringTransacType)
+                mySQL &= " AND" & In_Parameters("DocStatus", iStringDocStatus)
             End If
             If iModifiedOnly Then mySQL &= " AND (Export = 0 Or Export IS NULL)"
             mySQL &= " ORDER BY SalesNo"
@@ -60,8 +47,8 @@ Partial Public Class Transac
                     " INNER JOIN Customer C ON H.CustNo = C.CustNo" & _
                     " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode AND C.ProvCode = A.ProvCode" & _
                     " LEFT OUTER JOIN Province P ON C.ProvCode = P.ProvCode" & _
-                    " WHERE H.TransacType IN (" & In_Parameters(iStringTransacType) & ")" & _
-                    " AND H.DocStatus IN (" & In_Parameters(iStringDocStatus) & ")"
+                    " WHERE" & In_Parameters("H.TransacType", iStringTransacType) & _
+                    " AND" & In_Parameters("H.DocStatus", iStringDocStatus)
             mySQL &= " AND H.SalesNo = ?"
             ODBC_Command.Parameters.AddWithValue("?", iSalesNo)
             If iModifiedOnly Then mySQL &= " AND (H.Export = 0 Or H.Export IS NULL)"
@@ -91,7 +78,7 @@ Partial Public Class Transac
                     " INNER JOIN Customer C ON O.CustNo = C.CustNo" & _
                     " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode AND C.ProvCode = A.ProvCode" & _
                     " LEFT OUTER JOIN Province P ON C.ProvCode = P.ProvCode" & _
-                    " WHERE O.OrderStatus IN (" & In_Parameters(iStringOrderStatus) & ")"
+                    " WHERE" & In_Parameters("O.OrderStatus", iStringOrderStatus)
             mySQL &= " AND O.SalesNo = ?"
             ODBC_Command.Parameters.AddWithValue("?", iSalesNo)
             If iModifiedOnly Then mySQL &= " AND (O.Export = 0 Or O.Export IS NULL)"
