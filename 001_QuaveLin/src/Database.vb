@@ -1150,6 +1150,16 @@ Public Class Database
 #End Region
 
     ''' <summary>
+    ''' Sets the command's parameters to the given values, in order, in place of any set before.
+    ''' </summary>
+    Protected Sub Set_Parameters(ByVal ParamArray iValues() As Object)
+        ODBC_Command.Parameters.Clear()
+        For Each v As Object In iValues
+            ODBC_Command.Parameters.AddWithValue("?", v)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Turns a comma list of CSQ-quoted codes into " WHERE iField IN (?,?...)" with one command
     ''' parameter a code; an empty list gives "".
     ''' </summary>

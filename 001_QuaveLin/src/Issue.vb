@@ -13,13 +13,6 @@ Public Class Issue
         Public IssueDesc As String
     End Structure
 
-    Private Sub Set_Parameters(ByVal ParamArray iValues() As Object)
-        ODBC_Command.Parameters.Clear()
-        For Each v As Object In iValues
-            ODBC_Command.Parameters.AddWithValue("?", v)
-        Next
-    End Sub
-
 #Region "IssueType"
     ''' <summary>
     ''' Fills table IssueType with TypeCode and TypeDesc, all types or the one given.

@@ -1812,13 +1812,6 @@ Public Class Report
     ' Sales are type '3' documents and returns type '4', posted ('P'), netted as in the queries
     ' above: quantity and net amount of '4' lines are subtracted.
 
-    Private Sub Set_Parameters(ByVal ParamArray iValues() As Object)
-        ODBC_Command.Parameters.Clear()
-        For Each v As Object In iValues
-            ODBC_Command.Parameters.AddWithValue("?", v)
-        Next
-    End Sub
-
     Private Const Net_Qty As String = "sum(case when d.transactype='4' then -d.qty else d.qty end)"
     Private Const Net_Amount As String = "sum(case when d.transactype='4' then -(d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) else (d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) end)"
     Private Const Posted_Lines As String = " from transac_detail d inner join transac_header h on d.docno=h.docno and d.transactype=h.transactype and d.transactype in ('3','4') and h.docstatus='P' "
