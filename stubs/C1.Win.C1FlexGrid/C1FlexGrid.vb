@@ -138,27 +138,7 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ''' <summary>The column layout as one string; the format is described at the top of this file.</summary>
-        Public Property ColumnInfo() As String
-            Get
-                Dim sb As New System.Text.StringBuilder()
-                sb.Append(_cols.Count).Append(","c).Append(_cols.Fixed).Append(",0,0,0,").Append(_defaultWidth).Append(",Columns:")
-                For i As Integer = 0 To _cols.Count - 1
-                    Dim c As Column = _cols(i)
-                    If i > 0 Then sb.Append(vbTab)
-                    sb.Append(i).Append("{")
-                    If c.Name <> "" Then sb.Append("Name:""").Append(c.Name).Append(""";")
-                    If c.Caption <> "" Then sb.Append("Caption:""").Append(c.Caption).Append(""";")
-                    If c.Width >= 0 Then sb.Append("Width:").Append(c.Width).Append(";")
-                    If Not c.Visible Then sb.Append("Visible:False;")
-                    If c.DataType IsNot Nothing Then sb.Append("DataType:").Append(c.DataType.FullName).Append(";")
-                    If c.TextAlign <> TextAlignEnum.GeneralCenter Then sb.Append("TextAlign:").Append(c.TextAlign.ToString()).Append(";")
-                    If c.TextAlignFixed <> TextAlignEnum.GeneralCenter Then sb.Append("TextAlignFixed:").Append(c.TextAlignFixed.ToString()).Append(";")
-                    If c.Format <> "" Then sb.Append("Format:""").Append(c.Format).Append(""";")
-                    If Not c.AllowEditing Then sb.Append("AllowEditing:False;")
-                    sb.Append("}")
-                Next
-                Return sb.ToString()
-            End Get
+        Public WriteOnly Property ColumnInfo() As String
             Set(ByVal value As String)
                 If String.IsNullOrEmpty(value) Then Exit Property
                 ParseColumnInfo(value)
@@ -470,14 +450,6 @@ Namespace C1.Win.C1FlexGrid
             Dim r1 As Integer = Math.Min(range.r1, range.r2), r2 As Integer = Math.Max(range.r1, range.r2)
             Dim c1 As Integer = Math.Min(range.c1, range.c2), c2 As Integer = Math.Max(range.c1, range.c2)
             Dim sign As Integer = If((flags And SortFlags.Ascending) = SortFlags.Ascending, 1, -1)
-            If _boundView IsNot Nothing Then
-                Dim parts As New List(Of String)
-                For c As Integer = c1 To c2
-                    If _cols(c).DataField IsNot Nothing Then parts.Add("[" & _cols(c).DataField & "]" & If(sign > 0, " ASC", " DESC"))
-                Next
-                _boundView.Sort = String.Join(",", parts.ToArray())
-                Exit Sub
-            End If
             If r1 < _rows.Fixed Then r1 = _rows.Fixed
             If r2 >= _rows.Count Then r2 = _rows.Count - 1
             If r2 <= r1 Then Exit Sub

@@ -22,13 +22,6 @@ Namespace C1.Win.C1FlexGrid
             Grid = owner
         End Sub
 
-        Friend ReadOnly Property Index() As Integer
-            Get
-                If Grid Is Nothing Then Return -1
-                Return Grid.Rows.IndexOf(Me)
-            End Get
-        End Property
-
         ''' <summary>The row's own style, made on first use; its colours paint the whole row.</summary>
         Public ReadOnly Property StyleNew() As CellStyle
             Get
@@ -115,10 +108,6 @@ Namespace C1.Win.C1FlexGrid
                 Return _list(index)
             End Get
         End Property
-
-        Friend Function IndexOf(ByVal r As Row) As Integer
-            Return _list.IndexOf(r)
-        End Function
 
         ''' <summary>Inserts an empty row at index (index = Count appends) and returns it.</summary>
         Public Function Insert(ByVal index As Integer) As Row
