@@ -349,7 +349,7 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         Private Function IsCaptionRow(ByVal row As Integer) As Boolean
-            Return row = 0 AndAlso _rows.Fixed > 0
+            Return row = 0
         End Function
 
         Private Function GetCellValue(ByVal row As Integer, ByVal col As Integer) As Object
@@ -487,7 +487,7 @@ Namespace C1.Win.C1FlexGrid
         Public Property Row() As Integer
             Get
                 If _view.CurrentCell Is Nothing Then Return -1
-                Return _view.CurrentCell.RowIndex + HeadRows
+                Return _view.CurrentCell.RowIndex + _rows.Fixed
             End Get
             Set(ByVal value As Integer)
                 MoveTo(value, Col)
@@ -519,7 +519,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
-            If row < Math.Max(_rows.Fixed, HeadRows) OrElse row >= _rows.Count OrElse _view.ColumnCount = 0 Then
+            If row < _rows.Fixed OrElse row >= _rows.Count OrElse _view.ColumnCount = 0 Then
                 Try
                     _view.CurrentCell = Nothing
                 Catch ex As InvalidOperationException
@@ -528,7 +528,7 @@ Namespace C1.Win.C1FlexGrid
             End If
             If col < 0 OrElse col >= _view.ColumnCount OrElse Not _view.Columns(col).Visible Then col = FirstVisibleColumn()
             If col < 0 Then Exit Sub
-            _view.CurrentCell = _view(col, row - HeadRows)
+            _view.CurrentCell = _view(col, row - _rows.Fixed)
         End Sub
 
         Private Function FirstVisibleColumn() As Integer
@@ -550,7 +550,7 @@ Namespace C1.Win.C1FlexGrid
         Private Function CurrentRange() As CellRange
             Dim rg As CellRange = EmptyRange()
             If _view.CurrentCell IsNot Nothing Then
-                rg.r1 = _view.CurrentCell.RowIndex + HeadRows
+                rg.r1 = _view.CurrentCell.RowIndex + _rows.Fixed
                 rg.r2 = rg.r1
                 rg.c1 = _view.CurrentCell.ColumnIndex
                 rg.c2 = rg.c1
@@ -569,13 +569,6 @@ Namespace C1.Win.C1FlexGrid
 #End Region
 
 #Region " View "
-
-        ''' <summary>1 when row 0 is the heading row shown as the column headers, else 0.</summary>
-        Private ReadOnly Property HeadRows() As Integer
-            Get
-                Return If(_rows.Fixed > 0, 1, 0)
-            End Get
-        End Property
 
         Friend Sub ColumnChanged(ByVal c As Column)
             If _initializing > 0 Then Exit Sub
@@ -621,24 +614,19 @@ Namespace C1.Win.C1FlexGrid
             If _initializing > 0 Then Exit Sub
             _syncing += 1
             Try
-                _view.ColumnHeadersVisible = (HeadRows = 1)
-                Dim n As Integer = If(_view.ColumnCount = 0, 0, Math.Max(0, _rows.Count - HeadRows))
+                Dim n As Integer = If(_view.ColumnCount = 0, 0, Math.Max(0, _rows.Count - _rows.Fixed))
                 If _view.IsCurrentCellInEditMode Then _view.CancelEdit()
                 If _view.RowCount <> n Then
                     If n = 0 Then _view.Rows.Clear() Else _view.RowCount = n
                 End If
-                ' Heading rows after row 0 are shown as rows that cannot be edited.
-                For i As Integer = 0 To Math.Min(n, _rows.Fixed - HeadRows) - 1
-                    _view.Rows(i).ReadOnly = True
-                Next
             Finally
                 _syncing -= 1
             End Try
             ' While the grid has data rows the cursor stays on one of them, the first by default.
-            If _view.CurrentCell Is Nothing AndAlso _rows.Count > Math.Max(_rows.Fixed, HeadRows) Then
+            If _view.CurrentCell Is Nothing AndAlso _rows.Count > _rows.Fixed Then
                 _syncing += 1
                 Try
-                    MoveTo(Math.Max(_rows.Fixed, HeadRows), _cols.Fixed)
+                    MoveTo(_rows.Fixed, _cols.Fixed)
                 Finally
                     _syncing -= 1
                 End Try
@@ -652,7 +640,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub InvalidateGridCell(ByVal row As Integer, ByVal col As Integer)
-            Dim vr As Integer = row - HeadRows
+            Dim vr As Integer = row - _rows.Fixed
             If vr >= 0 AndAlso vr < _view.RowCount AndAlso col < _view.ColumnCount Then _view.InvalidateCell(col, vr)
         End Sub
 
@@ -812,13 +800,13 @@ Namespace C1.Win.C1FlexGrid
 #Region " View events "
 
         Private Sub _view_CellValueNeeded(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs) Handles _view.CellValueNeeded
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             e.Value = GetCellValue(row, e.ColumnIndex)
         End Sub
 
         Private Sub _view_CellValuePushed(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs) Handles _view.CellValuePushed
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             Dim value As Object = e.Value
             Dim c As Column = _cols(e.ColumnIndex)
@@ -831,8 +819,8 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub _view_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles _view.CellBeginEdit
-            Dim row As Integer = e.RowIndex + HeadRows
-            If row < _rows.Fixed OrElse e.ColumnIndex < _cols.Fixed OrElse Not _allowEditing Then
+            Dim row As Integer = e.RowIndex + _rows.Fixed
+            If e.ColumnIndex < _cols.Fixed OrElse Not _allowEditing Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -842,7 +830,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub _view_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles _view.CellEndEdit
-            RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex + HeadRows, e.ColumnIndex))
+            RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex + _rows.Fixed, e.ColumnIndex))
         End Sub
 
         Private Sub _view_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _view.CurrentCellDirtyStateChanged
@@ -854,7 +842,7 @@ Namespace C1.Win.C1FlexGrid
 
         Private Sub _view_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles _view.CellFormatting
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             Dim c As Column = _cols(e.ColumnIndex)
             Dim r As Row = _rows(row)

@@ -57,14 +57,13 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     ''' <summary>
-    ''' The grid's rows. Rows below Fixed are heading rows: row 0 shows the column captions. Data
+    ''' The grid's rows. Row 0 is the heading row and shows the column captions. Data
     ''' rows follow; in a bound grid they are the rows of the bound view.
     ''' </summary>
     Public Class RowCollection
 
         Private ReadOnly _grid As C1FlexGrid
         Private ReadOnly _list As New List(Of Row)
-        Private _fixed As Integer = 1
 
         Friend Sub New(ByVal owner As C1FlexGrid)
             _grid = owner
@@ -93,14 +92,11 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        Friend Property Fixed() As Integer
+        ''' <summary>The one heading row, row 0; no caller changes it.</summary>
+        Friend ReadOnly Property Fixed() As Integer
             Get
-                Return _fixed
+                Return 1
             End Get
-            Set(ByVal value As Integer)
-                _fixed = Math.Max(0, value)
-                _grid.RowsChanged()
-            End Set
         End Property
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As Row
