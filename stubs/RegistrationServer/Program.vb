@@ -144,12 +144,7 @@ Module Program
         If parts.Length = 3 AndAlso SafeName(parts(0)) AndAlso SafeName(parts(1)) AndAlso SafeName(parts(2)) Then
             Dim file As String = Path.Combine(_DataDir, "images", parts(0), parts(1), parts(2))
             If IO.File.Exists(file) Then
-                Dim bytes() As Byte = IO.File.ReadAllBytes(file)
-                ctx.Response.StatusCode = 200
-                ctx.Response.ContentType = "application/octet-stream"
-                ctx.Response.ContentLength64 = bytes.Length
-                ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-                ctx.Response.OutputStream.Close()
+                Send(ctx, 200, "application/octet-stream", IO.File.ReadAllBytes(file))
                 Return
             End If
         End If
@@ -189,9 +184,12 @@ Module Program
     End Function
 
     Private Sub Reply(ByVal ctx As HttpListenerContext, ByVal code As Integer, ByVal contentType As String, ByVal text As String)
-        Dim bytes() As Byte = Encoding.UTF8.GetBytes(text)
+        Send(ctx, code, contentType & "; charset=utf-8", Encoding.UTF8.GetBytes(text))
+    End Sub
+
+    Private Sub Send(ByVal ctx As HttpListenerContext, ByVal code As Integer, ByVal contentType As String, ByVal bytes() As Byte)
         ctx.Response.StatusCode = code
-        ctx.Response.ContentType = contentType & "; charset=utf-8"
+        ctx.Response.ContentType = contentType
         ctx.Response.ContentLength64 = bytes.Length
         ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
         ctx.Response.OutputStream.Close()
