@@ -138,27 +138,7 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ''' <summary>The column layout as one string; the format is described at the top of this file.</summary>
-        Public Property ColumnInfo() As String
-            Get
-                Dim sb As New System.Text.StringBuilder()
-                sb.Append(_cols.Count).Append(","c).Append(_cols.Fixed).Append(",0,0,0,").Append(_defaultWidth).Append(",Columns:")
-                For i As Integer = 0 To _cols.Count - 1
-                    Dim c As Column = _cols(i)
-                    If i > 0 Then sb.Append(vbTab)
-                    sb.Append(i).Append("{")
-                    If c.Name <> "" Then sb.Append("Name:""").Append(c.Name).Append(""";")
-                    If c.Caption <> "" Then sb.Append("Caption:""").Append(c.Caption).Append(""";")
-                    If c.Width >= 0 Then sb.Append("Width:").Append(c.Width).Append(";")
-                    If Not c.Visible Then sb.Append("Visible:False;")
-                    If c.DataType IsNot Nothing Then sb.Append("DataType:").Append(c.DataType.FullName).Append(";")
-                    If c.TextAlign <> TextAlignEnum.GeneralCenter Then sb.Append("TextAlign:").Append(c.TextAlign.ToString()).Append(";")
-                    If c.TextAlignFixed <> TextAlignEnum.GeneralCenter Then sb.Append("TextAlignFixed:").Append(c.TextAlignFixed.ToString()).Append(";")
-                    If c.Format <> "" Then sb.Append("Format:""").Append(c.Format).Append(""";")
-                    If Not c.AllowEditing Then sb.Append("AllowEditing:False;")
-                    sb.Append("}")
-                Next
-                Return sb.ToString()
-            End Get
+        Public WriteOnly Property ColumnInfo() As String
             Set(ByVal value As String)
                 If String.IsNullOrEmpty(value) Then Exit Property
                 ParseColumnInfo(value)
@@ -369,7 +349,7 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         Private Function IsCaptionRow(ByVal row As Integer) As Boolean
-            Return row = 0 AndAlso _rows.Fixed > 0
+            Return row = 0
         End Function
 
         Private Function GetCellValue(ByVal row As Integer, ByVal col As Integer) As Object
@@ -470,14 +450,6 @@ Namespace C1.Win.C1FlexGrid
             Dim r1 As Integer = Math.Min(range.r1, range.r2), r2 As Integer = Math.Max(range.r1, range.r2)
             Dim c1 As Integer = Math.Min(range.c1, range.c2), c2 As Integer = Math.Max(range.c1, range.c2)
             Dim sign As Integer = If((flags And SortFlags.Ascending) = SortFlags.Ascending, 1, -1)
-            If _boundView IsNot Nothing Then
-                Dim parts As New List(Of String)
-                For c As Integer = c1 To c2
-                    If _cols(c).DataField IsNot Nothing Then parts.Add("[" & _cols(c).DataField & "]" & If(sign > 0, " ASC", " DESC"))
-                Next
-                _boundView.Sort = String.Join(",", parts.ToArray())
-                Exit Sub
-            End If
             If r1 < _rows.Fixed Then r1 = _rows.Fixed
             If r2 >= _rows.Count Then r2 = _rows.Count - 1
             If r2 <= r1 Then Exit Sub
@@ -515,7 +487,7 @@ Namespace C1.Win.C1FlexGrid
         Public Property Row() As Integer
             Get
                 If _view.CurrentCell Is Nothing Then Return -1
-                Return _view.CurrentCell.RowIndex + HeadRows
+                Return _view.CurrentCell.RowIndex + _rows.Fixed
             End Get
             Set(ByVal value As Integer)
                 MoveTo(value, Col)
@@ -547,7 +519,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
-            If row < Math.Max(_rows.Fixed, HeadRows) OrElse row >= _rows.Count OrElse _view.ColumnCount = 0 Then
+            If row < _rows.Fixed OrElse row >= _rows.Count OrElse _view.ColumnCount = 0 Then
                 Try
                     _view.CurrentCell = Nothing
                 Catch ex As InvalidOperationException
@@ -556,7 +528,7 @@ Namespace C1.Win.C1FlexGrid
             End If
             If col < 0 OrElse col >= _view.ColumnCount OrElse Not _view.Columns(col).Visible Then col = FirstVisibleColumn()
             If col < 0 Then Exit Sub
-            _view.CurrentCell = _view(col, row - HeadRows)
+            _view.CurrentCell = _view(col, row - _rows.Fixed)
         End Sub
 
         Private Function FirstVisibleColumn() As Integer
@@ -578,7 +550,7 @@ Namespace C1.Win.C1FlexGrid
         Private Function CurrentRange() As CellRange
             Dim rg As CellRange = EmptyRange()
             If _view.CurrentCell IsNot Nothing Then
-                rg.r1 = _view.CurrentCell.RowIndex + HeadRows
+                rg.r1 = _view.CurrentCell.RowIndex + _rows.Fixed
                 rg.r2 = rg.r1
                 rg.c1 = _view.CurrentCell.ColumnIndex
                 rg.c2 = rg.c1
@@ -597,13 +569,6 @@ Namespace C1.Win.C1FlexGrid
 #End Region
 
 #Region " View "
-
-        ''' <summary>1 when row 0 is the heading row shown as the column headers, else 0.</summary>
-        Private ReadOnly Property HeadRows() As Integer
-            Get
-                Return If(_rows.Fixed > 0, 1, 0)
-            End Get
-        End Property
 
         Friend Sub ColumnChanged(ByVal c As Column)
             If _initializing > 0 Then Exit Sub
@@ -649,24 +614,19 @@ Namespace C1.Win.C1FlexGrid
             If _initializing > 0 Then Exit Sub
             _syncing += 1
             Try
-                _view.ColumnHeadersVisible = (HeadRows = 1)
-                Dim n As Integer = If(_view.ColumnCount = 0, 0, Math.Max(0, _rows.Count - HeadRows))
+                Dim n As Integer = If(_view.ColumnCount = 0, 0, Math.Max(0, _rows.Count - _rows.Fixed))
                 If _view.IsCurrentCellInEditMode Then _view.CancelEdit()
                 If _view.RowCount <> n Then
                     If n = 0 Then _view.Rows.Clear() Else _view.RowCount = n
                 End If
-                ' Heading rows after row 0 are shown as rows that cannot be edited.
-                For i As Integer = 0 To Math.Min(n, _rows.Fixed - HeadRows) - 1
-                    _view.Rows(i).ReadOnly = True
-                Next
             Finally
                 _syncing -= 1
             End Try
             ' While the grid has data rows the cursor stays on one of them, the first by default.
-            If _view.CurrentCell Is Nothing AndAlso _rows.Count > Math.Max(_rows.Fixed, HeadRows) Then
+            If _view.CurrentCell Is Nothing AndAlso _rows.Count > _rows.Fixed Then
                 _syncing += 1
                 Try
-                    MoveTo(Math.Max(_rows.Fixed, HeadRows), _cols.Fixed)
+                    MoveTo(_rows.Fixed, _cols.Fixed)
                 Finally
                     _syncing -= 1
                 End Try
@@ -680,7 +640,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub InvalidateGridCell(ByVal row As Integer, ByVal col As Integer)
-            Dim vr As Integer = row - HeadRows
+            Dim vr As Integer = row - _rows.Fixed
             If vr >= 0 AndAlso vr < _view.RowCount AndAlso col < _view.ColumnCount Then _view.InvalidateCell(col, vr)
         End Sub
 
@@ -840,13 +800,13 @@ Namespace C1.Win.C1FlexGrid
 #Region " View events "
 
         Private Sub _view_CellValueNeeded(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs) Handles _view.CellValueNeeded
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             e.Value = GetCellValue(row, e.ColumnIndex)
         End Sub
 
         Private Sub _view_CellValuePushed(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs) Handles _view.CellValuePushed
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             Dim value As Object = e.Value
             Dim c As Column = _cols(e.ColumnIndex)
@@ -859,8 +819,8 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub _view_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles _view.CellBeginEdit
-            Dim row As Integer = e.RowIndex + HeadRows
-            If row < _rows.Fixed OrElse e.ColumnIndex < _cols.Fixed OrElse Not _allowEditing Then
+            Dim row As Integer = e.RowIndex + _rows.Fixed
+            If e.ColumnIndex < _cols.Fixed OrElse Not _allowEditing Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -870,7 +830,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Private Sub _view_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles _view.CellEndEdit
-            RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex + HeadRows, e.ColumnIndex))
+            RaiseEvent AfterEdit(Me, New RowColEventArgs(e.RowIndex + _rows.Fixed, e.ColumnIndex))
         End Sub
 
         Private Sub _view_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _view.CurrentCellDirtyStateChanged
@@ -882,7 +842,7 @@ Namespace C1.Win.C1FlexGrid
 
         Private Sub _view_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles _view.CellFormatting
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
-            Dim row As Integer = e.RowIndex + HeadRows
+            Dim row As Integer = e.RowIndex + _rows.Fixed
             If row >= _rows.Count OrElse e.ColumnIndex >= _cols.Count Then Exit Sub
             Dim c As Column = _cols(e.ColumnIndex)
             Dim r As Row = _rows(row)

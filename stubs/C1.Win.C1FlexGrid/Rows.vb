@@ -22,13 +22,6 @@ Namespace C1.Win.C1FlexGrid
             Grid = owner
         End Sub
 
-        Friend ReadOnly Property Index() As Integer
-            Get
-                If Grid Is Nothing Then Return -1
-                Return Grid.Rows.IndexOf(Me)
-            End Get
-        End Property
-
         ''' <summary>The row's own style, made on first use; its colours paint the whole row.</summary>
         Public ReadOnly Property StyleNew() As CellStyle
             Get
@@ -64,14 +57,13 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     ''' <summary>
-    ''' The grid's rows. Rows below Fixed are heading rows: row 0 shows the column captions. Data
+    ''' The grid's rows. Row 0 is the heading row and shows the column captions. Data
     ''' rows follow; in a bound grid they are the rows of the bound view.
     ''' </summary>
     Public Class RowCollection
 
         Private ReadOnly _grid As C1FlexGrid
         Private ReadOnly _list As New List(Of Row)
-        Private _fixed As Integer = 1
 
         Friend Sub New(ByVal owner As C1FlexGrid)
             _grid = owner
@@ -100,14 +92,11 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        Friend Property Fixed() As Integer
+        ''' <summary>The one heading row, row 0; no caller changes it.</summary>
+        Friend ReadOnly Property Fixed() As Integer
             Get
-                Return _fixed
+                Return 1
             End Get
-            Set(ByVal value As Integer)
-                _fixed = Math.Max(0, value)
-                _grid.RowsChanged()
-            End Set
         End Property
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As Row
@@ -115,10 +104,6 @@ Namespace C1.Win.C1FlexGrid
                 Return _list(index)
             End Get
         End Property
-
-        Friend Function IndexOf(ByVal r As Row) As Integer
-            Return _list.IndexOf(r)
-        End Function
 
         ''' <summary>Inserts an empty row at index (index = Count appends) and returns it.</summary>
         Public Function Insert(ByVal index As Integer) As Row
