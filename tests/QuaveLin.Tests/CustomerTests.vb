@@ -65,9 +65,6 @@ Public Class CustomerTests
         Return lv
     End Function
 
-    Private Shared Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
 
     ''' <summary>The entry screen as the Customer list opens it, loaded but not shown.</summary>
     Private Shared Function Entry(ByVal newRow As Boolean, ByVal custNo As String) As frmEntryCustomer

@@ -15,10 +15,6 @@ Public Class ExcelReportTests
         Login_Account.GroupID = "ADMIN"
     End Sub
 
-    Private Shared Sub Click(ByVal b As Button)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub Seed_Branches()
         For Each t As String In {"Branch", "Sales"}
             _Db.Run("DELETE FROM " & t)

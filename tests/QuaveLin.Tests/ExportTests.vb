@@ -47,7 +47,7 @@ Public Class ExportTests
             frm.dtFromDate.Value = New Date(2026, 12, 1)
             frm.chkExcelRpt.Checked = False
             frm.chkPDFRpt.Checked = True
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnPreview, {EventArgs.Empty})
+            Click(frm.btnPreview)
             frm.Close()
             Assert.Contains(boxes.Texts, Function(t) t.Contains("successfully generated"))
         End Using

@@ -15,8 +15,7 @@ Public Class LoginTests
         Dim frm As New frmLogin
         frm.txtUserID.Text = userID
         frm.txtPassword.Text = password
-        ' Raises btnLogin.Click as a press does, without showing the window.
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnLogin, {EventArgs.Empty})
+        Click(frm.btnLogin)
         Return frm
     End Function
 

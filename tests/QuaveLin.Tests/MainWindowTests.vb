@@ -61,8 +61,7 @@ Public Class MainWindowTests
         Dim login As New frmLogin
         login.txtUserID.Text = "admin"
         login.txtPassword.Text = "admin"
-        ' Raises btnLogin.Click as a press does (PerformClick does nothing on a window not shown).
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
+        Click(login.btnLogin)
         Assert.Equal("ADMIN", login.GroupID)
         FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
         Return FormMDIMain

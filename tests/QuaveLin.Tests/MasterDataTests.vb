@@ -125,7 +125,7 @@ Public Class MasterDataTests
             Dim frm As New frmEntryCategory With {.NewRow = True}
             GetType(Form).GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {EventArgs.Empty})
             frm.txtCategoryCode.Text = "K1"
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find("btnSave", True)(0), {EventArgs.Empty})
+            Click(frm.Controls.Find("btnSave", True)(0))
             Assert.Contains(boxes.Texts, Function(t) t.Contains("Invalid data."))
             Assert.NotEqual(DialogResult.OK, frm.DialogResult)
         End Using

@@ -317,10 +317,6 @@ Public Class PdaTests
         Return frm
     End Function
 
-    Private Shared Sub Click(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function Run(ByVal frm As Form, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
     End Function

@@ -14,10 +14,6 @@ Public Class ReportTests
         Login_Account.GroupID = "ADMIN"
     End Sub
 
-    Private Shared Sub Click(ByVal b As Button)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>The file the code names with backslashes, as MONO_IOMAP=all maps it.</summary>
     Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
         Dim dir As String = Path.Combine(Application.StartupPath, folder)

@@ -24,10 +24,6 @@ Public Class SalesReportTests
         Seed()
     End Sub
 
-    Private Shared Sub Click(ByVal b As Button)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
         Dim dir As String = Path.Combine(Application.StartupPath, folder)
         Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()

@@ -44,10 +44,6 @@ Public Class StockReportTests
         Directory.CreateDirectory(OutDir)
     End Sub
 
-    Private Shared Sub Click(ByVal b As Button)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Salesman S01 of branch B01 visits C01 and C02 on 1 December (two invoices and an
     ''' order, each with its GPS point) and C01 on the 2nd; a day outside the range does not count.</summary>
     Private Shared Sub Seed_Visits()

@@ -10,11 +10,6 @@ Imports System.Reflection
 <Collection("Database")>
 Public Class SystemTests
 
-    Private Shared Sub Click(ByVal c As Control)
-        ' Raises Click as a press does, whether or not the window is shown.
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub Exec(ByVal sql As String)
         Using cn As New OdbcConnection(LANRERO.ConnectionString)
             cn.Open()

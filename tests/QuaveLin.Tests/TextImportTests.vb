@@ -25,7 +25,7 @@ Public Class TextImportTests
                 ' The folder of Interface.ini's [Import] Text, which the test host has not beside it.
                 GetType(frmImport_Text).GetField("_InterfaceINI_Import", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, folder)
                 boxes.Texts.Clear()
-                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnImport, {EventArgs.Empty})
+                Click(frm.btnImport)
                 Assert.Equal({"OleDb is not implemented.", "Cannot import the master data."}, boxes.Texts)
                 Assert.Equal(0, frm.lsvInfo.Items.Count)
                 Assert.False(New Van().Exist_Van("V81"))
@@ -42,7 +42,7 @@ Public Class TextImportTests
         Dim login As New frmLogin
         login.txtUserID.Text = "admin"
         login.txtPassword.Text = "admin"
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
+        Click(login.btnLogin)
         FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
         Return FormMDIMain
     End Function
