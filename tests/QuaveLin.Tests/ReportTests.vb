@@ -14,12 +14,6 @@ Public Class ReportTests
         Login_Account.GroupID = "ADMIN"
     End Sub
 
-    ''' <summary>The file the code names with backslashes, as MONO_IOMAP=all maps it.</summary>
-    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
-        Dim dir As String = Path.Combine(Application.StartupPath, folder)
-        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
-    End Function
-
     Private Shared Sub Seed_Invoices()
         For Each t As String In {"Branch", "Employee", "Sales", "ShopType", "Customer", "Transac_Header", "TripSchedule", "EmpOfBranch"}
             _Db.Run("DELETE FROM " & t)

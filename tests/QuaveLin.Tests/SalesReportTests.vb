@@ -24,11 +24,6 @@ Public Class SalesReportTests
         Seed()
     End Sub
 
-    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
-        Dim dir As String = Path.Combine(Application.StartupPath, folder)
-        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
-    End Function
-
     Private Shared Function Day(ByVal d As Integer) As Date
         Return New Date(Y, 12, d)
     End Function

@@ -83,11 +83,6 @@ Public Class StockReportTests
             Select(Function(m) Child(m, "name") & ":" & Child(m, "description").Split(":"c).Last().Trim()).OrderBy(Function(x) x).ToArray())
     End Function
 
-    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
-        Dim dir As String = Path.Combine(Application.StartupPath, folder)
-        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
-    End Function
-
     Private Shared Function Workbook(ByVal file As String) As ClosedXML.Excel.XLWorkbook
         ' The stand-in writes an .xlsx workbook also under the code's .xls names.
         Return New ClosedXML.Excel.XLWorkbook(New MemoryStream(IO.File.ReadAllBytes(file)))

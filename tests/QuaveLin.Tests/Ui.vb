@@ -1,8 +1,9 @@
+Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
 ''' The tests' hand on the program's windows: a press raised as the user's does (also on a window
-''' not shown, where PerformClick does nothing).
+''' not shown, where PerformClick does nothing), and the files the reports write.
 ''' </summary>
 Public Module Ui
     ''' <summary>Raises a control's Click as a press does.</summary>
@@ -14,4 +15,11 @@ Public Module Ui
     Public Sub Click(ByVal item As ToolStripItem)
         GetType(ToolStripItem).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(item, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>The newest file of the pattern in a folder beside the program, where the code names
+    ''' it with backslashes and MONO_IOMAP=all maps them.</summary>
+    Public Function Output(ByVal folder As String, ByVal pattern As String) As String
+        Dim dir As String = Path.Combine(Application.StartupPath, folder)
+        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
+    End Function
 End Module
