@@ -11,14 +11,6 @@ Public Class LoginTests
     Private Const SeedPassword As String = "admin"
     Private Const SeedGroupID As String = "ADMIN"
 
-    Private Shared Function Login(ByVal userID As String, ByVal password As String) As frmLogin
-        Dim frm As New frmLogin
-        frm.txtUserID.Text = userID
-        frm.txtPassword.Text = password
-        Click(frm.btnLogin)
-        Return frm
-    End Function
-
     <Fact>
     Public Sub Seeded_user_logs_in()
         Using boxes As New MessageBoxes

@@ -17,6 +17,7 @@ Public Class MainWindowTests
     Public Sub Menu_item_opens_its_screen(ByVal item As String, ByVal screen As String)
         Using boxes As New MessageBoxes
             Dim main = LoggedInMainWindow()
+            Assert.Equal("ADMIN", main.GroupID)
             Try
                 ' Shown, so that the screen's Load runs too (behind the registration lock, which
                 ' locks the top menus and not their items).
@@ -39,6 +40,7 @@ Public Class MainWindowTests
     Public Sub Side_bar_command_keeps_to_the_registration_lock()
         Using boxes As New MessageBoxes
             Dim main = LoggedInMainWindow()
+            Assert.Equal("ADMIN", main.GroupID)
             Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
             Try
                 main.GetType().GetMethod("Disable_MainMenu_by_Register", flags).Invoke(main, Nothing)
@@ -52,18 +54,4 @@ Public Class MainWindowTests
             End Try
         End Using
     End Sub
-
-    ''' <summary>
-    ''' The seeded user logs in through frmLogin, and the main window takes the login's group and
-    ''' user, as DataModule.Main has it (the screens log under FormMDIMain.UserID).
-    ''' </summary>
-    Private Shared Function LoggedInMainWindow() As frmMDIMain
-        Dim login As New frmLogin
-        login.txtUserID.Text = "admin"
-        login.txtPassword.Text = "admin"
-        Click(login.btnLogin)
-        Assert.Equal("ADMIN", login.GroupID)
-        FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
-        Return FormMDIMain
-    End Function
 End Class

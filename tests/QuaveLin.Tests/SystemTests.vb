@@ -19,14 +19,6 @@ Public Class SystemTests
         End Using
     End Sub
 
-    Private Shared Function Login(ByVal userID As String, ByVal password As String) As frmLogin
-        Dim frm As New frmLogin
-        frm.txtUserID.Text = userID
-        frm.txtPassword.Text = password
-        Click(frm.btnLogin)
-        Return frm
-    End Function
-
     ''' <summary>Makes a group through the group screen: every task allowed but those in denied.</summary>
     Private Shared Function New_Group(ByVal name As String, ByVal ParamArray denied() As String) As String
         Dim perm As New GroupPermission.GroupPermissionRecord With {.Created = 1, .Modified = 1}

@@ -36,14 +36,4 @@ Public Class TextImportTests
             End Try
         End Using
     End Sub
-
-    ''' <summary>The seeded user logged in through frmLogin, as MainWindowTests has it.</summary>
-    Private Shared Function LoggedInMainWindow() As frmMDIMain
-        Dim login As New frmLogin
-        login.txtUserID.Text = "admin"
-        login.txtPassword.Text = "admin"
-        Click(login.btnLogin)
-        FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
-        Return FormMDIMain
-    End Function
 End Class

@@ -3,7 +3,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' The tests' hand on the program's windows: a press raised as the user's does (also on a window
-''' not shown, where PerformClick does nothing), and the files the reports write.
+''' not shown, where PerformClick does nothing), the seeded user's login, and the files the
+''' reports write.
 ''' </summary>
 Public Module Ui
     ''' <summary>Raises a control's Click as a press does.</summary>
@@ -15,6 +16,25 @@ Public Module Ui
     Public Sub Click(ByVal item As ToolStripItem)
         GetType(ToolStripItem).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(item, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>User ID and password typed into the login window, and its Login button pressed.</summary>
+    Public Function Login(ByVal userID As String, ByVal password As String) As frmLogin
+        Dim frm As New frmLogin
+        frm.txtUserID.Text = userID
+        frm.txtPassword.Text = password
+        Click(frm.btnLogin)
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' The seeded user logged in through frmLogin, and the main window that takes the login's group
+    ''' and user, as DataModule.Main has it (the screens log under FormMDIMain.UserID).
+    ''' </summary>
+    Public Function LoggedInMainWindow() As frmMDIMain
+        Dim frm = Login("admin", "admin")
+        FormMDIMain = New frmMDIMain With {.GroupID = frm.GroupID, .UserID = frm.UserID}
+        Return FormMDIMain
+    End Function
 
     ''' <summary>The newest file of the pattern in a folder beside the program, where the code names
     ''' it with backslashes and MONO_IOMAP=all maps them.</summary>
