@@ -36,6 +36,22 @@ Public Module Ui
         Return FormMDIMain
     End Function
 
+    ''' <summary>
+    ''' Once for the run: the main window's user, under whom the screens log, and the seeded user
+    ''' logged in through frmLogin_ReConnection, whose account the screens read.
+    ''' </summary>
+    Public Sub SignIn()
+        If mDeclaration.FormMDIMain Is Nothing Then mDeclaration.FormMDIMain = New frmMDIMain With {.UserID = "admin", .GroupID = "ADMIN"}
+        If mDeclaration.UserLOGObj Is Nothing Then
+            Using boxes As New MessageBoxes
+                Dim login As New frmLogin_ReConnection
+                login.txtUserID.Text = "admin"
+                login.txtPassword.Text = "admin"
+                Click(login.btnLogin)
+            End Using
+        End If
+    End Sub
+
     ''' <summary>The newest file of the pattern in a folder beside the program, where the code names
     ''' it with backslashes and MONO_IOMAP=all maps them.</summary>
     Public Function Output(ByVal folder As String, ByVal pattern As String) As String
