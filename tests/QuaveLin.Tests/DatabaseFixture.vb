@@ -1,3 +1,4 @@
+Imports System.Data.Odbc
 Imports System.Diagnostics
 Imports System.IO
 
@@ -12,12 +13,13 @@ Public Class DatabaseFixture
     Public Shared ReadOnly DBName As String = "quavelin_test_" & Process.GetCurrentProcess().Id
     Public Const DBUser As String = "quavelin"
     Public Const DBPassword As String = "quavelin"
+    Public Shared ReadOnly ConnectionString As String = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
+        "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";Option=3;"
 
     Public Sub New()
         RunSql("", "DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
         RunSql(DBName, "source " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql"))
-        LANRERO.ConnectionString = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
-            "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";Option=3;"
+        LANRERO.ConnectionString = ConnectionString
         LANRERO.DB_DRIVER = "MySQL ODBC"
     End Sub
 
@@ -70,3 +72,29 @@ Public Class Db
         Return Execute_Scalar_String()
     End Function
 End Class
+
+''' <summary>The tests' own SQL on a connection of their own to the fixture's database.</summary>
+Public Module DirectSql
+    ''' <summary>Runs each statement of a ";"-separated list.</summary>
+    Public Sub Exec(ByVal sql As String)
+        Using cn As New OdbcConnection(DatabaseFixture.ConnectionString)
+            cn.Open()
+            For Each s As String In sql.Split(";"c)
+                If s.Trim <> "" Then
+                    Using cmd As New OdbcCommand(s, cn)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            Next
+        End Using
+    End Sub
+
+    Public Function Scalar(ByVal sql As String) As String
+        Using cn As New OdbcConnection(DatabaseFixture.ConnectionString)
+            cn.Open()
+            Using cmd As New OdbcCommand(sql, cn)
+                Return Convert.ToString(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
+End Module

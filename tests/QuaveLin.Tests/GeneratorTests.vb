@@ -9,8 +9,6 @@ Imports Gen = SmartGenerateDATA_EndPeriod
 ''' </summary>
 <Collection("Database")>
 Public Class GeneratorTests
-    Private Shared ReadOnly ConnStr As String = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
-        "Database=" & DatabaseFixture.DBName & ";Uid=" & DatabaseFixture.DBUser & ";Pwd=" & DatabaseFixture.DBPassword & ";Option=3;"
     Private ReadOnly Form As Gen.frmSmartGenerate
 
     Public Sub New(ByVal db As DatabaseFixture)
@@ -19,7 +17,7 @@ Public Class GeneratorTests
              " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales;" &
              " DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'")
         ' As Read_DBConnection leaves them after decrypting DBConnect.ini.
-        Gen.LANRERO.ConnectionString = ConnStr
+        Gen.LANRERO.ConnectionString = DatabaseFixture.ConnectionString
         Gen.LANRERO.DB_DRIVER = "MySQL ODBC"
         Form = New Gen.frmSmartGenerate
         Assert.True(CBool(Run("Login_Database")))
@@ -127,26 +125,4 @@ Public Class GeneratorTests
              docNo & "', '" & transacType & "', '" & modified.Replace("-", "/") & "', 'P', '" & vanNo & "', '', 1, 0, '" & modified & "');" &
              " INSERT INTO Transac_Detail (DocNo, TransacType, ItemCode, Qty) VALUES ('" & docNo & "', '" & transacType & "', '" & itemCode & "', " & qty & ")")
     End Sub
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Using cn As New OdbcConnection(ConnStr)
-            cn.Open()
-            For Each s As String In sql.Split(";"c)
-                If s.Trim <> "" Then
-                    Using cmd As New OdbcCommand(s, cn)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                End If
-            Next
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal sql As String) As String
-        Using cn As New OdbcConnection(ConnStr)
-            cn.Open()
-            Using cmd As New OdbcCommand(sql, cn)
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 End Class

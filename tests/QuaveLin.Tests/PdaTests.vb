@@ -7,8 +7,6 @@ Imports System.Reflection
 ''' </summary>
 <Collection("Database")>
 Public Class PdaTests
-    Private Shared ReadOnly ConnStr As String = "Driver={MySQL ODBC 8.0 Unicode Driver};Server=127.0.0.1;Port=3306;" &
-        "Database=" & DatabaseFixture.DBName & ";Uid=" & DatabaseFixture.DBUser & ";Pwd=" & DatabaseFixture.DBPassword & ";Option=3;"
     Private Const Day As String = "2020/11/05"
 
     Public Sub New(ByVal db As DatabaseFixture)
@@ -330,26 +328,4 @@ Public Class PdaTests
                  docNo & "', '3', " & (i \ 3 + 1) & ", '" & lines(i) & "', " & lines(i + 1) & ", 'U', 1, " & lines(i + 2) & ", " & lines(i + 2) & ")")
         Next
     End Sub
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Using cn As New OdbcConnection(ConnStr)
-            cn.Open()
-            For Each s As String In sql.Split(";"c)
-                If s.Trim <> "" Then
-                    Using cmd As New OdbcCommand(s, cn)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                End If
-            Next
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal sql As String) As String
-        Using cn As New OdbcConnection(ConnStr)
-            cn.Open()
-            Using cmd As New OdbcCommand(sql, cn)
-                Return Convert.ToString(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
 End Class

@@ -10,15 +10,6 @@ Imports System.Reflection
 <Collection("Database")>
 Public Class SystemTests
 
-    Private Shared Sub Exec(ByVal sql As String)
-        Using cn As New OdbcConnection(LANRERO.ConnectionString)
-            cn.Open()
-            Using cmd As New OdbcCommand(sql, cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     ''' <summary>Makes a group through the group screen: every task allowed but those in denied.</summary>
     Private Shared Function New_Group(ByVal name As String, ByVal ParamArray denied() As String) As String
         Dim perm As New GroupPermission.GroupPermissionRecord With {.Created = 1, .Modified = 1}
