@@ -15,9 +15,7 @@ Public Class CustomerTests
         If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
         Login_Account.GroupID = "ADMIN"
         Login_Account.UserID = "admin"
-        For Each t As String In {"Customer", "CustomerPromotion", "CustomerRoute", "TripGroupMember", "TripGroup", "ShopType", "Company", "Branch"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Customer", "CustomerPromotion", "CustomerRoute", "TripGroupMember", "TripGroup", "ShopType", "Company", "Branch")
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('00','Head office','01')")
         _Db.Run("INSERT INTO TripGroup(GroupCode,GroupName,BranchCode) VALUES('T1','Trip one','00')")

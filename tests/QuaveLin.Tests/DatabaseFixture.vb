@@ -57,6 +57,12 @@ Public Class Db
         sSqlCmdText = sql
         Execute_NonQuery()
     End Sub
+    ''' <summary>Deletes every row of the tables.</summary>
+    Public Sub Clear(ByVal ParamArray tables() As String)
+        For Each t As String In tables
+            Run("DELETE FROM " & t)
+        Next
+    End Sub
     ''' <summary>The first column of the first row, or Nothing when there is none.</summary>
     Public Function Value(ByVal sql As String) As Object
         Open()

@@ -16,9 +16,7 @@ Public Class ExcelReportTests
     End Sub
 
     Private Shared Sub Seed_Branches()
-        For Each t As String In {"Branch", "Sales"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Branch", "Sales")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('00','Head office'),('B01','North'),('B02','South')")
         _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode,SupNo) VALUES('SP1','Sombat','B01',NULL),('S01','Somchai','B01','SP1')," &
                 "('S02','Suda','B02','SP1'),('S00','Sunee','00',NULL)")
@@ -27,9 +25,7 @@ Public Class ExcelReportTests
     <Fact>
     Public Sub Sales_by_product_fills_the_template_with_each_items_net_sales_of_the_branches()
         Seed_Branches()
-        For Each t As String In {"Item", "UnitOfItem", "Transac_Header", "Transac_Detail"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Item", "UnitOfItem", "Transac_Header", "Transac_Detail")
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,UnitName,ClassCode) VALUES('W1','Water','Water 600','2'),('W2','Soda',NULL,'3'),('X1','Ice',NULL,'1')")
         _Db.Run("INSERT INTO UnitOfItem(ItemCode,UnitCode,UnitFactor,UnitPrice) VALUES('W1','BT',1,10),('W2','BT',1,20),('W2','CS',12,240)")
         ' Posted sales and a return in the range count; a draft, a later day, branch 00 and class 1 do not.

@@ -27,9 +27,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Month_to_date_pdf_holds_each_items_posted_sales_of_the_month()
-        For Each t As String In {"Branch", "Sales", "Item", "unitofitem", "Transac_Header", "Transac_Detail"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Branch", "Sales", "Item", "unitofitem", "Transac_Header", "Transac_Detail")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
         _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S01','Somchai','B01')")
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,Approved) VALUES('W1','Water',1),('W2','Soda',1)")

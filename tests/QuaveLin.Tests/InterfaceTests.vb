@@ -33,9 +33,7 @@ Public Class InterfaceTests
 
     <Fact>
     Public Sub Pending_invoices_are_exported_to_text_and_flagged()
-        For Each t As String In {"Transac_Header", "Transac_Detail", "Sales", "Customer", "Item", "UnitOfItem"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Transac_Header", "Transac_Detail", "Sales", "Customer", "Item", "UnitOfItem")
         _Db.Run("INSERT INTO Sales (SalesNo, SalesName, VanNo) VALUES ('S01', 'Salesman', 'V01')")
         _Db.Run("INSERT INTO Customer (CustNo, CustName, OneTime) VALUES ('C01', 'Shop One', 0)")
         _Db.Run("INSERT INTO Item (ItemCode, ItemDesc) VALUES ('I01', 'Water')")

@@ -53,9 +53,7 @@ Public Class MasterDataTests
         If mDeclaration.FormMDIMain Is Nothing Then mDeclaration.FormMDIMain = New frmMDIMain With {.UserID = "admin", .GroupID = "ADMIN"}
         If mDeclaration.UserLOGObj Is Nothing Then mDeclaration.UserLOGObj = New UserLog
         If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
-        For Each t As String In {"Class", "Category", "MixItem", "Item", "Unit"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Class", "Category", "MixItem", "Item", "Unit")
     End Sub
 
     ''' <summary>The Class list (171) as the main window opens it, with the seeded group's rights.</summary>

@@ -15,9 +15,7 @@ Public Class ReportTests
     End Sub
 
     Private Shared Sub Seed_Invoices()
-        For Each t As String In {"Branch", "Employee", "Sales", "ShopType", "Customer", "Transac_Header", "TripSchedule", "EmpOfBranch"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Branch", "Employee", "Sales", "ShopType", "Customer", "Transac_Header", "TripSchedule", "EmpOfBranch")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
         _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode) VALUES('S01','Somchai','P01'),('S02','Suda','P01')")
         _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S01','Somchai','B01'),('S02','Suda','B01')")
@@ -86,9 +84,7 @@ Public Class ReportTests
     <Fact>
     Public Sub Transport_summary_counts_trips_in_and_over_three_days_by_company()
         Using boxes As New MessageBoxes
-            For Each t As String In {"Branch", "transport", "transportheader", "transportdetail", "Transac_Detail", "Item"}
-                _Db.Run("DELETE FROM " & t)
-            Next
+            _Db.Clear("Branch", "transport", "transportheader", "transportdetail", "Transac_Detail", "Item")
             _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
             _Db.Run("INSERT INTO transport(type,code,description) VALUES('T','T1','Fast Truck')")
             ' Two trips of T1 in December: one finished after 2 days, one after 5; a November trip is out.

@@ -34,10 +34,8 @@ Public Class SalesReportTests
     ''' of the 2nd does not count.
     ''' </summary>
     Private Shared Sub Seed()
-        For Each t As String In {"Company", "Branch", "Employee", "EmpOfBranch", "Sales", "ShopType", "Customer", "Class", "Category",
-                                 "Item", "unitofitem", "Transac_Header", "Transac_Detail", "workingtime", "`Range`"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Company", "Branch", "Employee", "EmpOfBranch", "Sales", "ShopType", "Customer", "Class", "Category",
+                  "Item", "unitofitem", "Transac_Header", "Transac_Detail", "workingtime", "`Range`")
         Dim d1 As String = Y & "/12/01", d2 As String = Y & "/12/02"
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('CO1','Water Co')")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")

@@ -47,9 +47,7 @@ Public Class StockReportTests
     ''' <summary>Salesman S01 of branch B01 visits C01 and C02 on 1 December (two invoices and an
     ''' order, each with its GPS point) and C01 on the 2nd; a day outside the range does not count.</summary>
     Private Shared Sub Seed_Visits()
-        For Each t As String In {"Company", "Branch", "Sales", "Area", "Region", "ShopType", "Customer", "Transac_Header", "OrderHeader", "SP_DBName"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Company", "Branch", "Sales", "Area", "Region", "ShopType", "Customer", "Transac_Header", "OrderHeader", "SP_DBName")
         _Db.Run("INSERT INTO SP_DBName(DBNo,DBName) VALUES(1,'" & DatabaseFixture.DBName & "')")
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('B01','Main','01')")
@@ -237,9 +235,7 @@ Public Class StockReportTests
 
     Private Shared Sub Seed_Salesman()
         Seed_Visits()
-        For Each t As String In {"Employee", "EmpOfBranch", "Van", "Item", "Transac_Detail", "TripSchedule", "salesplan", "ProductGroupItem"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Employee", "EmpOfBranch", "Van", "Item", "Transac_Detail", "TripSchedule", "salesplan", "ProductGroupItem")
         _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode) VALUES('S01','Somchai','P01')")
         _Db.Run("INSERT INTO EmpOfBranch(EmpCode,BranchCode) VALUES('S01','B01')")
         _Db.Run("INSERT INTO Van(VanNo,VanDesc,branchCode,IsWarehouse) VALUES('W1','Store','B01',1)")
@@ -375,9 +371,7 @@ Public Class StockReportTests
     ''' <summary>Company, branch B01, salesmen S01/S02, a class with its category, two items and a
     ''' posted invoice with VAT of each salesman.</summary>
     Private Shared Sub Seed_Tax()
-        For Each t As String In {"Company", "Branch", "Employee", "EmpOfBranch", "Sales", "Class", "Category", "Item", "Transac_Header", "Transac_Detail"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Company", "Branch", "Employee", "EmpOfBranch", "Sales", "Class", "Category", "Item", "Transac_Header", "Transac_Detail")
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('01','Company')")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('B01','Main','01')")
         _Db.Run("INSERT INTO Employee(EmpCode,EmpName,PositionCode,BranchCode) VALUES('S01','Somchai','P01','B01'),('S02','Suda','P01','B01')")
