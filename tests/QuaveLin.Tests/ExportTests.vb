@@ -27,9 +27,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Month_to_date_pdf_holds_each_items_posted_sales_of_the_month()
-        For Each t As String In {"Branch", "Sales", "Item", "unitofitem", "Transac_Header", "Transac_Detail"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Branch", "Sales", "Item", "unitofitem", "Transac_Header", "Transac_Detail")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
         _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S01','Somchai','B01')")
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,Approved) VALUES('W1','Water',1),('W2','Soda',1)")
@@ -47,7 +45,7 @@ Public Class ExportTests
             frm.dtFromDate.Value = New Date(2026, 12, 1)
             frm.chkExcelRpt.Checked = False
             frm.chkPDFRpt.Checked = True
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnPreview, {EventArgs.Empty})
+            Click(frm.btnPreview)
             frm.Close()
             Assert.Contains(boxes.Texts, Function(t) t.Contains("successfully generated"))
         End Using

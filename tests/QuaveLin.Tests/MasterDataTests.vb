@@ -53,9 +53,7 @@ Public Class MasterDataTests
         If mDeclaration.FormMDIMain Is Nothing Then mDeclaration.FormMDIMain = New frmMDIMain With {.UserID = "admin", .GroupID = "ADMIN"}
         If mDeclaration.UserLOGObj Is Nothing Then mDeclaration.UserLOGObj = New UserLog
         If mDeclaration.SysConfObj Is Nothing Then mDeclaration.SysConfObj = New SysConf
-        For Each t As String In {"Class", "Category", "MixItem", "Item", "Unit"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Class", "Category", "MixItem", "Item", "Unit")
     End Sub
 
     ''' <summary>The Class list (171) as the main window opens it, with the seeded group's rights.</summary>
@@ -125,7 +123,7 @@ Public Class MasterDataTests
             Dim frm As New frmEntryCategory With {.NewRow = True}
             GetType(Form).GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {EventArgs.Empty})
             frm.txtCategoryCode.Text = "K1"
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.Controls.Find("btnSave", True)(0), {EventArgs.Empty})
+            Click(frm.Controls.Find("btnSave", True)(0))
             Assert.Contains(boxes.Texts, Function(t) t.Contains("Invalid data."))
             Assert.NotEqual(DialogResult.OK, frm.DialogResult)
         End Using

@@ -24,15 +24,6 @@ Public Class SalesReportTests
         Seed()
     End Sub
 
-    Private Shared Sub Click(ByVal b As Button)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function Output(ByVal folder As String, ByVal pattern As String) As String
-        Dim dir As String = Path.Combine(Application.StartupPath, folder)
-        Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
-    End Function
-
     Private Shared Function Day(ByVal d As Integer) As Date
         Return New Date(Y, 12, d)
     End Function
@@ -43,10 +34,8 @@ Public Class SalesReportTests
     ''' of the 2nd does not count.
     ''' </summary>
     Private Shared Sub Seed()
-        For Each t As String In {"Company", "Branch", "Employee", "EmpOfBranch", "Sales", "ShopType", "Customer", "Class", "Category",
-                                 "Item", "unitofitem", "Transac_Header", "Transac_Detail", "workingtime", "`Range`"}
-            _Db.Run("DELETE FROM " & t)
-        Next
+        _Db.Clear("Company", "Branch", "Employee", "EmpOfBranch", "Sales", "ShopType", "Customer", "Class", "Category",
+                  "Item", "unitofitem", "Transac_Header", "Transac_Detail", "workingtime", "`Range`")
         Dim d1 As String = Y & "/12/01", d2 As String = Y & "/12/02"
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('CO1','Water Co')")
         _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")

@@ -10,28 +10,6 @@ Imports System.Reflection
 <Collection("Database")>
 Public Class SystemTests
 
-    Private Shared Sub Click(ByVal c As Control)
-        ' Raises Click as a press does, whether or not the window is shown.
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Using cn As New OdbcConnection(LANRERO.ConnectionString)
-            cn.Open()
-            Using cmd As New OdbcCommand(sql, cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Private Shared Function Login(ByVal userID As String, ByVal password As String) As frmLogin
-        Dim frm As New frmLogin
-        frm.txtUserID.Text = userID
-        frm.txtPassword.Text = password
-        Click(frm.btnLogin)
-        Return frm
-    End Function
-
     ''' <summary>Makes a group through the group screen: every task allowed but those in denied.</summary>
     Private Shared Function New_Group(ByVal name As String, ByVal ParamArray denied() As String) As String
         Dim perm As New GroupPermission.GroupPermissionRecord With {.Created = 1, .Modified = 1}

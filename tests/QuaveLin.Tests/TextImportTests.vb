@@ -25,7 +25,7 @@ Public Class TextImportTests
                 ' The folder of Interface.ini's [Import] Text, which the test host has not beside it.
                 GetType(frmImport_Text).GetField("_InterfaceINI_Import", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, folder)
                 boxes.Texts.Clear()
-                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.btnImport, {EventArgs.Empty})
+                Click(frm.btnImport)
                 Assert.Equal({"OleDb is not implemented.", "Cannot import the master data."}, boxes.Texts)
                 Assert.Equal(0, frm.lsvInfo.Items.Count)
                 Assert.False(New Van().Exist_Van("V81"))
@@ -36,14 +36,4 @@ Public Class TextImportTests
             End Try
         End Using
     End Sub
-
-    ''' <summary>The seeded user logged in through frmLogin, as MainWindowTests has it.</summary>
-    Private Shared Function LoggedInMainWindow() As frmMDIMain
-        Dim login As New frmLogin
-        login.txtUserID.Text = "admin"
-        login.txtPassword.Text = "admin"
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login.btnLogin, {EventArgs.Empty})
-        FormMDIMain = New frmMDIMain With {.GroupID = login.GroupID, .UserID = login.UserID}
-        Return FormMDIMain
-    End Function
 End Class
