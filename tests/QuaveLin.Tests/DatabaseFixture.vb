@@ -17,6 +17,11 @@ Public Class DatabaseFixture
         "Database=" & DBName & ";Uid=" & DBUser & ";Pwd=" & DBPassword & ";Option=3;"
 
     Public Sub New()
+        ' The data folders that the build puts beside QuaveLin.exe (DataFolder in QuaveLin.vbproj),
+        ' beside the running exe, here the test host.
+        For Each folder As String In {"GIS", "REPORT_EXCEL", "REPORT_PDF", "Import"}
+            Directory.CreateDirectory(Path.Combine(Application.StartupPath, folder))
+        Next
         RunSql("", "DROP DATABASE IF EXISTS " & DBName & "; CREATE DATABASE " & DBName & " CHARACTER SET utf8mb4;")
         RunSql(DBName, "source " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql"))
         LANRERO.ConnectionString = ConnectionString

@@ -40,15 +40,13 @@ Public Class ExcelReportTests
         Directory.CreateDirectory(tpl)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Template", "8_template.xlsx"), Path.Combine(tpl, "8_template.xlsx"), True)
         Dim xlsx As String = Path.Combine(Application.StartupPath, "REPORT_EXCEL", "72N.xlsx")
-        ' As on a new install, there is no REPORT_EXCEL folder yet.
-        If Directory.Exists(Path.GetDirectoryName(xlsx)) Then Directory.Delete(Path.GetDirectoryName(xlsx), True)
         Using boxes As New MessageBoxes
             Dim frm As New frmReport_YH With {.RptName = "72N"}
             frm.Show()
             frm.dtFromDate.Value = New Date(2026, 12, 1)
             frm.dtToDate.Value = New Date(2026, 12, 2)
-            ' After saving, the code opens the workbook with the program for .xlsx files; without
-            ' xdg-open, Mono refuses that with "Access denied", which the code does not catch.
+            ' After saving, the code opens the workbook with the program for .xlsx files; Mono
+            ' refuses that with "Access denied", which the code does not catch.
             Try
                 Click(frm.btnPreview)
             Catch ex As TargetInvocationException When TypeOf ex.InnerException Is ComponentModel.Win32Exception

@@ -48,10 +48,10 @@ Public Class SalesReportTests
         _Db.Run("INSERT INTO Category(ClassCode,CategoryCode,CategoryName) VALUES('1','CA1','Bottled')")
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,ClassCode,CategoryCode,Approved) VALUES('W1','Water','1','CA1',1),('W2','Soda','1','CA1',1)")
         _Db.Run("INSERT INTO unitofitem(ItemCode,UnitCode,UnitFactor,UnitStatus) VALUES('W1','CS',12,'2'),('W2','CS',6,'2')")
-        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,TotalBeforeDisc) VALUES" &
-                "('IV1','3','P','S01','C01','B01','V01','" & d1 & "',100,100),('IV2','3','P','S01','C02','B01','V01','" & d2 & "',50,50)," &
-                "('IV3','3','P','S02','C01','B01','V02','" & d2 & "',70,70),('RT1','4','P','S02','C02','B01','V02','" & d2 & "',20,20)," &
-                "('IV9','3','N','S02','C02','B01','V02','" & d2 & "',999,999)")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,DocTime,NetTotal,TotalBeforeDisc) VALUES" &
+                "('IV1','3','P','S01','C01','B01','V01','" & d1 & "','09:00',100,100),('IV2','3','P','S01','C02','B01','V01','" & d2 & "','09:00',50,50)," &
+                "('IV3','3','P','S02','C01','B01','V02','" & d2 & "','09:00',70,70),('RT1','4','P','S02','C02','B01','V02','" & d2 & "','10:00',20,20)," &
+                "('IV9','3','N','S02','C02','B01','V02','" & d2 & "','11:00',999,999)")
         _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES" &
                 "('IV1','3',1,'W1',24,12,50,100,100,0),('IV1','3',2,'W2',6,6,0,0,0,1),('IV2','3',1,'W2',6,6,50,50,50,0)," &
                 "('IV3','3',1,'W1',12,12,70,70,70,0),('RT1','4',1,'W1',3,12,20,20,20,0),('IV9','3',1,'W1',99,12,999,999,999,0)")
