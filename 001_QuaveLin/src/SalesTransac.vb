@@ -1011,14 +1011,14 @@ Public Class SalesTransac
 		Try
 			Dim myDt As DataTable
 			If iDocType = "A" Or _
-			   iDocType = "9" Then
+			   iDocType = "9" Or iDocType = "2" Then
 				Me.sqlCommandText = " SELECT DocNo FROM Transac_Header"
 				Me.sqlCommandText &= " WHERE TransacType = " & CSQ(iDocType)
 				Me.sqlCommandText &= " AND (DocDate Between " & CSQ(iFromShipDate) & " AND " & CSQ(iToShipDate) & ")"
 				Me.sqlCommandText &= " AND VanNo IN (" & iWarehouse & ")"
 				Me.sqlCommandText &= " ORDER BY DocNo"
 
-			ElseIf iDocType = "B" Then
+			ElseIf iDocType = "B" Or iDocType = "1" Then
 				Me.sqlCommandText = " SELECT DocNo FROM Transac_Header"
 				Me.sqlCommandText &= " WHERE TransacType = " & CSQ(iDocType)
 				Me.sqlCommandText &= " AND (DocDate Between " & CSQ(iFromShipDate) & " AND " & CSQ(iToShipDate) & ")"

@@ -42,9 +42,9 @@ Public Class frmLookupOrderNo_New
     Dim I As Integer
     Dim strSalesCode As String
     strSalesCode = Lp_SalesCode
-    ' Types A, B and 9 filter by Lp_VanNo and PO also uses strPO_Status. Other types filter by
-    ' sales code, and by date only when a from-date is given.
-    If strTransacType.ToUpper = "A" Or strTransacType.ToUpper = "B" Or strTransacType.ToUpper = "9" Then
+    ' Types A, B, 9, 1 and 2 filter by Lp_VanNo and PO also uses strPO_Status. Other types filter
+    ' by sales code, and by date only when a from-date is given.
+    If strTransacType.ToUpper = "A" Or strTransacType.ToUpper = "B" Or strTransacType.ToUpper = "9" Or strTransacType = "1" Or strTransacType = "2" Then
       dt = SalesOrderObj.Sales_LookupDocNo_byWarehouse(strFromDate, strToDate, strTransacType, Lp_VanNo)
     ElseIf strTransacType.ToUpper = "PO" Then
       dt = SalesOrderObj.PO_LookupDocNo_byWarehouse(strFromDate, strToDate, Lp_VanNo, strPO_Status)

@@ -140,11 +140,11 @@ Public Class frmRptStockLoad_WarehouseNew
             doc_no = ""
             Dim SalesCode As String
 
-            ' When no document is chosen, the numbers come from the date range. A, B and 9 filter
-            ' by the Lp_VanNo warehouse list, PO also filters by status, and any other type
+            ' When no document is chosen, the numbers come from the date range. A, B, 9, 1 and 2
+            ' filter by the Lp_VanNo warehouse list, PO also filters by status, and any other type
             ' filters by mDeclaration._SalesCode.
             Select Case DocType
-                Case "A", "B", "9"
+                Case "A", "B", "9", "1", "2"
                     dt = SalesOrderObj.Sales_LookupDocNo_byWarehouse(ConvertDateFormat(DTPFromDate.Value), ConvertDateFormat(DTPToDate.Value), DocType.ToString, mDeclaration.Lp_VanNo)
                 Case "PO" 'Purchase order
                     dt = SalesOrderObj.PO_LookupDocNo_byWarehouse(ConvertDateFormat(DTPFromDate.Value), ConvertDateFormat(DTPToDate.Value), mDeclaration.Lp_VanNo, Sele_Status)
@@ -170,7 +170,7 @@ Public Class frmRptStockLoad_WarehouseNew
             DocType_DB = lbDocNo.Text
         End If
 
-        ' Types 9, A and B load the same report with the same formula fields.
+        ' Types 9, A, B, 1 and 2 load the same report with the same formula fields.
         Select Case DocType
             Case "9"
                 ReportObj.Report.Load(Application.StartupPath & "\REPORT_NEW\Stock\Warehouse\DocTransac_Warehouse.rpt")
@@ -182,7 +182,7 @@ Public Class frmRptStockLoad_WarehouseNew
                 FromDate = DataModule.ConvertDateFormat(DTPToDate.Value)
                 ReportObj.Report.DataDefinition.FormulaFields("ToDocDate").Text = mFunction.CSQ(FromDate)
 
-            Case "A", "B"
+            Case "A", "B", "1", "2"
                 ReportObj.Report.Load(Application.StartupPath & "\REPORT_NEW\Stock\Warehouse\DocTransac_Warehouse.rpt")
                 ReportObj.Report.DataDefinition.FormulaFields("DocType").Text = mFunction.CSQ(DocType)
                 ReportObj.Report.DataDefinition.FormulaFields("DocumentTitle").Text = mFunction.CSQ(XpCaption1.Text)
