@@ -537,9 +537,9 @@ Partial Public Class frmMDIMain
             F4CustomerLocationToolStripMenuItem.Click, F5CustomerLocationBasedBySalesVolumeToolStripMenuItem.Click, _
             GFreeItemInEachMonthReportBySalesmanToolStripMenuItem.Click, GoodsReturnedTemporaryDocumentToolStripMenuItem.Click, _
             K1SalesTaxReportToolStripMenuItem.Click, K2PurchaseTaxReportToolStripMenuItem.Click, M1ToolStripMenuItem.Click, M2ToolStripMenuItem.Click, _
-            M3ToolStripMenuItem.Click, SalesmanWorkingDateToolStripMenuItem.Click, ToolStripMenuItem4.Click, Z2SummaryTransferAndCollectionMenuItem.Click, _
+            M3ToolStripMenuItem.Click, SalesmanWorkingDateToolStripMenuItem.Click, ToolStripMenuItem4.Click, _
             childmenuExchangeReport.Click, childmenuFreeSPReport.Click, menGoodsReturnedDocumentCashChequeCustomer.Click, _
-            menu7E3SalesmanDailyOpertionTracking_GoogleEart.Click, menu7K3SalesTaxReportPCG.Click, menu7LGPSApprovedReport.Click, menuAdjustStockByCount.Click, _
+            menu7E3SalesmanDailyOpertionTracking_GoogleEart.Click, menu7K3SalesTaxReportPCG.Click, menu7LGPSApprovedReport.Click, _
             menuChequeCollectionBySalesNo.Click, menuCollectionByDateByInvoice.Click, menuCollectionBySalesNoCust.Click, menuCollectionBySalesNoInvoice.Click, _
             menuConsolidateCustLocation.Click, menuConsolidateCustomerLocationBasedOnSalesVolumn.Click, menuConsolidateStkBal.Click, _
             menuConsolidateSumCateItem.Click, menuConsolidateSumReturnCateItem.Click, menuConsolidateSumReturnClassCate.Click, menuConsolidateSumRpt.Click, _
@@ -555,9 +555,9 @@ Partial Public Class frmMDIMain
             menuSalesOrderDocumentCashChequeCustomerToolStripMenuItem.Click, menuSalesOrderDocumentCreditCustomerToolStripMenuItem.Click, _
             menuSalesOrderDocumentlOrderBookingCustomerToolStripMenuItem.Click, menuSalesReportBySalesmanShopTypeToolStripMenuItem.Click, _
             menuSalesRptSalesmanDateSalesOrder.Click, menuSalesStockOnVanReportByVanSalesOrderItemToolStripMenuItem.Click, menuSalesTargetReport.Click, _
-            menuStockAdjustForVan.Click, menuStockBalanceBranchReportByBranch.Click, menuStockBalanceByVanItem.Click, _
+            menuStockBalanceBranchReportByBranch.Click, menuStockBalanceByVanItem.Click, _
             menuStockBalanceWarehouseReportByWarehouse_Warehouse.Click, menuStockCardByVanItem.Click, menuStockCardWarehouseReport_Warehouse.Click, _
-            menuStockDiscrepancyByVan.Click, menuStockInWarehouseAdjustmentManualReport_Warehouse.Click, menuStockLoadedToVan.Click, _
+            menuStockInWarehouseAdjustmentManualReport_Warehouse.Click, menuStockLoadedToVan.Click, _
             menuStockMovementByVanItem.Click, menuStockMovementWarehouseReport_Warehouse.Click, menuStockReturnFromVan.Click, _
             menuSummaryBottleBuyBackReportByDateSalesman.Click, menuSummaryCaseInsuranceReportByCustomerSalesOrderCreditCustomer.Click, _
             menuSummaryCaseInsuranceReportByDateSaleman.Click, menuSummaryCaseReturnedReportByDateSalesman.Click, menuSummaryCollectionBySalesNo.Click, _
@@ -618,9 +618,6 @@ Partial Public Class frmMDIMain
                 Case "ToolStripMenuItem4"
                     frmChild = New frmReportGISGoogleMapsSales
                     iTaskID = "7E1"
-                Case "Z2SummaryTransferAndCollectionMenuItem"
-                    frmChild = New frmCustomSalesReportVisitting With {.RptName = "7Z2"}
-                    iTaskID = "7Z2"
                 Case "childmenuExchangeReport"
                     frmChild = New frmReportExchange With {.ReportName = "EXCHANGE_BY_SALES"}
                     iTaskID = "7B"
@@ -639,9 +636,6 @@ Partial Public Class frmMDIMain
                 Case "menu7LGPSApprovedReport"
                     frmChild = New frmReport With {.RptName = "GPS Approved"}
                     iTaskID = "7L"
-                Case "menuAdjustStockByCount"
-                    frmChild = New frmRptStockCardByVan_New With {.RptName = "7619", .DocType = TransactionType.AdjustByTake}
-                    iTaskID = "7619"
                 Case "menuChequeCollectionBySalesNo"
                     frmChild = New frmRptCollect_Pellavo With {.RptName = "CHEQUE_COLLECT_SALES"}
                     iTaskID = "755"
@@ -795,14 +789,11 @@ Partial Public Class frmMDIMain
                 Case "menuSalesTargetReport"
                     frmChild = New frmRptTarget_New With {.RptName = "TARGET"}
                     iTaskID = "79"
-                Case "menuStockAdjustForVan"
-                    frmChild = New frmRptStockCardByVan_New With {.RptName = "7613", .DocType = TransactionType.AdjustStock}
-                    iTaskID = "7613"
                 Case "menuStockBalanceBranchReportByBranch"
                     frmChild = New frmRptStockBalance_BranchNew With {.RptName = "Stk"}
                     iTaskID = "7631"
                 Case "menuStockBalanceByVanItem"
-                    frmChild = New frmRptStockCardByVan_New With {.RptName = "StockBalanceByVan"}
+                    frmChild = New frmRptStockCardByVan_New With {.RptName = "STKBAL_VAN_COST"}
                     iTaskID = "7614"
                 Case "menuStockBalanceWarehouseReportByWarehouse_Warehouse"
                     frmChild = New frmRptStockBalance_WarehouseNew With {.RptName = "7624"}
@@ -813,14 +804,11 @@ Partial Public Class frmMDIMain
                 Case "menuStockCardWarehouseReport_Warehouse"
                     frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7626"
-                Case "menuStockDiscrepancyByVan"
-                    frmChild = New frmRptStockCardByVan_New With {.RptName = "7618"}
-                    iTaskID = "7618"
                 Case "menuStockInWarehouseAdjustmentManualReport_Warehouse"
                     frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "9"}
                     iTaskID = "7623"
                 Case "menuStockLoadedToVan"
-                    frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "A"}
+                    frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "1"}
                     iTaskID = "7611"
                 Case "menuStockMovementByVanItem"
                     frmChild = New frmRptStockCardByVan_New With {.RptName = "STK_MOVEMENT_VANITEM"}
@@ -829,7 +817,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmRptStockCard_WarehouseNew
                     iTaskID = "7627"
                 Case "menuStockReturnFromVan"
-                    frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "B"}
+                    frmChild = New frmRptStockLoad_WarehouseNew With {.DocType = "2"}
                     iTaskID = "7612"
                 Case "menuSummaryBottleBuyBackReportByDateSalesman"
                     frmChild = New frmCaseInsuranceBottleReport_New With {.RptName = "SUMMARY_BUY_BOTTLE"}
