@@ -645,7 +645,6 @@ Partial Class frmRptStockCardByVan_New
         Me.chkCurrPeriod.Size = New System.Drawing.Size(121, 24)
         Me.chkCurrPeriod.TabIndex = 8
         Me.chkCurrPeriod.Text = "Current Period"
-        Me.chkCurrPeriod.Visible = False
         '
         'Label7
         '

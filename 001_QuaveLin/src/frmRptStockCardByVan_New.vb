@@ -47,6 +47,12 @@ Public Class frmRptStockCardByVan_New
         LoadMGRShow()
         LoadSupervisorShow()
         LoadSalesShow()
+        ' The years to choose are those of the documents.
+        Dim TranObj As New Transac
+        For Each _Row As DataRow In TranObj.GetYear.Rows
+            cmbFromYear.Items.Add(_Row("DocYear"))
+            cmbToYear.Items.Add(_Row("DocYear"))
+        Next
     End Sub
     ''' <summary>
     ''' Builds Lp_BranchCode as a CSQ-wrapped, comma-joined list. For rows 01 and 02 it becomes
