@@ -60,7 +60,7 @@ Public Class CallReport
                 ByVal iDate As String) As DataSet
 
         Try
-            pQuery = " SELECT COUNT(CustNo) AS CustNo "
+            pQuery = " SELECT COUNT(C.CustNo) AS CustNo "
             pQuery &= " FROM Customer C INNER JOIN  TripSchedule TS "
             pQuery &= "  ON C.GroupCode = TS.GroupCode "
             ' iSalesNo goes to CSQ as one value here, so it holds a single salesman. Only
@@ -175,7 +175,7 @@ Public Class CallReport
     Public Function Get_CountVisitTransaction(ByVal iSalesNo As String, ByVal iDate As String) As Integer
         Dim TransacCount As Integer = 0
         Try
-            pQuery = " SELECT COUNT(ItemCode) AS ItemCode "
+            pQuery = " SELECT COUNT(TD.ItemCode) AS ItemCode "
             pQuery &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD "
             ' Detail rows must match on TransacType as well as DocNo, so only lines of the sales
             ' document itself are counted.

@@ -415,7 +415,6 @@ Partial Class frmCallReport_New
         Me.btnPrint.TabIndex = 2
         Me.btnPrint.Text = "Print"
         Me.btnPrint.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-        Me.btnPrint.Visible = False
         '
         'frmCallReport_New
         '

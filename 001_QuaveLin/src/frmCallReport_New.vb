@@ -264,8 +264,10 @@ Public Class frmCallReport_New
         Me.Close()
     End Sub
 
-    Private Sub btnPreview_Click(sender As Object, e As EventArgs) Handles btnPreview.Click
-        ' Both flags may be set, in which case the workbook is built first and then the PDF.
+    Private Sub btnPreview_Click(sender As Object, e As EventArgs) Handles btnPreview.Click, btnPrint.Click
+        ' Preview builds the workbook and Print the PDF.
+        mDeclaration.ChooseRpt_Excel = (sender Is btnPreview)
+        mDeclaration.ChooseRpt_PDF = (sender Is btnPrint)
         If (mDeclaration.ChooseRpt_Excel = True) Then
             CreateCallReport_Sku_Invoice()
 
@@ -759,7 +761,7 @@ Public Class frmCallReport_New
             System.Diagnostics.Process.Start(Application.StartupPath & "\REPORT_PDF\" & "Call_Report.PDF")
 
             Thai_Font_For_PDF = True
-            ' Both outcomes clear ChooseRpt_PDF, so the next Preview needs it set again.
+            ' Both outcomes clear ChooseRpt_PDF, which the next press sets again.
             ChooseRpt_PDF = False
         Catch ex As Exception
             Thai_Font_For_PDF = False

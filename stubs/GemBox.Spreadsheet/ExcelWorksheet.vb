@@ -314,6 +314,13 @@ Namespace GemBox.Spreadsheet
                 Return New ExcelColumn(_ws, index)
             End Get
         End Property
+
+        ''' <summary>A column by its letters, e.g. "B".</summary>
+        Default Public ReadOnly Property Item(ByVal name As String) As ExcelColumn
+            Get
+                Return New ExcelColumn(_ws, _ws.Sheet.Column(name).ColumnNumber() - 1)
+            End Get
+        End Property
     End Class
 
 End Namespace
