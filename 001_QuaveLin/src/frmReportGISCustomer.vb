@@ -179,17 +179,18 @@ Public Class frmReportGISCustomer
             Dim CustName As String = ""
             For i As Integer = 0 To 7
                 ds = New DataSet
-                ' Band i asks for a(i) up to a(i + 1) - 1, so with the numbers above band 0 covers
-                ' 0 to 999 and band 1 covers 1000 to 1999.
-                GIS_jb.Select_View(ds, Shop_Area, DateFrom, DateTo, a(i), a(i + 1) - 1)
+                ' Band i asks for a(i) up to a(i + 1), so with the numbers above band 0 covers
+                ' 0 to 1000 and band 1 covers 1000 to 2000. A value on the edge of two bands goes
+                ' to the upper one, and the last band keeps the largest.
+                GIS_jb.Select_View(ds, Shop_Area, DateFrom, DateTo, a(i), a(i + 1))
 
                 strKML &= "<Folder> " & vbNewLine
-                strKML &= "<name>" & a(i).ToString("#,##0.00") & " - " & (a(i + 1) - 1).ToString("#,##0.00") & "</name>" & vbNewLine
+                strKML &= "<name>" & a(i).ToString("#,##0.00") & " - " & a(i + 1).ToString("#,##0.00") & "</name>" & vbNewLine
                 strKML &= "<open>0</open>" & vbNewLine
                 For Each dr As DataRow In ds.Tables("vGISCustomer").Rows
                     ' Rows missing either coordinate are left out of the map but still belong to
                     ' their band's query.
-                    If CV.String(dr.Item("Longtitude")) <> "" AndAlso CV.String(dr.Item("Latitude")) <> "" Then
+                    If CV.String(dr.Item("Longtitude")) <> "" AndAlso CV.String(dr.Item("Latitude")) <> "" AndAlso (i = 7 OrElse CV.Double(dr.Item("NetTotal")) < a(i + 1)) Then
                         ' A bare ampersand would make the XML invalid, so it is replaced before
                         ' the name goes into the description.
                         CustName = CV.String(dr.Item("CustName")).Replace("&", " AND ")

@@ -302,19 +302,20 @@ Public Class frmRptGISCustomer
 
             For j = 0 To 7
                 ds = New DataSet
-                ' Band j covers Vol(j) to Vol(j + 1) - 1. With the numbers above, band 1 is 1000
-                ' to 999 below 2000, that is 1000 to 1999.
-                GISObj.Select_Comp_View(ds, pArea, pFromDate, pToDate, Vol(j), Vol(j + 1) - 1)
+                ' Band j covers Vol(j) to Vol(j + 1). With the numbers above, band 1 is 1000 to
+                ' 2000. A value on the edge of two bands goes to the upper one, and the last band
+                ' keeps the largest.
+                GISObj.Select_Comp_View(ds, pArea, pFromDate, pToDate, Vol(j), Vol(j + 1))
 
                 sText = sText & "<Folder> " & vbCrLf
 
-                sText = sText & "<name>" & Vol(j).ToString("#,##0.00") & " - " & (Vol(j + 1) - 1).ToString("#,##0.00") & "</name>" & vbCrLf
+                sText = sText & "<name>" & Vol(j).ToString("#,##0.00") & " - " & Vol(j + 1).ToString("#,##0.00") & "</name>" & vbCrLf
                 sText = sText & "<open>0</open>" & vbCrLf
 
                 For Each dr As DataRow In ds.Tables("vGISCustomer").Rows
                     ' Only customers with both longitude and latitude get a placemark. The rest
                     ' are left out of the file.
-                    If CV.String(dr.Item("Longtitude")) <> "" Then
+                    If CV.String(dr.Item("Longtitude")) <> "" AndAlso (j = 7 OrElse CV.Double(dr.Item("NetTotal")) < Vol(j + 1)) Then
                         If CV.String(dr.Item("Latitude")) <> "" Then
                             ' A bare & is not allowed in XML text, so it is replaced in the
                             ' customer name.
