@@ -381,24 +381,24 @@ Public Class frmRptSummarySalesByCustomer
             ' Starts as the code chosen in the item lookup. CStr gives "" when Tag is Nothing.
             _ItemTo = CStr(lbItem.Tag)
 
-            ' With item ALL, the list is built from class and category. "_Select" means the combo
-            ' was left unset.
+            ' With item ALL, the list is built from class and category. " #0Select" means the
+            ' combo was left unset.
             If lbItem.Text.ToUpper = "ALL" Then
-                If cmbClass.SelectedValue <> "_Select" Then
+                If cmbClass.SelectedValue <> " #0Select" Then
                     _ClassFrom = cmbClass.SelectedValue
                 End If
-                If cmbCate.SelectedValue <> "_Select" Then
+                If cmbCate.SelectedValue <> " #0Select" Then
                     _CateFrom = cmbCate.SelectedValue
                 End If
 
                 ' Checked from narrowest to widest. Class plus category comes first, then class
-                ' only, then category only, then all products. "_SelectAll" removes that level
+                ' only, then category only, then all products. " #1ALL" removes that level
                 ' from the filter.
-                If _ClassFrom <> "" And _CateFrom <> "" And _CateFrom <> "_SelectAll" Then
+                If _ClassFrom <> "" And _CateFrom <> "" And _CateFrom <> " #1ALL" Then
                     dt = ProdObj.GetProductForLookup(_ClassFrom, _CateFrom)
-                ElseIf _ClassFrom <> "" And _ClassFrom <> "_SelectAll" Then
+                ElseIf _ClassFrom <> "" And _ClassFrom <> " #1ALL" Then
                     dt = ProdObj.GetProductForLookup_Class(_ClassFrom)
-                ElseIf _CateFrom <> "" And _CateFrom <> "_SelectAll" Then
+                ElseIf _CateFrom <> "" And _CateFrom <> " #1ALL" Then
                     dt = ProdObj.GetProductForLookup_Category(_CateFrom)
                 Else
                     dt = ProdObj.GetProductForLookup()
@@ -544,10 +544,10 @@ Public Class frmRptSummarySalesByCustomer
         Try
             Dim f As New frmLookupProduct2
             With f
-                If cmbClass.SelectedValue <> "_Select" Then
+                If cmbClass.SelectedValue <> " #0Select" Then
                     .ClassCode = cmbClass.SelectedValue
                 End If
-                If cmbCate.SelectedValue <> "_Select" Then
+                If cmbCate.SelectedValue <> " #0Select" Then
                     .CategoryCode = cmbCate.SelectedValue
                 End If
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
