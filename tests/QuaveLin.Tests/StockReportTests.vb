@@ -123,12 +123,13 @@ Public Class StockReportTests
             Click(frm.OK_Button)
             frm.Close()
         End Using
-        ' The largest document (order OR1, 300) cuts 0-300 into bands of 37.5; each band ends 1 below the next.
+        ' The largest document (order OR1, 300) cuts 0-300 into bands of 37.5, the last one ending at it.
         Dim b = Bands(kml)
         Assert.Equal(8, b.Count)
-        Assert.Equal({"C01:100.00", "C01:80.00"}, b("75.00 - 111.50"))
-        Assert.Equal({"C02:250.00"}, b("225.00 - 261.50"))
-        Assert.Empty(b("0.00 - 36.50"))
+        Assert.Equal({"C01:100.00", "C01:80.00"}, b("75.00 - 112.50"))
+        Assert.Equal({"C02:250.00"}, b("225.00 - 262.50"))
+        Assert.Equal({"C02:300.00"}, b("262.50 - 300.00"))
+        Assert.Empty(b("0.00 - 37.50"))
     End Sub
 
     <Fact>
@@ -144,11 +145,12 @@ Public Class StockReportTests
             Click(frm.btnOK)
             frm.Close()
         End Using
-        ' The view of the invoices (largest 250) gives bands of 31.25.
+        ' The view of the invoices (largest 250) gives bands of 31.25, the last one ending at it.
         Dim b = Bands(kml)
         Assert.Equal(8, b.Count)
-        Assert.Equal({"C01:80.00"}, b("62.50 - 92.75"))
-        Assert.Equal({"C01:100.00"}, b("93.75 - 124.00"))
+        Assert.Equal({"C01:80.00"}, b("62.50 - 93.75"))
+        Assert.Equal({"C01:100.00"}, b("93.75 - 125.00"))
+        Assert.Equal({"C02:250.00"}, b("218.75 - 250.00"))
     End Sub
 
     <Fact>
@@ -429,6 +431,159 @@ Public Class StockReportTests
         Assert.Equal("SalesTax_New_DORLEDEX", k3("report"))
         Assert.Equal({"'2026/12/01'", "'2026/12/02'", "'S01,S02'", "'B01'", "Y", "'PC,PDA'"},
                      {k3("FromDate"), k3("ToDate"), k3("SalesNo"), k3("BranchCode"), k3("Chk_CN"), k3("FFlag1")})
+    End Sub
+
+#End Region
+
+#Region "Van stock, visit analysis and exchange reports from the main window's menus"
+
+    ''' <summary>The screen that a main-window menu item opens, as the user's click does; Nothing when it opens none.</summary>
+    Private Shared Function FromMenu(ByVal main As frmMDIMain, ByVal item As ToolStripItem) As Form
+        Dim before As Integer = main.MdiChildren.Length
+        Click(item)
+        Return main.MdiChildren.Skip(before).FirstOrDefault()
+    End Function
+
+    ''' <summary>The report file's name and each field and parameter of the preview that a press opens.</summary>
+    Private Shared Function Viewed(ByVal press As Action) As Dictionary(Of String, String)
+        Dim shown As Dictionary(Of String, String) = Nothing
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each p As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                       Dim v As Control = p.CRViewer1
+                                       shown = v.Controls.OfType(Of DataGridView)().First(Function(g) g.Columns.Count = 2).Rows.Cast(Of DataGridViewRow)().
+                                           ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
+                                       shown("report") = v.Controls.OfType(Of Label)().First().Text
+                                       p.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            press()
+        End Using
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub Van_transfer_reports_list_the_transfers_to_and_the_returns_from_van()
+        Seed_Tax()
+        _Db.Clear("Van")
+        _Db.Run("INSERT INTO Van(VanNo,VanDesc,BranchCode,IsWarehouse) VALUES('W1','Store','B01',1),('V01','Van one','B01',0),('V02','Van two','B01',0)")
+        ' A goods receipt into W1, a transfer from W1 to each van and a return from V01 to W1.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,VanNo,FromVanNo,BranchCode,DocDate) VALUES" &
+                "('GA1','A','P','','W1','','B01','2026/12/01'),('TV1','1','P','S01','V01','W1','B01','2026/12/01')," &
+                "('TV2','1','P','S02','V02','W1','B01','2026/12/02'),('RV1','2','P','S01','W1','V01','B01','2026/12/02')")
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            Dim shown As New List(Of Dictionary(Of String, String))
+            For Each item As ToolStripItem In {main.menuStockLoadedToVan, main.menuStockReturnFromVan}
+                Dim frm = CType(FromMenu(main, item), frmRptStockLoad_WarehouseNew)
+                frm.DTPFromDate.Value = New Date(2026, 12, 1)
+                frm.DTPToDate.Value = New Date(2026, 12, 2)
+                shown.Add(Viewed(Sub() Click(frm.btnPreview)))
+            Next
+            Assert.Equal({"DocTransac_Warehouse", "'1'", "'TV1,TV2'"}, {shown(0)("report"), shown(0)("DocType"), shown(0)("DocNo")})
+            Assert.Equal({"DocTransac_Warehouse", "'2'", "'RV1'", "'2026/12/01'"}, {shown(1)("report"), shown(1)("DocType"), shown(1)("DocNo"), shown(1)("FromDocDate")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Van_stock_balance_reports_take_a_year_or_the_current_period()
+        Seed_Tax()
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            ' 7614 for December 2026, a year of the documents; 7615 for the current period.
+            Dim byVan = CType(FromMenu(main, main.menuStockBalanceByVanItem), frmRptStockCardByVan_New)
+            byVan.cmbFromYear.SelectedItem = "2026"
+            byVan.NumFromMonth.Value = 12
+            Dim b = Viewed(Sub() Click(byVan.btnPreview))
+            Dim sum = CType(FromMenu(main, main.menuSummaryStockBalanceByItem), frmRptStockCardByVan_New)
+            Assert.True(sum.chkCurrPeriod.Visible)
+            sum.chkCurrPeriod.Checked = True
+            Dim s = Viewed(Sub() Click(sum.btnPreview))
+            Assert.Empty(boxes.Texts)
+            Assert.Equal({"StkBalByVanCost", "'2026/12'"}, {b("report"), b("FromPeriod")})
+            Assert.Equal({"SumStkBalByItemCost", "'Current'"}, {s("report"), s("FromPeriod")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Menu_items_that_no_screen_serves_open_none()
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            ' 7613, 7618, 7619 and 7Z2, like 7N and 7Z1.
+            For Each item As ToolStripItem In {main.menuStockAdjustForVan, main.menuStockDiscrepancyByVan, main.menuAdjustStockByCount, main.Z2SummaryTransferAndCollectionMenuItem}
+                Assert.Null(FromMenu(main, item))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customer_visit_analysis_writes_its_workbook_on_preview_and_its_pdf_on_print()
+        Seed_Visits()
+        Seed_Tax()
+        ' S01's trip group holds both shops on 1 December.
+        _Db.Clear("TripSchedule")
+        _Db.Run("UPDATE Customer SET GroupCode='G1', Status=1")
+        _Db.Run("INSERT INTO TripSchedule(GroupCode,SalesNo,VisitDate) VALUES('G1','S01','2026/12/01')")
+        Dim xlsx As String = Path.Combine(Application.StartupPath, "REPORT_EXCEL", "Call_Report.xlsx")
+        Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "Call_Report.PDF")
+        File.Delete(xlsx) : File.Delete(pdf)
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            Dim frm = CType(FromMenu(main, main.menuCustomerVisitAnalysisReport), frmCallReport_New)
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            Click(frm.btnPreview)
+            Assert.Contains("The report has been successfully generated.", boxes.Texts)
+            Assert.False(File.Exists(pdf))
+            Assert.True(frm.btnPrint.Visible)
+            Click(frm.btnPrint)
+            Assert.Contains("The Call Report in PDF formt has been successfully generated.", boxes.Texts)
+        End Using
+        Using wb = Workbook(xlsx)
+            ' A sheet for each salesman under the menu's caption, a row for each day from row 6:
+            ' S01's target of 2 shops and its 1 effective visit selling 107 on the 1st, S02's 214 on the 2nd.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal({"782.Customer Visit Analysis Report", "01 Dec", "02 Dec", "TOTAL"}, {2, 6, 7, 8}.Select(Function(r) s1.Cell(r, 1).GetString()).ToArray())
+            Assert.Equal({2.0, 1.0, 107.0, 0.0}, {s1.Cell(6, 2).GetValue(Of Double)(), s1.Cell(6, 5).GetValue(Of Double)(), s1.Cell(6, 9).GetValue(Of Double)(), s1.Cell(7, 9).GetValue(Of Double)()})
+            Assert.Equal({0.0, 214.0}, {wb.Worksheet("S02").Cell(6, 9).GetValue(Of Double)(), wb.Worksheet("S02").Cell(7, 9).GetValue(Of Double)()})
+        End Using
+        Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            Assert.Contains("S01", text)
+            Assert.Contains("S02", text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Exchange_by_customer_item_workbook_takes_every_item_when_no_class_is_chosen()
+        Seed_Visits()
+        Seed_Tax()
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,DocDate) VALUES" &
+                "('EX1','6','P','S01','C01','B01','2026/12/01'),('EX2','6','P','S02','C02','B01','2026/12/02')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,IsFree) VALUES('EX1','6','W1',3,30,0),('EX2','6','W2',1,15,0)")
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            Dim frm = CType(FromMenu(main, main.M3ToolStripMenuItem), frmRptSummarySalesByCustomer)
+            frm.DTPFromDate.Value = New Date(2026, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 2)
+            frm.rdoDps_Summary.Checked = True
+            Click(frm.btnPreview)
+            Assert.Contains("The report has been succesfully genetated.", boxes.Texts)
+        End Using
+        Using wb = Workbook(Output("REPORT_EXCEL", "Exchange Report By Salesman Customer Item(Summary)*.xlsx"))
+            Dim ws = wb.Worksheet("Exchange")
+            ' Each salesman, his customer and its item, then the total of all.
+            Assert.Equal({"Salsman : S01 - Somchai", "Customer : C01 - Shop one", "W1", "Salsman : S02 - Suda", "Customer : C02 - Shop two", "W2"},
+                         {8, 10, 11, 14, 16, 17}.Select(Function(r) ws.Cell(r, 1).GetString()).ToArray())
+            Assert.Equal({"3", "30.00", "1", "15.00", "4", "45.00"}, {11, 17, 20}.SelectMany(Function(r) {ws.Cell(r, 3).GetFormattedString(), ws.Cell(r, 4).GetFormattedString()}).ToArray())
+        End Using
     End Sub
 
 #End Region
