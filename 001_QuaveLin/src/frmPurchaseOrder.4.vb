@@ -128,7 +128,7 @@ Partial Public Class frmPurchaseOrder
                 .Rows(nSeq).Cells(12).Value = CV.Double(txtPer1.Text)             'Per1
                 .Rows(nSeq).Cells(13).Value = CV.Double(txtPer2.Text)             'Per2
                 .Rows(nSeq).Cells(14).Value = CV.Double(txtPer3.Text)             'Per3
-                .Rows(nSeq).Cells(15).Value = Math.Round(xPrice, 2)               'Discount Per
+                .Rows(nSeq).Cells(15).Value = Math.Round(Me.xPrice, 2)            'Discount Per
                 .Rows(nSeq).Cells(16).Value = CV.StringMoney(CV.Double(txtDiscBaht.Text), 2)                    'Discount Baht
                 .Rows(nSeq).Cells(17).Value = CV.StringMoney(CV.Double(lbAmount.Text), 2)                 'Amount Before Disc
                 .Rows(nSeq).Cells(18).Value = CV.StringMoney(CV.Double(txtTotalAmtDisc.Text), 2)                'AmountDisc

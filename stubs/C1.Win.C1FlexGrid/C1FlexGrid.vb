@@ -395,11 +395,12 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>
         ''' The first row from rowStart on whose cell in col holds strFind: the whole text when
         ''' fullMatch, else its start. With wrap the search goes on from the first data row. -1
-        ''' when none.
+        ''' when none, and for an empty strFind (no row holds an empty text).
         ''' </summary>
         Public Function FindRow(ByVal strFind As String, ByVal rowStart As Integer, ByVal col As Integer, ByVal caseSensitive As Boolean, ByVal fullMatch As Boolean, ByVal wrap As Boolean) As Integer
             Dim cmp As StringComparison = If(caseSensitive, StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
             Dim find As String = If(strFind, "")
+            If find = "" Then Return -1
             Dim test As Func(Of Integer, Boolean) =
                 Function(r As Integer)
                     Dim text As String = Convert.ToString(GetCellValue(r, col))
