@@ -136,15 +136,11 @@ Public Class ProductGroup
             MessageBox.Show(ex.Message, "Delete_ProductGroup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
-    ''' <summary>
-    ''' A group with no items gives False here. Callers deleting an empty group should not treat
-    ''' that as an error.
-    ''' </summary>
     Friend Function Delete_ProductGroupDetail(ByVal xGroupCode As String) As Boolean
         Try
             sSQL = " DELETE FROM ProductGroupDetail WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
-            If recordAffect >= 1 Then
+            If recordAffect >= 0 Then
                 Delete_ProductGroupDetail = True
             Else
                 Delete_ProductGroupDetail = False

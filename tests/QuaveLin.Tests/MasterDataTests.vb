@@ -117,6 +117,22 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Group_of_sales_product_with_no_products_deleted_from_the_list_is_gone()
+        _Db.Run("DELETE FROM ProductGroup WHERE GroupCode = 'G176'")
+        _Db.Run("INSERT INTO ProductGroup(GroupCode,GroupDesc) VALUES('G176','Empty group')")
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            gListViewName = "Group Sales Product"
+            Dim lv As New frmListView With {.Text = "176. Group of sales product", .Tag = "Group Sales Product", .GroupID = "ADMIN", .TaskID = "176"}
+            lv.Show()
+            lv.ViewGrid.Row = lv.ViewGrid.FindRow("G176", 1, 0, False, True, False)
+            lv.DeleteEntry()
+            Assert.Equal(-1, lv.ViewGrid.FindRow("G176", 1, 0, False, True, False))
+            lv.Close()
+        End Using
+        Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM ProductGroup WHERE GroupCode = 'G176'")))
+    End Sub
+
+    <Fact>
     Public Sub Category_without_a_name_gets_the_warning_and_is_not_saved()
         _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C40','Water')")
         Using boxes As New MessageBoxes
