@@ -49,13 +49,14 @@ Public Class CustomerBO
     End Sub
 
     ''' <summary>
-    ''' Rereads the saved customer with the list's own columns and puts it into the list.
+    ''' Rereads the saved customer with the list's own columns and puts it into the list. A list
+    ''' whose Load Data has not been pressed has no rows to update.
     ''' </summary>
     Public Function UpdateDataset(ByRef dsRef As DataSet, ByVal iCustNo As String, ByVal NewRecord As Boolean) As Boolean
         Dim dsTx As New DataSet
         Dim retValue As Boolean = False
         CustObj.Select_Customer_Filter_ListView(dsTx, iCustNo)
-        If dsTx.Tables.Count = 0 Then Return False
+        If dsTx.Tables.Count = 0 OrElse dsRef Is Nothing OrElse dsRef.Tables("Customer") Is Nothing Then Return False
         Try
             For Each drTmp As DataRow In dsTx.Tables(0).Rows
                 If CV.String(drTmp("CustNo")).Trim <> iCustNo.Trim Then Continue For

@@ -121,6 +121,26 @@ Public Class CustomerTests
     End Sub
 
     <Fact>
+    Public Sub Customer_entered_before_the_list_is_loaded_is_saved_with_no_error()
+        Using boxes As New MessageBoxes, dlg As New Dialogs
+            gListViewName = "Customer"
+            Dim lv As New frmListView With {.Text = "1A7. Customer", .Tag = "Customer", .GroupID = "ADMIN", .TaskID = "1A7"}
+            lv.Show()
+            dlg.Fill = Sub(frm As frmEntryCustomer)
+                           frm.txtCode.Text = "C006"
+                           frm.txtDesc.Text = "Corner shop"
+                           frm.txtGroupCode.Text = "T1" : frm.lbGroupName.Text = "Trip one"
+                           frm.txtShopType.Text = "S1"
+                           frm.txtAddress1.Text = "1 Main road"
+                       End Sub
+            lv.NewEntry("New")
+            lv.Close()
+            Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("Could not update customer row!"))
+        End Using
+        Assert.Equal("Corner shop", CStr(_Db.Value("SELECT CustName FROM Customer WHERE CustNo = 'C006'")))
+    End Sub
+
+    <Fact>
     Public Sub Weekly_visit_without_a_day_is_refused_and_nothing_is_saved()
         Using boxes As New MessageBoxes
             Dim frm = NewCustomer("C002")
