@@ -9,6 +9,7 @@ Public Class frmRptSummaryGoodsReturn
     Public ClassObj As New ProductClass
     Public CategoryObj As New Category
     Dim CompObj As New Company
+    Dim CooperateObj As New Cooperate
     ''' <summary>
     ''' dt is shared, and each loader and PrintRpt replaces it, so it holds only the last table
     ''' fetched.
@@ -37,8 +38,15 @@ Public Class frmRptSummaryGoodsReturn
 
     Private Sub ShowCompanyData()
 
-        dt = CompObj.Select_Company()
-        dgvCompany.DataSource = dt
+        ' The companies of every database named in SP_DBName, one Query_Company part each.
+        Dim Xsql As String = ""
+        Dim dsData As New DataSet
+        CooperateObj.Select_SP_DBName(dsData)
+        For Each dr As DataRow In dsData.Tables("SP_DBName").Rows
+            If Xsql <> "" Then Xsql &= vbCrLf & " UNION"
+            CompObj.Query_Company(Xsql, dr.Item("DBName"))
+        Next
+        If Xsql <> "" AndAlso CompObj.Select_Company(dsData, Xsql) Then dgvCompany.DataSource = dsData.Tables("Company")
 
         For i As Integer = 0 To dgvCompany.Rows.Count - 1
 
@@ -282,13 +290,35 @@ Public Class frmRptSummaryGoodsReturn
             ReportObj.Report.Close()
             Select Case RptName
 
-                Case "SUMMARYGOODSRETURN_CLASS_CATEGORY"
+                Case "731", "737"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\CUSTOM_SummaryDailyRefund_New.rpt")
+                    ' 737 is the same document, of temporary bills only.
+                    If RptName = "737" Then ReportObj.Report.DataDefinition.FormulaFields.Item("Status_TempBill").Text = CSQ("O")
+                Case "732"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\CUSTOM_DailyRefundCR.rpt")
+                Case "733"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\CUSTOM_DailyRefundOB.rpt")
+                Case "734"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\SumRefundByDateSalesNo1_New.rpt")
+                Case "735"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\SumRefundByCateItem_New.rpt")
+                Case "736"
+                    ReportObj.Report.Load(Application.StartupPath & "\Report_New\SummaryGoodsReturnReport\RefundNoGroupByCustNoItem.rpt")
 
             End Select
 
+            ReportObj.Report.DataDefinition.FormulaFields.Item("GetTitle").Text = CSQ(XpCaption1.Text)
+            ReportObj.Report.DataDefinition.FormulaFields.Item("FromDate").Text = CSQ(ConvertDateFormat(DTPFromDate.Value))
+            ReportObj.Report.DataDefinition.FormulaFields.Item("ToDate").Text = CSQ(ConvertDateFormat(DTPToDate.Value))
+            ReportObj.Report.DataDefinition.FormulaFields.Item("ClassCode").Text = CSQ(_ClassCode)
+            ReportObj.Report.DataDefinition.FormulaFields.Item("CategoryCode").Text = CSQ(_CatCode)
+            xStatus_Sales = If(rdoIncludingCR.Checked, "Y", "N")
+            ReportObj.Report.SetParameterValue("Chk_CN", xStatus_Sales)
+            ReportObj.SetConnection(Use_ReportServerName, Use_ReportDatabaseName, DB_UID, DB_PWD)
+            ReportObj.PreviewReport()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "PrintRpt", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
