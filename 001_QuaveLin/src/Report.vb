@@ -1115,7 +1115,7 @@ Public Class Report
         Try
             ' A route customer counts only with a non-empty name and address, a phone of at least
             ' 10 characters, and isimage = 1. The count is distinct per custno.
-            _cmd = " select count(distinct custno) from customer c " & vbNewLine & _
+            _cmd = " select count(distinct c.custno) from customer c " & vbNewLine & _
                     "inner join tripschedule t on c.groupcode=t.groupcode and c.onetime=0 " & vbNewLine & _
                     "where t.salesno=" & mFunction.CSQ(xSalesNo) & " and c.custno not like 'X%' " & vbNewLine & _
                     "and c.custname <>'' and c.addr1 <>'' and length(c.phone)>=10 and isimage=1 "
@@ -1133,7 +1133,7 @@ Public Class Report
             _cmd = " select s.salesno, s.salesname, " & _
                     "(select sum(nettotal) from transac_header where salesno=s.salesno And transactype='3' and docstatus='P' and docdate between " & mFunction.CSQ(xFromDate) & " and " & mFunction.CSQ(xToDate) & " and ifnull(flag1,'Tablet') like " & mFunction.CSQ(xFromInvoice & "%") & ") as TotalSalesValue, " & _
                     "(select sum(nettotal) from transac_header where salesno=s.salesno And transactype='4' and docstatus='P' and docdate between " & mFunction.CSQ(xFromDate) & " and " & mFunction.CSQ(xToDate) & " and ifnull(flag1,'Tablet') like " & mFunction.CSQ(xFromInvoice & "%") & ") as TotalReturnValue, " & _
-                    "(select count(distinct custno) from customer c left join tripschedule t on c.groupcode=t.groupcode and c.onetime = 0 where t.salesno=s.salesno and c.custno not like 'X%') as TotalCustomer, " & _
+                    "(select count(distinct c.custno) from customer c left join tripschedule t on c.groupcode=t.groupcode and c.onetime = 0 where t.salesno=s.salesno and c.custno not like 'X%') as TotalCustomer, " & _
                     "(select count(custno) from transac_header where salesno=s.salesno and transactype='3' and docstatus='P' and docdate between " & mFunction.CSQ(xFromDate) & " and " & mFunction.CSQ(xToDate) & " and ifnull(flag1,'Tablet') like " & mFunction.CSQ(xFromInvoice & "%") & " and custno not like 'X%') as TotalInvoice, " & _
                     "(select count(custno) from transac_header where salesno=s.salesno and transactype='4' and docstatus='P' and docdate between " & mFunction.CSQ(xFromDate) & " and " & mFunction.CSQ(xToDate) & " and ifnull(flag1,'Tablet') like " & mFunction.CSQ(xFromInvoice & "%") & " and custno not like 'X%') as TotalReturn " & _
                     "from sales s where s.branchcode = " & mFunction.CSQ(xBranchCode) & " and s.salesno not like 'X%' order by s.salesno"
@@ -1327,7 +1327,7 @@ Public Class Report
     Friend Function Get_TotalSuccessful_YYYYMM(ByVal xSalesNo As String, ByVal xFromDate As String, ByVal xToDate As String, ByVal xFromInvoice As String) As Integer
         Get_TotalSuccessful_YYYYMM = 0
         Try
-            _cmd = " select count(distinct custno) from customer c " & vbNewLine & _
+            _cmd = " select count(distinct c.custno) from customer c " & vbNewLine & _
                     "inner join tripschedule t on c.groupcode=t.groupcode and c.onetime=0 " & vbNewLine & _
                     "where t.salesno=" & mFunction.CSQ(xSalesNo) & " and c.custno not like 'X%' " & vbNewLine & _
                     "and c.custname <>'' and c.addr1 <>'' and length(c.phone)>=10 and isimage=1 "
