@@ -200,15 +200,15 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
             SQL = " select h.SalesNo, h.DocDate, h.TransacType, d.ItemCode,i.ItemDesc "
 
             '---หาจำนวนออเดอร์จาก  docno + transactype + Itemcode
-            SQL &= " , (select sum(d1.Amount) - sum(d1.ItemDisc) - sum(d1.AvgGroupDisc) - sum(d1.FreeItemDisc) - sum(d1.FreeAvgGroupDisc) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as OrderAmount "
-            SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.IsFree = 0 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as OrderQty "
-            SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.IsFree = 1 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as OrderFreeQty "
+            SQL &= " , (select sum(d1.Amount) - sum(d1.ItemDisc) - sum(d1.AvgGroupDisc) - sum(d1.FreeItemDisc) - sum(d1.FreeAvgGroupDisc) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as OrderAmount "
+            SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.IsFree = 0 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as OrderQty "
+            SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '3' and d1.IsFree = 1 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as OrderFreeQty "
 
             '---หาจำนวนคืนจาก  docno + transactype + Itemcode
             If iStatus_CN Then
-                SQL &= " , (select sum(d1.Amount) - sum(d1.ItemDisc) - sum(d1.AvgGroupDisc) - sum(d1.FreeItemDisc) - sum(d1.FreeAvgGroupDisc) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as ReturnAmount "
-                SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.IsFree = 0 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as ReturnQty "
-                SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.IsFree = 1 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate) as ReturnFreeQty"
+                SQL &= " , (select sum(d1.Amount) - sum(d1.ItemDisc) - sum(d1.AvgGroupDisc) - sum(d1.FreeItemDisc) - sum(d1.FreeAvgGroupDisc) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as ReturnAmount "
+                SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.IsFree = 0 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as ReturnQty "
+                SQL &= " , (select sum(Qty) from transac_detail d1 inner join transac_header h1 on d1.DocNo = h1.DocNo and d1.TransacType = h1.TransacType where d1.TransacType = '4' and d1.IsFree = 1 and d1.ItemCode = d.ItemCode and h1.custno = '" & iCustNo & "' and h1.DocDate = h.DocDate and h1.DocStatus = 'P') as ReturnFreeQty"
             End If
 
             SQL &= " from transac_detail d "
@@ -589,7 +589,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
         Dim dt As New DataTable
         Try
 
-            SQL = "select Distinct(th.custNo), c.custName, th.SalesNo " _
+            SQL = "select Distinct(th.custNo), c.custName " _
                   & ", c.provcode,c.amphurcode, p.provdesc,a.amphurdesc" _
                   & " from transac_header th inner join Customer c on th.custNo = c.custNo " _
                   & " left join province p on c.provcode=p.provcode " _
