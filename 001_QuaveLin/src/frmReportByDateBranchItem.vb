@@ -1854,9 +1854,10 @@ Cancel:
                 Dim Total_Smallest_Unite As Integer = 0
                 Dim Total_Amount As Double = 0
 
-                Dim sum_Default_Unite As Integer = 0
-                Dim sum_Smallest_Unite As Integer = 0
-                Dim sum_Amount As Double = 0
+                ' One figure per day of the month (index 1 to 31).
+                Dim sum_Default_Unite(31) As Integer
+                Dim sum_Smallest_Unite(31) As Integer
+                Dim sum_Amount(31) As Double
                 Dim salesNo As String = ""
 
 
@@ -1882,8 +1883,8 @@ Cancel:
                     table.DefaultCell.Colspan = 4
                     table.AddCell(New Phrase(ItemName, fontNormal))
 
-                    ' The item's quantities and amounts accumulate over every day and salesman
-                    ' before any day cell of its row is written.
+                    ' Each day's quantities and amounts accumulate over every salesman before
+                    ' the row's day cells are written, after the salesman list.
                     For i As Int16 = 1 To System.DateTime.DaysInMonth(dtFromDate.Value.Year, dtFromDate.Value.Month)
                         _DateValid = _Month + "/" + i.ToString("00")
                         _SalesNoList = ""
@@ -1902,9 +1903,9 @@ Cancel:
                             Total_Smallest_Unite = _BoxSumQty
                             Total_Amount = ReportObj.Get_SumNetAmount(salesNo, _DateValid, ItemCode)
 
-                            sum_Default_Unite += Total_Default_Unite
-                            sum_Smallest_Unite += Total_Smallest_Unite
-                            sum_Amount += Total_Amount
+                            sum_Default_Unite(i) += Total_Default_Unite
+                            sum_Smallest_Unite(i) += Total_Smallest_Unite
+                            sum_Amount(i) += Total_Amount
 
                             Application.DoEvents()
                         Next
@@ -1920,19 +1921,19 @@ Cancel:
 
 
                         table.DefaultCell.Colspan = 2
-                        table.AddCell(New Phrase(Format(sum_Default_Unite, "#,##0"), fontNormal))
-                        table.AddCell(New Phrase(Format(sum_Smallest_Unite, "#,##0"), fontNormal))
+                        table.AddCell(New Phrase(Format(sum_Default_Unite(i), "#,##0"), fontNormal))
+                        table.AddCell(New Phrase(Format(sum_Smallest_Unite(i), "#,##0"), fontNormal))
 
                         table.DefaultCell.Colspan = 3
-                        table.AddCell(New Phrase(Format(sum_Amount, "#,##0"), fontNormal))
+                        table.AddCell(New Phrase(Format(sum_Amount(i), "#,##0"), fontNormal))
 
-                        Item_SumQty += sum_Default_Unite
-                        Item_SumBoxQty += sum_Smallest_Unite
-                        Item_SumAmount += sum_Amount
+                        Item_SumQty += sum_Default_Unite(i)
+                        Item_SumBoxQty += sum_Smallest_Unite(i)
+                        Item_SumAmount += sum_Amount(i)
 
-                        sum_Default_Unite = 0
-                        sum_Smallest_Unite = 0
-                        sum_Amount = 0
+                        sum_Default_Unite(i) = 0
+                        sum_Smallest_Unite(i) = 0
+                        sum_Amount(i) = 0
 
                         Application.DoEvents()
                     Next
