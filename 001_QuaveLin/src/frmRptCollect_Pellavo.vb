@@ -51,9 +51,10 @@ Public Class frmRptCollect_Pellavo
         Call LoadSupervisorShow()
         Call LoadSalesShow()
 
-        ' Hiding Panel_CN leaves the default Cash option checked, so Preview still follows the
-        ' radio buttons.
+        ' The cheque report: its option (rdoExcludingCN, captioned Cheq) is ticked before
+        ' Panel_CN is hidden, so Preview loads the cheque report.
         If RptName = "CHEQUE_COLLECT_SALES" Then
+            rdoExcludingCN.Checked = True
             Panel_CN.Visible = False
         End If
     End Sub
