@@ -736,7 +736,7 @@ Partial Public Class frmMDIMain
                     frmChild = New frmReport With {.RptName = "Summary Invoice"}
                     iTaskID = "72D"
                 Case "menuOutstandingReportByTripGroupCustomerInvoice"
-                    frmChild = New frmRptCollect_Pellavo With {.RptName = "756"}
+                    frmChild = New frmReport_YH With {.RptName = "72P"}
                     iTaskID = "756"
                 Case "menuProductReport"
                     frmChild = New frmRptMaster With {.RptName = "Product"}
