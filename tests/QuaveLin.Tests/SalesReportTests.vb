@@ -90,13 +90,12 @@ Public Class SalesReportTests
                                      End Sub)
                 Assert.Empty(boxes)
             Next
+            ' The goods returned screen after them finds its categories too.
+            Dim g As New frmRptSummaryGoodsReturn With {.RptName = "734"}
+            Assert.DoesNotContain(Run(g, Sub() g.DTPFromDate.Value = Day(1)), Function(m) m.Contains("Length cannot be less than zero"))
         End Using
-        Assert.Equal(2, previews.Count)
+        Assert.Equal(3, previews.Count)
         Assert.Equal("'1'", previews(1).DataDefinition.FormulaFields("ClassNo").Text)
-        ' The goods returned screen after them finds its categories too (its company list is
-        ' read by SQL Server-only SQL, whose error shows on loading).
-        Dim g As New frmRptSummaryGoodsReturn With {.RptName = "734"}
-        Assert.DoesNotContain(Run(g, Sub() g.DTPFromDate.Value = Day(1)), Function(t) t.Contains("Length cannot be less than zero"))
     End Sub
 
     <Fact>
@@ -313,5 +312,157 @@ Public Class SalesReportTests
         ' 72D: no invoice range set up.
         Dim r As New frmReport With {.RptName = "Summary Invoice"}
         Assert.Equal({"Invalid range "}, Run(r, Sub() r.Refresh()))
+    End Sub
+
+    ''' <summary>The lines of a PDF the report wrote, laid out as on the page (a table row a line).</summary>
+    Private Shared Function PdfLayoutLines(ByVal pdf As String) As String()
+        Dim psi As New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Goods_returned_reports_list_the_companies_and_preview_each_items_report()
+        ' The company list comes from the databases SP_DBName names.
+        _Db.Run("DELETE FROM SP_DBName")
+        _Db.Run("INSERT INTO SP_DBName(DBNo,DBName) VALUES(1,'" & DatabaseFixture.DBName & "')")
+        Dim shown As New List(Of String())
+        Try
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                           ' The viewer's title (the report file) and the report's fields.
+                                           Dim rpt = CType(f.CRViewer1.ReportSource, ReportDocument)
+                                           shown.Add({f.CRViewer1.Controls.OfType(Of Label).First().Text, rpt.DataDefinition.FormulaFields("FromDate").Text,
+                                                      rpt.DataDefinition.FormulaFields("ClassCode").Text, rpt.DataDefinition.FormulaFields("CategoryCode").Text,
+                                                      rpt.DataDefinition.FormulaFields("Status_TempBill").Text})
+                                           f.Close()
+                                       Next
+                                   End Sub
+                t.Start()
+                For Each rpt As String In {"731", "732", "733", "734", "735", "736", "737"}
+                    Dim g As New frmRptSummaryGoodsReturn With {.RptName = rpt}
+                    Assert.Empty(Run(g, Sub()
+                                            Assert.Equal({"Water Co"}, g.dgvCompany.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colCompanyName").Value)))
+                                            g.DTPFromDate.Value = Day(1)
+                                        End Sub))
+                Next
+            End Using
+        Finally
+            _Db.Run("DELETE FROM SP_DBName")
+        End Try
+        Assert.Equal({"CUSTOM_SummaryDailyRefund_New", "CUSTOM_DailyRefundCR", "CUSTOM_DailyRefundOB", "SumRefundByDateSalesNo1_New",
+                      "SumRefundByCateItem_New", "RefundNoGroupByCustNoItem", "CUSTOM_SummaryDailyRefund_New"}, shown.Select(Function(r) r(0)))
+        Assert.All(shown, Sub(r) Assert.Equal({"'" & Y & "/12/01'", "'1'", "'CA1'"}, r.Skip(1).Take(3)))
+        ' 737 is the document of temporary bills only.
+        Assert.Equal("'O'", shown(6)(4))
+    End Sub
+
+    <Fact>
+    Public Sub Summary_by_branch_workbook_counts_each_salesmans_complete_customers()
+        ' C01 has a name, address, 10-digit phone and picture; C02 lacks the address. Both are on both salesmen's trips.
+        _Db.Run("UPDATE Customer SET Addr1='1 Road',Phone='0812345678',IsImage=1 WHERE CustNo='C01'")
+        _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
+        _Db.Run("INSERT INTO TripSchedule(SalesNo,GroupCode) VALUES('S01','G1'),('S02','G1')")
+        Try
+            Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
+            Dim boxes = Run(frm, Sub()
+                                     frm.cboBranch.SelectedIndex = 1
+                                     frm.dtFromDate.Value = Day(1)
+                                     frm.dtToDate.Value = Day(2)
+                                 End Sub)
+            Assert.DoesNotContain(boxes, Function(t) t.Contains("ambiguous"))
+            Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
+                ' Column J: one complete customer for each salesman.
+                Dim ws = wb.Worksheet("Branch B01")
+                Assert.Equal({1, 1}, {ws.Cell(8, 10).GetValue(Of Integer)(), ws.Cell(9, 10).GetValue(Of Integer)()})
+            End Using
+        Finally
+            _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Daily_sales_and_free_workbook_leaves_out_drafts_and_lists_each_customer_once()
+        ' A draft of 87 water (949) for C01 on the 1st, beside IV1's posted 24.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,TotalBeforeDisc) VALUES" &
+                "('IV8','3','N','S01','C01','B01','V01','" & Y & "/12/01',949,949)")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES" &
+                "('IV8','3',1,'W1',87,12,949,949,949,0)")
+        Dim frm As New frmRptSaleOrderByItem_New With {.RptName = "72L"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.DTPFromDate.Value = Day(1)
+                                 frm.DTPToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "Summary Sales Order Report_*.xlsx"))
+            Dim ws = wb.Worksheet("72L")
+            ' C01 (sold to by S01 and S02) gets one block; its water on the 1st is IV1's 24, its total 36.
+            Assert.Equal(1, ws.Column(1).CellsUsed(Function(c) c.GetString() = "Customer : C01 - Shop one").Count())
+            Assert.Equal({24, 36}, {ws.Cell(9, 5).GetValue(Of Integer)(), ws.Cell(12, 5).GetValue(Of Integer)()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Month_to_date_branch_pdf_puts_each_days_sales_in_its_day()
+        Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "Sum_Month_Date_Branch.PDF")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.chkExcelRpt.Checked = False
+                                 frm.chkPDFRpt.Checked = True
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        ' Water's row: day 1 is S01's 2 cases for 100, day 2 S02's 1 case for 70, day 3 nothing.
+        Dim water = PdfLayoutLines(pdf).Single(Function(l) l.Contains("Water")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal({"Water", "S01,S02,", "2", "0", "100", "1", "0", "70", "0"}, water.Skip(1).Take(9))
+    End Sub
+
+    <Fact>
+    Public Sub Daily_cheque_collection_previews_the_cheque_report()
+        Dim frm As New frmRptCollect_Pellavo With {.RptName = "CHEQUE_COLLECT_SALES"}
+        Run(frm, Sub() Assert.False(frm.Panel_CN.Visible))
+        ' The report Preview loaded (with no rows here, no viewer opens).
+        Dim rpt As ReportDocument = CType(GetType(frmRptCollect_Pellavo).GetField("ReportObj", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), ReportUtility).Report
+        Assert.Equal("CheqCustomsCollectionBySalesNo", GetType(ReportDocument).GetMethod("Title", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(rpt, Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub Outstanding_menu_756_writes_the_outstanding_workbook_by_customer_and_invoice()
+        ' IV1 of C01 (branch B01), 100 less 40 paid, ten days ago and due then.
+        Dim d As Date = Today.AddDays(-10)
+        _Db.Run("UPDATE Customer SET BranchCode='B01',Term=0")
+        _Db.Run("DELETE FROM Outstanding")
+        _Db.Run("INSERT INTO Outstanding(CustNo,InvDate,InvNumber,Balance,PayTotal,Completely) VALUES('C01','" & d.ToString("yyyy\/MM\/dd") & "','IV1',100,40,0)")
+        Using boxes As New MessageBoxes
+            Dim main = LoggedInMainWindow()
+            Try
+                main.Show()
+                main.menuOutstandingReportByTripGroupCustomerInvoice.PerformClick()
+                Dim frm = main.MdiChildren.OfType(Of frmReport_YH)().Single()
+                frm.cboBranch.SelectedValue = "B01"
+                frm.dtFromDate.Value = d
+                frm.dtToDate.Value = Today
+                ' The workbook is opened with the program for .xlsx files, as in ExcelReportTests.
+                Try
+                    Click(frm.btnPreview)
+                Catch ex As TargetInvocationException When TypeOf ex.InnerException Is ComponentModel.Win32Exception
+                End Try
+                Assert.Contains("Generate report success.", boxes.Texts)
+            Finally
+                main.Dispose()
+                _Db.Run("DELETE FROM Outstanding")
+            End Try
+        End Using
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72P.xlsx"))
+            ' From row 8: the customer, then a row a document: date, number, ..., amount, paid, owed.
+            Dim ws = wb.Worksheet("Total")
+            Assert.Equal("C01", ws.Cell(8, 1).GetString())
+            Assert.Equal({"IV1", "100", "40", "60"}, {ws.Cell(9, 2).GetString(), ws.Cell(9, 6).GetString(), ws.Cell(9, 7).GetString(), ws.Cell(9, 8).GetString()})
+        End Using
     End Sub
 End Class
