@@ -288,6 +288,7 @@ Partial Public Class frmMDIMain
                 Case "frmGroupPriceList" : CType(ActiveMdiChild, frmGroupPriceList).CreateNewGroup()
                 Case "frmBillDiscountMaintain" : CType(ActiveMdiChild, frmBillDiscountMaintain).Create_NewDiscount()
                 Case "frmFreeSPTarget" : CType(ActiveMdiChild, frmFreeSPTarget).Create_NewTarget()
+                Case "frmRewardPromotion" : CType(ActiveMdiChild, frmRewardPromotion).New_RewardPromotion()
                 Case "frmMaintainRange" : CType(ActiveMdiChild, frmMaintainRange).New_RangeSet()
                 Case "frmMaintainSurveyMaster" : CType(ActiveMdiChild, frmMaintainSurveyMaster).NewQuestionSet()
                 Case "frmCustomerGPSUpdatebySales" : CType(ActiveMdiChild, frmCustomerGPSUpdatebySales).Create_NewDoc()

@@ -89,13 +89,13 @@ Partial Public Class frmPromStep
     Private Sub LoadUnitToCombo(ByRef ComboObj As ComboBox, ByVal iItemCode As String)
         Dim ds As New DataSet
         ' Only the break-unit combo depends on the promotion type. Item types (DCI, FRI, DSI, POI,
-        ' PUI) load the item's units, and group types (DCG, FRG, DSG, POG, PUG) load the group's
-        ' units. Every other combo always loads item units.
+        ' PUI) load the item's units, and group types (DCG, FRG, DSG, POG, PUG) and PPL, which is
+        ' set on a group, load the group's units. Every other combo always loads item units.
         If ComboObj.Name = "ComboBreakQtyUnit" Then
             Select Case _promtype
                 Case "DCI", "FRI", "DSI", "POI", "PUI"
                     ds = UnitItemObj.GetUnit(iItemCode)
-                Case "DCG", "FRG", "DSG", "POG", "PUG"
+                Case "DCG", "FRG", "DSG", "POG", "PUG", "PPL"
                     ds = UnitGroupObj.GetUnit(iItemCode)
             End Select
         Else
