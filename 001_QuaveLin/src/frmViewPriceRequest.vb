@@ -207,11 +207,10 @@ Public Class frmViewPriceRequest
     Private Sub OrderHeaderGrid_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles OrderHeaderGrid.CellClick
         Try
             With OrderHeaderGrid
-                ' DataGridView looks up column names without regard to case, so "colDocNo" finds
-                ' ColDocNo. A click on the header row gives RowIndex -1, and the lookup then
-                ' throws; the empty Catch below swallows it.
-                ShowSalesDetail(CStr(.Item("colDocNo", e.RowIndex).Value))
-                ShowSalesDetailCoupon(CStr(.Item("colDocNo", e.RowIndex).Value))
+                ' A click on the header row gives RowIndex -1, and the lookup then throws; the
+                ' empty Catch below swallows it.
+                ShowSalesDetail(CStr(.Item("ColDocNo", e.RowIndex).Value))
+                ShowSalesDetailCoupon(CStr(.Item("ColDocNo", e.RowIndex).Value))
                 Show_Order_Signature(CStr(.Item("ColSalesNo", e.RowIndex).Value), CStr(.Item("ColDocNo", e.RowIndex).Value))
             End With
         Catch ex As Exception

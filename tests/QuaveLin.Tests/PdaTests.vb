@@ -176,6 +176,24 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub ViewPriceRequest_ShowsTheLinesOfTheClickedRequest()
+        AddInvoice("I3", "C1", 300, "A", 3, 100, "A", 4, 200)
+        Exec("UPDATE Transac_Header SET PriceRequest = 1 WHERE DocNo = 'I3'")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewPriceRequest With {.GroupID = "ADMIN", .TaskID = "52"}, "52.View Price Request")
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            Click(frm.chkAllSales)
+            Run(frm, "OrderHeaderGrid_CellClick", frm.OrderHeaderGrid, New DataGridViewCellEventArgs(1, 0))
+            Assert.Equal(2, frm.OrderDetailGrid.Rows.Count)
+            Assert.Equal("I3", frm.OrderDetailGrid.Rows(1).Cells("ColDocNo1").Value)
+            Assert.Equal(200.0, CDbl(frm.OrderDetailGrid.Rows(1).Cells("ColAmount").Value))
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SalesMessage_ListsTheSalesmansMessagesAndMarksOneReadWhenItsRecipientOpensIt()
         Exec("INSERT INTO Message (MsgID, SalesNo, CreatedDate, CreatedTime, MsgText) VALUES ('M1', 'S1', '" & Day & "', '09:00', 'Shop closed')," &
              " ('M2', 'S2', '" & Day & "', '09:30', 'Other salesman');" &
