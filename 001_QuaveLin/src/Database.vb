@@ -714,6 +714,7 @@ Public Class Database
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")
+                sSqlCmdText = sSqlCmdText.Replace("GETDATE()", "NOW()")
             End If
 
             Dim _Use_Connection_Type As String
