@@ -10,7 +10,7 @@ Public Class DatabaseExcel
     Protected _conn As OleDbConnection
     Private _pendingtrans As Boolean = False
     Private myTrans As OleDbTransaction
-    Protected cmd As New OleDbCommand
+    Protected cmd As OleDbCommand
 
     ''' <summary>
     ''' HDR=YES makes the first row the column names, and IMEX=1 reads mixed-type columns as text.
@@ -21,7 +21,9 @@ Public Class DatabaseExcel
     Private _ERR As String
     ''' <summary>
     ''' Set when the ACE provider is missing on this machine (Mono, no Office): the workbook is
-    ''' then read through ClosedXML with the same HDR=YES, one-table-per-sheet result.
+    ''' then read through ClosedXML with the same HDR=YES, one-table-per-sheet result. Under Mono
+    ''' no OleDb object is made at all: Mono has no OLE DB, and each OleDb object it makes throws
+    ''' again when finalized, which ends the program.
     ''' </summary>
     Private _xlsxPath As String = ""
 
@@ -58,8 +60,8 @@ Public Class DatabaseExcel
     End Property
 
     ''' <summary>
-    ''' Leaves _conn and cmd.Connection unset. Members that use the connection cannot work until a
-    ''' subclass assigns it.
+    ''' Leaves _conn and cmd unset. Members that use the connection cannot work until a
+    ''' subclass assigns them.
     ''' </summary>
     Public Sub New()
 
@@ -67,6 +69,7 @@ Public Class DatabaseExcel
     Public Sub New(ByVal iDatabasePath As String)
         _strConnection = _strProvider & iDatabasePath
         Try
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then Throw New NotImplementedException("OleDb is not implemented.")
             _conn = New OleDbConnection(StrConnection)
 
             _conn.Open()
@@ -76,7 +79,7 @@ Public Class DatabaseExcel
             Return
         End Try
 
-        cmd.Connection = _conn
+        cmd = _conn.CreateCommand()
 
     End Sub
     ''' <summary>

@@ -9,7 +9,7 @@ Public Class DatabaseText
     Private _pendingtrans As Boolean = False
     Private myTrans As OleDbTransaction
 
-    Protected cmd As New OleDbCommand
+    Protected cmd As OleDbCommand
 
     Private _strProvider As String = "Provider=Microsoft.Jet.oledb.4.0; Extended Properties=Text; Data Source ="
     Private _strConnection As String
@@ -94,12 +94,17 @@ Public Class DatabaseText
 
     Public Sub New()
     End Sub
+    ''' <summary>
+    ''' Under Mono, which has no OLE DB, this throws as Mono's OleDbConnection does, but before any
+    ''' OleDb object is made: each one Mono makes throws again when finalized, which ends the program.
+    ''' </summary>
     Public Sub New(ByVal iDatabasePath As String)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Throw New NotImplementedException("OleDb is not implemented.")
         _strConnection = _strProvider & iDatabasePath
         _conn = New OleDbConnection(StrConnection)
         _conn.Open()
 
-        cmd.Connection = _conn
+        cmd = _conn.CreateCommand()
         ' TableDirect applies only to cmd. GetDataText builds its own adapter, which runs a plain
         ' SELECT.
         cmd.CommandType = CommandType.TableDirect

@@ -43,6 +43,58 @@ Public Class ImportExportTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 85 from the main window's menu, on a workbook of a Van and an Item sheet; then the reader
+    ''' reads it once more in a process of the program's own kind, whose finalizers then run (an
+    ''' OleDb object made under Mono throws there and ends that process).
+    ''' </summary>
+    <Fact>
+    Public Sub Menu_85_imports_the_vans_and_items_of_a_workbook_and_the_program_runs_on()
+        _Db.Run("DELETE FROM Van")
+        _Db.Run("DELETE FROM Item WHERE ItemCode IN ('X1', 'X2')")
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "import_85_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook()
+            Dim items = wb.Worksheets.Add("Item")
+            Dim cols() As String = {"ItemCode", "ItemDesc", "ClassCode", "CategoryCode", "IsCancel", "VatStatus", "Weight", "Width", "Length", "Height", "Volume", "Point", "IsMustSell", "IsCase"}
+            For c As Integer = 0 To cols.Length - 1
+                items.Cell(1, c + 1).Value = cols(c)
+            Next
+            For Each r In {2, 3}
+                items.Cell(r, 1).Value = "X" & (r - 1) : items.Cell(r, 2).Value = "Item X" & (r - 1) : items.Cell(r, 5).Value = "0" : items.Cell(r, 6).Value = "1"
+            Next
+            Dim vans = wb.Worksheets.Add("Van")
+            vans.Cell(1, 1).Value = "VanNo" : vans.Cell(1, 2).Value = "WHCode"
+            vans.Cell(2, 1).Value = "V85" : vans.Cell(2, 2).Value = "WH1"
+            vans.Cell(3, 1).Value = "V86" : vans.Cell(3, 2).Value = "WH1"
+            wb.SaveAs(path)
+        End Using
+        Try
+            Using boxes As New MessageBoxes
+                Dim main = LoggedInMainWindow()
+                Try
+                    main.Show()
+                    main.menuImportExcel.PerformClick()
+                    Dim frm = main.MdiChildren.OfType(Of frmImport_Excel)().Single()
+                    frm.txtImportPath.Text = path
+                    boxes.Texts.Clear()
+                    Click(frm.btnImport)
+                    Assert.Equal({"The master data have been successfully imported."}, boxes.Texts)
+                    frm.Close()
+                Finally
+                    main.Dispose()
+                End Try
+            End Using
+            Dim van As New Van
+            Assert.True(van.Exist_Van("V85"))
+            Assert.True(van.Exist_Van("V86"))
+            Assert.Equal("Item X2", _Db.Text("SELECT ItemDesc FROM Item WHERE ItemCode = 'X2'"))
+            Assert.Equal("2 (exit 0)", RunInOwnProcess("var db = new QuaveLin.DatabaseExcel(@""" & path & """);" & vbLf &
+                                                      "System.Console.WriteLine(db.GetDataExcel(""[Item$]"").Tables[0].Rows.Count); db.CloseConnection();"))
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub A_workbook_without_the_sheet_imports_nothing()
         _Db.Run("DELETE FROM Van")

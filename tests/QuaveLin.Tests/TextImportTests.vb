@@ -36,4 +36,15 @@ Public Class TextImportTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' 81's reader, as Initial_DatabaseText makes it, in a process of the program's own kind, whose
+    ''' finalizers then run (an OleDb object made under Mono throws there and ends that process):
+    ''' it reports the missing driver and the process runs on.
+    ''' </summary>
+    <Fact>
+    Public Sub Text_reader_reports_the_missing_driver_and_the_program_runs_on()
+        Assert.Equal("OleDb is not implemented. (exit 0)", RunInOwnProcess(
+            "try { new QuaveLin.DatabaseText(@""" & Path.GetTempPath() & """); } catch (System.Exception e) { System.Console.WriteLine(e.Message); }"))
+    End Sub
 End Class

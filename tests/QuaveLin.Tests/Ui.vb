@@ -58,4 +58,29 @@ Public Module Ui
         Dim dir As String = Path.Combine(Application.StartupPath, folder)
         Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
     End Function
+
+    ''' <summary>
+    ''' Runs C# statements over the program's assembly in a Mono process of its own (Mono's csharp
+    ''' evaluator), then the garbage collector and the finalizers, and returns what it printed and
+    ''' its exit code. The test host runs under legacyUnhandledExceptionPolicy, which drops an
+    ''' exception thrown by a finalizer; the program runs without it, and there such an exception
+    ''' ends the process (exit 255), as it does in this one.
+    ''' </summary>
+    Public Function RunInOwnProcess(ByVal statements As String) As String
+        Dim script As String = Path.Combine(Path.GetTempPath(), "quavelin-" & Guid.NewGuid().ToString("N") & ".cs")
+        File.WriteAllText(script, statements & vbLf & "System.GC.Collect(); System.GC.WaitForPendingFinalizers();" & vbLf)
+        Dim psi As New Diagnostics.ProcessStartInfo("csharp", "-r:QuaveLin.exe """ & script & """") With {
+            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
+        psi.EnvironmentVariables("MONO_PATH") = AppDomain.CurrentDomain.BaseDirectory
+        Try
+            Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
+                p.StandardInput.Close()
+                Dim out As String = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                Return out.Trim() & " (exit " & p.ExitCode & ")"
+            End Using
+        Finally
+            File.Delete(script)
+        End Try
+    End Function
 End Module
