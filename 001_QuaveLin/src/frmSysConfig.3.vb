@@ -110,7 +110,7 @@ Partial Public Class frmSysConfig
                     rdoPromByAll.Checked = True
                 End If
             End If
-            RadioHeadOffice.Checked = dr("IsHeadOffice")
+            If dr("IsHeadOffice") Then RadioHeadOffice.Checked = True Else RadioBranch.Checked = True
             ' Null tax rate and safety factor show as 0, a null password as an empty box.
             txtTaxRate.Text = IIf(IsDBNull(dr("TaxRate")), 0, dr("TaxRate"))
             txtSaftyFactor.Text = IIf(IsDBNull(dr("SaftyFactor")), 0, dr("SaftyFactor"))

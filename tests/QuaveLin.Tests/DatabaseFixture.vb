@@ -28,7 +28,7 @@ Public Class DatabaseFixture
     End Sub
 
     ''' <summary>Runs SQL through the mysql client, as .ci/run loads the schema.</summary>
-    Private Shared Sub RunSql(ByVal db As String, ByVal sql As String)
+    Friend Shared Sub RunSql(ByVal db As String, ByVal sql As String)
         Dim psi As New ProcessStartInfo("mysql", "-h127.0.0.1 -P3306 -u" & DBUser & " -e """ & sql & """ " & db) With {
             .UseShellExecute = False, .RedirectStandardError = True}
         psi.EnvironmentVariables("MYSQL_PWD") = DBPassword
