@@ -404,11 +404,9 @@ Public Class frmAttributeEntry
             ' The group code is kept so the form now refers to the saved group.
             _attribute_table_code = txtTableCode.Text.Trim
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            ' When the form is shown with ShowDialog, it closes only after this handler returns.
-            ' IsModified is therefore already False when FormClosing checks it.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
-
+            ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
             IsModified = False
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

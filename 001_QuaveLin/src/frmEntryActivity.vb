@@ -136,6 +136,9 @@ Public Class frmEntryActivity
 
             End If
 
+            ' Runs whether bStatus is True or False. Only the early exits and the Catch leave
+            ' IsModified set, and the closing prompt relies on that.
+            IsModified = False
             If bStatus Then
                 ' Lets the caller read the saved code through ActCode.
                 _actcode = txtActCode.Text
@@ -146,10 +149,6 @@ Public Class frmEntryActivity
             Else
                 txtActCode.Focus()
             End If
-
-            ' Runs whether bStatus is True or False. Only the early exits and the Catch leave
-            ' IsModified set, and the closing prompt relies on that.
-            IsModified = False
         Catch ex As Exception
             MessageAlert.Show_Error("Could not save activity!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             txtActCode.Focus()

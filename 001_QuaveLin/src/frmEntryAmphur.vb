@@ -158,6 +158,7 @@ Partial Public Class frmEntryAmphur
                 bResult = AmphurObj.EditAmphur(objRow)
             End If
 
+            IsModified = False
             If bResult = True Then
                 ' The saved keys are kept so the caller can read them back through the properties
                 ' after the dialog closes.
@@ -171,7 +172,6 @@ Partial Public Class frmEntryAmphur
             Else
                 txtCode.Focus()
             End If
-            IsModified = False
         Catch ex As Exception
             MessageAlert.Show_Error(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             txtCode.Focus()

@@ -171,10 +171,9 @@ Public Class frmEntryArea
                 gUpdateStatus = UpdateRecord.COMPLETE
                 Msg = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                ' For a modal dialog the close this requests happens after the handler returns, so
-                ' FormClosing sees IsModified already reset below and does not prompt again.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
                 IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 txtAreaCode.Focus()
             End If

@@ -111,8 +111,8 @@ Public Class frmEntryBank
             _bankcode = txtBankCode.Text
             gUpdateStatus = UpdateRecord.COMPLETE
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information, System.Windows.Forms.MessageBoxDefaultButton.Button1)
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.IsModified = False
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             ' DialogResult is left unset, so the window stays open for another try.
             gUpdateStatus = UpdateRecord.FAIL

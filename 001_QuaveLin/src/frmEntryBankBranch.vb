@@ -98,8 +98,8 @@ Public Class frmEntryBankBranch
             MessageBox.Show(LanguageRM.Get_Language_ExactData(strMsg), "Infomation", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' The form closes with OK only after a save that didn't throw. After a failure it
             ' stays open and gUpdateStatus is FAIL.
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.IsModified = False
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
             DataModule.gUpdateStatus = DataModule.UpdateRecord.FAIL
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -238,10 +238,9 @@ Public Class frmEntryBranch
             gUpdateStatus = UpdateRecord.COMPLETE
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
-            ' The modal form closes only after this handler returns, so IsModified is already
-            ' false when FormClosing runs and no save prompt appears.
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+            ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
             IsModified = False
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
             gUpdateStatus = UpdateRecord.FAIL
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)

@@ -282,8 +282,8 @@ Public Class frmEntryCustomerAddressOneTime
 
             ' Setting DialogResult closes the modal dialog. IsModified is cleared so FormClosing
             ' does not prompt again.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             IsModified = False
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -944,8 +944,8 @@ Public Class frmEntryEmployee
                 gUpdateStatus = UpdateRecord.COMPLETE
                 msg = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                Me.DialogResult = Windows.Forms.DialogResult.OK
                 IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 Call EmployeeObj.ROLLBACK_TRANS()
                 Me.txtEmpCode.Focus()

@@ -377,8 +377,8 @@ Public Class frmEntryGroup
                     _groupcode = txtGroupCode.Text
                     strMsg = "The data have been successfully saved."
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(strMsg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Me.DialogResult = DialogResult.OK
                     Me.IsModified = False
+                    Me.DialogResult = DialogResult.OK
                 End If
             End Try
         End If

@@ -445,6 +445,7 @@ Public Class frmEntryProduct
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(i_save_data), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 _newrow = False
                 txtCode.Enabled = False
+                IsModified = False
                 ' Users who can approve stay on the form so they can press Approved. Everyone else
                 ' gets DialogResult OK, which closes the dialog.
                 If _GroupPermission.Approved = 1 Then
@@ -460,7 +461,6 @@ Public Class frmEntryProduct
                 Else
                     DialogResult = System.Windows.Forms.DialogResult.OK
                 End If
-                IsModified = False
 
             Else
                 ProductObj.ROLLBACK_TRANS()

@@ -155,9 +155,9 @@ Public Class frmEntryProv
                 _provcode = Me.txtCode.Text
                 gUpdateStatus = UpdateRecord.COMPLETE
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                Me.DialogResult = DialogResult.OK
                 ' FormClosing reads this flag to tell a successful save from a failed one.
                 IsModified = False
+                Me.DialogResult = DialogResult.OK
             Else
                 txtCode.Focus()
             End If

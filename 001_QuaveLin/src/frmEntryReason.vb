@@ -114,8 +114,8 @@ Public Class frmEntryReason
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(tMsg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     ' When the form is shown with ShowDialog, setting DialogResult closes it, and
                     ' the caller receives OK.
-                    Me.DialogResult = DialogResult.OK
                     Me.IsModified = False
+                    Me.DialogResult = DialogResult.OK
                 Else
                     txtReasonCode.Focus()
                 End If

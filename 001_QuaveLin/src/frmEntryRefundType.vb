@@ -114,11 +114,11 @@ Public Class frmEntryRefundType
 
             gUpdateStatus = UpdateRecord.COMPLETE
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            ' When the form is shown with ShowDialog, setting DialogResult closes it.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             ' Cleared only after a successful save; FormClosing uses this flag to decide whether
             ' to keep the form open.
             IsModified = False
+            ' When the form is shown with ShowDialog, setting DialogResult closes it.
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             gUpdateStatus = UpdateRecord.FAIL

@@ -136,11 +136,11 @@ Public Class frmEntryRegion
                 gUpdateStatus = UpdateRecord.COMPLETE 'บันทึกเรียบร้อย
                 MessageAlert.Show_NoHeader(Get_Language_ExactData("The data have been successfully saved."), "Information", _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                ' On a modal dialog this closes the form, and FormClosing runs next.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
                 ' Must be cleared on success, or FormClosing would ask to save again, and a Yes
                 ' there would cancel the close.
                 IsModified = False
+                ' On a modal dialog this closes the form, and FormClosing runs next.
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 txtRegionCode.Focus()
             End If

@@ -104,10 +104,9 @@ Public Class frmEntryReward
 
                 MessageAlert.Show_NoHeader(Get_Language("The reward data have been successfully.saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
-                ' The modal dialog closes only after this handler returns, so FormClosing already
-                ' sees IsModified as False and does not prompt.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
                 IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 txtRewardCode.Focus()
             End If

@@ -543,8 +543,8 @@ Partial Public Class frmEntrySales_new
                                     gUpdateStatus = UpdateRecord.COMPLETE
                                     ErrMsg = "The data have been successfully saved."
                                     MessageAlert.Show_NoHeader(Get_Language_ExactData(ErrMsg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                                    Me.DialogResult = Windows.Forms.DialogResult.OK
                                     IsModified = False
+                                    Me.DialogResult = Windows.Forms.DialogResult.OK
                                 Else
                                     txtSalesNo.Focus()
                                 End If

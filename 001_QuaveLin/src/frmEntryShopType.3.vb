@@ -191,8 +191,8 @@ Partial Public Class frmEntryShopType
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 ' Setting DialogResult on a form shown modally closes it and returns OK to the
                 ' caller.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 ' A False result from the add or edit call leaves the form open without a message
                 ' of its own.

@@ -94,8 +94,8 @@ Public Class frmEntrySupervisor
                 msg = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 ' Setting DialogResult closes the form when it was opened with ShowDialog.
-                DialogResult = System.Windows.Forms.DialogResult.OK
                 IsModified = False
+                DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 txtSupNo.Focus()
             End If

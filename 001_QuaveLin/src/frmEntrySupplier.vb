@@ -204,10 +204,10 @@ Public Class frmEntrySupplier
          gUpdateStatus = UpdateRecord.COMPLETE
          mes = "The data have been successfully saved."
          MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(mes), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-         Me.DialogResult = Windows.Forms.DialogResult.OK
          ' Cleared only after the insert or update succeeds. FormClosing reads this flag after a
          ' Yes answer to decide whether the close may go ahead.
          IsModified = False
+         Me.DialogResult = Windows.Forms.DialogResult.OK
       Catch ex As Exception
          gUpdateStatus = UpdateRecord.FAIL
          MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -154,10 +154,9 @@ Public Class frmEntryUnit
                 _unitcode = txtUnitCode.Text
                 gUpdateStatus = UpdateRecord.COMPLETE
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                ' The dialog closes only after this handler returns, so IsModified is already
-                ' False when FormClosing runs and no second prompt appears.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
                 IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 txtUnitCode.Focus()
             End If

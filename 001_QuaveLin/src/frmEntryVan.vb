@@ -265,8 +265,8 @@ Public Class frmEntryVan
                     gUpdateStatus = UpdateRecord.COMPLETE
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     ' Setting DialogResult closes the modal dialog and returns OK to the caller.
-                    Me.DialogResult = Windows.Forms.DialogResult.OK
                     IsModified = False
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
                 Else
                     txtVanNo.Focus()
                 End If

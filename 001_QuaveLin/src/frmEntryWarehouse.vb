@@ -246,10 +246,9 @@ Public Class frmEntryWarehouse
                 _vanno = txtVanNo.Text
                 gUpdateStatus = UpdateRecord.COMPLETE
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                ' On a modal dialog, setting DialogResult closes it only after this handler
-                ' returns, so IsModified is already False when FormClosing runs.
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                ' Cleared before DialogResult, which under Mono closes the modal form (and runs FormClosing) at once.
                 IsModified = False
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 txtVanNo.Focus()
             End If

@@ -297,9 +297,8 @@ Public Class frmMaintainTripGroup
                 _groupcode = txtGroupCode.Text
                 str = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(str), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                Me.DialogResult = DialogResult.OK
-
                 IsModified = False
+                Me.DialogResult = DialogResult.OK
             End If
 
         Catch ex As Exception

@@ -418,8 +418,8 @@ Public Class frmUserProperty
                     Call Show_UserAccount()
                     Call Show_EmpOfBranch()
 
-                    Me.DialogResult = Windows.Forms.DialogResult.OK
                     IsModified = False
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
                     Me.Close()
                 Else
                     UserAccountObj.ROLLBACK_TRANS()
