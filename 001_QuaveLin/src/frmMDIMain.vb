@@ -142,6 +142,7 @@ Partial Public Class frmMDIMain
 
             If LANRERO.Register_To_LANRERO_Server Then
                 Register.Read_Register()
+                Machine.Read_Information()
                 If WS.BackOffice_Register_Verify() = False Then
                     Disable_MainMenu_by_Register()
                 End If

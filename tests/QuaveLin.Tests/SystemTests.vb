@@ -279,6 +279,29 @@ Public Class SystemTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The start reads this machine's information (Machine.Read_Information, which fills
+    ''' DEVICE_ID) before it asks the registration server whether the device is registered; the
+    ''' stand-in refuses, and the lock stays in force.
+    ''' </summary>
+    <Fact>
+    Public Sub Start_reads_the_machine_before_the_registration_check()
+        GetType(Machine).GetField("_PCName", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, "")
+        Dim server As Process = Start_RegistrationServer()
+        Try
+            Using boxes As New MessageBoxes
+                Dim main As New frmMDIMain With {.GroupID = "ADMIN", .UserID = "admin"}
+                main.Show()
+                Assert.Equal(Environment.MachineName, Machine.PCName)
+                Assert.StartsWith("Device " & Machine.DEVICE_ID & " is not registered", CStr(WS.JSON_Result.Message))
+                Assert.False(main.MainMenuMasterData.Enabled)
+                main.Dispose()
+            End Using
+        Finally
+            If server IsNot Nothing AndAlso Not server.HasExited Then server.Kill()
+        End Try
+    End Sub
+
     Private Shared Function Listening(ByVal url As Uri) As Boolean
         Try
             Using probe As New Net.Sockets.TcpClient(url.Host, url.Port)
