@@ -2,7 +2,8 @@
 -- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test_<pid>`, one for each run.
 -- Each part adds its tables in its own block at the end, headed `-- <branch>`:
 -- CREATE TABLE IF NOT EXISTS, columns and types as the code's SQL and DataRow reads use them.
--- The seed holds only what a first login needs (one user group with its permissions, one user).
+-- The seed holds only what a first login needs (one user group with its permissions, one user)
+-- and one company for the branches (after the Company table).
 
 -- start-main
 -- Login (frmLogin / frmLogin_ReConnection, UserAccount, SimpleHash), the main window's menu
@@ -1979,6 +1980,11 @@ CREATE TABLE IF NOT EXISTS `Company` (
   `BranchCode` VARCHAR(100) NULL,
   `BranchName` VARCHAR(200) NULL
 );
+
+-- Seed of a first install: one company, which 13 Branch offers for the branches entered (company
+-- rows otherwise come only from the head office's import, 83 and 86, and no screen makes one).
+INSERT INTO Company (CompanyID, CompanyName) SELECT '01', 'Company' FROM DUAL
+  WHERE NOT EXISTS (SELECT 1 FROM Company);
 
 CREATE TABLE IF NOT EXISTS `CountStkDetail` (
   `CountNo` VARCHAR(100) NULL,
