@@ -32,6 +32,7 @@ Public Class EntryScreenTests
 
     <Fact>
     Public Sub System_configuration_shows_the_Branch_it_saved()
+        _Db.Run("DELETE FROM SysConf")
         ' The save question, should it come, is answered No.
         Using boxes As New MessageBoxes(DialogResult.No)
             Dim main = LoggedInMainWindow()
