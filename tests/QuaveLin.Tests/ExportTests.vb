@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 
@@ -15,16 +14,6 @@ Public Class ExportTests
         Login_Account.GroupID = "ADMIN"
     End Sub
 
-    Private Shared Function PdfText(ByVal file As String) As String
-        Dim psi As New ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Process = Process.Start(psi)
-            Dim text As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Assert.Equal(0, p.ExitCode)
-            Return text
-        End Using
-    End Function
-
     <Fact>
     Public Sub Month_to_date_pdf_holds_each_items_posted_sales_of_the_month()
         _Db.Clear("Branch", "Sales", "Item", "unitofitem", "Transac_Header", "Transac_Detail")
@@ -38,7 +27,11 @@ Public Class ExportTests
         _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,AvgCustDisc,AvgShopTypeDisc,AvgDiscPer,AvgDiscBaht,IsFree) VALUES" &
                 "('IV1','3','W1',30,4321,0,0,0,0,0),('IV2','3','W2',7,777,0,0,0,0,0),('IV3','3','W1',99,9999,0,0,0,0,0)")
         Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "MonthToDateSalesReportByBranch_Item.PDF")
-        If File.Exists(pdf) Then File.Delete(pdf)
+        ' The branch PDF too: the PDF library leaves a written file open (see README), so the
+        ' file another test wrote would refuse to be written again.
+        For Each f As String In {pdf, Path.Combine(Application.StartupPath, "REPORT_PDF", "Sum_Month_Date_Branch.PDF")}
+            If File.Exists(f) Then File.Delete(f)
+        Next
         Using boxes As New MessageBoxes
             Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
             frm.Show()

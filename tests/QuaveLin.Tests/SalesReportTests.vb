@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports ClosedXML.Excel
@@ -286,13 +285,7 @@ Public Class SalesReportTests
                                  frm.chkPDFRpt.Checked = True
                              End Sub)
         Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
-        Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Dim text As String
-        Using p As Process = Process.Start(psi)
-            text = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-        End Using
-        Dim lines = text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Trim()).ToList()
+        Dim lines = PdfText(pdf).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Trim()).ToList()
         ' A page per salesman: S01's two orders of 150, S02's one of 70 (not the draft).
         Assert.Contains("SalesNo. : S01 Somchai", lines)
         Assert.Contains("150.00", lines)
@@ -313,16 +306,6 @@ Public Class SalesReportTests
         Dim r As New frmReport With {.RptName = "Summary Invoice"}
         Assert.Equal({"Invalid range "}, Run(r, Sub() r.Refresh()))
     End Sub
-
-    ''' <summary>The lines of a PDF the report wrote, laid out as on the page (a table row a line).</summary>
-    Private Shared Function PdfLayoutLines(ByVal pdf As String) As String()
-        Dim psi As New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Process = Process.Start(psi)
-            Dim text As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-        End Using
-    End Function
 
     <Fact>
     Public Sub Goods_returned_reports_list_the_companies_and_preview_each_items_report()
@@ -418,7 +401,7 @@ Public Class SalesReportTests
                              End Sub)
         Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
         ' Water's row: day 1 is S01's 2 cases for 100, day 2 S02's 1 case for 70, day 3 nothing.
-        Dim water = PdfLayoutLines(pdf).Single(Function(l) l.Contains("Water")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim water = PdfText(pdf, True).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Single(Function(l) l.Contains("Water")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal({"Water", "S01,S02,", "2", "0", "100", "1", "0", "70", "0"}, water.Skip(1).Take(9))
     End Sub
 

@@ -552,12 +552,9 @@ Public Class StockReportTests
             Assert.Equal({2.0, 1.0, 107.0, 0.0}, {s1.Cell(6, 2).GetValue(Of Double)(), s1.Cell(6, 5).GetValue(Of Double)(), s1.Cell(6, 9).GetValue(Of Double)(), s1.Cell(7, 9).GetValue(Of Double)()})
             Assert.Equal({0.0, 214.0}, {wb.Worksheet("S02").Cell(6, 9).GetValue(Of Double)(), wb.Worksheet("S02").Cell(7, 9).GetValue(Of Double)()})
         End Using
-        Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Process = Process.Start(psi)
-            Dim text As String = p.StandardOutput.ReadToEnd()
-            Assert.Contains("S01", text)
-            Assert.Contains("S02", text)
-        End Using
+        Dim text As String = PdfText(pdf)
+        Assert.Contains("S01", text)
+        Assert.Contains("S02", text)
     End Sub
 
     <Fact>

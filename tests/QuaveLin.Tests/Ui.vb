@@ -59,6 +59,18 @@ Public Module Ui
         Return Directory.GetFiles(dir, pattern).OrderBy(Function(f) File.GetLastWriteTime(f)).Last()
     End Function
 
+    ''' <summary>The text of a PDF the code wrote (pdftotext; with layout, a table row a line).</summary>
+    Public Function PdfText(ByVal pdf As String, Optional ByVal layout As Boolean = False) As String
+        Dim psi As New Diagnostics.ProcessStartInfo("pdftotext", If(layout, "-layout ", "") & """" & pdf & """ -") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(psi)
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Assert.Equal(0, p.ExitCode)
+            Return text
+        End Using
+    End Function
+
     ''' <summary>
     ''' Runs C# statements over the program's assembly in a Mono process of its own (Mono's csharp
     ''' evaluator), then the garbage collector and the finalizers, and returns what it printed and
