@@ -236,6 +236,11 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub Daily_sales_and_free_workbook_lists_each_customers_items_by_date()
+        ' A draft of 87 water (949) for C01 on the 1st, beside IV1's posted 24: left out.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,TotalBeforeDisc) VALUES" &
+                "('IV8','3','N','S01','C01','B01','V01','" & Y & "/12/01',949,949)")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES" &
+                "('IV8','3',1,'W1',87,12,949,949,949,0)")
         Dim frm As New frmRptSaleOrderByItem_New With {.RptName = "72L"}
         Dim boxes = Run(frm, Sub()
                                  frm.DTPFromDate.Value = Day(1)
@@ -244,8 +249,9 @@ Public Class SalesReportTests
         Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
         Using wb As New XLWorkbook(Output("REPORT_EXCEL", "Summary Sales Order Report_*.xlsx"))
             Dim ws = wb.Worksheet("72L")
-            ' C01: 24 + 12 water sold, 6 soda free, 170 net.
+            ' C01 (sold to by S01 and S02) gets one block: 24 + 12 water sold, 6 soda free, 170 net.
             Assert.Equal("Customer : C01 - Shop one", ws.Cell(7, 1).GetString())
+            Assert.Equal(1, ws.Column(1).CellsUsed(Function(c) c.GetString() = "Customer : C01 - Shop one").Count())
             Assert.Equal(24, ws.Cell(9, 5).GetValue(Of Integer)())
             Assert.Equal(6, ws.Cell(10, 7).GetValue(Of Integer)())
             Assert.Equal(36, ws.Cell(12, 5).GetValue(Of Integer)())
@@ -366,27 +372,6 @@ Public Class SalesReportTests
         Finally
             _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub Daily_sales_and_free_workbook_leaves_out_drafts_and_lists_each_customer_once()
-        ' A draft of 87 water (949) for C01 on the 1st, beside IV1's posted 24.
-        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,NetTotal,TotalBeforeDisc) VALUES" &
-                "('IV8','3','N','S01','C01','B01','V01','" & Y & "/12/01',949,949)")
-        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES" &
-                "('IV8','3',1,'W1',87,12,949,949,949,0)")
-        Dim frm As New frmRptSaleOrderByItem_New With {.RptName = "72L"}
-        Dim boxes = Run(frm, Sub()
-                                 frm.DTPFromDate.Value = Day(1)
-                                 frm.DTPToDate.Value = Day(2)
-                             End Sub)
-        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
-        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "Summary Sales Order Report_*.xlsx"))
-            Dim ws = wb.Worksheet("72L")
-            ' C01 (sold to by S01 and S02) gets one block; its water on the 1st is IV1's 24, its total 36.
-            Assert.Equal(1, ws.Column(1).CellsUsed(Function(c) c.GetString() = "Customer : C01 - Shop one").Count())
-            Assert.Equal({24, 36}, {ws.Cell(9, 5).GetValue(Of Integer)(), ws.Cell(12, 5).GetValue(Of Integer)()})
-        End Using
     End Sub
 
     <Fact>

@@ -390,27 +390,16 @@ Public Class StockReportTests
     ''' <summary>Opens the screen as the menu does, picks 1-2 December and previews: the report
     ''' file's name and each field and parameter the preview shows (the stand-in has no layout).</summary>
     Private Shared Function Preview(ByVal rpt As String) As Dictionary(Of String, String)
-        Dim shown As Dictionary(Of String, String) = Nothing
-        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each p As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
-                                       Dim v As Control = p.CRViewer1
-                                       shown = v.Controls.OfType(Of DataGridView)().First(Function(g) g.Columns.Count = 2).Rows.Cast(Of DataGridViewRow)().
-                                           ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
-                                       shown("report") = v.Controls.OfType(Of Label)().First().Text
-                                       p.Close()
-                                   Next
-                               End Sub
-            t.Start()
+        Using boxes As New MessageBoxes
             Dim frm As New frmRptSale_New With {.RptName = rpt}
             frm.Show()
             frm.DTPFromDate.Value = New Date(2026, 12, 1)
             frm.DTPToDate.Value = New Date(2026, 12, 2)
-            Click(frm.btnPreview)
+            Dim shown = Viewed(Sub() Click(frm.btnPreview))
             frm.Close()
             Assert.Empty(boxes.Texts)
+            Return shown
         End Using
-        Return shown
     End Function
 
     <Fact>
