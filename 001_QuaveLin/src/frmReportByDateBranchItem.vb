@@ -1871,6 +1871,18 @@ Cancel:
                 Dim _DateValid As String = ""
                 Dim _SalesNoList As String = ""
 
+                ' The branch's default-unit total, summed as the item rows below sum it, is the
+                ' denominator of each item's percent.
+                TotalByBranchDefaultUnit = 0
+                For Each rows1 As DataRow In dsItem.Tables("Item").Rows
+                    _UnitFac = ReportObj.GetUnitFactor_UnitDefault_byItem(CV.String(rows1("ItemCode")))
+                    For i As Int16 = 1 To System.DateTime.DaysInMonth(dtFromDate.Value.Year, dtFromDate.Value.Month)
+                        For Each rowsSales As DataRow In dsSales.Tables("Sales").Rows
+                            TotalByBranchDefaultUnit += ReportObj.Get_SumQtyNew(CV.String(rowsSales("SalesNo")), _Month + "/" + i.ToString("00"), CV.String(rows1("ItemCode"))) \ _UnitFac
+                        Next
+                    Next
+                Next
+
                 For Each rowsItem As DataRow In dsItem.Tables("Item").Rows
                     ItemCode = CV.String(rowsItem("ItemCode"))
                     ItemName = CV.String(rowsItem("ItemDesc"))
@@ -1945,10 +1957,6 @@ Cancel:
                     table.DefaultCell.Colspan = 4
                     table.AddCell(New Phrase(Format(Item_SumAmount, "#,##0"), fontNormal))
 
-                    For Each rows1 As DataRow In dsItem.Tables("Item").Rows
-                        TotalByBranchDefaultUnit += Item_SumQty
-                    Next
-
 
                     ' Branch totals run across items and are cleared after the branch row.
                     Total_DefaultAmount += Item_SumQty
@@ -1959,7 +1967,7 @@ Cancel:
                     _TotalDefault_ByAmt = IIf(Total_DefaultAmount = 0, 0, (Item_SumQty / TotalByBranchDefaultUnit))
 
                     table.DefaultCell.Colspan = 4
-                    table.AddCell(New Phrase(Format(_TotalDefault_ByAmt, "#,##0"), fontNormal))
+                    table.AddCell(New Phrase(Format(_TotalDefault_ByAmt, "###0.00%"), fontNormal))
 
 
                     ItemRunNo += 1

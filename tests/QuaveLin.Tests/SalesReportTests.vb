@@ -375,9 +375,17 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
-    Public Sub Month_to_date_branch_pdf_puts_each_days_sales_in_its_day()
+    Public Sub Month_to_date_branch_pdf_puts_each_days_sales_in_its_day_and_each_items_share_of_its_branch()
+        ' B02's S03 sells 1 case of water and 2 of soda on the 3rd.
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B02','North')")
+        _Db.Run("INSERT INTO Sales(SalesNo,SalesName,BranchCode) VALUES('S03','Sak','B02')")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,BranchCode,DocDate) VALUES('IV7','3','P','S03','B02','" & Y & "/12/03')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,NetAmount,IsFree) VALUES('IV7','3',1,'W1',12,60,0),('IV7','3',2,'W2',12,80,0)")
         Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "Sum_Month_Date_Branch.PDF")
-        If File.Exists(pdf) Then File.Delete(pdf)
+        ' The van PDF too: the PDF library leaves a written file open (see README).
+        For Each f As String In {pdf, Path.Combine(Application.StartupPath, "REPORT_PDF", "MonthToDateSalesReportByBranch_Item.PDF")}
+            If File.Exists(f) Then File.Delete(f)
+        Next
         Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
         Dim boxes = Run(frm, Sub()
                                  frm.dtFromDate.Value = Day(1)
@@ -386,8 +394,10 @@ Public Class SalesReportTests
                              End Sub)
         Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
         ' Water's row: day 1 is S01's 2 cases for 100, day 2 S02's 1 case for 70, day 3 nothing.
-        Dim water = PdfText(pdf, True).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Single(Function(l) l.Contains("Water")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal({"Water", "S01,S02,", "2", "0", "100", "1", "0", "70", "0"}, water.Skip(1).Take(9))
+        Dim rows = PdfText(pdf, True).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.Contains("Water") OrElse l.Contains("Soda")).Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)).ToList()
+        Assert.Equal({"Water", "S01,S02,", "2", "0", "100", "1", "0", "70", "0"}, rows(0).Skip(1).Take(9))
+        ' Each row ends with the item's share of its branch's cases, as the workbook's Percen: B01's 3 water and 1 soda, B02's 1 and 2.
+        Assert.Equal({"75.00%", "25.00%", "33.33%", "66.67%"}, rows.Select(Function(r) r.Last()))
     End Sub
 
     <Fact>
