@@ -563,9 +563,9 @@ Public Class GBReport
                     ExcelRows = ExcelRows + 1
                     dtOrder = cRpt.GetSumQty_NetAmount(iFromDate, iToDate, strSalesNo, dr_Cust("CustNo"), iItemCode)
                     For Each dr_Qty As DataRow In dtOrder.Rows
-                        ' Each row gets the total of every dtOrder row with the same item code,
-                        ' not just its own values. Rows of 3 and 5 for one item both show 8, and
-                        ' each such row is added to the customer total.
+                        ' dtOrder has a row per date; only an item's first row is written, with the
+                        ' total of every dtOrder row with the same item code.
+                        If dtOrder.Select("itemCode = " & CSQ(CV.String(dr_Qty("ItemCode"))))(0) IsNot dr_Qty Then Continue For
                         SumQtyOrder = CV.Double(dtOrder.Compute("SUM(SumQtyOrder)", "itemCode = " & CSQ(CV.String(dr_Qty("ItemCode")))))
                         SumNetAmountOrder = CV.Double(dtOrder.Compute("SUM(SumNetAmountOrder)", "itemCode = " & CSQ(CV.String(dr_Qty("ItemCode")))))
                         worksheet.Cells(ExcelRows, 0).Value = CV.String(dr_Qty("ItemCode"))

@@ -551,24 +551,31 @@ Public Class StockReportTests
         Seed_Visits()
         Seed_Tax()
         _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,DocDate) VALUES" &
-                "('EX1','6','P','S01','C01','B01','2026/12/01'),('EX2','6','P','S02','C02','B01','2026/12/02')")
-        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,IsFree) VALUES('EX1','6','W1',3,30,0),('EX2','6','W2',1,15,0)")
+                "('EX1','6','P','S01','C01','B01','2026/12/01'),('EX2','6','P','S02','C02','B01','2026/12/02'),('EX3','6','P','S01','C01','B01','2026/12/02')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount,IsFree) VALUES('EX1','6','W1',3,30,0),('EX2','6','W2',1,15,0),('EX3','6','W1',2,20,0)")
         Using boxes As New MessageBoxes, main = LoggedInMainWindow()
             main.Show()
             boxes.Texts.Clear()
             Dim frm = CType(FromMenu(main, main.M3ToolStripMenuItem), frmRptSummarySalesByCustomer)
             frm.DTPFromDate.Value = New Date(2026, 12, 1)
             frm.DTPToDate.Value = New Date(2026, 12, 2)
+            Click(frm.btnPreview)
             frm.rdoDps_Summary.Checked = True
             Click(frm.btnPreview)
-            Assert.Contains("The report has been succesfully genetated.", boxes.Texts)
+            Assert.Equal(2, boxes.Texts.Where(Function(t) t = "The report has been succesfully genetated.").Count())
+        End Using
+        Using wb = Workbook(Output("REPORT_EXCEL", "Exchange Report By Salesman Customer Item(Date)*.xlsx"))
+            Dim ws = wb.Worksheet("Exchange")
+            ' C01's W1 on each of its two days with that day's figures, C01's total, and the total of all.
+            Assert.Equal({"2026/12/01 3 30.00", "2026/12/02 2 20.00", " 5 50.00", " 6 65.00"}, {11, 12, 13, 21}.Select(Function(r) ws.Cell(r, 2).GetString() & " " &
+                         ws.Cell(r, 5).GetFormattedString() & " " & ws.Cell(r, 6).GetFormattedString()).ToArray())
         End Using
         Using wb = Workbook(Output("REPORT_EXCEL", "Exchange Report By Salesman Customer Item(Summary)*.xlsx"))
             Dim ws = wb.Worksheet("Exchange")
-            ' Each salesman, his customer and its item, then the total of all.
+            ' Each salesman, his customer and its item once over both days, then the total of all.
             Assert.Equal({"Salsman : S01 - Somchai", "Customer : C01 - Shop one", "W1", "Salsman : S02 - Suda", "Customer : C02 - Shop two", "W2"},
                          {8, 10, 11, 14, 16, 17}.Select(Function(r) ws.Cell(r, 1).GetString()).ToArray())
-            Assert.Equal({"3", "30.00", "1", "15.00", "4", "45.00"}, {11, 17, 20}.SelectMany(Function(r) {ws.Cell(r, 3).GetFormattedString(), ws.Cell(r, 4).GetFormattedString()}).ToArray())
+            Assert.Equal({"5", "50.00", "1", "15.00", "6", "65.00"}, {11, 17, 20}.SelectMany(Function(r) {ws.Cell(r, 3).GetFormattedString(), ws.Cell(r, 4).GetFormattedString()}).ToArray())
         End Using
     End Sub
 

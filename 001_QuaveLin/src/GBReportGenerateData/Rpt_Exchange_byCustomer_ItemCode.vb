@@ -64,8 +64,8 @@ Class Rpt_Exchange_byCustomer_ItemCode
         Dim _dt As New DataTable
         Try
             cmdText = "  SELECT th.SalesNo, c.ShopTypeCode, th.CustNo, td.ItemCode, i.ItemDesc, th.DocDate "
-            cmdText &= ",(select sum(qty) from Transac_Detail d inner join transac_header h on d.DocNo = h.DocNo AND d.TransacType = h.TransacType WHERE h.TransacType IN ('6') AND h.DocStatus='P' AND (h.DocDate>=" & CSQ(iFromDate) & " AND h.DocDate<=" & CSQ(iToDate) & ") AND h.SalesNo = th.salesNo AND d.ItemCode = td.ItemCode AND h.CustNo = th.CustNo AND d.IsFree IN (0) group by h.SalesNo, h.CustNo) AS SumQtyOrder"
-            cmdText &= ",(select SUM(d.NetAmount-d.AvgDiscPer-d.AvgDiscBaht) from Transac_Detail d inner join transac_header h on d.DocNo = h.DocNo AND d.TransacType = h.TransacType WHERE h.TransacType IN ('6') AND h.DocStatus='P' AND (h.DocDate>=" & CSQ(iFromDate) & " AND h.DocDate<=" & CSQ(iToDate) & ") AND h.SalesNo = th.salesNo AND d.ItemCode = td.ItemCode AND h.CustNo = th.CustNo AND d.IsFree IN (0)  group by h.SalesNo, h.CustNo) AS SumNetAmountOrder"
+            cmdText &= ",(select sum(qty) from Transac_Detail d inner join transac_header h on d.DocNo = h.DocNo AND d.TransacType = h.TransacType WHERE h.TransacType IN ('6') AND h.DocStatus='P' AND h.DocDate = th.DocDate AND h.SalesNo = th.salesNo AND d.ItemCode = td.ItemCode AND h.CustNo = th.CustNo AND d.IsFree IN (0) group by h.SalesNo, h.CustNo) AS SumQtyOrder"
+            cmdText &= ",(select SUM(d.NetAmount-d.AvgDiscPer-d.AvgDiscBaht) from Transac_Detail d inner join transac_header h on d.DocNo = h.DocNo AND d.TransacType = h.TransacType WHERE h.TransacType IN ('6') AND h.DocStatus='P' AND h.DocDate = th.DocDate AND h.SalesNo = th.salesNo AND d.ItemCode = td.ItemCode AND h.CustNo = th.CustNo AND d.IsFree IN (0)  group by h.SalesNo, h.CustNo) AS SumNetAmountOrder"
 
             cmdText &= " FROM Transac_Header th INNER JOIN Transac_Detail td ON th.DocNo = td.DocNo AND th.TransacType = td.TransacType "
             cmdText &= " INNER JOIN Customer c ON th.CustNo = c.CustNo INNER JOIN Item i ON td.ItemCode = i.ItemCode "
