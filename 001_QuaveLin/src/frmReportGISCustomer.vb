@@ -88,11 +88,12 @@ Public Class frmReportGISCustomer
             Dim a(8) As Double
             ' The range is cut into eight equal bands. With MinNetTotal 0 and MaxNetTotal 8000, pi
             ' is 1000 and a holds 0, 1000, ..., 8000; a has nine elements (0 to 8) because band i
-            ' needs both a(i) and a(i + 1).
+            ' needs both a(i) and a(i + 1). Each edge is rounded to the 4 decimals the totals are
+            ' stored with, so the band query and the edge test below read the same number.
             Dim pi As Double = (MaxNetTotal - MinNetTotal) / 8
             a(0) = MinNetTotal
             For j As Integer = 1 To 8
-                a(j) = a(j - 1) + pi
+                a(j) = Math.Round(a(0) + pi * j, 4)
             Next j
 
             Dim SourcePath As String = file

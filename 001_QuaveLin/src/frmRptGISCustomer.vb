@@ -203,12 +203,14 @@ Public Class frmRptGISCustomer
             Dim k As Integer
 
             ' Eight equal bands between MinVol and MaxVol. For example, with MinVol 0 and MaxVol
-            ' 8000, IntVol is 1000 and the bounds are 0, 1000, 2000 … 8000.
+            ' 8000, IntVol is 1000 and the bounds are 0, 1000, 2000 … 8000. Each bound is rounded
+            ' to the 4 decimals the totals are stored with, so the band query and the edge test
+            ' below read the same number.
             IntVol = (MaxVol - MinVol) / 8
 
             Vol(0) = MinVol
             For k = 1 To 8
-                Vol(k) = Vol(k - 1) + IntVol
+                Vol(k) = Math.Round(Vol(0) + IntVol * k, 4)
             Next
 
             Dim filePath As String = FileName

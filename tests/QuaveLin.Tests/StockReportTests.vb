@@ -111,10 +111,20 @@ Public Class StockReportTests
         Assert.Equal(3, Child(routes(0), "coordinates").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
     End Sub
 
-    <Fact>
-    Public Sub Customer_location_kml_puts_invoices_and_orders_in_eight_bands_up_to_the_largest()
-        Seed_Visits()
+    ''' <summary>Adds invoices of 900.30 (C01) and 2400.80 (C02): bands of 300.10, so 900.30 is an edge.</summary>
+    Private Shared Sub Seed_Edge()
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,VanNo,CustNo,BranchCode,DocDate,DocTime,NetTotal) VALUES" &
+                "('IV5','3','P','S01','V01','C01','B01','2026/12/01','11:00:00',900.30),('IV6','3','P','S01','V01','C02','B01','2026/12/01','12:00:00',2400.80)")
+    End Sub
+
+    ''' <summary>The names of the bands that list the customer entry (CustNo:NetTotal).</summary>
+    Private Shared Function BandsOf(ByVal b As Dictionary(Of String, String()), ByVal entry As String) As String()
+        Return b.Where(Function(x) x.Value.Contains(entry)).Select(Function(x) x.Key).ToArray()
+    End Function
+
+    Private Shared Function LocationBands() As Dictionary(Of String, String())
         Dim kml As String = Path.Combine(OutDir, "location.kml")
+        File.Delete(kml) ' the save dialog would ask before replacing it
         Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
             Dim frm As New frmReportGISCustomer
             frm.Show()
@@ -123,19 +133,29 @@ Public Class StockReportTests
             Click(frm.OK_Button)
             frm.Close()
         End Using
+        Return Bands(kml)
+    End Function
+
+    <Fact>
+    Public Sub Customer_location_kml_puts_invoices_and_orders_in_eight_bands_up_to_the_largest()
+        Seed_Visits()
         ' The largest document (order OR1, 300) cuts 0-300 into bands of 37.5, the last one ending at it.
-        Dim b = Bands(kml)
+        Dim b = LocationBands()
         Assert.Equal(8, b.Count)
         Assert.Equal({"C01:100.00", "C01:80.00"}, b("75.00 - 112.50"))
         Assert.Equal({"C02:250.00"}, b("225.00 - 262.50"))
         Assert.Equal({"C02:300.00"}, b("262.50 - 300.00"))
         Assert.Empty(b("0.00 - 37.50"))
+        ' A value on an edge is in the upper band only.
+        Seed_Edge()
+        b = LocationBands()
+        Assert.Equal({"900.30 - 1,200.40"}, BandsOf(b, "C01:900.30"))
+        Assert.Equal({"2,100.70 - 2,400.80"}, BandsOf(b, "C02:2,400.80"))
     End Sub
 
-    <Fact>
-    Public Sub Sales_volume_kml_reads_the_invoices_of_each_company_database_through_its_view()
-        Seed_Visits()
+    Private Shared Function VolumeBands() As Dictionary(Of String, String())
         Dim kml As String = Path.Combine(OutDir, "volume.kml")
+        File.Delete(kml) ' the save dialog would ask before replacing it
         Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
             Dim frm As New frmRptGISCustomer
             frm.Show()
@@ -145,12 +165,23 @@ Public Class StockReportTests
             Click(frm.btnOK)
             frm.Close()
         End Using
+        Return Bands(kml)
+    End Function
+
+    <Fact>
+    Public Sub Sales_volume_kml_reads_the_invoices_of_each_company_database_through_its_view()
+        Seed_Visits()
         ' The view of the invoices (largest 250) gives bands of 31.25, the last one ending at it.
-        Dim b = Bands(kml)
+        Dim b = VolumeBands()
         Assert.Equal(8, b.Count)
         Assert.Equal({"C01:80.00"}, b("62.50 - 93.75"))
         Assert.Equal({"C01:100.00"}, b("93.75 - 125.00"))
         Assert.Equal({"C02:250.00"}, b("218.75 - 250.00"))
+        ' A value on an edge is in the upper band only.
+        Seed_Edge()
+        b = VolumeBands()
+        Assert.Equal({"900.30 - 1,200.40"}, BandsOf(b, "C01:900.30"))
+        Assert.Equal({"2,100.70 - 2,400.80"}, BandsOf(b, "C02:2,400.80"))
     End Sub
 
     <Fact>
