@@ -188,9 +188,9 @@ Public Class CustomerTests
         Using boxes As New MessageBoxes
             Dim frm = NewCustomer("C005")
             frm.txtLimit.Text = "5000"
-            GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtLimit, {EventArgs.Empty})
+            Raise(frm.txtLimit, "OnLeave", EventArgs.Empty)
             frm.txtLimit.Text = "5x"
-            GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtLimit, {EventArgs.Empty})
+            Raise(frm.txtLimit, "OnLeave", EventArgs.Empty)
             Assert.Contains(boxes.Texts, Function(t) t.Contains("Invalid data."))
             Assert.Equal("5000.00", frm.txtLimit.Text)
         End Using

@@ -15,11 +15,6 @@ Public Class LookupTests
         Login_Account.UserID = "admin"
     End Sub
 
-    ''' <summary>Raises a control's event as a user's action does, without a modal loop.</summary>
-    Private Shared Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(onMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
-    End Sub
-
     Private Shared Function Grid(ByVal frm As Form, ByVal name As String) As DataGridView
         Return CType(frm.Controls.Find(name, True)(0), DataGridView)
     End Function
@@ -33,12 +28,12 @@ Public Class LookupTests
             Dim dgv = Grid(frm, "dgvLookUp")
             Assert.Equal(3, dgv.RowCount)
             ' Untick all, then tick C1 and C3 by clicking their rows.
-            Raise(frm.chkbAll, "OnClick", EventArgs.Empty)
+            Click(frm.chkbAll)
             Assert.False(frm.chkbAll.Checked)
             For Each r In {0, 2}
                 Raise(dgv, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(1, r, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
             Next
-            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Click(frm.btnSelect)
             Assert.Equal(DialogResult.OK, frm.DialogResult)
             Assert.Equal("C1,C3", frm.ClassCode)
             Assert.Equal("'C1','C3'", Lp_ClassCode)
@@ -65,7 +60,7 @@ Public Class LookupTests
             Assert.Equal(0, dgv.RowCount)
             frm.txtSearch.Text = "inv"
             Assert.Equal(1, dgv.RowCount)
-            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Click(frm.btnSelect)
             Assert.Equal(DialogResult.OK, frm.DialogResult)
             Assert.Equal("INV9", frm.DocNo)
             Assert.True(frm.CN_Invoice)
@@ -86,7 +81,7 @@ Public Class LookupTests
             Dim dgv = Grid(frm, "dgData")
             Assert.Equal(2, dgv.RowCount)
             Raise(dgv, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
-            Raise(frm.btnSelect, "OnClick", EventArgs.Empty)
+            Click(frm.btnSelect)
             Assert.Equal(DialogResult.OK, frm.DialogResult)
             Assert.Equal("'2001'", frm.Selected_Data)
             Assert.Equal("Mueang", frm.Selected_Data_Display)

@@ -7,15 +7,50 @@ Imports System.Reflection
 ''' reports write.
 ''' </summary>
 Public Module Ui
+    ''' <summary>Raises a control's event through its On... method, as the user's key or press does.</summary>
+    Public Sub Raise(ByVal ctl As Control, ByVal onEvent As String, ByVal args As EventArgs)
+        ctl.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {args})
+    End Sub
+
     ''' <summary>Raises a control's Click as a press does.</summary>
     Public Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        Raise(c, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>Raises a tool strip item's Click as a press does.</summary>
     Public Sub Click(ByVal item As ToolStripItem)
         GetType(ToolStripItem).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(item, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>
+    ''' Presses Add Item. The step dialog (and the customer selection after it) open modally: a
+    ''' timer fills the step in as a user would, adds it and saves, and closes what follows. True
+    ''' when the step dialog was filled.
+    ''' </summary>
+    Public Function AddItemThroughStep(ByVal frm As frmSetupProm, ByVal fill As Action(Of frmPromStep)) As Boolean
+        Dim stepSeen As Boolean = False, stepDone As Boolean = False
+        Using drive As New Timer With {.Interval = 100}
+            AddHandler drive.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If TypeOf f Is frmPromStep AndAlso f.Visible AndAlso Not stepSeen Then
+                                               ' Filled on the tick after it shows, once its Load has run.
+                                               stepSeen = True
+                                           ElseIf TypeOf f Is frmPromStep AndAlso f.Visible AndAlso Not stepDone Then
+                                               stepDone = True
+                                               Dim s = CType(f, frmPromStep)
+                                               fill(s)
+                                               Click(s.btnAddToStep)
+                                               Click(s.btnSave)
+                                           ElseIf f.Modal AndAlso Not TypeOf f Is frmPromStep AndAlso f.GetType().Name <> "MessageBoxForm" Then
+                                               f.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            drive.Start()
+            Click(frm.btnAddItem)
+        End Using
+        Return stepDone
+    End Function
 
     ''' <summary>User ID and password typed into the login window, and its Login button pressed.</summary>
     Public Function Login(ByVal userID As String, ByVal password As String) As frmLogin
