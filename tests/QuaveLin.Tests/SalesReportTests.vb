@@ -260,23 +260,33 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
-    Public Sub Summary_by_branch_workbook_holds_each_salesmans_bills_and_sales()
-        Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
-        Dim boxes = Run(frm, Sub()
-                                 frm.cboBranch.SelectedIndex = 1
-                                 frm.dtFromDate.Value = Day(1)
-                                 frm.dtToDate.Value = Day(2)
-                             End Sub)
-        Assert.Contains(boxes, Function(t) t.Contains("Generate report success."))
-        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
-            ' Bills in G (less returns), sales in I (net of the credit note).
-            Dim ws = wb.Worksheet("Branch B01")
-            Assert.Equal("S01", ws.Cell(8, 2).GetString())
-            Assert.Equal(2, ws.Cell(8, 7).GetValue(Of Integer)())
-            Assert.Equal(150.0, ws.Cell(8, 9).GetValue(Of Double)())
-            Assert.Equal("S02", ws.Cell(9, 2).GetString())
-            Assert.Equal(50.0, ws.Cell(9, 9).GetValue(Of Double)())
-        End Using
+    Public Sub Summary_by_branch_workbook_holds_each_salesmans_bills_sales_and_complete_customers()
+        ' C01 has a name, address, 10-digit phone and picture; C02 lacks the address. Both are on both salesmen's trips.
+        _Db.Run("UPDATE Customer SET Addr1='1 Road',Phone='0812345678',IsImage=1 WHERE CustNo='C01'")
+        _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
+        _Db.Run("INSERT INTO TripSchedule(SalesNo,GroupCode) VALUES('S01','G1'),('S02','G1')")
+        Try
+            Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
+            Dim boxes = Run(frm, Sub()
+                                     frm.cboBranch.SelectedIndex = 1
+                                     frm.dtFromDate.Value = Day(1)
+                                     frm.dtToDate.Value = Day(2)
+                                 End Sub)
+            Assert.Contains(boxes, Function(t) t.Contains("Generate report success."))
+            Assert.DoesNotContain(boxes, Function(t) t.Contains("ambiguous"))
+            Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
+                ' Bills in G (less returns), sales in I (net of the credit note), column J one complete customer for each salesman.
+                Dim ws = wb.Worksheet("Branch B01")
+                Assert.Equal("S01", ws.Cell(8, 2).GetString())
+                Assert.Equal(2, ws.Cell(8, 7).GetValue(Of Integer)())
+                Assert.Equal(150.0, ws.Cell(8, 9).GetValue(Of Double)())
+                Assert.Equal("S02", ws.Cell(9, 2).GetString())
+                Assert.Equal(50.0, ws.Cell(9, 9).GetValue(Of Double)())
+                Assert.Equal({1, 1}, {ws.Cell(8, 10).GetValue(Of Integer)(), ws.Cell(9, 10).GetValue(Of Integer)()})
+            End Using
+        Finally
+            _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
+        End Try
     End Sub
 
     <Fact>
@@ -348,30 +358,6 @@ Public Class SalesReportTests
         Assert.All(shown, Sub(r) Assert.Equal({"'" & Y & "/12/01'", "'1'", "'CA1'"}, r.Skip(1).Take(3)))
         ' 737 is the document of temporary bills only.
         Assert.Equal("'O'", shown(6)(4))
-    End Sub
-
-    <Fact>
-    Public Sub Summary_by_branch_workbook_counts_each_salesmans_complete_customers()
-        ' C01 has a name, address, 10-digit phone and picture; C02 lacks the address. Both are on both salesmen's trips.
-        _Db.Run("UPDATE Customer SET Addr1='1 Road',Phone='0812345678',IsImage=1 WHERE CustNo='C01'")
-        _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
-        _Db.Run("INSERT INTO TripSchedule(SalesNo,GroupCode) VALUES('S01','G1'),('S02','G1')")
-        Try
-            Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
-            Dim boxes = Run(frm, Sub()
-                                     frm.cboBranch.SelectedIndex = 1
-                                     frm.dtFromDate.Value = Day(1)
-                                     frm.dtToDate.Value = Day(2)
-                                 End Sub)
-            Assert.DoesNotContain(boxes, Function(t) t.Contains("ambiguous"))
-            Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
-                ' Column J: one complete customer for each salesman.
-                Dim ws = wb.Worksheet("Branch B01")
-                Assert.Equal({1, 1}, {ws.Cell(8, 10).GetValue(Of Integer)(), ws.Cell(9, 10).GetValue(Of Integer)()})
-            End Using
-        Finally
-            _Db.Run("DELETE FROM TripSchedule WHERE SalesNo IN ('S01','S02')")
-        End Try
     End Sub
 
     <Fact>
