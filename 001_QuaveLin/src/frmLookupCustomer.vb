@@ -204,23 +204,6 @@ Public Class frmLookupCustomer
         End If
     End Sub
 
-    Private Function EscapeLikeValue(ByVal value As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In value
-            ' LIKE treats * and % as wildcards, and brackets escape them, so they are wrapped in
-            ' brackets. Quotes are doubled because the value sits inside a quoted literal.
-            ' Example: "50%" becomes "50[%]" and "O'Neil" becomes "O''Neil".
-            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
-                sb.Append("[").Append(c).Append("]")
-            ElseIf c = "'"c Then
-                sb.Append("''")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
-    End Function
-
     Private Sub Filter_Product_Text()
         Try
 

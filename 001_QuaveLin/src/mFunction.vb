@@ -17,6 +17,22 @@ Module mFunction
         tmp_str = Replace(Expresstion, Chr(34), Chr(34) & Chr(34))
         CDQ = Chr(34) & tmp_str & Chr(34)
     End Function
+    Public Function EscapeLikeValue(ByVal value As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In value
+            ' LIKE treats * and % as wildcards, and brackets escape them, so they are wrapped in
+            ' brackets. Quotes are doubled because the value sits inside a quoted literal.
+            ' Example: "50%" becomes "50[%]" and "O'Neil" becomes "O''Neil".
+            If c = "*"c OrElse c = "%"c OrElse c = "["c OrElse c = "]"c Then
+                sb.Append("[").Append(c).Append("]")
+            ElseIf c = "'"c Then
+                sb.Append("''")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
     Friend Function Calculate_Vat(ByVal VATTYPE As String, ByVal VatRate As Double, ByVal VatStatus As String, ByVal Amount As Double) As Double
         Try
             ' A VATTYPE other than IV or EV leaves the function at its default of 0. A Nothing
