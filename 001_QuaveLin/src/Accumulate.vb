@@ -583,7 +583,7 @@ Public Class Accumulate
                                          ByVal xAlway As Short, ByVal xStartDate As String, _
                                          ByVal xEndDate As String) As Boolean
         Try
-            str = " SELECT DISTINCT D.ItemCode FROM Transac_Detail D INNER JOIN Transac_Header H"
+            str = " SELECT DISTINCT D.ItemCode FROM Transac_Detail D INNER JOIN Transac_Header H ON D.DocNo = H.DocNo AND D.TransacType = H.TransacType"
             If xAlway = 0 Then
                 str &= " WHERE DocDate BETWEEN " & CSQ(xStartDate) & " AND " & CSQ(xEndDate)
             End If
