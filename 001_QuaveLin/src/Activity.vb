@@ -76,6 +76,7 @@ Public Class Activity
     End Function
 
     Public Function DeleteActivity(ByVal iActCode As String) As Int16
+        recordAffect = 0
         Try
             Sql_i = "DELETE FROM Activity" & _
                         " WHERE ActCode = " & CSQ(iActCode)
