@@ -23,7 +23,7 @@ Public Class ActivityBO
 	''' iActCode must be in the table, since Find returns Nothing otherwise.
 	''' </summary>
 	Public Sub DeleteActivityData(ByRef dsRef As System.Data.DataSet, ByVal iActCode As String)
-		Dim DeleteCheck As Boolean = ActObj.DeleteActivity(iActCode)
+		Dim DeleteCheck As Boolean = ActObj.DeleteActivity(iActCode) > 0
 		If Not DeleteCheck Then Exit Sub
 		dsRef.Tables("Activity").Rows.Find(iActCode).Delete()
 	End Sub
@@ -40,6 +40,7 @@ Public Class ActivityBO
 		Dim bRet As Boolean = True
 
 		dtActivity = ActObj.GetActivity(iActCode)
+		If dtActivity Is Nothing Then Return False
 		RowCount = dtActivity.Rows.Count
 
 		If RowCount > 0 Then
@@ -82,9 +83,9 @@ Public Class ActivityBO
 	''' doubled, so "O'B" gives "ActCode Like 'O''B*'".
 	''' </summary>
 	Public Sub FilterData(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
-		dsRef.Tables("Activity").DefaultView.RowFilter = "ActCode Like '" & Replace(Keyword, "'", "''") & "*'"
+		dsRef.Tables("Activity").DefaultView.RowFilter = "ActCode Like '" & EscapeLikeValue(Keyword) & "*'"
 		If dsRef.Tables("Activity").DefaultView.Count = 0 Then
-			dsRef.Tables("Activity").DefaultView.RowFilter = "ActDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+			dsRef.Tables("Activity").DefaultView.RowFilter = "ActDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
 		End If
 	End Sub
 End Class
