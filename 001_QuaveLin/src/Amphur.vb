@@ -311,6 +311,7 @@ Public Class Amphur
 
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from amphur!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -328,6 +329,7 @@ Public Class Amphur
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", Sql_i, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from amphur!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
