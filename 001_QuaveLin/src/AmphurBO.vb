@@ -21,9 +21,11 @@ Public Class AmphurBO
     End Function
 
     Public Sub DeleteAmphurData(ByRef dsRef As System.Data.DataSet, ByVal iAmphurCode As String)
-        Dim DeleteCheck As Boolean = AmphurObj.DeleteAmphur(iAmphurCode)
+        Dim DeleteCheck As Boolean = AmphurObj.DeleteAmphur(iAmphurCode) > 0
         If Not DeleteCheck Then Exit Sub
-        dsRef.Tables("Amphur").Rows.Find(iAmphurCode).Delete()
+        For Each row As DataRow In dsRef.Tables("Amphur").Select("AmphurCode = '" & Replace(iAmphurCode, "'", "''") & "'")
+            row.Delete()
+        Next
     End Sub
 
     ''' <summary>
@@ -31,7 +33,7 @@ Public Class AmphurBO
     ''' match a row in the table.
     ''' </summary>
     Public Sub DeleteAmphurData(ByRef dsRef As System.Data.DataSet, ByVal iAmphurCode As String, ByVal iProvCode As String)
-        Dim DeleteCheck As Boolean = AmphurObj.DeleteAmphur(iAmphurCode, iProvCode)
+        Dim DeleteCheck As Boolean = AmphurObj.DeleteAmphur(iAmphurCode, iProvCode) > 0
         If Not DeleteCheck Then Exit Sub
         dsRef.Tables("Amphur").Rows.Find(New String() {iAmphurCode, iProvCode}).Delete()
     End Sub
@@ -81,25 +83,21 @@ Public Class AmphurBO
     End Function
 
     Public Sub AmphurEntry(ByRef dsRef As System.Data.DataSet, ByVal NewRecord As Boolean, ByRef RefCode As String, ByRef RefCode2 As String)
-        Try
-            ' AmphurCode_Old holds RefCode2, the province code from before the dialog, so the
-            ' edited row can still be found after the province changes.
-            Dim AmphurCode_Old As String = RefCode2
-            Dim recAmphurEntry As frmEntryAmphur = New frmEntryAmphur
-            recAmphurEntry.NewRow = NewRecord
-            recAmphurEntry.AmphurCode = RefCode
-            recAmphurEntry.ProvinceCode = RefCode2
+        ' AmphurCode_Old holds RefCode2, the province code from before the dialog, so the
+        ' edited row can still be found after the province changes.
+        Dim AmphurCode_Old As String = RefCode2
+        Dim recAmphurEntry As frmEntryAmphur = New frmEntryAmphur
+        recAmphurEntry.NewRow = NewRecord
+        recAmphurEntry.AmphurCode = RefCode
+        recAmphurEntry.ProvinceCode = RefCode2
 
-            If recAmphurEntry.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                RefCode = recAmphurEntry.AmphurCode
-                RefCode2 = recAmphurEntry.ProvinceCode
-                UpdateDataset(dsRef, RefCode, RefCode2, AmphurCode_Old, NewRecord)
-            End If
-            recAmphurEntry.Dispose()
-            recAmphurEntry.Close()
-        Catch ex As Exception
-
-        End Try
+        If recAmphurEntry.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            RefCode = recAmphurEntry.AmphurCode
+            RefCode2 = recAmphurEntry.ProvinceCode
+            UpdateDataset(dsRef, RefCode, RefCode2, AmphurCode_Old, NewRecord)
+        End If
+        recAmphurEntry.Dispose()
+        recAmphurEntry.Close()
     End Sub
 
     ''' <summary>
@@ -107,9 +105,9 @@ Public Class AmphurBO
     ''' matches. Single quotes are doubled for the filter literal.
     ''' </summary>
     Public Sub FilterData(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
-        dsRef.Tables("Amphur").DefaultView.RowFilter = "AmphurCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Amphur").DefaultView.RowFilter = "AmphurCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Amphur").DefaultView.Count = 0 Then
-            dsRef.Tables("Amphur").DefaultView.RowFilter = "AmphurDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Amphur").DefaultView.RowFilter = "AmphurDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
