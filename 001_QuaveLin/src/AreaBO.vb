@@ -40,9 +40,9 @@ Public Class AreaBO
     ''' An empty keyword gives "AreaCode Like '*'", which matches every non-null code.
     ''' </summary>
     Public Sub FilterData(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
-        dsRef.Tables("Area").DefaultView.RowFilter = "AreaCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Area").DefaultView.RowFilter = "AreaCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Area").DefaultView.Count = 0 Then
-            dsRef.Tables("Area").DefaultView.RowFilter = "AreaDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Area").DefaultView.RowFilter = "AreaDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
