@@ -23,7 +23,7 @@ Public Class BankBO
     ''' in the table.
     ''' </summary>
     Public Sub DeleteBankData(ByRef dsRef As System.Data.DataSet, ByVal iBankCode As String)
-        Dim DeleteCheck As Boolean = BankObj.DeleteBank(iBankCode)
+        Dim DeleteCheck As Boolean = BankObj.DeleteBank(iBankCode) > 0
         If Not DeleteCheck Then Exit Sub
         dsRef.Tables("Bank").Rows.Find(iBankCode).Delete()
     End Sub
@@ -86,9 +86,9 @@ Public Class BankBO
     ''' code matches.
     ''' </summary>
     Public Sub FilterData(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
-        dsRef.Tables("Bank").DefaultView.RowFilter = "BankCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Bank").DefaultView.RowFilter = "BankCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Bank").DefaultView.Count = 0 Then
-            dsRef.Tables("Bank").DefaultView.RowFilter = "BankName Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Bank").DefaultView.RowFilter = "BankName Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
