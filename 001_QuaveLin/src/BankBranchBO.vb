@@ -14,7 +14,7 @@ Public Class BankBranchBO
         Return ds
     End Function
     Public Sub DeleteBankBranchData(ByRef dsRef As DataSet, ByVal iBranchCode As String, ByVal iBankCode As String)
-        If BankObj.DeleteBranch(iBankCode, iBranchCode) <> 0 Then
+        If BankObj.DeleteBranch(iBankCode, iBranchCode) > 0 Then
             Dim pk(1) As String
             pk(0) = iBankCode
             pk(1) = iBranchCode
@@ -85,9 +85,9 @@ Public Class BankBranchBO
         ' Filtering must be done directly into the 
         ' Dataset.  BindingSoruce Filter gives error.
         ''''''''''''''''''''''''''''''''''''''''''''
-        dsRef.Tables("BankBranch").DefaultView.RowFilter = "BranchCode Like '" & Keyword & "*'"
+        dsRef.Tables("BankBranch").DefaultView.RowFilter = "BranchCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("BankBranch").DefaultView.Count = 0 Then
-            dsRef.Tables("BankBranch").DefaultView.RowFilter = "BranchName Like '*" & Keyword & "*'"
+            dsRef.Tables("BankBranch").DefaultView.RowFilter = "BranchName Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 End Class
