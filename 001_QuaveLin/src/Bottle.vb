@@ -137,7 +137,7 @@ Public Class Bottle
             ' Assigning last_modified to itself keeps its value, so closing a period does not move
             ' these documents into a by-change listing if that column updates on its own.
             ' Cancelled ('C') documents keep their flag.
-            strSQL = "UPDATE BottleHeader SET EndPeriod = " & Flag & ", last_modified = last_modified WHERE Left([DocDate],7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
+            strSQL = "UPDATE BottleHeader SET EndPeriod = " & Flag & ", last_modified = last_modified WHERE Left(DocDate,7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
             recordAffect = Me.Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not update EndPeriod Flag (BottleHeader)!" & vbNewLine & ex.Message, _
@@ -162,6 +162,9 @@ Public Class Bottle
                 End If
                 If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                     icmdtext &= " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                Else
+                    ' No employee link for this user, so no branch is allowed.
+                    icmdtext &= " 1 = 0"
                 End If
             End If
         Catch ex As Exception
@@ -184,6 +187,9 @@ Public Class Bottle
                     ' Allows the user's own SalesNo and that of employees whose ManagerNo is the
                     ' user, one level down only.
                     icmdtext &= " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                Else
+                    ' No employee link for this user, so no SalesNo is allowed.
+                    icmdtext &= " 1 = 0"
                 End If
             End If
         Catch ex As Exception
