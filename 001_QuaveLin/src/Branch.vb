@@ -91,6 +91,7 @@ Public Class Branch
                 Save_Log(CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to branch!" & vbNewLine _
             & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -130,6 +131,7 @@ Public Class Branch
                 Save_Log(CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to branch!" & vbNewLine _
             & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -376,7 +378,7 @@ Public Class Branch
                     sqlText &= " SELECT BranchCode, (BranchCode+'  '+BranchName) AS BranchName"
             End Select
             sqlText &= " FROM Branch WHERE CompanyID = " & CSQ(iCompanyID)
-            Filter_Security_Branch(sqlText, True, "")
+            Filter_Security_Branch(sqlText, False, "")
             sqlText &= " ORDER BY BranchCode"
             Fill_DataSet(dsData, "Branch")
         Catch ex As Exception
@@ -460,10 +462,11 @@ Public Class Branch
                 Case Else   'SQL Server Driver
                     sqlText &= " SELECT BranchCode, (BranchCode+'  '+BranchName) AS BranchName"
             End Select
-            sqlText &= " FROM Branch WHERE CompanyID = " & CSQ(iCompanyID) & " and BranchCode NOT IN ( select DISTINCT(BranchCode) from van where IsWarehouse = 1) "
+            sqlText &= " FROM Branch WHERE CompanyID = " & CSQ(iCompanyID) & " and (BranchCode NOT IN ( select DISTINCT(BranchCode) from van where IsWarehouse = 1) "
             If ExceptBranch <> "" Then
                 sqlText &= " or BranchCode = " & CSQ(ExceptBranch)
             End If
+            sqlText &= ")"
             Filter_Security_Branch(sqlText, False, "")
             sqlText &= " ORDER BY BranchCode"
             Fill_DataSet(dsData, "Branch")
@@ -550,9 +553,9 @@ Public Class Branch
         Try
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    sqlText &= " SELECT BranchCode, CONCAT(BranchCode,'  ',BranchName) AS BranchName"
+                    sqlText = " SELECT BranchCode, CONCAT(BranchCode,'  ',BranchName) AS BranchName"
                 Case Else   'SQL Server Driver
-                    sqlText &= " SELECT BranchCode, (BranchCode+'  '+BranchName) AS BranchName"
+                    sqlText = " SELECT BranchCode, (BranchCode+'  '+BranchName) AS BranchName"
             End Select
             sqlText &= " FROM Branch"
             sqlText &= " ORDER BY BranchCode"
