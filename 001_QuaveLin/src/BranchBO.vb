@@ -22,7 +22,7 @@ Public Class BranchBO
     ''' present in the table.
     ''' </summary>
     Public Sub DeleteBranchData(ByRef dsRef As System.Data.DataSet, ByVal iBranchCode As String)
-        Dim DeleteCheck As Boolean = BranchObj.DeleteBranch(iBranchCode)
+        Dim DeleteCheck As Boolean = BranchObj.DeleteBranch(iBranchCode) > 0
         If Not DeleteCheck Then Exit Sub
         dsRef.Tables("Branch").Rows.Find(iBranchCode).Delete()
     End Sub
@@ -83,9 +83,9 @@ Public Class BranchBO
 	''' doubled.
 	''' </summary>
 	Public Sub FilterData(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
-		dsRef.Tables("Branch").DefaultView.RowFilter = "BranchCode Like '" & Replace(Keyword, "'", "''") & "*'"
+		dsRef.Tables("Branch").DefaultView.RowFilter = "BranchCode Like '" & EscapeLikeValue(Keyword) & "*'"
 		If dsRef.Tables("Branch").DefaultView.Count = 0 Then
-			dsRef.Tables("Branch").DefaultView.RowFilter = "BranchName Like '*" & Replace(Keyword, "'", "''") & "*'"
+			dsRef.Tables("Branch").DefaultView.RowFilter = "BranchName Like '*" & EscapeLikeValue(Keyword) & "*'"
 		End If
 	End Sub
 
