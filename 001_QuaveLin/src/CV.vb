@@ -174,9 +174,8 @@ Public Class CV
             If IsDBNull(value) OrElse (value = Nothing) Then
                 Return ""
             Else
-                ' The "00" format only pads, so a four-digit year stays four digits and the result
-                ' matches StringDateEN with the same Split.
-                result = value.Year.ToString("00") & Split & value.Month.ToString("00") & Split & value.Day.ToString("00")
+                ' The year is reduced to its last two digits before the "00" format pads it.
+                result = (value.Year Mod 100).ToString("00") & Split & value.Month.ToString("00") & Split & value.Day.ToString("00")
             End If
         Catch ex As Exception
             Return ""
@@ -536,8 +535,9 @@ Public Class CV
                     Select Case A
                         Case "."
                             ' The decimal point closes the baht part; the jump leaves k on the
-                            ' point, so the satang loop starts at the next character.
-                            StringMoney_ = StringMoney_ & "บาท"
+                            ' point, so the satang loop starts at the next character. Below one
+                            ' baht only the satang are read.
+                            If StringMoney_ <> "" OrElse Val(C) = 0 Then StringMoney_ = StringMoney_ & "บาท"
                             GoTo a1
                         Case 9
                             StringMoney_ = StringMoney_ & "เก้า"
@@ -560,12 +560,15 @@ Public Class CV
                                 StringMoney_ = StringMoney_ & "สอง"
                             End If
                         ' A 1 reads หนึ่ง at hundreds and above, is silent in the tens so only สิบ
-                        ' is written, and reads เอ็ด in the ones, so 11.00 gives สิบเอ็ดบาทถ้วน.
+                        ' is written, and reads เอ็ด in the ones after other digits, so 11.00 gives
+                        ' สิบเอ็ดบาทถ้วน and 1.00 หนึ่งบาทถ้วน.
                         Case 1
                             If t1 >= 100 Then
                                 StringMoney_ = StringMoney_ & "หนึ่ง"
                             ElseIf t1 >= 10 Then
                                 StringMoney_ = StringMoney_ & ""
+                            ElseIf k = 1 Then
+                                StringMoney_ = StringMoney_ & "หนึ่ง"
                             Else
                                 StringMoney_ = StringMoney_ & "เอ็ด"
                             End If
@@ -597,6 +600,7 @@ a1:
                     A = Mid$(Trim$(Sel1), i, 1)
                     Dim t1 As Double
                     t1 = Val(C)
+                    If A = "0" Then Kum = True
                     If A <> "0" Then
                         Select Case A
                             Case 9
@@ -698,6 +702,8 @@ a1:
                                 StringQty = StringQty & "หนึ่ง"
                             ElseIf t1 >= 10 Then
                                 StringQty = StringQty & ""
+                            ElseIf x = 1 Then
+                                StringQty = StringQty & "หนึ่ง"
                             Else
                                 StringQty = StringQty & "เอ็ด"
                             End If
@@ -743,12 +749,12 @@ a1:
                 ' Satang are the last two characters and baht everything before the point: 1234.5
                 ' formats as "1234.50", giving "50" and "1234". Format rounds to two decimals
                 ' first.
-                strAmount = Strings.Format(pAmount, "####.00")
+                strAmount = Strings.Format(pAmount, "###0.00")
                 strSatang = Strings.Mid(strAmount, Len(strAmount) - 1, 2)
                 strAmount = Strings.Mid(strAmount, 1, Len(strAmount) - 3)
 
                 r = NumberToText(CDbl(strAmount))
-                ' An empty baht text is returned as is, without any suffix.
+                ' An empty baht text takes only the satang words, if any.
                 If r <> "" Then
                     If CDbl(strSatang) <> 0 Then
                         s = NumberToText(CDbl(strSatang))
@@ -760,6 +766,8 @@ a1:
                     Else
                         r = r & "บาท" & s & "สตางค์"
                     End If
+                ElseIf CDbl(strSatang) <> 0 Then
+                    r = NumberToText(CDbl(strSatang)) & "สตางค์"
                 End If
                 Return r
             Catch Ex As Exception
@@ -897,7 +905,10 @@ a1:
                 Dim myStream As New System.IO.MemoryStream(iFileByte, True)
                 myStream.Write(iFileByte, 0, iFileByte.Length)
 
-                Dim iFile As New Bitmap(myStream)
+                Dim iFile As Bitmap
+                Using src As New Bitmap(myStream)
+                    iFile = New Bitmap(src)
+                End Using
                 myStream.Close()
 
                 Return iFile
