@@ -153,9 +153,9 @@ Public Class CallReport
     'GET Transac_Header
     Public Function GetCountVisitTransaction(ByVal iSalesNo As String, ByVal iDate As String) As DataSet
         Try
-            pQuery = " SELECT COUNT(ItemCode) AS ItemCode ,"
+            pQuery = " SELECT ISNULL(SUM(TD.ItemCode), 0) AS ItemCode ,"
             pQuery &= "  SUM(TH.NetTotal) As NetTotal "
-            pQuery &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD "
+            pQuery &= " FROM Transac_Header TH INNER JOIN (SELECT DocNo, IsFree, COUNT(ItemCode) AS ItemCode FROM Transac_Detail GROUP BY DocNo, IsFree) TD "
             pQuery &= " ON TH.DocNo = TD.DocNo "
             pQuery &= " WHERE TH.SalesNo IN (" & CSQ(iSalesNo) & ")"
             pQuery &= "  AND  TH.VisitDate = " & CSQ(iDate)
