@@ -137,17 +137,18 @@ Public Class CaseInsurance
     ''' insurance header matched.
     ''' </summary>
     Public Function UpdateCaseTransac_EndPeriodFlag(ByVal iPeriod As String, ByVal Flag As Short) As Short
+        recordAffect = 0
         Try
             ' Setting last_modified to itself keeps the closing from moving the last-change date,
             ' so closed documents do not show up in last-change lists.
-            cmdText = "UPDATE CaseInsuranceHeader SET EndPeriod = " & CStr(Flag) & ", last_modified = last_modified WHERE Left([DocDate],7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
+            cmdText = "UPDATE CaseInsuranceHeader SET EndPeriod = " & CStr(Flag) & ", last_modified = last_modified WHERE Left(DocDate,7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
             recordAffect = Me.Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not update EndPeriod Flag (CaseInsuranceHeader)!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        If (recordAffect <> 0) Then
-            cmdText = "UPDATE CaseRefundHeader SET EndPeriod = " & CStr(Flag) & ", last_modified = last_modified WHERE Left([DocDate],7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
+        If (recordAffect > 0) Then
+            cmdText = "UPDATE CaseRefundHeader SET EndPeriod = " & CStr(Flag) & ", last_modified = last_modified WHERE Left(DocDate,7)=" & CSQ(iPeriod) & " AND DocStatus <> 'C'"
             Try
                 recordAffect = Me.Execute_NonQuery(False)
             Catch ex As Exception
@@ -178,6 +179,8 @@ Public Class CaseInsurance
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         ' Limits rows to branches linked to the login's EmpCode in EmpOfBranch.
                         icmdtext += " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
@@ -207,6 +210,8 @@ Public Class CaseInsurance
                         ' Allows the employee's own documents and those of staff whose ManagerNo
                         ' is this employee, one level down only.
                         icmdtext += " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
