@@ -467,7 +467,7 @@ Public Class Category
             End If
             Me.sqlStr &= " ORDER By CategoryCode"
             Me.Fill_DataSet(dsData, "Category")
-            Return False
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Category", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -495,7 +495,7 @@ Public Class Category
             Me.sqlStr &= ")"
             Me.sqlStr &= " ORDER By CategoryName"
             Me.Fill_DataSet(dsData, "Category")
-            Return False
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Category", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
