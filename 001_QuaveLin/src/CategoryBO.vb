@@ -33,7 +33,7 @@ Public Class CategoryBO
             ' The list row is removed only after the database delete reports success, so the list
             ' never drops a row that still exists. The code must be present in dsRef, or Find
             ' returns Nothing and the Delete call throws.
-            If CategoryObj.DeleteCategory(iCategoryCode) Then
+            If CategoryObj.DeleteCategory(iCategoryCode) > 0 Then
                 dsRef.Tables("Category").Rows.Find(iCategoryCode).Delete()
             End If
         End If
@@ -102,7 +102,7 @@ Public Class CategoryBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Single quotes are doubled so the keyword stays inside the quoted filter literal. For
         ' example, O'Neil becomes 'O''Neil*'.
-        Dim strKeyword As String = Replace(Keyword, "'", "''")
+        Dim strKeyword As String = EscapeLikeValue(Keyword)
         ' Tries a prefix match on the code first. The name is searched anywhere only when no code
         ' matches. An empty keyword gives Like '*', which shows every row.
         dsRef.Tables("Category").DefaultView.RowFilter = "CategoryCode Like '" + strKeyword + "*'"
