@@ -181,7 +181,7 @@ Partial Public Class Transac
         Try
             ' Groups by the first seven characters of DocDate, so each distinct prefix appears
             ' once. With text dates in year-month-day form, that gives one row per month.
-            sql = "SELECT Left([Transac_Header].[DocDate],7) AS DocYear"
+            sql = "SELECT Left(Transac_Header.DocDate,7) AS DocYear"
             sql += " FROM Transac_Header"
             ' Only documents with EndPeriod 0 count, and statuses C and N are left out. A month
             ' appears only while at least one such document remains in it.
@@ -281,13 +281,16 @@ Partial Public Class Transac
         End Try
     End Function
 
-    Public Function GetRequisitionQty(ByVal iSalesNo As String, ByVal iLastLoadDate As String) As Integer
+    Public Function GetRequisitionQty(ByVal iSalesNo As String, ByVal iLastLoadDate As String, ByVal iItemCode As String) As Integer
         Try
-            sql = "SELECT d.Qty FROM Transac_Header h INNER JOIN Transac_Detail d ON (h.DocNo = d.DocNo AND h.TransacType = d.TransacType)"
+            sql = "SELECT Sum(d.Qty) FROM Transac_Header h INNER JOIN Transac_Detail d ON (h.DocNo = d.DocNo AND h.TransacType = d.TransacType)"
             ' Only requisitions (TransacType 1) whose stock was updated and whose Date1 equals the
-            ' given last load date are read.
+            ' given last load date are read, and only the given item's lines.
             sql += " WHERE h.TransacType = '1' AND h.SalesNo = " & CSQ(iSalesNo) & " AND h.Date1 = " & CSQ(iLastLoadDate) & " AND h.UpdateStk = 1"
+            sql += " AND d.ItemCode = ?"
+            Set_Parameters(iItemCode)
             GetRequisitionQty = Execute_Scalar_Integer(False)
+            Set_Parameters()
         Catch ex As Exception
             ' After an error the function returns 0, the Integer default.
             MessageBox.Show("Could not read sales transaction data!" & ControlChars.NewLine & ex.Message, "GetRequisitionQty", MessageBoxButtons.OK, MessageBoxIcon.Error)

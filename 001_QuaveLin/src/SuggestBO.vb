@@ -164,7 +164,7 @@ Public Class SuggestBO
             If Not drAverageSales Is Nothing Then
                 AverageSales = drAverageSales("AvgOrderQty")
                 OnhandFax = AverageSales * SaftyFactor / 100
-                RequisitionQty = TransacObj.GetRequisitionQty(iSalesNo, iLastRequisitionDate)
+                RequisitionQty = TransacObj.GetRequisitionQty(iSalesNo, iLastRequisitionDate, drAverageSales2("ItemCode"))
                 TotalOnhand = OnhandQty + RequisitionQty
             End If
             ' Diff is stock still expected after the earlier period's average demand: on-hand plus
