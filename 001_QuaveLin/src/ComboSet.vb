@@ -119,7 +119,7 @@ Public Class ComboSet
                 result = False
             End If
         Catch ex As Exception
-            result = True
+            result = False
             MessageBox.Show(ex.Message, "Delete_ComboSetHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
@@ -158,6 +158,7 @@ Public Class ComboSet
                     End If
                     Odbc_Dr.Close()
             End Select
+            result = True
         Catch ex As Exception
             result = False
             MessageBox.Show(ex.Message, "Get_ComboSetHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -292,7 +293,7 @@ Public Class ComboSet
                 result = False
             End If
         Catch ex As Exception
-            result = True
+            result = False
             MessageBox.Show(ex.Message, "Delete_ComboSetDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
@@ -372,6 +373,7 @@ Public Class ComboSet
                     End If
                     Odbc_Dr.Close()
             End Select
+            result = True
         Catch ex As Exception
             result = False
             MessageBox.Show(ex.Message, "Get_ComboSetStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -461,7 +463,7 @@ Public Class ComboSet
                 result = False
             End If
         Catch ex As Exception
-            result = True
+            result = False
             MessageBox.Show(ex.Message, "Delete_ComboSetGroup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
@@ -565,7 +567,7 @@ Public Class ComboSet
                 result = False
             End If
         Catch ex As Exception
-            result = True
+            result = False
             MessageBox.Show(ex.Message, "Delete_Customer_ComboSet", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
@@ -625,7 +627,6 @@ Public Class ComboSet
             Else
                 result = False
             End If
-            result = True
         Catch ex As Exception
             result = False
             MessageBox.Show(ex.Message, "Update_ComboSetHeader_Ordering", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1583,7 +1584,7 @@ Public Class ComboSet
                    " INNER JOIN PromGroup PG ON C.GroupCode = PG.GroupCode" & _
                    " INNER JOIN PromGroupItem PGI ON C.GroupCode = PGI.GroupCode" & _
                    " INNER JOIN Temp_ComboSet T ON PGI.ItemCode = T.SuperSKU" & _
-                   " INNER JOIN Transac_Detail D ON T.DocNo = D.OrderNo " & _
+                   " INNER JOIN Transac_Detail D ON T.OrderNo = D.DocNo " & _
                    " And T.OrderNo = " & CSQ(xDocNo) & _
                    " GROUP BY C.GroupCode,C.QtyPerSet,C.CSetNo,PG.BigUnit,T.SuperSKU,CD.StepNo" & _
                    " HAVING C.CSetNo = " & CSQ(xCSetNo) & _
@@ -1655,7 +1656,7 @@ Public Class ComboSet
                    " and DiscountCode = " & CSQ(xrDiscount.DiscountCode) & _
                    " and DiscountStep = " & xrDiscount.DiscountStep & _
                    " and Code = " & CSQ(xrDiscount.Code)
-            RecordAffect = Execute_Scalar_Integer(False)
+            RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 result = True
             Else
@@ -1683,7 +1684,7 @@ Public Class ComboSet
                     xrDiscount.DiscountAmount & "," & _
                     xrDiscount.DiscountAmountBaht & "," & _
                     xrDiscount.QtyActived & ")"
-            RecordAffect = Execute_Scalar_Integer(False)
+            RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 result = True
             Else
@@ -1710,7 +1711,7 @@ Public Class ComboSet
                    " and Seq = " & xSeq & _
                    " and TransacType = '3'" & _
                    " and IsFree = 0"
-            RecordAffect = Execute_Scalar_Integer(False)
+            RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 result = True
             Else
@@ -1731,7 +1732,7 @@ Public Class ComboSet
                    " AvgDiscComboSet = AvgDiscComboSet + " & xAvgDiff & _
                    " WHERE DocNo = " & CSQ(xDocNo) & _
                    " AND Seq = (SELECT Seq FROM OrderDetail WHERE DocNo = " & CSQ(xDocNo) & " AND IsFree = 0 ORDER BY AvgDiscComboSet DESC LIMIT 1)"
-            RecordAffect = Execute_Scalar_Integer(False)
+            RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 result = True
             Else
