@@ -1002,7 +1002,7 @@ Public Class ComboSetLogic
     ''' <summary>
     ''' Adds free lines for the items of promotion group FreeCode. With xDefalutUnit = 1 each item
     ''' gets FreeQty times its default unit factor. Otherwise it gets xFreeQty in the unit chosen by
-    ''' quantity. Errors set result to False without a message.
+    ''' quantity. Errors set result to False and show a message.
     ''' </summary>
     Friend Shared Function Promotion_ComboSet_FreeGroup(ByRef InvoiceObj As Invoice, ByRef ComboSetObj As ComboSet, ByRef rCSDetail As ComboSet.Detail, _
                                                         ByVal xDefalutUnit As Int16, ByVal xFreeQty As Integer, _
@@ -1140,6 +1140,7 @@ Public Class ComboSetLogic
             result = True
         Catch ex As Exception
             result = False
+            MessageBox.Show("ERROR : " & ex.Message, "Promotion_ComboSet_FreeGroup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
     End Function
@@ -1164,6 +1165,7 @@ Public Class ComboSetLogic
             Next
         Catch ex As Exception
             result = False
+            MessageBox.Show("ERROR : " & ex.Message, "OrderDetail_Stamp_Use_ComboSet", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
     End Function
@@ -1245,10 +1247,9 @@ Public Class ComboSetLogic
                 OrderQtyCS = CV.Integer(dr.Item("OrderQtyCS"))
                 DefaultUnit = CV.Short(dr.Item("BigUnit"))
                 If MinimumOrder > 0 Then
-                    ' CInt rounds halves to the even number: 7 / 2 = 3.5 gives 4, and 5 / 2 = 2.5
-                    ' gives 2. A MinimumOrder of 0 stores OrderQty itself, so there is no division
-                    ' by zero.
-                    Rounds = CInt(OrderQty / MinimumOrder)
+                    ' Integer division keeps whole minimum orders only: 7 \ 2 gives 3. A
+                    ' MinimumOrder of 0 stores OrderQty itself, so there is no division by zero.
+                    Rounds = OrderQty \ MinimumOrder
                 Else
                     Rounds = OrderQty
                 End If
@@ -1546,7 +1547,7 @@ Public Class ComboSetLogic
     ''' <summary>
     ''' Takes one unit from each row that still has stock, in the order
     ''' Select_Temp_SuperSKU_byRounds returns them. It adds to the counts carried in from
-    ''' Loop_ComboSet.
+    ''' Loop_ComboSet, and repeats the pass until the set is complete or no row has stock left.
     ''' </summary>
     Private Shared Function Loop_ComboSet_byQuantity(ByRef ComboSetObj As ComboSet, ByRef rCSDetail As ComboSet.Detail, _
                                                      ByVal xGroupCode As String, ByVal xDefaultUnit As Int16, _
@@ -1562,7 +1563,8 @@ Public Class ComboSetLogic
         Dim Check As Boolean = True
 
         Try
-            While rCSDetail.BreakByQty <= CountQty
+            While Status = 0 AndAlso Check
+                Check = False
                 If xDefaultUnit = 1 Then
                     Dim dt As DataSet = New DataSet
                     ComboSetObj.Select_Temp_SuperSKU_byRounds(dt, xGroupCode, xDefaultUnit)
@@ -1574,6 +1576,7 @@ Public Class ComboSetLogic
                         OrderQtyCS = CV.Integer(dr.Item("OrderQtyCS"))
                         Rounds = CV.Integer(dr.Item("Rounds"))
                         If OrderQtyCS > 0 Then
+                            Check = True
                             MinimumOrder = 1
                             OrderQtyCS -= MinimumOrder
                             result = ComboSetObj.Update_Temp_SuperSKU(GroupCode, SuperSKU, OrderQty, OrderQtyCS, Rounds)
@@ -1606,6 +1609,7 @@ Public Class ComboSetLogic
                         OrderQtyCS = CV.Integer(dr.Item("OrderQtyCS"))
                         Rounds = CV.Integer(dr.Item("Rounds"))
                         If OrderQty > 0 Then
+                            Check = True
                             MinimumOrder = 1
                             OrderQty -= MinimumOrder
                             result = ComboSetObj.Update_Temp_SuperSKU(GroupCode, SuperSKU, OrderQty, OrderQtyCS, Rounds)
@@ -1629,10 +1633,6 @@ Public Class ComboSetLogic
                     Next
                 End If
             End While
-
-            If Status = 0 Then
-                Status = Loop_ComboSet_byQuantity(ComboSetObj, rCSDetail, xGroupCode, xDefaultUnit, xMinimumSKU, CountSKU, CountQty)
-            End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Loop_ComboSet_by_Quantity", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1660,25 +1660,29 @@ Public Class ComboSetLogic
                 BalanceQty = CV.Integer(dr.Item("BalanceQty"))
                 BalanceQtyCS = CV.Integer(dr.Item("BalanceQtyCS"))
                 MinimumSKU = CV.Integer(dr.Item("MinimumOrder"))
+                ' As in Loop_ComboSet, a MinimumOrder of 0 still takes 1 unit.
+                If MinimumSKU = 0 Then
+                    MinimumSKU = 1
+                End If
                 ' Big-unit groups compare the case balance and all others compare pieces, matching
                 ' the quantity deducted in the round loop.
                 If xDefaultUnit = 1 Then
-                    If BalanceQtyCS >= MinimumSKU Then
+                    If CountQtyPerSet > 0 AndAlso BalanceQtyCS >= MinimumSKU Then
                         result = ComboSetObj.Update_Temp_ComboSet(xDocNo, SuperSKU, MinimumSKU, xDefaultUnit)
                         CountQtyPerSet -= MinimumSKU
                     End If
                 Else
-                    If BalanceQty >= MinimumSKU Then
+                    If CountQtyPerSet > 0 AndAlso BalanceQty >= MinimumSKU Then
                         result = ComboSetObj.Update_Temp_ComboSet(xDocNo, SuperSKU, MinimumSKU, xDefaultUnit)
                         CountQtyPerSet -= MinimumSKU
                     End If
                 End If
                 Application.DoEvents()
             Next
-            ' When a pass does not cover the per-set quantity, another pass re-reads the balances
-            ' from the temp table.
-            If CountQtyPerSet > 0 Then
-                Update_Temp_ComboSet_Multi_Group(ComboSetObj, xDocNo, xGroupCode, xQtyPerSet, xDefaultUnit)
+            ' When a pass covers part but not all of the per-set quantity, another pass for the
+            ' rest re-reads the balances from the temp table.
+            If CountQtyPerSet > 0 AndAlso CountQtyPerSet < xQtyPerSet Then
+                Update_Temp_ComboSet_Multi_Group(ComboSetObj, xDocNo, xGroupCode, CountQtyPerSet, xDefaultUnit)
             End If
             result = True
         Catch ex As Exception
