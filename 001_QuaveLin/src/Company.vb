@@ -100,6 +100,13 @@ Public Class Company
             sqlCmd = "DELETE FROM Company"
             sqlCmd += " WHERE CompanyID = " & CSQ(iCompanyID)
             recordAffect = Execute_NonQuery(False)
+            ' As the other import deletes, a company that is already gone is no failure.
+            If recordAffect >= 0 Then
+                DeleteCompany = True
+                If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlCmd, 0, 0, 0, 1, 0)
+            Else
+                DeleteCompany = False
+            End If
         Catch ex As Exception
             _ERR = ex.Message
             DeleteCompany = False
@@ -177,7 +184,7 @@ Public Class Company
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        If IsDBNull(oCompanyID) Then
+        If oCompanyID Is Nothing OrElse IsDBNull(oCompanyID) Then
             Return ""
         Else
             Return oCompanyID.ToString
@@ -213,7 +220,7 @@ Public Class Company
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        If IsDBNull(oBranchCode) Then
+        If oBranchCode Is Nothing OrElse IsDBNull(oBranchCode) Then
             Return ""
         Else
             Return oBranchCode.ToString
@@ -279,6 +286,7 @@ Public Class Company
         Try
             sqlCmd = " SELECT 'Android_TEST2' as DBName, CompanyID, CompanyName " & _
             " FROM Android_TEST2.dbo.Company " & _
+            " WHERE CompanyID = " & CSQ(iCompanyID) & _
             " UNION " & _
             " SELECT 'Android_TEST3' as DBName, CompanyID, CompanyName " & _
             " FROM Android_TEST3.dbo.Company " & _
@@ -347,6 +355,7 @@ Public Class CompanyAccount
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlCmd, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to bank!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Callers get the row count, 1 for a new account and 0 when nothing was inserted.
@@ -363,6 +372,7 @@ Public Class CompanyAccount
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlCmd, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to bank!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
