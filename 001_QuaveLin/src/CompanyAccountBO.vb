@@ -26,7 +26,7 @@ Public Class CompanyAccountBO
 
         ' No in-use check is made before deleting an account. The list row is removed only after
         ' the database delete succeeds.
-        If ComAccObj.DeleteCompanyAcc(iAccountNo) Then
+        If ComAccObj.DeleteCompanyAcc(iAccountNo) > 0 Then
             dsRef.Tables("CompanyAccount").Rows.Find(iAccountNo).Delete()
         End If
 
@@ -92,7 +92,7 @@ Public Class CompanyAccountBO
     ''' tried as a prefix first, and the name as a substring only when no number matches.
     ''' </summary>
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim strKeyword As String = Replace(Keyword, "'", "''")
+        Dim strKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("CompanyAccount").DefaultView.RowFilter = "AccountNo Like '" + strKeyword + "*'"
         If dsRef.Tables("CompanyAccount").DefaultView.Count = 0 Then
             dsRef.Tables("CompanyAccount").DefaultView.RowFilter = "AccountName Like '*" + strKeyword + "*'"
