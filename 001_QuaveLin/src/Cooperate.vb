@@ -1831,7 +1831,7 @@ Public Class Cooperate
                 End If
 
             Else
-                _SQL = " EXECUTE SP_Update_PromStep @from_dbname = " + xFrom_DBName + _
+                _SQL = " EXECUTE SP_Update_ComboSetDetail @from_dbname = " + xFrom_DBName + _
                         ", @to_dbname = " + xTo_DBName + ""
                 Execute_Reader()
 
@@ -2224,8 +2224,8 @@ Public Class Cooperate
     End Function
 
     ''' <summary>
-    ''' Appends a category and item sales SELECT for strDBName to strQuery, using three-part names
-    ''' with the dbo schema. No DBName column is added. The function never sets its return value, so
+    ''' Appends a category and item sales SELECT for strDBName to strQuery, using names qualified
+    ''' by the database. No DBName column is added. The function never sets its return value, so
     ''' callers get Nothing; the built text is only in strQuery.
     ''' </summary>
     Friend Function QuerySummaryCateItem(ByRef strQuery As String, ByVal strDBName As String)
@@ -2236,31 +2236,32 @@ Public Class Cooperate
                 "TD.AvgDiscBaht, TD.NetAmount, TD.IsFree, TD.VatAmount, "
             strQuery = strQuery & " TD.AvgDiscCoupon, TD.AvgDiscProm, TD.Qty, CAT.CategoryCode, " & _
                 "CAT.CategoryName, ITM.itemDesc "
-            strQuery = strQuery & " FROM    " & strDBName & ".dbo.Transac_Header AS TH INNER JOIN "
+            strQuery = strQuery & " FROM    " & strDBName & ".Transac_Header AS TH INNER JOIN "
             ' DocNo and TransacType together identify the document, as in Query_SummarySales.
-            strQuery = strQuery & "      " & strDBName & ".dbo.Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
+            strQuery = strQuery & "      " & strDBName & ".Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
                 "AND TH.TransacType = TD.TransacType INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Item ITM ON  TD.ItemCode = ITM.ItemCode  " & _
+            strQuery = strQuery & "      " & strDBName & ".Item ITM ON  TD.ItemCode = ITM.ItemCode  " & _
                 "INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Category AS CAT ON ITM.CategoryCode = CAT.CategoryCode"
+            strQuery = strQuery & "      " & strDBName & ".Category AS CAT ON ITM.CategoryCode = CAT.CategoryCode"
 
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     ''' <summary>
-    ''' Replaces View_SummaryCateItem with strQuery. It returns Nothing on every path, so callers
-    ''' cannot tell success from failure through the return value.
+    ''' Replaces View_SummaryCateItem with strQuery. It returns True when the view is replaced and
+    ''' False on failure.
     ''' </summary>
     Friend Function AlterSummaryCateItem(ByVal strQuery As String)
         Try
             _SQL = " CREATE OR REPLACE VIEW View_SummaryCateItem"
             _SQL += " AS "
             _SQL += strQuery
-            Execute_NonQuery(False)
+            ' Execute_NonQuery shows a failure itself and returns -1 for it.
+            AlterSummaryCateItem = Execute_NonQuery(False) >= 0
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            AlterSummaryCateItem = Nothing
+            AlterSummaryCateItem = False
         End Try
     End Function
 
@@ -2270,7 +2271,7 @@ Public Class Cooperate
 
     ''' <summary>
     ''' Appends a refund SELECT for strDBName to strQuery, at class and category level. It uses
-    ''' three-part names with the dbo schema. No DBName column is added, so a combined view cannot
+    ''' names qualified by the database. No DBName column is added, so a combined view cannot
     ''' tell which database a row came from. The function never sets its return value; the result
     ''' lives only in strQuery.
     ''' </summary>
@@ -2283,25 +2284,25 @@ Public Class Cooperate
             strQuery = strQuery & " TD.AvgDiscCoupon, TD.AvgDiscProm, TD.RTypeCode, C.ClassCode, " & _
                 "C.ClassName, CAT.CategoryCode, CAT.CategoryName, U.UnitName, UOI.UnitFactor, " & _
                 "ITM.itemDesc, RT.RTypeDesc "
-            strQuery = strQuery & " FROM    " & strDBName & ".dbo.Transac_Header AS TH INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
+            strQuery = strQuery & " FROM    " & strDBName & ".Transac_Header AS TH INNER JOIN "
+            strQuery = strQuery & "      " & strDBName & ".Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
                 "AND TH.TransacType = TD.TransacType LEFT OUTER JOIN "
             ' RefundType is left-joined so detail lines without a refund type stay in the view,
             ' with a null RTypeDesc.
-            strQuery = strQuery & "      " & strDBName & ".dbo.RefundType AS RT ON TD.RTypeCode  = RT.RTypeCode " & _
+            strQuery = strQuery & "      " & strDBName & ".RefundType AS RT ON TD.RTypeCode  = RT.RTypeCode " & _
                 " LEFT OUTER JOIN  "
             ' Unit is left-joined, but UnitOfItem is then inner-joined on U.UnitCode. A detail
             ' line with no matching Unit row therefore still drops out of the result.
-            strQuery = strQuery & "      " & strDBName & ".dbo.Unit AS U ON TD.UnitCode = U.UnitCode INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.UnitOfItem AS UOI ON U.UnitCode = UOI.UnitCode AND " & _
+            strQuery = strQuery & "      " & strDBName & ".Unit AS U ON TD.UnitCode = U.UnitCode INNER JOIN "
+            strQuery = strQuery & "      " & strDBName & ".UnitOfItem AS UOI ON U.UnitCode = UOI.UnitCode AND " & _
                 "TD.ItemCode = UOI.ItemCode INNER JOIN"
             ' This is a nested join. Category, Class and Item are joined together first, and the
             ' inner ON CAT.CategoryCode = ITM.CategoryCode belongs to that group. The trailing ON
             ' TD.ItemCode = ITM.ItemCode then attaches the whole group to the detail line. Keep
             ' both ON clauses in this order when adding tables here.
-            strQuery = strQuery & "      " & strDBName & ".dbo.Category AS CAT INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Class AS C ON CAT.ClassCode = C.ClassCode INNER JOIN"
-            strQuery = strQuery & "      " & strDBName & ".dbo.Item ITM ON CAT.CategoryCode = ITM.CategoryCode " & _
+            strQuery = strQuery & "      " & strDBName & ".Category AS CAT INNER JOIN "
+            strQuery = strQuery & "      " & strDBName & ".Class AS C ON CAT.ClassCode = C.ClassCode INNER JOIN"
+            strQuery = strQuery & "      " & strDBName & ".Item ITM ON CAT.CategoryCode = ITM.CategoryCode " & _
                 "ON TD.ItemCode = ITM.ItemCode"
 
         Catch ex As Exception
@@ -2310,17 +2311,18 @@ Public Class Cooperate
     End Function
 
     ''' <summary>
-    ''' Replaces View_SummaryRefund with strQuery. It returns Nothing on every path.
+    ''' Replaces View_SummaryRefund with strQuery. It returns True when the view is replaced and
+    ''' False on failure.
     ''' </summary>
     Friend Function AlterSummaryRefund(ByVal strQuery As String)
         Try
             _SQL = " CREATE OR REPLACE VIEW View_SummaryRefund"
             _SQL += " AS "
             _SQL += strQuery
-            Execute_NonQuery(False)
+            AlterSummaryRefund = Execute_NonQuery(False) >= 0
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            AlterSummaryRefund = Nothing
+            AlterSummaryRefund = False
         End Try
     End Function
 
@@ -2338,32 +2340,33 @@ Public Class Cooperate
                 "TD.AvgDiscBaht, TD.NetAmount, TD.IsFree, TD.VatAmount, "
             strQuery = strQuery & " TD.AvgDiscCoupon, TD.AvgDiscProm, TD.Qty, TD.RTypeCode, " & _
                 "CAT.CategoryCode, CAT.CategoryName, ITM.itemDesc, RT.RTypeDesc "
-            strQuery = strQuery & " FROM    " & strDBName & ".dbo.Transac_Header AS TH INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
+            strQuery = strQuery & " FROM    " & strDBName & ".Transac_Header AS TH INNER JOIN "
+            strQuery = strQuery & "      " & strDBName & ".Transac_Detail AS TD ON TH.DocNo = TD.DocNo " & _
                 "AND TH.TransacType = TD.TransacType LEFT OUTER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.RefundType AS RT ON TD.RTypeCode  = RT.RTypeCode " & _
+            strQuery = strQuery & "      " & strDBName & ".RefundType AS RT ON TD.RTypeCode  = RT.RTypeCode " & _
                 " LEFT OUTER JOIN  "
             ' Item is left-joined, but Category is then inner-joined on ITM.CategoryCode. A line
             ' with no Item row still drops out.
-            strQuery = strQuery & "      " & strDBName & ".dbo.Item ITM ON  TD.ItemCode = ITM.ItemCode  INNER JOIN "
-            strQuery = strQuery & "      " & strDBName & ".dbo.Category AS CAT ON ITM.CategoryCode = CAT.CategoryCode"
+            strQuery = strQuery & "      " & strDBName & ".Item ITM ON  TD.ItemCode = ITM.ItemCode  INNER JOIN "
+            strQuery = strQuery & "      " & strDBName & ".Category AS CAT ON ITM.CategoryCode = CAT.CategoryCode"
 
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     ''' <summary>
-    ''' Replaces View_SummaryRefundCateItem with strQuery. It returns Nothing on every path.
+    ''' Replaces View_SummaryRefundCateItem with strQuery. It returns True when the view is replaced
+    ''' and False on failure.
     ''' </summary>
     Friend Function AlterSummaryRefundCateItem(ByVal strQuery As String)
         Try
             _SQL = " CREATE OR REPLACE VIEW View_SummaryRefundCateItem"
             _SQL += " AS "
             _SQL += strQuery
-            Execute_NonQuery(False)
+            AlterSummaryRefundCateItem = Execute_NonQuery(False) >= 0
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            AlterSummaryRefundCateItem = Nothing
+            AlterSummaryRefundCateItem = False
         End Try
     End Function
 
