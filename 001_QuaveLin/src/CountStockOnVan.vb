@@ -440,6 +440,7 @@ Public Class CountStockOnVan
 
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag!" & ControlChars.CrLf & ex.Message, "UpdateExportFlag", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            recordAffect = 0
         End Try
 
         Return CShort(recordAffect)
@@ -460,6 +461,7 @@ Public Class CountStockOnVan
 
         Catch ex As Exception
             MessageBox.Show("Could not update status flag!" & ControlChars.CrLf & ex.Message, "UpdateCountStatus", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            recordAffect = 0
         End Try
 
         Return CShort(recordAffect)
@@ -490,6 +492,8 @@ Public Class CountStockOnVan
                                     " (" & _
                                         "SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & _
                                     ")"
+                    Else
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
 
@@ -522,6 +526,8 @@ Public Class CountStockOnVan
                                     " (" & _
                                         "SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & _
                                     ")"
+                    Else
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
 
