@@ -47,7 +47,7 @@ Public Class Coupon
             Sql += CSQ(rCoupon.CompanyID)
             Sql += "," & CSQ(rCoupon.CouponCode)
             Sql += "," & CSQ(rCoupon.CouponDesc)
-            Sql += "," & rCoupon.Value
+            Sql += "," & rCoupon.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Sql += "," & CSQ(rCoupon.StartDate)
             Sql += "," & CSQ(rCoupon.EndDate)
             Sql += ")"
@@ -74,7 +74,7 @@ Public Class Coupon
     Public Function Update_Coupon(ByVal rCoupon As CouponType) As Boolean
         Try
             Sql = " UPDATE Coupon SET CouponDesc = " & CSQ(rCoupon.CouponDesc)
-            Sql += " ,Value = " & rCoupon.Value
+            Sql += " ,Value = " & rCoupon.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Sql += " ,StartDate = " & CSQ(rCoupon.StartDate)
             Sql += " ,EndDate = " & CSQ(rCoupon.EndDate)
             ' Keys match with trailing spaces ignored on both sides, because the column is
@@ -108,7 +108,7 @@ Public Class Coupon
             Sql += " " & CSQ(rCoupon.CompanyID.Trim)
             Sql += "," & CSQ(rCoupon.CouponCode.Trim)
             Sql += "," & CSQ(rCoupon.CouponDesc)
-            Sql += "," & rCoupon.Value
+            Sql += "," & rCoupon.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Sql += "," & CSQ(rCoupon.StartDate)
             Sql += "," & CSQ(rCoupon.EndDate)
             Sql += ")"
@@ -129,7 +129,7 @@ Public Class Coupon
     Public Function Update_Coupon_Import(ByVal rCoupon As CouponType) As Boolean
         Try
             Sql = " UPDATE Coupon SET CouponDesc = " & CSQ(rCoupon.CouponDesc)
-            Sql += " ,Value = " & rCoupon.Value
+            Sql += " ,Value = " & rCoupon.Value.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Sql += " ,StartDate = " & CSQ(rCoupon.StartDate)
             Sql += " ,EndDate = " & CSQ(rCoupon.EndDate)
             Sql += " WHERE RTRIM(CompanyID) = " & CSQ(rCoupon.CompanyID.Trim)
