@@ -23,7 +23,7 @@ Public Class CouponBO
 
     Public Sub Delete_CouponData(ByRef dsRef As DataSet, ByVal iCompanyID As String, ByVal iCouponCode As String)
         If CouponObj.Delete_Coupon(iCompanyID, iCouponCode) Then
-            Dim pk(1) As String
+            Dim pk(0) As String
             pk(0) = iCouponCode
             dsRef.Tables("Coupon").Rows.Find(pk).Delete()
         End If
@@ -65,7 +65,7 @@ Public Class CouponBO
                     Dim pk(1) As String
                     pk(0) = iCompanyID
                     pk(1) = iCouponCode
-                    NewRow = dsRef.Tables("Coupon").Rows.Find(pk)
+                    NewRow = dsRef.Tables("Coupon").Rows.Find(pk(1))
                     NewRow("CompanyID") = dr("CompanyID")
                     NewRow("CouponCode") = dr("CouponCode")
                     NewRow("CouponDesc") = dr("CouponDesc")
@@ -169,7 +169,7 @@ Public Class CouponBO
     ''' CouponDesc is searched anywhere only when no code matches.
     ''' </summary>
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim strKeyword As String = Replace(Keyword, "'", "''")
+        Dim strKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("Coupon").DefaultView.RowFilter = "CouponCode Like '" + strKeyword + "*'"
         If dsRef.Tables("Coupon").DefaultView.Count = 0 Then
             dsRef.Tables("Coupon").DefaultView.RowFilter = "CouponDesc Like '*" + strKeyword + "*'"
