@@ -56,6 +56,7 @@ Public Class CustOneTime
             dbString &= " AND DocNo = " & CSQ(iInvNo)
             RecordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            RecordAffect = 0
             MessageBox.Show("Could not delete record out of customer!" & _
                             vbNewLine & ex.Message, _
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -292,7 +293,7 @@ Public Class CustOneTime
                         Get_OneTime.ShopTypeCode = CV.String(Odbc_Dr.Item("ShopTypeCode"))
                         Get_OneTime.TripGroupCode = CV.String(Odbc_Dr.Item("TripGroupCode"))
                     Else
-                        Get_OneTime.IsRecord = True
+                        Get_OneTime.IsRecord = False
                         Get_OneTime.SalesNo = iSalesNo
                         Get_OneTime.DocNo = iDocNo
                         Get_OneTime.CustName = ""
