@@ -52,6 +52,7 @@ Public Class CustStock
 
         Catch ex As Exception
             MessageBox.Show("Could not add new record to CustomerStock!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         AddCustStock = recordAffect
@@ -75,6 +76,7 @@ Public Class CustStock
 
         Catch ex As Exception
             MessageBox.Show("Could not edit record to CustomerStock!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         EditCustStock = recordAffect
