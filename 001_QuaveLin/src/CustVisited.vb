@@ -31,8 +31,8 @@ Public Class CustVisited
 
 #Region "Method"
     ''' <summary>
-    ''' recordAffect is not reset here. If the insert throws, a message box is shown and the
-    ''' function returns whatever recordAffect already held.
+    ''' If the insert throws, a message box is shown, recordAffect is set to 0 and the
+    ''' function returns 0.
     ''' </summary>
     Public Function AddCustVisited(ByVal record As CustVisitedType) As Short
         Try
@@ -47,6 +47,7 @@ Public Class CustVisited
 
         Catch ex As Exception
             MessageBox.Show("Could not add new record to customer visited!" & vbCrLf & ex.Message, "AddCustVisited", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -61,6 +62,7 @@ Public Class CustVisited
 
         Catch ex As Exception
             MessageBox.Show("Could not delete record from customer visited!" & vbCrLf & ex.Message, "DeleteCustVisitedBySalesNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -76,6 +78,7 @@ Public Class CustVisited
 
         Catch ex As Exception
             MessageBox.Show("Could not delete record from customer visited!" & vbCrLf & ex.Message, "DeleteCustVisitedBySalesNoCustNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
