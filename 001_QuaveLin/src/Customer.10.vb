@@ -96,6 +96,7 @@ Partial Public Class Customer
         Try
             sSQL = " SELECT * FROM CustOneTime c WHERE c.SalesNo = " & CSQ(xSalesNo) & " AND c.DocNo = " & CSQ(xDocNo)
             MyBase.Fill_DataSet(dsData, "CustOneTime")
+            Is_Complete = True
         Catch ex As Exception
             Is_Complete = False
             MessageBox.Show(ex.Message, "Select_OneTime", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -404,6 +405,7 @@ Partial Public Class Customer
                 Is_Complete = False
             End If
         Catch ex As Exception
+            Is_Complete = False
             MessageBox.Show(ex.Message, "Update_Flag_Image", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Is_Complete
