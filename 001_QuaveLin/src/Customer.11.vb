@@ -25,6 +25,7 @@ Public Class Warehouse
             sql &= ")"
             RecordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            RecordAffect = 0
             MessageBox.Show("Could not add new record to warehouse!" & vbNewLine & ex.Message, "AddWarehouse", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return RecordAffect
@@ -49,7 +50,7 @@ Public Class Warehouse
             RecordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record from warehouse!" & vbNewLine & ex.Message, "DeleteWarehouse", MessageBoxButtons.OK, MessageBoxIcon.Error)
-
+            RecordAffect = 0
         End Try
         Return RecordAffect
     End Function
@@ -415,7 +416,7 @@ Public Class Encrypt
             Dim ByteHash() As Byte = Md5.ComputeHash(ByteSourceText)
             Encrypt_MD5 = Convert.ToBase64String(ByteHash)
         Catch ex As Exception
-            Encrypt_MD5 = SourceText
+            Encrypt_MD5 = ""
         End Try
     End Function
 End Class
