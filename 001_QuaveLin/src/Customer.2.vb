@@ -18,13 +18,14 @@ Partial Public Class Customer
                 blnResult = False
             End If
         Catch ex As Exception
-            blnResult = False
+            _ERR = ex.Message
+            blnResult = True
         End Try
         Return blnResult
     End Function
     Friend Function Exist_ProvCode(ByVal xProvCode As String) As Boolean
         Try
-            sSQL = " SELECT COUNT(ProvCode) FROM Province WHERE ProvCode LIKE " & CSQ("%" & xProvCode & "%")
+            sSQL = " SELECT COUNT(ProvCode) FROM Province WHERE ProvCode = " & CSQ(xProvCode)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
                 blnResult = True
@@ -147,6 +148,7 @@ Partial Public Class Customer
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sSQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from customer!" & vbCrLf & ex.Message, "DeleteCustomer", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -205,8 +207,10 @@ Partial Public Class Customer
             End If
 
         Catch ex As Exception
-
+            _ERR = ex.Message
+            blnResult = False
         End Try
+        Return blnResult
     End Function
     Friend Function GetBalanceCredit(ByVal iCustNo As String) As Double
         Try
