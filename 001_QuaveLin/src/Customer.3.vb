@@ -132,6 +132,7 @@ Partial Public Class Customer
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not edit record to customer!" & vbNewLine & ex.Message, "UpdateDiscSeq", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -271,27 +272,27 @@ Partial Public Class Customer
                 If PrintPrefixAddress = "1" Then
                     If (IsBangkok = True) Then
                         ' Bangkok addresses use the แขวง/เขต labels and a bare province name. Each
-                        ' part is picked from CustomerAddress by CustNO only, so the part
-                        ' subqueries must each find a single row.
-                        mSQLCmd = "select (Addr1 + ' ' + Addr2 + (select ' แขวง' + tumbol from CustomerAddress C1" _
-                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> '')" _
-                        & " + (select ' เขต' + A.amphurDesc from CustomerAddress C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> '')" _
-                        & " + (select ' ' + P.ProvDesc from CustomerAddress C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> '') + ' ' + C.PostCode) AS Address1 from CustomerAddress C "
+                        ' part is picked from the same CustomerAddress row by CustNO and BranchNo,
+                        ' and a missing part is left out.
+                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , ISNULL((select concat(' แขวง' , tumbol) from CustomerAddress C1" _
+                        & " WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND C1.tumbol <> ''),'')" _
+                        & " , ISNULL((select concat(' เขต' , A.amphurDesc) from CustomerAddress C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND C1.AmphurCode <> ''),'')" _
+                        & " , ISNULL((select concat(' ' , P.ProvDesc) from CustomerAddress C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND  C1.ProvCode <> ''),'') , ' ' , C.PostCode) AS Address1 from CustomerAddress C "
                     Else
-                        mSQLCmd = "select (Addr1 + ' ' + Addr2 + (select ' ต.' + tumbol from CustomerAddress C1" _
-                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> '')" _
-                        & " + (select ' อ.' + A.amphurDesc from CustomerAddress C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> '')" _
-                        & " + (select ' จ.' + P.ProvDesc from CustomerAddress C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> '') + ' ' + C.PostCode) AS Address1 from CustomerAddress C "
+                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , ISNULL((select concat(' ต.' , tumbol) from CustomerAddress C1" _
+                        & " WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND C1.tumbol <> ''),'')" _
+                        & " , ISNULL((select concat(' อ.' , A.amphurDesc) from CustomerAddress C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND C1.AmphurCode <> ''),'')" _
+                        & " , ISNULL((select concat(' จ.' , P.ProvDesc) from CustomerAddress C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND C1.BranchNo=C.BranchNo AND  C1.ProvCode <> ''),'') , ' ' , C.PostCode) AS Address1 from CustomerAddress C "
                     End If
                 Else
-                    mSQLCmd = " SELECT (C.Addr1+' '+C.Addr2+' '+A.AmphurDesc+' '+P.ProvDesc+' '+C.Postcode) "
+                    mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2,' ',ISNULL(A.AmphurDesc,''),' ',ISNULL(P.ProvDesc,''),' ',C.Postcode) "
                     mSQLCmd &= " FROM CustomerAddress C "
                     mSQLCmd &= " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode "
                     mSQLCmd &= " LEFT OUTER JOIN Province P ON C.ProvCode = P.ProvCode "
                 End If
 
             Else
-                mSQLCmd = " SELECT (C.Addr1+' '+C.Addr2) FROM CustomerAddress C "
+                mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2) FROM CustomerAddress C "
             End If
             ' This WHERE is shared by every branch above, so each branch must end with a FROM that
             ' aliases the address table as C.
@@ -314,16 +315,16 @@ Partial Public Class Customer
                 Dim PrintPrefixAddress As String = GetSettingPrintAddress("Use_PrintPrefixAddress")
                 If PrintPrefixAddress = "1" Then
                     If (IsBangkok = True) Then
-                        ' CONCAT treats NULL as empty. A part whose code is blank returns no row,
+                        ' A part whose code is blank returns no row and ISNULL makes it empty,
                         ' so it is left out instead of blanking the whole address.
-                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , (select concat(' แขวง' , tumbol) from Customer C1" _
-                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> '') , (select concat(' เขต' , A.amphurDesc) from Customer C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> '') , (select concat(' ' , P.ProvDesc) from Customer C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> '') , ' ' , C.PostCode) AS Address1 from Customer C "
+                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , ISNULL((select concat(' แขวง' , tumbol) from Customer C1" _
+                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> ''),'') , ISNULL((select concat(' เขต' , A.amphurDesc) from Customer C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> ''),'') , ISNULL((select concat(' ' , P.ProvDesc) from Customer C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> ''),'') , ' ' , C.PostCode) AS Address1 from Customer C "
                     Else
-                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , (select concat(' ต.' , tumbol) from Customer C1" _
-                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> '') , (select concat(' อ.' , A.amphurDesc) from Customer C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> '') , (select concat(' จ.' , P.ProvDesc) from Customer C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> '') , ' ' , C.PostCode) AS Address1 from Customer C "
+                        mSQLCmd = "select concat(Addr1 , ' ' , Addr2 , ISNULL((select concat(' ต.' , tumbol) from Customer C1" _
+                        & " WHERE C1.CustNO=C.CustNO AND C1.tumbol <> ''),'') , ISNULL((select concat(' อ.' , A.amphurDesc) from Customer C1 LEFT OUTER JOIN Amphur A ON C1.AmphurCode = A.AmphurCode WHERE C1.CustNO=C.CustNO AND C1.AmphurCode <> ''),'') , ISNULL((select concat(' จ.' , P.ProvDesc) from Customer C1 LEFT OUTER JOIN Province P ON C1.ProvCode = P.ProvCode WHERE C1.CustNO=C.CustNO AND  C1.ProvCode <> ''),'') , ' ' , C.PostCode) AS Address1 from Customer C "
                     End If
                 Else
-                    mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2,' ',A.AmphurDesc,' ',P.ProvDesc,' ',C.Postcode) "
+                    mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2,' ',ISNULL(A.AmphurDesc,''),' ',ISNULL(P.ProvDesc,''),' ',C.Postcode) "
                     mSQLCmd &= " FROM Customer C "
                     mSQLCmd &= " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode "
                     mSQLCmd &= " LEFT OUTER JOIN Province P ON C.ProvCode = P.ProvCode "
@@ -346,12 +347,12 @@ Partial Public Class Customer
         Try
             Dim PrintAddress As String = GetSettingPrintAddress("Use_Print_Amphur_Province")
             If PrintAddress = "1" Then
-                mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2,' ',A.AmphurDesc,' ',P.ProvDesc,' ',C.Postcode) "
+                mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2,' ',ISNULL(A.AmphurDesc,''),' ',ISNULL(P.ProvDesc,''),' ',C.Postcode) "
                 mSQLCmd &= " FROM CustOneTime C "
                 mSQLCmd &= " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode "
                 mSQLCmd &= " LEFT OUTER JOIN Province P ON C.ProvCode = P.ProvCode "
             Else
-                mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2) FROM Customer C "
+                mSQLCmd = " SELECT concat(C.Addr1,' ',C.Addr2) FROM CustOneTime C "
             End If
             mSQLCmd &= " WHERE RTRIM(C.CustNo) = " & CSQ(iCustNo.Trim)
             oResult = Execute_Scalar_String()
@@ -363,7 +364,7 @@ Partial Public Class Customer
     Public Function GetAddress(ByVal iCustNo As String) As String
         Dim oResult As String = ""
         Try
-            mSQLCmd = " SELECT (C.Addr1 + ' ' + C.Addr2 + ' ' + C.Tumbol + ' ' + A.AmphurDesc + ' ' + P.ProvDesc + ' ' + C.Postcode) AS Address"
+            mSQLCmd = " SELECT concat(C.Addr1, ' ', C.Addr2, ' ', ISNULL(C.Tumbol,''), ' ', ISNULL(A.AmphurDesc,''), ' ', ISNULL(P.ProvDesc,''), ' ', C.Postcode) AS Address"
             mSQLCmd &= " FROM Customer C"
             mSQLCmd &= " LEFT OUTER JOIN Amphur A ON C.AmphurCode = A.AmphurCode"
             ' Districts are matched within the customer's province. Province is then joined
