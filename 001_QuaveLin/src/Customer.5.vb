@@ -197,11 +197,15 @@ Partial Public Class Customer
             SQL &= " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
             SQL &= " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
             ' Shop type is checked first. When both arguments are " #1ALL", this branch runs and
-            ' the trip group is compared as the literal text. The IN list keeps only customers
+            ' the trip group is limited to codes in TripGroup. The IN list keeps only customers
             ' whose shop type exists in ShopType. " #0Select" gets no special handling here.
             If iShopType = " #1ALL" Then
                 SQL &= " WHERE c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
-                SQL &= "  AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                If iTripGroupCode = " #1ALL" Then
+                    SQL &= " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
+                Else
+                    SQL &= "  AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                End If
             ElseIf iTripGroupCode = " #1ALL" Then
                 SQL &= "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
                 SQL &= " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
@@ -248,7 +252,11 @@ Partial Public Class Customer
             SQL &= " WHERE c.BranchCode = " & CSQ(xBranchCode)
             If iShopType = " #1ALL" Then
                 SQL &= " AND c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
-                SQL &= " AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                If iTripGroupCode = " #1ALL" Then
+                    SQL &= " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
+                Else
+                    SQL &= " AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                End If
             ElseIf iTripGroupCode = " #1ALL" Then
                 SQL &= " AND c.ShopTypeCode = " & CSQ(iShopType)
                 SQL &= " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
@@ -347,6 +355,7 @@ Partial Public Class Customer
                 ret = False
             End If
         Catch ex As Exception
+            ret = False
             MessageBox.Show(ex.Message, "Update_TripGroup", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
