@@ -346,9 +346,10 @@ Partial Public Class Customer
             msSQL = msSQL & ",DirectShipPromByGroup1 = " & mFunction.CSQ(rCustProm.DirectShipGroup1)
             msSQL = msSQL & ",DirectShipPromByGroup2 = " & mFunction.CSQ(rCustProm.DirectShipGroup2)
             msSQL = msSQL & ",DirectShipPromByGroup3 = " & mFunction.CSQ(rCustProm.DirectShipGroup3)
-            ' This matches on CustNo alone, so every row of the customer gets these values,
-            ' including DiscPromByItem1, whatever type each row held.
+            ' This matches on CustNo and DiscPromByItem1, so only the customer's row of that
+            ' promotion type gets these values.
             msSQL = msSQL & " WHERE RTRIM(CustNo) = " & mFunction.CSQ(rCustProm.CustNo.Trim)
+            msSQL = msSQL & " AND DiscPromByItem1 = " & mFunction.CSQ(rCustProm.DiscItem1)
             Me.recordAffect = Me.Execute_NonQuery(False)
             If Me.recordAffect > 0 Then
                 Return True
