@@ -113,6 +113,7 @@ Partial Public Class Customer : Inherits Database
                 blnHasRecord = False
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Exist_CustomerPromotion", MessageBoxButtons.OK, MessageBoxIcon.Error)
             blnHasRecord = False
         End Try
         Return blnHasRecord
@@ -131,6 +132,9 @@ Partial Public Class Customer : Inherits Database
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext &= " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & _
                                 CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        ' No employee link for this user, so no branch is allowed.
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
 
@@ -153,6 +157,9 @@ Partial Public Class Customer : Inherits Database
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext &= " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & _
                                 CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        ' No employee link for this user, so no SalesNo is allowed.
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
 
@@ -180,6 +187,9 @@ Partial Public Class Customer : Inherits Database
                                 CSQ(Login_Account.EmpCode) & "))" & _
                                 " OR ManagerNo =ANY(SELECT DISTINCT EmpCode FROM Employee WHERE ManagerNo =ANY(SELECT EmpCode FROM Employee WHERE ManagerNo =ANY(SELECT EmpCode FROM Employee WHERE ManagerNo = " & _
                                 CSQ(Login_Account.EmpCode) & "))) )"
+                    Else
+                        ' No employee link for this user, so no SalesNo is allowed.
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
 
@@ -242,11 +252,11 @@ Partial Public Class Customer : Inherits Database
                     " WHERE H.TransacType IN ('3','4') AND H.DocStatus = 'P' AND H.SalesNo = " & CSQ(xSalesNo) & _
                     " AND H.DocDate BETWEEN " & CSQ(xFromDate) & " AND " & CSQ(xToDate) & _
                     " ORDER BY H.DocDate,H.DocNo,C.CustNo"
-            Fill_DataSet(dsData, "Customer")
+            Return Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_RPT", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
-
+        Return False
     End Function
 
 #End Region
