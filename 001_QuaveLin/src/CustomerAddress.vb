@@ -139,6 +139,7 @@ Public Class CustomerAddress
                 UpdateCustomerAddress = False
             End If
         Catch ex As Exception
+            MessageBox.Show("Could not update record in CustomerAddress!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             UpdateCustomerAddress = False
         End Try
     End Function
@@ -171,6 +172,7 @@ Public Class CustomerAddress
                 UpdateCustomerAddress_OneTime = False
             End If
         Catch ex As Exception
+            MessageBox.Show("Could not update record in CustOneTime!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             UpdateCustomerAddress_OneTime = False
         End Try
     End Function
@@ -317,7 +319,7 @@ Public Class CustomerAddress
         Try
             cmd = " select ca.branchno,ca.branchname,ca.addr1,ca.addr2,ca.tumbol,ca.amphurcode,a.amphurdesc,ca.provcode,p.provdesc,ca.postcode,ca.phone    " & vbCrLf &
                 "from customeraddress ca  " & vbCrLf &
-                "left join amphur a on ca.amphurcode=a.amphurcode " & vbCrLf &
+                "left join amphur a on ca.amphurcode=a.amphurcode and ca.provcode=a.provcode " & vbCrLf &
                 "left join province p on ca.provcode=p.provcode " & vbCrLf &
                 "where ca.custno = " & CSQ(xCustNo) & " and ca.branchno = " & CSQ(xBranchNo) & vbCrLf &
                 "order by ca.branchno"
@@ -357,6 +359,8 @@ Public Class CustomerAddress
                         GetCustomerAddress.ProvCode = Convert.ToString(Odbc_Dr.Item("ProvCode"))
                         GetCustomerAddress.Postcode = Convert.ToString(Odbc_Dr.Item("Postcode"))
                         GetCustomerAddress.Phone = Convert.ToString(Odbc_Dr.Item("Phone"))
+                        GetCustomerAddress.Latitude = Convert.ToString(Odbc_Dr.Item("Latitude"))
+                        GetCustomerAddress.Longitude = Convert.ToString(Odbc_Dr.Item("Longitude"))
                     Else
                         GetCustomerAddress.IsRecord = False
                         GetCustomerAddress.CustNo = iCustNo
@@ -452,8 +456,8 @@ Public Class CustomerAddress
     End Function
 
     ''' <summary>
-    ''' Renames the customer key on all its address rows. An exception shows no message, and the
-    ''' caller sees only the returned count.
+    ''' Renames the customer key on all its address rows. An exception shows a message, and the
+    ''' returned count is then zero.
     ''' </summary>
     Public Function EditCustAddr_CustomerNo(ByVal OldCustNo As String, ByVal NewCustNo As String) As Int16
         Try
@@ -462,8 +466,10 @@ Public Class CustomerAddress
             cmd &= " WHERE CustNo = " & CSQ(OldCustNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
+            MessageBox.Show("Could not update record in CustomerAddress!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' The number of rows moved to NewCustNo. Zero means OldCustNo had no addresses.
+        ' The number of rows moved to NewCustNo. Zero means OldCustNo had no addresses or the rename failed.
         Return recordAffect
     End Function
 

@@ -128,12 +128,13 @@ Public Class frmEntryCustomerAddress
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Address", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Return
         End If
-        Dim r As New CustomerAddress.AddrType
+        ' An existing branch keeps the coordinates that the GPS screens stored.
+        Dim r As CustomerAddress.AddrType = If(_newrow, New CustomerAddress.AddrType, CustAddObj.GetCustomerAddress(_custno, _branchno))
         r.CustNo = _custno : r.BranchNo = txtBranchNo.Text.Trim : r.BranchName = txtBranchName.Text
         r.Addr1 = txtAddress1.Text.Trim : r.Addr2 = txtAddress2.Text.Trim : r.Tumbol = txtTumbol.Text.Trim
         r.ProvCode = CV.String(cboProvince.SelectedValue) : r.AmphurCode = CV.String(cboAmphur.SelectedValue)
         r.Postcode = txtPostcode.Text.Trim : r.Phone = txtPhone.Text.Trim
-        r.Latitude = "" : r.Longitude = ""
+        If _newrow Then r.Latitude = "" : r.Longitude = ""
         Dim Result As Boolean
         If _newrow Then
             Result = CustAddObj.SaveCustomerAddress(r)
