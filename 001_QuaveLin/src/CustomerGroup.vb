@@ -21,10 +21,11 @@ Public Class CustomerGroup
     End Structure
     ''' <summary>
     ''' Returns the row count from Execute_NonQuery. If an exception occurs, a message is shown and
-    ''' the current value of recordAffect is returned.
+    ''' the current value of recordAffect is returned, which is zero when the insert itself failed.
     ''' </summary>
     Public Function AddCustomerGroup(ByVal record As CustomerGroupType) As Short
         Try
+            recordAffect = 0
             CMD = "INSERT INTO CustomerGroup(GroupCode, GroupName) VALUES(" & CSQ(record.GroupCode) & ", " & CSQ(record.GroupName) & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
