@@ -204,15 +204,17 @@ Public Class CustomerPhoto
     '------------------------------------------
     Friend Function Update_Export(ByVal xSalesNo As String, ByVal xCustNo As String, ByVal xRef As String) As Boolean
 
-        ' Marks seq 1 and 2 photos as exported. This matches PhotoComment = xRef only, so photos
-        ' that select_CustomerPhoto found through the invoice-number path are updated only if
-        ' their comment also equals xRef.
+        ' Marks seq 1 and 2 photos as exported. This matches PhotoComment the same way as
+        ' select_CustomerPhoto, so photos found through the invoice-number path are updated
+        ' as well.
         Try
             CMD = " UPDATE CustomerPhoto SET PhotoExport = 1 WHERE SalesNo = " & CSQ(xSalesNo) & _
                     " AND CustNo = " & CSQ(xCustNo) & _
-                    " AND PhotoComment = " & CSQ(xRef) & _
+                    " AND (PhotoComment = " & CSQ(xRef) & " OR PhotoComment IN (select salesinvoiceno from transac_header where docno = ?))" & _
                     " AND Seq in (1,2)"
+            Set_Parameters(xRef)
             recordAffect = Execute_NonQuery(False)
+            ODBC_Command.Parameters.Clear()
             ' Returns True only when the driver reports at least one affected row. Otherwise, or
             ' on an exception, it returns False.
             If recordAffect >= 1 Then
