@@ -170,11 +170,14 @@ Public Class Customer_Promotion_Attribute : Inherits Database
                 'CustomerAttribute
                 Exist_Customer = Exist_CustomerAttribute(xCustNo)
                 ' This filter is added only when the customer has attribute rows, so a customer
-                ' without attributes is never checked here. It compares TableCode joined to
-                ' DataCode against every PromProperty row of the promotion, whatever its
+                ' without attributes is never checked here. It restricts only a promotion that has
+                ' property rows of an attribute table (AttributeTable), and then compares TableCode
+                ' joined to DataCode against every PromProperty row of the promotion, whatever its
                 ' TableCode; for example "SH" and "01" both become "SH01".
                 If Exist_Customer Then
-                    SQL &= " AND CustNo IN (SELECT DISTINCT CustNo " & _
+                    SQL &= " AND (NOT EXISTS (SELECT 1 FROM PromProperty WHERE PromType = ? AND PromNo = ?" & _
+                                        " AND TableCode IN (SELECT TableCode FROM AttributeTable))" & _
+                                        " OR CustNo IN (SELECT DISTINCT CustNo " & _
                                         "FROM CustomerAttribute " & _
                                         "WHERE CustNo = '" & SqlText(xCustNo) & "' " & _
                                         "AND concat(TableCode , DataCode) IN (" & _
@@ -182,7 +185,8 @@ Public Class Customer_Promotion_Attribute : Inherits Database
                                                                                 "FROM PromProperty " & _
                                                                                 "WHERE PromType = '" & SqlText(xPromType) & "' " & _
                                                                                 "AND PromNo = '" & SqlText(xPromNo) & "'" & _
-                                                                                "))"
+                                                                                ")))"
+                    Set_Parameters(xPromType, xPromNo)
                 End If
                 ' The exclusion list is applied only on the non-SPC path. A customer listed in
                 ' PromExclude fails even when every other filter matches.
@@ -205,6 +209,9 @@ Public Class Customer_Promotion_Attribute : Inherits Database
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Exist_Customer")
+            Exist_Customer = False
+        Finally
+            ODBC_Command.Parameters.Clear()
         End Try
     End Function
     Private Function Exist_PromProperty(ByVal xPromType As String, ByVal xPromNo As String, ByVal xTableCode As String) As Boolean
