@@ -69,6 +69,7 @@ Public Class DailySalesReport
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to dailysalesreport!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -83,6 +84,7 @@ Public Class DailySalesReport
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from dailysalesreport!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
