@@ -50,10 +50,12 @@ Module DataModule
     ' Get Local Calendar Type
     Public Function GetCalendarType() As Int16
         With Registry.CurrentUser
-            Dim varSystemDate As String = .OpenSubKey("Control Panel\international", True).GetValue("sShortDate", "")
-            ' The registry string is converted to Int16 on return. If the value is absent, the ""
-            ' default cannot convert and the call throws.
-            Return CStr(.OpenSubKey("Control Panel\international", True).GetValue("iCalendarType", ""))
+            Using key As RegistryKey = .OpenSubKey("Control Panel\international", False)
+                Dim varSystemDate As String = key.GetValue("sShortDate", "")
+                ' The registry string is converted to Int16 on return. If the value is absent, the ""
+                ' default cannot convert and the call throws.
+                Return CStr(key.GetValue("iCalendarType", ""))
+            End Using
         End With
     End Function
 
@@ -162,9 +164,9 @@ Module DataModule
                         If pStrEnveName <> "" Then
                             LANRERO.DatabaseNameList(pIndex) = pStrEnveName
                         Else
-                            ' A failed decrypt only sets the flag. The index still advances, so
-                            ' that slot is left unset and startup continues.
+                            ' A failed decrypt sets the flag and ends startup with an error.
                             p_ErrorOnDecrypt = True
+                            Throw New Exception("DBName" + (pIndex + 1).ToString)
                         End If
                         pIndex = pIndex + 1
                     Else
@@ -172,6 +174,8 @@ Module DataModule
                     End If
                 Catch ex2 As Exception
                     pStrName = ""
+                    p_ErrorOnDecrypt = True
+                    Throw
                 End Try
 
                 Application.DoEvents()
@@ -421,21 +425,21 @@ Module DataModule
         If Len(iPackSize) = 0 Then
             _iSize = 0
         Else
-            _iSize = Convert.ToInt16(iPackSize)
+            _iSize = Convert.ToInt32(iPackSize)
         End If
 
         ' Carton
         If Len(iQtyCS) = 0 Then
             _iCS = 0
         Else
-            _iCS = Convert.ToInt16(iQtyCS)
+            _iCS = Convert.ToInt32(iQtyCS)
         End If
 
         ' Piece
         If Len(iQtyPC) = 0 Then
             _iPC = 0
         Else
-            _iPC = Convert.ToInt16(iQtyPC)
+            _iPC = Convert.ToInt32(iQtyPC)
         End If
 
         ' Pack size 0 always gives 0, whatever the quantities.
