@@ -1,4 +1,5 @@
 Imports System.Data.Odbc
+Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Base for the data-access classes. Connection, command, adapter and transaction are Shared, so
 ''' every instance and subclass works on one connection and one command. The flags, the SQL text and
@@ -24,13 +25,12 @@ Public Class Database
 
     Private _Ds As DataSet
     ''' <summary>
-    ''' Holds the last scalar result of any type. If a call fails before assigning it, the method
-    ''' returns what an earlier scalar call left here, converted to the requested type.
+    ''' Holds the last scalar result of any type. A failed call clears it, so the method returns
+    ''' Nothing converted to the requested type, not what an earlier call left here.
     ''' </summary>
     Private _Object As Object
     ''' <summary>
-    ''' After a failed execute this keeps the previous count, so the previous count is returned, not
-    ''' -1.
+    ''' A failed execute sets this to -1, so a failure returns -1, not the previous count.
     ''' </summary>
     Private _Record As Integer
 
@@ -111,6 +111,9 @@ Public Class Database
         Try
             _Use_Connection_Type = LANRERO.Use_Connection_Type.ToUpper
             If _Use_Connection_Type = "ODBC" Then
+                If Me._Odbc_Conn IsNot Nothing AndAlso Me._Odbc_Conn.State = ConnectionState.Open Then
+                    Me._Odbc_Conn.Close()
+                End If
                 Me._Odbc_Conn = New Data.Odbc.OdbcConnection
                 Me._Odbc_Cmd = New Data.Odbc.OdbcCommand
 
@@ -465,23 +468,25 @@ Public Class Database
                 If Me._Exist_Transaction Then
                     Me._Odbc_Cmd.Transaction = Me._Odbc_Trans
                 End If
-                ' The shared command keeps this CommandType after return, and no other method here
-                ' sets CommandType.
+                ' The shared command is set back to CommandType.Text when this call finishes.
                 Me._Odbc_Cmd.CommandType = CommandType.StoredProcedure
                 Me._Odbc_Cmd.CommandText = sSqlCmdText
                 Me._Record = Me._Odbc_Cmd.ExecuteNonQuery()
             End If
 
         Catch ex As Exception
+            Me._Record = -1
             Return_Error_Database(ex, Err)
+        Finally
+            If Me._Odbc_Cmd IsNot Nothing Then Me._Odbc_Cmd.CommandType = CommandType.Text
         End Try
 
         Return Me._Record
     End Function
 
     ''' <summary>
-    ''' Returns the rows affected, or -1 for blank text. With _Not_Error_Alert True, errors other
-    ''' than a lost link are not shown.
+    ''' Returns the rows affected, or -1 for blank text or a failed execute. With _Not_Error_Alert
+    ''' True, errors other than a lost link are not shown.
     ''' </summary>
     Protected Function Execute_NonQuery(Optional ByVal _Not_Error_Alert As Boolean = False) As Integer
         If sSqlCmdText.Trim = "" Then
@@ -498,20 +503,7 @@ Public Class Database
             sSqlCmdText = sSqlCmdText.Replace("getdate()", "NOW()")
             sSqlCmdText = sSqlCmdText.Replace("GetDate()", "NOW()")
 
-            ' CreditLimit and any "_Limit" are parked under placeholders first, so only a bare
-            ' Limit gets backticks. Example: "SET Limit=5, CreditLimit=1, Max_Limit=2" becomes
-            ' "SET `Limit`=5, CreditLimit=1, Max_Limit=2".
-            sSqlCmdText = sSqlCmdText.Replace("CreditLimit", "CreditXXXXX")
-            sSqlCmdText = sSqlCmdText.Replace("_Limit", "_XXXXX")
-            ' Unquoting first keeps an already quoted `Limit` from gaining a second pair of
-            ' backticks. This makes the whole sequence give the same text when it runs again on
-            ' rewritten SQL.
-            sSqlCmdText = sSqlCmdText.Replace("`Limit`", "Limit")
-            ' The match is case-sensitive, so "LIMIT" and "limit" are left alone. Every other
-            ' "Limit" in the text is quoted, including inside string literals.
-            sSqlCmdText = sSqlCmdText.Replace("Limit", "`Limit`")
-            sSqlCmdText = sSqlCmdText.Replace("CreditXXXXX", "CreditLimit")
-            sSqlCmdText = sSqlCmdText.Replace("_XXXXX", "_Limit")
+            Quote_Limit_MySQL()
         End If
 
         Try
@@ -534,6 +526,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Record = -1
             If Return_Error_Database(ex, Err, _Not_Error_Alert) Then
                 Execute_NonQuery()
             End If
@@ -543,17 +536,18 @@ Public Class Database
     End Function
 
     ''' <summary>
-    ''' The column Limit is a reserved word in MySQL. The reads quote it the same way as
-    ''' Execute_NonQuery does: CreditLimit and any "_Limit" are kept, every other "Limit" gets
-    ''' backticks.
+    ''' The column Limit is a reserved word in MySQL. The reads and Execute_NonQuery give backticks
+    ''' to the whole word "Limit" outside single-quoted literals, case-sensitively: CreditLimit,
+    ''' Max_Limit, LimitAmt, `Limit`, "LIMIT 10" and 'Limit' in a text value are left alone, so
+    ''' running it again changes nothing. Example: "SET Limit=5, CreditLimit=1" becomes
+    ''' "SET `Limit`=5, CreditLimit=1".
     ''' </summary>
     Private Sub Quote_Limit_MySQL()
-        sSqlCmdText = sSqlCmdText.Replace("CreditLimit", "CreditXXXXX")
-        sSqlCmdText = sSqlCmdText.Replace("_Limit", "_XXXXX")
-        sSqlCmdText = sSqlCmdText.Replace("`Limit`", "Limit")
-        sSqlCmdText = sSqlCmdText.Replace("Limit", "`Limit`")
-        sSqlCmdText = sSqlCmdText.Replace("CreditXXXXX", "CreditLimit")
-        sSqlCmdText = sSqlCmdText.Replace("_XXXXX", "_Limit")
+        Dim parts() As String = sSqlCmdText.Split("'"c)
+        For i As Integer = 0 To parts.Length - 1 Step 2
+            parts(i) = Regex.Replace(parts(i), "(?<![\w`])Limit(?![\w`])", "`Limit`")
+        Next
+        sSqlCmdText = String.Join("'", parts)
     End Sub
 
     Protected Function Execute_NonQuery_NoMSG() As Integer
@@ -592,6 +586,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Record = -1
             If Return_Error_Database(ex, Err) Then
                 Execute_NonQuery_NoMSG()
             End If
@@ -702,6 +697,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Return_Error_Database(ex, Err) Then
                 Execute_Scalar_String()
             End If
@@ -736,6 +732,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Return_Error_Database(ex, Err, _Not_Error_Alert) Then
                 Execute_Scalar_Integer()
             End If
@@ -775,6 +772,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Re_Connect_Login(ex, Err) Then
                 Execute_Scalar_Long()
             End If
@@ -812,6 +810,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Return_Error_Database(ex, Err) Then
                 Execute_Scalar_Double()
             End If
@@ -845,6 +844,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Return_Error_Database(ex, Err) Then
                 Execute_Scalar_Date()
             End If
@@ -894,9 +894,12 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Record = -1
             If Return_Error_Database(ex, Err) Then
                 Execute_NonQuery_PROC()
             End If
+        Finally
+            If Me._Odbc_Cmd IsNot Nothing Then Me._Odbc_Cmd.CommandType = CommandType.Text
         End Try
 
         Return Me._Record
@@ -943,6 +946,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Record = -1
             If Return_Error_Database(ex, Err) Then
                 Execute_NonQuery(False)
             End If
@@ -953,17 +957,17 @@ Public Class Database
 
 #Region "REAL Function"
     ''' <summary>
-    ''' Returns True only when the inner exception carries SQLSTATE 08S01 (communication link
-    ''' failure) and DataModule reconnects. That path shows no message. Otherwise it returns False
-    ''' and shows the error unless _Not_Error_Alert is True. An exception with no InnerException
-    ''' never triggers a reconnect.
+    ''' Returns True only when the inner exception, or an OdbcException itself when it has none,
+    ''' carries SQLSTATE 08S01 (communication link failure) and DataModule reconnects. That path
+    ''' shows no message. Otherwise it returns False and shows the error unless _Not_Error_Alert is
+    ''' True.
     ''' </summary>
     Protected Function Return_Error_Database(ByVal ex_ As Exception, ByVal Err_ As ErrObject, Optional ByVal _Not_Error_Alert As Boolean = False) As Boolean
         Try
-            If Not ex_.InnerException Is Nothing Then
+            If Not ex_.InnerException Is Nothing OrElse TypeOf ex_ Is Data.Odbc.OdbcException Then
                 ' Example: "ERROR [08S01] [MySQL][ODBC] Lost connection" splits into a first piece
                 ' "ERROR [08S01". Splitting that on " [" gives "08S01" at index 1.
-                Dim iExceptionSplit() As String = Split(ex_.InnerException.Message, "] [")
+                Dim iExceptionSplit() As String = Split(If(ex_.InnerException, ex_).Message, "] [")
                 If iExceptionSplit.Length > 0 Then
                     ' If the first piece has no " [", index 1 throws. The Catch below handles it,
                     ' and the general message is still shown afterwards.
@@ -1070,6 +1074,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Re_Connect_Login(ex, Err) Then
                 Execute_Scalar_String()
             End If
@@ -1107,6 +1112,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Re_Connect_Login(ex, Err) Then
                 Execute_Scalar_Integer()
             End If
@@ -1141,6 +1147,7 @@ Public Class Database
             End If
 
         Catch ex As Exception
+            Me._Object = Nothing
             If Return_Error_Database(ex, Err) Then
                 Execute_Scalar_Double()
             End If
