@@ -90,7 +90,7 @@ Public Class DatabaseExcel
         Dim lngRowAffected As Short = 0
         Try
             cmd.CommandText = sql
-            lngRowAffected = cmd.ExecuteNonQuery
+            lngRowAffected = CShort(Math.Min(cmd.ExecuteNonQuery, CInt(Short.MaxValue)))
         Catch oleEx As OleDb.OleDbException
             MessageBox.Show("Could not execute command!" & vbCrLf & oleEx.Message & vbCrLf & sql, "ASA Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
