@@ -35,9 +35,10 @@ Public Class DiscSeqDetail
     Public Function AddDiscSeqDetail(ByVal record As DiscSeqDetailType) As Int16
 
         Try
+            RecordAffect = 0
             cmdtext = "INSERT INTO DiscSeqDetail" & _
                     "(DiscSeq, Promotion, Step, BreakAmt, BreakQty, DiscAmt, DiscPer , FreeQty, FreeItemCode, FreeUnitCode, FreeUnitFactor) " & _
-                    "VALUES(" & CSQ(record.DiscSeq) & ", " & CStr(record.Promotion) & ", " & CStr(record.DiscStep) & ", " & CStr(record.BreakAmt) & ", " & CStr(record.BreakQty) & ", " & CStr(record.DiscAmt) & ", " & CStr(record.DiscPer) & ", " & CStr(record.FreeQty) & ", " & CSQ(record.FreeItemCode) & ", " & CSQ(record.FreeUnitCode) & ", " & CStr(record.FreeUnitFactor) & ")"
+                    "VALUES(" & CSQ(record.DiscSeq) & ", " & CStr(record.Promotion) & ", " & CStr(record.DiscStep) & ", " & record.BreakAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & CStr(record.BreakQty) & ", " & record.DiscAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & record.DiscPer.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & CStr(record.FreeQty) & ", " & CSQ(record.FreeItemCode) & ", " & CSQ(record.FreeUnitCode) & ", " & record.FreeUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
             RecordAffect = Execute_NonQuery(False)
 
@@ -85,6 +86,7 @@ Public Class DiscSeqDetail
     Public Function EditDiscSeqDetail(ByVal record As DiscSeqDetailType) As Int16
 
         Try
+            RecordAffect = 0
             cmdtext = "UPDATE DiscSeqDetail SET " & _
                         "BreakAmt = " & CStr(record.BreakAmt) & ", " & _
                         "BreakQty = " & CStr(record.BreakQty) & ", " & _
