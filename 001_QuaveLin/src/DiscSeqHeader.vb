@@ -36,6 +36,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
     ''' </summary>
     Public Function AddDiscSeqHeader(ByVal record As DiscSeqHeaderType) As Short
         Try
+            RecordAffect = 0
             SQL = "INSERT INTO DiscSeqHeader("
             SQL += "DiscSeq, DiscType, BreakBy, DiscFor, FreeItemCode, "
             SQL += "IsPromotion, PromoStartDate, PromoEndDate, Approved) VALUES("
@@ -98,6 +99,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
     ''' </summary>
     Public Function EditDiscSeqHeader(ByVal record As DiscSeqHeaderType) As Short
         Try
+            RecordAffect = 0
             SQL = "UPDATE DiscSeqHeader SET "
             SQL += "BreakBy = " + CSQ(record.BreakBy) + ", "
             SQL += "DiscFor = " + CSQ(record.DiscFor) + ", "
@@ -303,6 +305,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
 
     Friend Function Delete_Header(ByVal iDiscSeq As String) As Boolean
         Try
+            vReturn = False
             ' Matches DiscSeq only, so headers for every DiscType with that code are removed.
             ' Detail rows stay in DiscSeqDetail until Delete_Detail is called.
             SQL = "DELETE FROM DiscSeqHeader WHERE DiscSeq = " & CSQ(iDiscSeq)
@@ -529,6 +532,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
 
     Friend Function Delete_Detail(ByVal iDiscSeq As String) As Boolean
         Try
+            vReturn = False
             SQL = "DELETE FROM DiscSeqDetail WHERE DiscSeq = " & CSQ(iDiscSeq)
             ' Removes every step of the scheme. The result is False when there were none.
             RecordAffect = Execute_NonQuery(False)
@@ -546,6 +550,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
 
     Friend Function Delete_Detail(ByVal iDiscSeq As String, ByVal iStepOver As Short) As Boolean
         Try
+            vReturn = False
             ' Only steps strictly above iStepOver are removed. With iStepOver = 3, steps 1 to 3
             ' stay and step 4 onward goes. When no step lies above it, the result is False even
             ' though nothing failed.
@@ -579,7 +584,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
                         rDetail.Promotion = CV.Bit(Odbc_Dr.Item("Promotion"))
                         rDetail.Step = CV.Short(Odbc_Dr.Item("Step"))
                         rDetail.BreakAmt = CV.Single(Odbc_Dr.Item("BreakAmt"))
-                        rDetail.BreakQty = CV.Integer(Odbc_Dr.Item("BreakQty"))
+                        rDetail.BreakQty = CV.Double(Odbc_Dr.Item("BreakQty"))
                         rDetail.DiscAmt = CV.Single(Odbc_Dr.Item("DiscAmt"))
                         rDetail.DiscPer = CV.Single(Odbc_Dr.Item("DiscPer"))
                         rDetail.FreeQty = CV.Integer(Odbc_Dr.Item("FreeQty"))
@@ -587,7 +592,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
                         rDetail.FreeUnitCode = CV.String(Odbc_Dr.Item("FreeUnitCode"))
                         rDetail.FreeUnitFactor = CV.Single(Odbc_Dr.Item("FreeUnitFactor"))
                     Else
-                        rDetail.IsRecord = True
+                        rDetail.IsRecord = False
                         rDetail.DiscSeq = iDiscSeq
                     End If
                     Odbc_Dr.Close()
@@ -615,7 +620,7 @@ Public Class DiscSeqHeader : Inherits QuaveLin.Database
                         ' makes the two equal.
                         rDetail.Step = iStep
                         rDetail.BreakAmt = CV.Single(Odbc_Dr.Item("BreakAmt"))
-                        rDetail.BreakQty = CV.Integer(Odbc_Dr.Item("BreakQty"))
+                        rDetail.BreakQty = CV.Double(Odbc_Dr.Item("BreakQty"))
                         rDetail.DiscAmt = CV.Single(Odbc_Dr.Item("DiscAmt"))
                         rDetail.DiscPer = CV.Single(Odbc_Dr.Item("DiscPer"))
                         rDetail.FreeQty = CV.Integer(Odbc_Dr.Item("FreeQty"))
