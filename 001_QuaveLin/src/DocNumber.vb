@@ -188,6 +188,7 @@ Public Class DocNumber
 
       Catch ex As Exception
          _ERR = ex.Message
+         recordAffect = 0
       End Try
       Return CShort(recordAffect)
    End Function
