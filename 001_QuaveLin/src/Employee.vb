@@ -166,8 +166,9 @@ Public Class Employee
                 CommandText &= "(" & CSQ("06")
                 CommandText &= "," & CSQ(PositionName)
                 CommandText &= ",6)"
-                Execute_NonQuery(False)
+                RecordAffect = Execute_NonQuery(False)
             End If
+            CheckingAndSavePosition = RecordAffect > 0
         Catch ex As Exception
             MessageBox.Show(ex.Message, "CheckingAndSavePosition")
         End Try
@@ -650,7 +651,8 @@ Public Class Employee
                 CommandText = " UPDATE EmpOfBranch SET " & _
                               "CompanyID = " & CSQ(rEmpBranch.CompanyID.Trim) & "," & _
                               "BranchCode = " & CSQ(rEmpBranch.BranchCode.Trim) & "," & _
-                              "EmpCode = " & CSQ(rEmpBranch.EmpCode.Trim)
+                              "EmpCode = " & CSQ(rEmpBranch.EmpCode.Trim) & _
+                              " WHERE RTRIM(EmpCode) = " & CSQ(rEmpBranch.EmpCode.Trim) & " AND RTRIM(BranchCode) = " & CSQ(rEmpBranch.BranchCode.Trim)
 
             Else
 
