@@ -14,6 +14,7 @@ Public Class EndBL
         Cursor.Current = Cursors.WaitCursor
         Try
 
+            Result = True
             Trans.Select_Transac_Diff(ds, FromDate)
             For Each row As DataRow In ds.Tables("Transac_Header").Rows
                 Dim DocNo As String
@@ -38,7 +39,7 @@ Public Class EndBL
                 If HeaderCustDisc <> DetailCustDisc Then
                     DiffDisc = HeaderCustDisc - DetailCustDisc
                     If Math.Abs(DiffDisc) > 0 Then
-                        Result = Trans.Update_Diff_AvgCustDisc(DocNo, DiffDisc)
+                        Result = Trans.Update_Diff_AvgCustDisc(DocNo, DiffDisc) And Result
                     End If
                 End If
 
@@ -46,7 +47,7 @@ Public Class EndBL
                 If HeaderShopTypeDisc <> DetailShopTypeDisc Then
                     DiffDisc = HeaderShopTypeDisc - DetailShopTypeDisc
                     If Math.Abs(DiffDisc) > 0 Then
-                        Result = Trans.Update_Diff_AvgShopTypeDisc(DocNo, DiffDisc)
+                        Result = Trans.Update_Diff_AvgShopTypeDisc(DocNo, DiffDisc) And Result
                     End If
                 End If
 
@@ -54,7 +55,7 @@ Public Class EndBL
                 If HeaderDiscPer <> DetailDiscPer Then
                     DiffDisc = HeaderDiscPer - DetailDiscPer
                     If Math.Abs(DiffDisc) > 0 Then
-                        Result = Trans.Update_Diff_AvgDiscPer(DocNo, DiffDisc)
+                        Result = Trans.Update_Diff_AvgDiscPer(DocNo, DiffDisc) And Result
                     End If
                 End If
 
@@ -62,7 +63,7 @@ Public Class EndBL
                 If HeaderDiscBaht <> DetailDiscBaht Then
                     DiffDisc = HeaderDiscBaht - DetailDiscBaht
                     If Math.Abs(DiffDisc) > 0 Then
-                        Result = Trans.Update_Diff_AvgDiscBaht(DocNo, DiffDisc)
+                        Result = Trans.Update_Diff_AvgDiscBaht(DocNo, DiffDisc) And Result
                     End If
                 End If
 
@@ -70,13 +71,12 @@ Public Class EndBL
                 If HeaderTotalCoupon <> DetailTotalCoupon Then
                     DiffDisc = HeaderTotalCoupon - DetailTotalCoupon
                     If Math.Abs(DiffDisc) > 0 Then
-                        Result = Trans.Update_Diff_AvgDiscCoupon(DocNo, DiffDisc)
+                        Result = Trans.Update_Diff_AvgDiscCoupon(DocNo, DiffDisc) And Result
                     End If
                 End If
 
                 Application.DoEvents()
             Next
-            Result = True
 
         Catch ex As Exception
             Result = False
