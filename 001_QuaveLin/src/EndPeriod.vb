@@ -374,7 +374,9 @@ Public Class EndPeriod
                     End If
                     Odbc_Dr.Close()
             End Select
+            Result = True
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Get_MonthlyStkBal", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
@@ -412,7 +414,9 @@ Public Class EndPeriod
                     End If
                     Odbc_Dr.Close()
             End Select
+            Result = True
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Get_MonthlyStkBal_BF", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
@@ -430,8 +434,9 @@ Public Class EndPeriod
             D &= " FROM MonthlyStkBal"
             D &= " WHERE Period = " & CSQ(xLast_EndPeriod)
             D &= " ORDER BY Period,VanNo,ItemCode"
-            Fill_DataSet(dsData, "MonthlyStkBal")
+            Result = Fill_DataSet(dsData, "MonthlyStkBal")
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Select_MonthlyStkBal", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Result
