@@ -98,7 +98,7 @@ Public Class EndPeriodBL
                 progress.Value = 0
                 progress.Update()
             Else
-                progress.Maximum = dsTransacHeader.Tables("TransacHeader").Rows.Count
+                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
                 progress.Minimum = 0
                 progress.Value = 0
                 progress.Update()
@@ -129,6 +129,7 @@ Public Class EndPeriodBL
                 ' Balances are carried into this period before its documents are posted, so the
                 ' movements below add to the carried rows.
                 Result = EndPeriod_BF(Obj, Document_Period)
+                If Result = False Then Exit Function
 
                 ' Picks this period's headers from the list loaded up front. A period with no
                 ' headers still gets its carry-forward.
@@ -226,6 +227,9 @@ Public Class EndPeriodBL
                             ' 3 give BalanceQty 12. Damaged stock is kept apart with the same
                             ' formula.
                             Result = Obj.Save_MonthlyStkBal(stkBal)
+                            If Result = False Then
+                                Exit Function
+                            End If
                         End If
 
                         '=========================================================================================================
@@ -334,6 +338,7 @@ Public Class EndPeriodBL
                             ' same item twice therefore builds on whatever Get_MonthlyStkBal
                             ' returns after the first save.
                             Result = Obj.Save_MonthlyStkBal(stkBal)
+                            If Result = False Then Exit Function
                         End If
 
                         ' Keeps the form painting and lets the cancel control set _User_Cancel
@@ -455,7 +460,7 @@ Public Class EndPeriodBL
                 progress.Value = 0
                 progress.Update()
             Else
-                progress.Maximum = dsTransacHeader.Tables("TransacHeader").Rows.Count
+                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
                 progress.Minimum = 0
                 progress.Value = 0
                 progress.Update()
@@ -488,6 +493,7 @@ Public Class EndPeriodBL
                 ' The carry-forward comes first, then this period's documents, exactly as in
                 ' EndPeriod_Transaction_New_2018.
                 Result = EndPeriod_BF(Obj, Document_Period)
+                If Result = False Then Exit Function
 
                 Dim drHeader() As DataRow = dsTransacHeader.Tables("TransacHeader").Select("Document_Period = " & mFunction.CSQ(Document_Period))
                 For Each rHeader As DataRow In drHeader
@@ -567,6 +573,9 @@ Public Class EndPeriodBL
                             stkBal.Damage.BalanceQty = stkBal.Damage.BFQty + (stkBal.Damage.ReceivedQty - stkBal.Damage.IssuedQty)
                             stkBal.Damage.BalanceVal = stkBal.Damage.BFVal + (stkBal.Damage.ReceivedVal - stkBal.Damage.IssuedVal)
                             Result = Obj.Save_MonthlyStkBal(stkBal)
+                            If Result = False Then
+                                Exit Function
+                            End If
                         End If
 
                         '=========================================================================================================
@@ -658,6 +667,7 @@ Public Class EndPeriodBL
                             stkBal.Damage.BalanceQty = stkBal.Damage.BFQty + (stkBal.Damage.ReceivedQty - stkBal.Damage.IssuedQty)
                             stkBal.Damage.BalanceVal = stkBal.Damage.BFVal + (stkBal.Damage.ReceivedVal - stkBal.Damage.IssuedVal)
                             Result = Obj.Save_MonthlyStkBal(stkBal)
+                            If Result = False Then Exit Function
                         End If
 
                         Application.DoEvents()
@@ -703,6 +713,7 @@ Public Class EndPeriodBL
     ''' </summary>
     Private Shared Function EndPeriod_BF(ByRef EndPeriodObj As EndPeriod, ByVal Document_Period As String) As Boolean
         Try
+            Result = True
             Dim dsStkBal As New DataSet
             Dim stkBal As EndPeriod.MonthlyStkBal
             Dim BFPeriod As String = EndPeriodObj.Get_Current_Period_MonthlyStkBal
@@ -744,12 +755,12 @@ Public Class EndPeriodBL
                     stkBal.Damage.BalanceVal = stkBal.Damage.BFVal
                     '--------------------------------------------
                     Result = EndPeriodObj.Save_MonthlyStkBal(stkBal)
+                    If Result = False Then Exit For
                     Application.DoEvents()
                 Next
             End If
         Catch ex As Exception
-            ' Errors are shown here and not rethrown, so the caller goes on to post the period's
-            ' documents.
+            ' Errors are shown here. The False result makes the caller roll back the whole run.
             Result = False
             MessageBox.Show(ex.Message, "EndPeriod_BF")
         End Try
