@@ -202,6 +202,7 @@ Public Class ExcelPivot
             Next
 
 
+            Sales_Transaction = True
         Catch ex As Exception
             ' Any failure is shown with the method name as the caption. The sheet stays in the
             ' workbook with whatever rows were written before the error.
@@ -296,6 +297,7 @@ Public Class ExcelPivot
             Next
 
 
+            Distribute_Stock_Balance = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Distribute_Stock_Balance")
         End Try
@@ -423,6 +425,7 @@ Public Class ExcelPivot
                 Application.DoEvents()
             Next
 
+            Customer_Stock_Balance = True
         Catch ex As Exception
             ' Rows written before the error stay in the sheet.
             MessageBox.Show(ex.Message, "Customer_Stock_Balance")
