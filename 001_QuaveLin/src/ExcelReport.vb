@@ -101,7 +101,7 @@ Module ExcelReport
 
                 mRowCount = mRowCount + 1
                 mWks.Cells(2, 0).Value = " From Date - To Date : " & CV.StringDDMMMYYYY(mDeclaration.FDate, " ") & " - " & CV.StringDDMMMYYYY(mDeclaration.TDate, " ")
-                mWks.Cells(2, 2).Value = " Status : Approved"
+                mWks.Cells(2, 2).Value = " Status : " & IIf(iApproved, "Approved", "Not Approved")
                 mWks.Cells(2, 2).Style.Font.Color = Drawing.Color.Red
 
                 mRowCount = mRowCount + 1
@@ -220,10 +220,10 @@ Module ExcelReport
                         mFreeQty = CV.Double(mDataTable.Compute("SUM(SumQtyFree2)", "itemCode = " & mFunction.CSQ(CV.String(T("ItemCode")))))
 
 
-                        ' "/" on two Integers gives a Double, so Floor yields the whole default
+                        ' "/" on two Integers gives a Double, so Truncate yields the whole default
                         ' units and Mod the leftover smallest units. With 50 sold and a factor of
                         ' 12 this writes 4, 2 and 50 in columns 2 to 4, and 4 × 12 + 2 = 50.
-                        mDefaultQty = CInt(Math.Floor((mQty / mUnitFactMax)))
+                        mDefaultQty = CInt(Math.Truncate((mQty / mUnitFactMax)))
 
                         mWks.Cells(mRowCount, 0).Value = CV.String(T("ItemCode")) : mWks.Cells(mRowCount, 1).Value = CV.String(T("ItemDesc"))
 
@@ -231,7 +231,7 @@ Module ExcelReport
                         mWks.Cells(mRowCount, 3).Value = mQty Mod mUnitFactMax
                         mWks.Cells(mRowCount, 4).Value = mQty
                         mWks.Cells(mRowCount, 5).Value = mSumAmount
-                        mWks.Cells(mRowCount, 6).Value = Math.Floor(mFreeQty / mUnitFactMax)
+                        mWks.Cells(mRowCount, 6).Value = Math.Truncate(mFreeQty / mUnitFactMax)
                         mWks.Cells(mRowCount, 7).Value = mFreeQty Mod mUnitFactMax
                         mWks.Cells(mRowCount, 8).Value = mFreeQty
                         '----------------------------
@@ -464,14 +464,14 @@ Module ExcelReport
 
                         mWks.Cells(mRowCount, 0).Value = CV.String(T("ItemCode")) : mWks.Cells(mRowCount, 1).Value = CV.String(T("ItemDesc"))
 
-                        ' Math.Floor returns a Double, which is written straight to the cell. The
+                        ' Math.Truncate returns a Double, which is written straight to the cell. The
                         ' default-unit count is not kept, so the totals below leave column 2
                         ' empty.
-                        mWks.Cells(mRowCount, 2).Value = Math.Floor(mQty / mUnitFactMax)
+                        mWks.Cells(mRowCount, 2).Value = Math.Truncate(mQty / mUnitFactMax)
                         mWks.Cells(mRowCount, 3).Value = mQty Mod mUnitFactMax
                         mWks.Cells(mRowCount, 4).Value = mQty
                         mWks.Cells(mRowCount, 5).Value = mSumAmount
-                        mWks.Cells(mRowCount, 6).Value = Math.Floor(mFreeQty / mUnitFactMax)
+                        mWks.Cells(mRowCount, 6).Value = Math.Truncate(mFreeQty / mUnitFactMax)
                         mWks.Cells(mRowCount, 7).Value = mFreeQty Mod mUnitFactMax
                         mWks.Cells(mRowCount, 8).Value = mFreeQty
                         '----------------------------
@@ -682,11 +682,11 @@ Module ExcelReport
 
                             mWks.Cells(mRowCount, 0).Value = CV.String(T("ItemCode")) : mWks.Cells(mRowCount, 1).Value = CV.String(T("ItemDesc"))
 
-                            mWks.Cells(mRowCount, 2).Value = Math.Floor(mQty / mUnitFactMax)
+                            mWks.Cells(mRowCount, 2).Value = Math.Truncate(mQty / mUnitFactMax)
                             mWks.Cells(mRowCount, 3).Value = mQty Mod mUnitFactMax
                             mWks.Cells(mRowCount, 4).Value = mQty
                             mWks.Cells(mRowCount, 5).Value = mSumAmount
-                            mWks.Cells(mRowCount, 6).Value = Math.Floor(mFreeQty / mUnitFactMax)
+                            mWks.Cells(mRowCount, 6).Value = Math.Truncate(mFreeQty / mUnitFactMax)
                             mWks.Cells(mRowCount, 7).Value = mFreeQty Mod mUnitFactMax
                             mWks.Cells(mRowCount, 8).Value = mFreeQty
                             '----------------------------
@@ -1124,7 +1124,7 @@ Module ExcelReport
 
                     mLineCount = mLineCount + 1
                     '--------------------------
-                    Dim mTotFreeAmount As Double = 0
+                    Dim mTotFreeAmount As Double = mTotFreeQty
                     If bIncludingCN Then 'Cn
 
                         mWks.Cells(mLineCount, 0).Value = "Summary of Item (รับคืน)"
@@ -1237,7 +1237,7 @@ Module ExcelReport
                             mTotQty_Net = mTotQty_Net + CV.Integer(ITM("Qty"))
 
                             mTotFreeQty_Net = mTotFreeQty_Net + CV.Integer(ITM("FreeQty"))
-                            mTotFreeAmount = mTotFreeAmount + CV.Single(ITM("FreeAmount"))
+                            mTotFreeAmount = mTotFreeAmount + CV.Integer(ITM("FreeQty"))
                             Application.DoEvents()
                         Next
 
@@ -1517,7 +1517,7 @@ Module ExcelReport
                         mWks.Cells(mRowCount, 5).Style.HorizontalAlignment = HorizontalAlignmentStyle.Right
                         mRowCount = mRowCount + 1
 
-                        mWks.Cells(mRowCount, 3).Value = "Total Net of Customer " & mCustCode & " (" & mDocNo & ")"
+                        mWks.Cells(mRowCount, 3).Value = "Total Net of Customer " & mCustCode & " "
                         mWks.Cells(mRowCount, 5).Value = mTotNetTotal
 
                         mWks.Cells(mRowCount, 3).Style = mStyleHeader
@@ -1912,7 +1912,7 @@ Module ExcelReport
                             mWks.Cells(mRowCount, 3).Value = CV.String(itmt("ItemDesc"))
                             mQty = CV.Integer(itmt("Qty"))
                             mFreeQty = CV.Integer(itmt("FreeQty"))
-                            mAmount = CV.Single(itmt("Amount"))
+                            mAmount = CV.Double(itmt("Amount"))
                             mWks.Cells(mRowCount, 4).Value = mSTKBO.Show_StringQty("", CV.String(itmt("ItemCode")), CV.Integer(itmt("Qty")))
                             mWks.Cells(mRowCount, 5).Value = mAmount
 
@@ -2040,7 +2040,7 @@ Module ExcelReport
                         '-----------------------------
                         mSumQty_as_Smallest_Unit = mSumQty_as_Smallest_Unit + CV.Integer(R("Qty"))
                         mSumFreeQty_as_Smallest_Unit = mSumFreeQty_as_Smallest_Unit + CV.Integer(R("FreeQty"))
-                        mSumAmount = mSumAmount + CV.Single(R("Amount"))
+                        mSumAmount = mSumAmount + CV.Double(R("Amount"))
 
                         mRowCount = mRowCount + 1
 
@@ -2126,7 +2126,7 @@ Module ExcelReport
                         '-----------------------------
                         mSumQty_as_Smallest_Unit = mSumQty_as_Smallest_Unit + CV.Integer(R("Qty"))
                         mSumFreeQty_as_Smallest_Unit = mSumFreeQty_as_Smallest_Unit + CV.Integer(R("FreeQty"))
-                        mSumAmount = mSumAmount + CV.Single(R("Amount"))
+                        mSumAmount = mSumAmount + CV.Double(R("Amount"))
 
                         mRowCount = mRowCount + 1
 
