@@ -145,6 +145,9 @@ Public Class Exchange
                 End Select
             End If
 
+            mdlFunction.Filter_Security_Branch(cmdtext, False, "H.")
+            Me.Filter_Security_Sales(cmdtext, False, "H.")
+
             cmdtext &= " ORDER BY H.SalesNo,H.DocNo"
             Call Me.Fill_DataSet(dsData, "ExchangeHeader")
 
