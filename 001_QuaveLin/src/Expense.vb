@@ -38,6 +38,7 @@ Public Class Expense
 
         Catch ex As Exception
             MessageBox.Show("Could not add new record to ExpenseMaster!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
 
@@ -52,6 +53,7 @@ Public Class Expense
 
         Catch ex As Exception
             MessageBox.Show("Could not edit record to ExpenseMaster!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
 
@@ -147,7 +149,7 @@ Public Class Expense
 
         Try
             Sql = "INSERT INTO ExpenseTransac(SalesNo, ExpenseDate, Seq, ExpenseType, ExpenseCode, ExpenseDesc, Recipient, ExpenseAmt) "
-            Sql &= "VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.ExpenseDate) & ", " & record.Seq.ToString & ", " & CSQ(record.ExpenseType) & ", " & CSQ(record.ExpenseCode) & ", " & CSQ(record.ExpenseDesc) & ", " & CSQ(record.Recipient) & ", " & record.ExpenseAmt.ToString & ")"
+            Sql &= "VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.ExpenseDate) & ", " & record.Seq.ToString & ", " & CSQ(record.ExpenseType) & ", " & CSQ(record.ExpenseCode) & ", " & CSQ(record.ExpenseDesc) & ", " & CSQ(record.Recipient) & ", " & record.ExpenseAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
@@ -166,7 +168,7 @@ Public Class Expense
             Sql &= "ExpenseCode = " & CSQ(record.ExpenseCode) & ", "
             Sql &= "ExpenseDesc = " & CSQ(record.ExpenseDesc) & ", "
             Sql &= "Recipient = " & CSQ(record.Recipient) & ", "
-            Sql &= "ExpenseAmt = " & record.ExpenseAmt.ToString & " "
+            Sql &= "ExpenseAmt = " & record.ExpenseAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
             Sql &= "WHERE SalesNo = " & CSQ(record.SalesNo) & " AND ExpenseDate = " & CSQ(record.ExpenseDate) & " AND Seq = " & record.Seq.ToString
 
             recordAffect = Execute_NonQuery(False)
@@ -333,8 +335,9 @@ Public Class Expense
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Delete_ExpenseMaster", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
-        Return recordAffect <> 0
+        Return recordAffect > 0
     End Function
 #End Region
 
