@@ -718,10 +718,10 @@ Public Class ExportEpicor
                 ' Streams are opened only after Total is known to be above zero, so a salesperson
                 ' with no rows has nothing to close.
                 If mRow.Total > 0 Then
-                    streamHT.Close()
-                    fileHT.Close()
-                    streamDT.Close()
-                    fileDT.Close()
+                    If streamHT IsNot Nothing Then streamHT.Close()
+                    If fileHT IsNot Nothing Then fileHT.Close()
+                    If streamDT IsNot Nothing Then streamDT.Close()
+                    If fileDT IsNot Nothing Then fileDT.Close()
 
                 End If
             End Try
@@ -1045,10 +1045,10 @@ Public Class ExportEpicor
                     mTotal.Result = False
                 End If
                 If mTotal.Total > 0 Then
-                    streamHT.Close()
-                    fileHT.Close()
-                    streamDT.Close()
-                    fileDT.Close()
+                    If streamHT IsNot Nothing Then streamHT.Close()
+                    If fileHT IsNot Nothing Then fileHT.Close()
+                    If streamDT IsNot Nothing Then streamDT.Close()
+                    If fileDT IsNot Nothing Then fileDT.Close()
 
                 End If
             End Try
@@ -1118,8 +1118,8 @@ Public Class ExportEpicor
             MessageBox.Show(ex.Message, "Sales_Transaction_OB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If mTotal.Total > 0 Then
-                stream.Close()
-                file.Close()
+                If stream IsNot Nothing Then stream.Close()
+                If file IsNot Nothing Then file.Close()
             End If
         End Try
         Return mTotal
@@ -1225,6 +1225,7 @@ Public Class ExportEpicor
                         xReturnFlag = True
                     Else
                         xReturnFlag = False
+                        xTotalReturn = ""
 
                         If xPaymentType.ToUpper = "CA" Then
                             ' Only the first cash line of a transfer is reduced by TotalAmt. For
@@ -1385,8 +1386,8 @@ Public Class ExportEpicor
             ' The file only exists once Total is above zero. Exit Try on an empty run reaches this
             ' block without a stream to close.
             If mRow.Total > 0 Then
-                stream.Close()
-                file.Close()
+                If stream IsNot Nothing Then stream.Close()
+                If file IsNot Nothing Then file.Close()
             End If
         End Try
         Return mRow
