@@ -115,7 +115,7 @@ Public Class ExportExpress
             FileStreamDetail = New System.IO.StreamWriter(FileAccessDetail, System.Text.Encoding.GetEncoding(874))
 
             ' The transaction opens only after both files exist. If the detail file cannot be
-            ' created, the header file is left on disk, empty.
+            ' created, the Catch deletes the empty header file.
             objTrans.BEGIN_TRANS()
 
             Doc_Status = ""
@@ -336,8 +336,8 @@ Public Class ExportExpress
                 rtn_Audit.Result = True
 
                 ' A document is flagged only after its lines are written, and only inside the
-                ' transaction. If a later document throws, every flag is rolled back, but the
-                ' lines already written stay in the closed files.
+                ' transaction. If a later document throws, every flag is rolled back and the
+                ' files created by this run are deleted.
                 objTrans.Export_Document(Doc_No, m_TransacType)
 
                 rtn_Audit.Count += 1
@@ -358,6 +358,9 @@ Public Class ExportExpress
         Catch ex As Exception
             objTrans.ROLLBACK_TRANS()
             rtn_Audit.Result = False
+            ' No flag from this run is kept, so the files it created are removed as well.
+            Discard_File(FileStream, FileAccess)
+            Discard_File(FileStreamDetail, FileAccessDetail)
             ' The error is shown and then swallowed. The caller learns of the failure only through
             ' Result being False.
             MessageBox.Show(ex.Message, "Sales_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -388,6 +391,21 @@ lnExit:
         Return rtn_Audit
 
     End Function
+
+    ''' <summary>
+    ''' Closes a writer and its file, then deletes the file. Does nothing if the file was never
+    ''' created.
+    ''' </summary>
+    Private Shared Sub Discard_File(ByVal xWriter As System.IO.StreamWriter, ByVal xFile As System.IO.FileStream)
+        If xFile Is Nothing Then Return
+        Dim path As String = xFile.Name
+        Try
+            xWriter?.Close()
+            xFile.Close()
+            System.IO.File.Delete(path)
+        Catch
+        End Try
+    End Sub
 
 #End Region
 
@@ -672,6 +690,8 @@ lnExit:
         Catch ex As Exception
             objOrderTrans.ROLLBACK_TRANS()
             rtn_Audit.Result = False
+            Discard_File(FileStream, FileAccess)
+            Discard_File(FileStreamDetail, FileAccessDetail)
             MessageBox.Show(ex.Message, "Order_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
             GoTo lnExit
         Finally
@@ -751,16 +771,16 @@ lnExit:
             Dim Sales_No As String = ""
             Dim Cust_No As String = ""
 
-            ' Amounts in this method are Single, which keeps about seven significant digits. A
-            ' stored total of 123456.78 is written as "123456.80".
-            Dim Total_Befor_Disc As Single
-            Dim Disc_Per As Single
-            Dim Header_Disc As Single
-            Dim Total_After_Disc As Single
-            Dim Vat_Total As Single
-            Dim NetTotal As Single
+            ' Amounts in this method are Double, so a stored total of 123456.78 is written as
+            ' "123456.78".
+            Dim Total_Befor_Disc As Double
+            Dim Disc_Per As Double
+            Dim Header_Disc As Double
+            Dim Total_After_Disc As Double
+            Dim Vat_Total As Double
+            Dim NetTotal As Double
             Dim m_DetailCount As Integer
-            Dim m_Total_NonVat As Single
+            Dim m_Total_NonVat As Double
 
             For Each dr As DataRow In dsTrans.Tables("Transac_Header").Rows
 
@@ -772,12 +792,12 @@ lnExit:
                 Sales_No = CV.String(dr("SalesNo"))
                 Cust_No = CV.String(dr("CustNo"))
 
-                Total_Befor_Disc = CV.Single(dr("TotalBeforeDisc"))
-                Disc_Per = CV.Single(dr("DiscPer"))
-                Header_Disc = CV.Single(dr("HeaderDiscount"))
-                Total_After_Disc = CV.Single(dr("TotalAfterDisc"))
-                Vat_Total = CV.Single(dr("VatTotal"))
-                NetTotal = CV.Single(dr("NetTotal"))
+                Total_Befor_Disc = CV.Double(dr("TotalBeforeDisc"))
+                Disc_Per = CV.Double(dr("DiscPer"))
+                Header_Disc = CV.Double(dr("HeaderDiscount"))
+                Total_After_Disc = CV.Double(dr("TotalAfterDisc"))
+                Vat_Total = CV.Double(dr("VatTotal"))
+                NetTotal = CV.Double(dr("NetTotal"))
                 m_Total_NonVat = objTrans.Get_Sum_Detail_NonVat(Doc_No, m_TransacType)
                 m_DetailCount = objTrans.Get_Detail_Count(Doc_No, m_TransacType)
                 m_DetailCount += 1
@@ -812,13 +832,13 @@ lnExit:
                 Dim Qty As Integer = 0
                 Dim BigQty As Integer = 0
                 Dim UnitCode As String = ""
-                Dim UnitFactor As Single = 0
-                Dim Price As Single = 0
-                Dim DiscLv1 As Single = 0
-                Dim DiscLv2 As Single = 0
-                Dim DiscLv3 As Single = 0
-                Dim DiscBath As Single = 0
-                Dim DetailAmt As Single = 0
+                Dim UnitFactor As Double = 0
+                Dim Price As Double = 0
+                Dim DiscLv1 As Double = 0
+                Dim DiscLv2 As Double = 0
+                Dim DiscLv3 As Double = 0
+                Dim DiscBath As Double = 0
+                Dim DetailAmt As Double = 0
                 Dim myIsFree As String = ""
                 Dim DiscPromotion As String = ""
                 Dim IsFree As Short = 0
@@ -832,12 +852,12 @@ lnExit:
                     ItemCode = CV.String(drD("ItemCode"))
                     Qty = CV.Integer(drD("Qty"))
                     UnitCode = CV.String(drD("UnitCode"))
-                    UnitFactor = CV.Single(drD("UnitFactor"))
-                    Price = CV.Single(drD("Price"))
+                    UnitFactor = CV.Double(drD("UnitFactor"))
+                    Price = CV.Double(drD("Price"))
                     ' The single discount column comes from DetailDiscount. Free lines zero it and
                     ' the amount, but keep the price.
-                    DiscLv1 = CV.Single(drD("DetailDiscount"))
-                    DetailAmt = CV.Single(drD("NetAmount"))
+                    DiscLv1 = CV.Double(drD("DetailDiscount"))
+                    DetailAmt = CV.Double(drD("NetAmount"))
 
                     IsFree = CV.Bit(drD("IsFree"))
                     Dim m_IsIncrement As Integer = CV.Integer(drD("IsIncrement"))
@@ -902,6 +922,8 @@ lnExit:
         Catch ex As Exception
             objTrans.ROLLBACK_TRANS()
             rtn_Audit.Result = False
+            Discard_File(FileStream, FileAccess)
+            Discard_File(FileStreamDetail, FileAccessDetail)
             MessageBox.Show(ex.Message, "Return_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
             GoTo lnExit
         Finally
@@ -2552,14 +2574,14 @@ lnExit:
             Dim Sales_No As String = ""
             Dim Cust_No As String = ""
 
-            Dim Total_Befor_Disc As Single
-            Dim Disc_Per As Single
-            Dim Header_Disc As Single
-            Dim Total_After_Disc As Single
-            Dim Vat_Total As Single
-            Dim NetTotal As Single
+            Dim Total_Befor_Disc As Double
+            Dim Disc_Per As Double
+            Dim Header_Disc As Double
+            Dim Total_After_Disc As Double
+            Dim Vat_Total As Double
+            Dim NetTotal As Double
             Dim m_DetailCount As Integer
-            Dim m_Total_NonVat As Single
+            Dim m_Total_NonVat As Double
             Dim strDBName As String = ""
 
             For Each dr As DataRow In dsTrans.Tables("Transac_Header").Rows
@@ -2572,12 +2594,12 @@ lnExit:
                 Sales_No = CV.String(dr("SalesNo"))
                 Cust_No = CV.String(dr("CustNo"))
 
-                Total_Befor_Disc = CV.Single(dr("TotalBeforeDisc"))
-                Disc_Per = CV.Single(dr("DiscPer"))
-                Header_Disc = CV.Single(dr("HeaderDiscount"))
-                Total_After_Disc = CV.Single(dr("TotalAfterDisc"))
-                Vat_Total = CV.Single(dr("VatTotal"))
-                NetTotal = CV.Single(dr("NetTotal"))
+                Total_Befor_Disc = CV.Double(dr("TotalBeforeDisc"))
+                Disc_Per = CV.Double(dr("DiscPer"))
+                Header_Disc = CV.Double(dr("HeaderDiscount"))
+                Total_After_Disc = CV.Double(dr("TotalAfterDisc"))
+                Vat_Total = CV.Double(dr("VatTotal"))
+                NetTotal = CV.Double(dr("NetTotal"))
                 m_Total_NonVat = objTrans.Get_Sum_Detail_NonVat_Cooperate(strDBName, Doc_No, m_TransacType)
                 m_DetailCount = objTrans.Get_Detail_Count_Cooperate(strDBName, Doc_No, m_TransacType)
                 m_DetailCount += 1
@@ -2611,13 +2633,13 @@ lnExit:
                 Dim Qty As Integer = 0
                 Dim BigQty As Integer = 0
                 Dim UnitCode As String = ""
-                Dim UnitFactor As Single = 0
-                Dim Price As Single = 0
-                Dim DiscLv1 As Single = 0
-                Dim DiscLv2 As Single = 0
-                Dim DiscLv3 As Single = 0
-                Dim DiscBath As Single = 0
-                Dim DetailAmt As Single = 0
+                Dim UnitFactor As Double = 0
+                Dim Price As Double = 0
+                Dim DiscLv1 As Double = 0
+                Dim DiscLv2 As Double = 0
+                Dim DiscLv3 As Double = 0
+                Dim DiscBath As Double = 0
+                Dim DetailAmt As Double = 0
                 Dim myIsFree As String = ""
                 Dim DiscPromotion As String = ""
                 Dim IsFree As Short = 0
@@ -2629,14 +2651,14 @@ lnExit:
                     ItemCode = CV.String(drD("ItemCode"))
                     Qty = CV.Integer(drD("Qty"))
                     UnitCode = CV.String(drD("UnitCode"))
-                    UnitFactor = CV.Single(drD("UnitFactor"))
-                    Price = CV.Single(drD("Price"))
-                    DiscLv1 = CV.Single(drD("DetailDiscount"))
-                    DetailAmt = CV.Single(drD("NetAmount"))
+                    UnitFactor = CV.Double(drD("UnitFactor"))
+                    Price = CV.Double(drD("Price"))
+                    DiscLv1 = CV.Double(drD("DetailDiscount"))
+                    DetailAmt = CV.Double(drD("NetAmount"))
 
                     IsFree = CV.Bit(drD("IsFree"))
                     Dim m_IsIncrement As Integer = CV.Integer(drD("IsIncrement"))
-                    ' Same integer division and Single precision as Return_Transaction.
+                    ' Same integer division as Return_Transaction.
                     BigQty = Qty \ UnitFactor
                     If IsFree = 0 Then
                         myIsFree = "N"
