@@ -322,8 +322,9 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
-            ' The exception is not stored in Affect.ERR. The caller only sees Result False with
-            ' whatever ERR was set before.
+            ' The exception message is stored in Affect.ERR so the caller sees why the batch
+            ' failed.
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             TRS.ROLLBACK_TRANS()
             Affect.Result = False
@@ -578,6 +579,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             TRS.ROLLBACK_TRANS()
             Affect.Result = False
@@ -844,6 +846,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             TRS.ROLLBACK_TRANS()
             Affect.Result = False
@@ -1067,6 +1070,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             PM.ROLLBACK_TRANS()
             Affect.Result = False
@@ -1254,6 +1258,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             CNT.ROLLBACK_TRANS()
             Affect.Result = False
@@ -1400,6 +1405,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             TSM.ROLLBACK_TRANS()
             Affect.Result = False
@@ -1571,6 +1577,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             RQ.ROLLBACK_TRANS()
             Affect.Result = False
@@ -1794,6 +1801,7 @@ Public Class ExportLogic
             End If
 
         Catch ex As Exception
+            Affect.ERR = ex.Message
             InterfaceObj.ROLLBACK_TRANS()
             TRS.ROLLBACK_TRANS()
             Affect.Result = False
