@@ -536,7 +536,7 @@ Public Class ExportNAV
                         .Append(DR.Item("PaymentDate").ToString.Replace("/", "-") & "")
                         .Append(c & DR.Item("InvNo").ToString)
                         .Append(c & DR.Item("CustNo").ToString)
-                        .Append(c & DR.Item("CustName").ToString)
+                        .Append(c & """" & DR.Item("CustName").ToString.Replace("""", """""") & """")
                         ' CurrencyCode is left blank for every receipt.
                         .Append(c & "")
                         ' Receipts are written as negative amounts, so 5000 becomes -5000.
@@ -551,7 +551,7 @@ Public Class ExportNAV
                         .Append(DR.Item("PaymentDate").ToString.Replace("/", "-") & "")
                         .Append(c & DR.Item("InvNo").ToString)
                         .Append(c & DR.Item("CustNo").ToString)
-                        .Append(c & DR.Item("CustName").ToString)
+                        .Append(c & """" & DR.Item("CustName").ToString.Replace("""", """""") & """")
                         .Append(c & "")
                         .Append(c & DR.Item("PaymentAmt") * (-1))
                         ' Cash receipts pass blank bank details, so they always get the cash
