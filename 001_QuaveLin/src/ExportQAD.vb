@@ -73,7 +73,7 @@ Public Class ExportQAD
                 ' This percent is worked out before a cancelled document's amounts are zeroed
                 ' below, so field 45 keeps the original rate. Example: HeaderDiscount 50 on
                 ' TotalBeforeDisc 1000 gives 5.
-                iDiscPer = HeaderDiscount / TotalBeforeDisc * 100
+                If TotalBeforeDisc <> 0 Then iDiscPer = HeaderDiscount / TotalBeforeDisc * 100
                 iDiscPer = Math.Round(iDiscPer, 2)
                 ' A cancelled document still gets a header line marked Cancel with zero amounts.
                 ' It gets no detail lines and is still flagged as exported.
@@ -393,7 +393,7 @@ Public Class ExportQAD
             objPayment.Select_TransferMoney(ds)
             iResultH.Total = ds.Tables("TransferMoneyHeader").Rows.Count
             iResultH.Result = True
-            If iResultH.Total = 0 Then Exit Try
+            If iResultH.Total = 0 Then objPayment.ROLLBACK_TRANS() : Exit Try
             iProgress.Maximum = iResultH.Total : iProgress.Value = iResultH.Count
 
             Dim sFileName As String, sFilePath As String
@@ -441,6 +441,7 @@ Public Class ExportQAD
                         bReturn = True
                     Else
                         bReturn = False
+                        isReturn = ""
                         If CreditTerms.ToUpper = "CA" Then
                             If Not bProcessCash Then
                                 ' Only the first cash row of a transfer is adjusted, because
@@ -543,9 +544,8 @@ Public Class ExportQAD
             iResultH.Result = False
             MessageBox.Show(ex.Message, "Payment_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' When there are no transfers, the Exit Try above comes here with the transaction from
-            ' BEGIN_TRANS still open. That transaction is rolled back and Result is returned as
-            ' False.
+            ' When there are no transfers, the transaction from BEGIN_TRANS is rolled back before
+            ' the Exit Try above, so Result stays True.
             If objPayment.Exist_Transaction Then objPayment.ROLLBACK_TRANS() : iResultH.Result = False
             If iResultH.Total > 0 Then
                 If SW IsNot Nothing Then SW.Close()
