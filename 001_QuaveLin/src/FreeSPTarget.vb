@@ -524,9 +524,9 @@ Public Class FreeSPTarget
             End If
 
         Catch ex As Exception
-            ' On error the row is reported as unchanged, so a save can go ahead without the change
-            ' check.
-            Exist_Last_Modified = False
+            ' On error the row is reported as changed, so a save does not go ahead without the
+            ' change check.
+            Exist_Last_Modified = True
             MessageBox.Show(ex.Message, "Exist_Last_Modified", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -674,7 +674,8 @@ Public Class FreeSPTarget
                     " TargetAmt = " & rTargetSales.TargetAmt & _
                     ",TargetQty = " & rTargetSales.TargetQty & _
                     " WHERE TargetCode = " & CSQ(rTargetSales.TargetCode) & _
-                    " AND SalesNo = " & CSQ(rTargetSales.SalesNo)
+                    " AND SalesNo = " & CSQ(rTargetSales.SalesNo) & _
+                    " AND ItemCode = " & CSQ(rTargetSales.ItemCode)
             Else
                 ' ItemCode is part of the inserted row, so one salesperson can hold several item
                 ' rows under one target.
