@@ -63,13 +63,16 @@ Partial Friend Class Rpt_Exchange
             cmdText += " INNER JOIN Transac_Detail TD ON EX.DocNo = TD.DocNo AND EX.TransacType = TD.TransacType AND TD.IsFree IN (0) "
             cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND C.BranchCode IN (" & iBranchCode & ")"
             cmdText += " AND EX.SalesNo IN (" & iSalesNo & ")"
-            cmdText += " AND (EX.DocDate>= '" & iFromDate & "' AND EX.DocDate<= '" & iToDate & "' ) "
-            cmdText += " AND C.ShopTypeCode = '" & iShopTypeCode & "'"
+            cmdText += " AND (EX.DocDate>= ? AND EX.DocDate<= ? ) "
+            cmdText += " AND C.ShopTypeCode = ?"
             cmdText += " GROUP BY EX.DocDate "
             cmdText += " ORDER BY EX.DocDate "
+            Set_Parameters(iFromDate, iToDate, iShopTypeCode)
             Call Fill_DataTable(dt, "GetExchanged_ShopType_Groupby_Date")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetExchanged_Groupby_Date")
+        Finally
+            ODBC_Command.Parameters.Clear()
         End Try
         Return dt
     End Function
@@ -81,17 +84,18 @@ Partial Friend Class Rpt_Exchange
                 cmdText = " select PG.ItemCode,I.ItemDesc"
                 cmdText += " ,(SELECT SUM(TD.Qty) FROM Transac_Header EX INNER JOIN Transac_Detail TD ON EX.DocNo = TD.DocNo AND EX.TransacType = TD.TransacType "
                 cmdText += " INNER JOIN Customer C ON EX.CustNo = C.CustNo "
-                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode ='" & iShopTypeCode & "'"
-                cmdText += " AND EX.DocDate = '" & iDate & "' AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
+                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode = ?"
+                cmdText += " AND EX.DocDate = ? AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
                 cmdText += " AND TD.ItemCode = PG.ItemCode) AS SumQty"
                 cmdText += " ,(SELECT SUM(TD.NetAmount) FROM Transac_Header EX INNER JOIN Transac_Detail TD ON EX.DocNo = TD.DocNo AND EX.TransacType = TD.TransacType "
                 cmdText += " INNER JOIN Customer C ON EX.CustNo = C.CustNo "
-                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode ='" & iShopTypeCode & "'"
-                cmdText += " AND EX.DocDate = '" & iDate & "' AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
+                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode = ?"
+                cmdText += " AND EX.DocDate = ? AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
                 cmdText += " AND TD.ItemCode = PG.ItemCode) AS SumNetAmount"
-                cmdText += " FROM ProductGroupItem PG INNER JOIN Item I ON PG.ItemCode = I.ItemCode WHERE PG.GroupCode ='" & iProductGroup_Of_Shoptype & "'"
+                cmdText += " FROM ProductGroupItem PG INNER JOIN Item I ON PG.ItemCode = I.ItemCode WHERE PG.GroupCode = ?"
                 cmdText += " GROUP BY PG.ItemCode,I.ItemDesc"
                 cmdText += " ORDER BY PG.ItemCode"
+                Set_Parameters(iShopTypeCode, iDate, iShopTypeCode, iDate, iProductGroup_Of_Shoptype)
 
             Else
                 cmdText = "  select TD.ItemCode,I.ItemDesc,SUM(TD.Qty) AS SumQty, SUM(TD.NetAmount) AS SumNetAmount from Transac_Header EX "
@@ -100,14 +104,17 @@ Partial Friend Class Rpt_Exchange
                 cmdText += " INNER JOIN Item I ON TD.ItemCode = I.ItemCode"
                 cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus = 'P' AND TD.IsFree IN (0) AND C.BranchCode IN (" & iBranchCode & ")"
                 cmdText += " AND EX.SalesNo IN (" & iSalesNo & ")"
-                cmdText += " AND EX.DocDate = '" & iDate & "'"
-                cmdText += " AND C.ShopTypeCode = '" & iShopTypeCode & "'"
+                cmdText += " AND EX.DocDate = ?"
+                cmdText += " AND C.ShopTypeCode = ?"
                 cmdText += " GROUP BY TD.ItemCode,I.ItemDesc"
                 cmdText += " ORDER BY TD.ItemCode"
+                Set_Parameters(iDate, iShopTypeCode)
             End If
             Call Fill_DataTable(dt, "GetExchanged_ShopType_Groupby_Date_Item")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetExchanged_ShopType_Groupby_Date_Item")
+        Finally
+            ODBC_Command.Parameters.Clear()
         End Try
         Return dt
     End Function
@@ -120,18 +127,19 @@ Partial Friend Class Rpt_Exchange
                 cmdText = " select PG.ItemCode,I.ItemDesc"
                 cmdText += " ,(SELECT SUM(TD.Qty) FROM Transac_Header EX INNER JOIN Transac_Detail TD ON EX.DocNo = TD.DocNo AND EX.TransacType = TD.TransacType "
                 cmdText += " INNER JOIN Customer C ON EX.CustNo = C.CustNo "
-                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode ='" & iShopTypeCode & "'"
-                cmdText += " AND (EX.DocDate>= '" & iFromDate & "' AND EX.DocDate<= '" & iToDate & "' ) AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
+                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode = ?"
+                cmdText += " AND (EX.DocDate>= ? AND EX.DocDate<= ? ) AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
 
                 cmdText += " AND TD.ItemCode = PG.ItemCode) AS SumQty"
                 cmdText += " ,(SELECT SUM(TD.NetAmount) FROM Transac_Header EX INNER JOIN Transac_Detail TD ON EX.DocNo = TD.DocNo AND EX.TransacType = TD.TransacType "
                 cmdText += " INNER JOIN Customer C ON EX.CustNo = C.CustNo "
-                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode ='" & iShopTypeCode & "'"
-                cmdText += " AND (EX.DocDate>= '" & iFromDate & "' AND EX.DocDate<= '" & iToDate & "' ) AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
+                cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.ShopTypeCode = ?"
+                cmdText += " AND (EX.DocDate>= ? AND EX.DocDate<= ? ) AND EX.BranchCode IN (" & iBranchCode & ") AND EX.SalesNo IN (" & iSalesNo & ") "
                 cmdText += " AND TD.ItemCode = PG.ItemCode) AS SumNetAmount"
-                cmdText += " FROM ProductGroupItem PG INNER JOIN Item I ON PG.ItemCode = I.ItemCode WHERE PG.GroupCode ='" & iProductGroup_Of_Shoptype & "'"
+                cmdText += " FROM ProductGroupItem PG INNER JOIN Item I ON PG.ItemCode = I.ItemCode WHERE PG.GroupCode = ?"
                 cmdText += " GROUP BY PG.ItemCode,I.ItemDesc"
                 cmdText += " ORDER BY PG.ItemCode"
+                Set_Parameters(iShopTypeCode, iFromDate, iToDate, iShopTypeCode, iFromDate, iToDate, iProductGroup_Of_Shoptype)
             Else
 
                 cmdText = "  select TD.ItemCode,I.ItemDesc,SUM(TD.Qty) AS SumQty, SUM(TD.NetAmount) AS SumNetAmount from Transac_Header EX "
@@ -140,13 +148,16 @@ Partial Friend Class Rpt_Exchange
                 cmdText += " INNER JOIN Item I ON TD.ItemCode = I.ItemCode"
                 cmdText += " WHERE EX.TransacType = '6' AND EX.DocStatus='P' AND TD.IsFree IN (0) AND C.BranchCode IN (" & iBranchCode & ")"
                 cmdText += " AND EX.SalesNo IN (" & iSalesNo & ")"
-                cmdText += " AND (EX.DocDate>= '" & iFromDate & "' AND EX.DocDate<= '" & iToDate & "' ) "
-                cmdText += " AND C.ShopTypeCode = '" & iShopTypeCode & "'"
+                cmdText += " AND (EX.DocDate>= ? AND EX.DocDate<= ? ) "
+                cmdText += " AND C.ShopTypeCode = ?"
                 cmdText += " GROUP BY TD.ItemCode,I.ItemDesc"
+                Set_Parameters(iFromDate, iToDate, iShopTypeCode)
             End If
             Call Fill_DataTable(dt, "GetExchanged_ShopType_Groupby_Item_Summary")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "GetExchanged_ShopType_Groupby_Date_Item")
+        Finally
+            ODBC_Command.Parameters.Clear()
         End Try
         Return dt
     End Function
