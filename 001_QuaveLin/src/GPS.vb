@@ -66,7 +66,7 @@ Public Class GPS
                     If Odbc_Dr.Read() Then
 
                         IsRecord = True
-                        Seq = CV.Short(Odbc_Dr("Seq"))
+                        Seq = CV.Integer(Odbc_Dr("Seq"))
                         SalesNo = CV.String(Odbc_Dr("SalesNo"))
                         sDate = CV.String(Odbc_Dr("Date"))
                         sTime = CV.String(Odbc_Dr("Time"))
@@ -202,6 +202,7 @@ Public Class GPS
             ' condition stays in the where clause. Newest visit comes first, then the highest Seq.
             strSQL = strSQL & " order by g.date desc,g.time desc, g.seq desc"
             Fill_DataSet(dsData, "GPSApproved")
+            Select_GPSApproved = True
         Catch ex As Exception
             Select_GPSApproved = False
             MessageBox.Show(ex.Message, "Select_GPSApproved", MessageBoxButtons.OK, MessageBoxIcon.Error _
