@@ -92,6 +92,7 @@ Public Class GPS_Tracking
             strSQL = strSQL & " WHERE LEFT(t.last_modified, 10) BETWEEN " & CSQ(xFromDate) & " AND " & CSQ(xToDate) & ""
             strSQL = strSQL & " ORDER BY VisitedDate,VisitedTime,SalesNo"
             Fill_DataSet(dsData, "GPSTracking")
+            Select_GPSTracking = True
         Catch ex As Exception
             Select_GPSTracking = False
             MessageBox.Show(ex.Message, "Select_GPSTracking", MessageBoxButtons.OK, MessageBoxIcon.Error)
