@@ -193,9 +193,11 @@ Public Class GenerateData
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 Save_log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Return True
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
 
     End Function
