@@ -250,6 +250,12 @@ Public Class Import
 
                         Result = BusEmp.Add_Employee_Import(EmpRec)
                     End If
+                    If Result = False Then
+                        SLS.ROLLBACK_TRANS()
+                        AR.Result = False
+                        AR.ERR = "Employee : " & EmpRec.EmpCode
+                        Exit Function
+                    End If
 
                     If SLS.EditSales_Import(HTB) = False Then
                         If SLS.AddSales_Import(HTB) = True Then
@@ -1195,9 +1201,8 @@ Public Class Import
 
                     ' A blank PriceListNo leaves the customer's promotion untouched.
                     If CV.String(ROW("PriceListNo")) <> "" Then
-                        Inserted = CUST.UpdateCustomerPromotion_Import(CMP)
-                        If Inserted = False Then
-                            Inserted = CUST.SaveCustomerPromotion_Import(CMP)
+                        If CUST.UpdateCustomerPromotion_Import(CMP) = False Then
+                            CUST.SaveCustomerPromotion_Import(CMP)
                         End If
                     End If
 
@@ -1717,7 +1722,7 @@ NextRow:
                     HTB.GroupCode = CV.String(ROW("GroupCode"))
                     HTB.CustNo = CV.String(ROW("CustNo"))
 
-                    If TGM.Exist_TripGroupMember(ROW("GroupCode"), ROW("CustNo")) Then
+                    If TGM.Exist_TripGroupMember(ROW("GroupCode"), ROW("CustNo")) = False Then
                         If TGM.AddTripGroupMember_Import(HTB) = True Then
                             AR.Inserted += 1
                         Else
@@ -2282,6 +2287,9 @@ NextRow:
                     iProgress.Value += 1
                     Application.DoEvents()
                 Next
+                If FromVanNo <> "" Then
+                    TRANS.Update_NetTotal_Import(RunNo, FromSupNo, NetTotal)
+                End If
             End If
             TRANS.COMMIT_TRANS()
 
@@ -2554,6 +2562,9 @@ NextRow:
                     iProgress.Value += 1
                     Application.DoEvents()
                 Next
+                If PrevVanNo <> "" Then
+                    TRANS.Update_NetTotal_Import(RunNo, FromSupNo, NetTotal)
+                End If
             End If
             TRANS.COMMIT_TRANS()
 
@@ -2834,7 +2845,8 @@ NextRow:
                                 DType.UnitFactor = UOFITEM.Get_UnitFactor_Import(DType.ItemCode, DType.UnitCode)
 
                                 ' NetTotal sums Amount over the rows of the current document. It
-                                ' is written to that header when the next document opens.
+                                ' is written to that header when the next document opens or the
+                                ' file ends.
                                 NetTotal += DType.Amount
 
                                 If TRANS.AddTransacDetail_Import(DType) = 1 Then
@@ -3017,6 +3029,9 @@ NextRow:
                     End Try
 
                 Next
+                If PrevVanNo <> "" Then
+                    TRANS.Update_NetTotal_Import(RunNo, FromSupNo, NetTotal)
+                End If
             End If
             ' The commit is reached however many rows were skipped. Only an exception outside the
             ' row loop rolls the file back.
@@ -3127,8 +3142,7 @@ NextRow:
 
             If File.Exists(_InterfacePath & "\" & FileName) = True Then
 
-                Dim reader As StreamReader
-                reader = New StreamReader(_InterfacePath & "\" & FileName)
+                Using reader As New StreamReader(_InterfacePath & "\" & FileName)
                 Dim str As String = ""
                 While reader.EndOfStream = False
                     str = reader.ReadLine
@@ -3162,7 +3176,7 @@ NextRow:
                         AR.Result = BusStock.Save_StockOnVan_Import(STOCK)
                         If AR.Result = True Then
                             AR.Inserted += 1
-                            If AR.Inserted >= 420 Then
+                            If AR.Inserted = 420 Then
                                 MessageBox.Show(AR.Inserted, "Insert", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
                         Else
@@ -3172,8 +3186,7 @@ NextRow:
                         End If
                     End If
                 End While
-                reader.Dispose()
-                reader.Close()
+                End Using
 
             End If
             BusStock.COMMIT_TRANS()
@@ -3333,8 +3346,10 @@ NextRow:
                         ' TotalAfterDisc 900 give DiscPerAmt 100 and TotalBeforeDisc 1000.
                         If HType.DiscPer > 0 Then
                             HType.DiscPerAmt = CV.Double(currentRow(11))
+                            HType.DiscBaht = 0.0
                         Else
                             HType.DiscBaht = CV.Double(currentRow(11))
+                            HType.DiscPerAmt = 0.0
                         End If
 
                         HType.TotalAfterDisc = CV.Double(currentRow(12))
@@ -3380,6 +3395,9 @@ NextRow:
             If files.Count > 0 Then
                 For Each file As String In files
                     iWork.Text = "<PO Detail Data>"
+                    If TRANS.Exist_Transaction = False Then
+                        TRANS.BEGIN_TRANS()
+                    End If
                     ' TRANS is passed in so the details join the header transaction. The first
                     ' detail file that succeeds commits the headers and its own details together.
                     ARD = Import_PO_Detail(iProgress, TRANS, file)
