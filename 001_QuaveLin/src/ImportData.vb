@@ -234,7 +234,7 @@ Public Class ImportData
             xRow.Count = 0
             For Each dr As DataRow In dsData.Tables(0).Rows
                 If CV.String(dr("PromType")) <> "" OrElse CV.String(dr("PromNo")) <> "" OrElse CV.String(dr("PromCode")) <> "" _
-                    OrElse CV.Integer(dr("Step")) = 0 Then xRow.Count += 1
+                    OrElse CV.Integer(dr("Step")) <> 0 Then xRow.Count += 1
                 System.Windows.Forms.Application.DoEvents()
             Next
             If xRow.Total = xRow.Count Then
