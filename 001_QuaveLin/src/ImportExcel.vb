@@ -458,9 +458,10 @@ Public Class ImportExcel
                 mySeq += 1
             Next
         Catch ex As Exception
-            ' Errors are shown and swallowed, so the calling import continues inside its own
+            ' Errors are shown and passed on, so the calling import rolls back its own
             ' transaction.
             MessageBox.Show(ex.Message, "Create_Customer_Trip", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
     End Function
@@ -1189,6 +1190,11 @@ Public Class ImportExcel
                             SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & WHCode_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
                             Continue For
                         End If
+                    Else
+                        DocNetTotal -= TDInfo.Amount
+                        RowReturn.ERR = Transac.ERR
+                        SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & WHCode_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
+                        Continue For
                     End If
 
                     RowReturn.Count += 1
@@ -1370,6 +1376,11 @@ Public Class ImportExcel
                             SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & VanNo_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
                             Continue For
                         End If
+                    Else
+                        DocNetTotal -= TDInfo.Amount
+                        RowReturn.ERR = Transac.ERR
+                        SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & VanNo_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
+                        Continue For
                     End If
 
                     RowReturn.Count += 1
