@@ -91,7 +91,7 @@ Public Class ImportLogic
                             End If
 
                         Case "D"
-                            ' A failed delete records ERR, but the loop goes on with the next row.
+                            ' A failed delete records ERR and ends the run, which is then rolled back.
                             Result = DBComp.DeleteCompany(Comp.CompanyID)
 
                             If Result Then
@@ -100,6 +100,7 @@ Public Class ImportLogic
                             Else
                                 oAffectRow.Result = False
                                 oAffectRow.ERR = DBComp.ERR
+                                Exit Try
                             End If
                     End Select
                 End If
@@ -2174,6 +2175,7 @@ Public Class ImportLogic
                             Else
                                 oAffectRowList.Result = False
                                 oAffectRowList.ERR = DBPrice.ERR
+                                Exit Try
                             End If
                     End Select
 
@@ -2227,6 +2229,7 @@ Public Class ImportLogic
                                         oAffectRowListItem.Result = False
                                         oAffectRowList.Result = False
                                         oAffectRowList.ERR = DBPrice.ERR
+                                        Exit Try
                                     End If
                             End Select
                         End If
@@ -2326,6 +2329,7 @@ Public Class ImportLogic
                                         oAffectRowList.Result = True
                                     Else
                                         oAffectRowList.Result = False
+                                        oAffectRowList.ERR = DBPrice.ERR
                                         Exit Try
                                     End If
                                 Else
@@ -2341,6 +2345,7 @@ Public Class ImportLogic
                                     oAffectRowList.Result = True
                                 Else
                                     oAffectRowList.Result = False
+                                    oAffectRowList.ERR = DBPrice.ERR
                                     Exit Try
                                 End If
                         End Select
@@ -2370,6 +2375,7 @@ Public Class ImportLogic
         Catch ex As Exception
             Call DBPrice.ROLLBACK_TRANS()
             oAffectRowList.Result = False
+            oAffectRowList.ERR = ex.Message
         Finally
             If DBPrice.Exist_Transaction Then
                 Call DBPrice.ROLLBACK_TRANS()
@@ -2482,6 +2488,13 @@ Public Class ImportLogic
                                         ' new. An updated header leaves any existing outstanding
                                         ' row as it was.
                                         Result = DBCNDN.Save_OutStanding_Import(oOutStand)
+
+                                        If Not Result Then
+                                            oAffectRowCNDN.Result = False
+                                            oAffectRowCNDN.ERR = DBCNDN.ERR
+                                            Exit Try
+                                        End If
+
                                         oAffectRowCNDN.Inserted += 1
                                         oAffectRowCNDN.Result = True
                                     Else
@@ -2686,6 +2699,7 @@ Public Class ImportLogic
                                         oAffectRowCNDN_Item.Result = True
                                     Else
                                         oAffectRowCNDN_Item.Result = False
+                                        oAffectRowCNDN_Item.ERR = DBCNDN.ERR
                                         Exit Try
                                     End If
                                 Else
@@ -2701,6 +2715,7 @@ Public Class ImportLogic
                                     oAffectRowCNDN_Item.Result = True
                                 Else
                                     oAffectRowCNDN_Item.Result = False
+                                    oAffectRowCNDN_Item.ERR = DBCNDN.ERR
                                     Exit Try
                                 End If
                         End Select
@@ -2730,6 +2745,7 @@ Public Class ImportLogic
         Catch ex As Exception
             Call DBCNDN.ROLLBACK_TRANS()
             oAffectRowCNDN_Item.Result = False
+            oAffectRowCNDN_Item.ERR = ex.Message
         Finally
             If DBCNDN.Exist_Transaction Then
                 Call DBCNDN.ROLLBACK_TRANS()
@@ -3209,8 +3225,10 @@ NextSeq:
                                 ' MessageBox.Show is modal, so the import waits here until the
                                 ' user closes the box. No header is written for this row.
                                 MessageBox.Show(DocType & " : Invalid TransacType Data.!!!", "TransacType", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                                NewDocNo = CStr(NewRecvDocNo = "")
-                                NewRefNo = CStr(NewRecvRefNo = "")
+                                NewDocNo = ""
+                                NewRefNo = ""
+                                NewRecvDocNo = ""
+                                NewRecvRefNo = ""
                         End Select
 
                         ' Lines are selected by the source DocNo alone. DocType and DocCode are
