@@ -235,8 +235,8 @@ Public Class InterfaceMAC5_MIRODEX
                 iWork.Text = "Sales : " & SalesNo & " : " & DocDate
 
                 dsDatas = New DataSet
-                MAC5OBJ.Select_Transac_Header(dsDatas, xExportType, "3", SalesNo, DocDate)
-                MAC5OBJ.Select_Transac_Detail(dsDatas, xExportType, "3", SalesNo, DocDate)
+                MAC5OBJ.Select_Transac_Header(dsDatas, xExportType, "4", SalesNo, DocDate)
+                MAC5OBJ.Select_Transac_Detail(dsDatas, xExportType, "4", SalesNo, DocDate)
 
                 AR.Result = Create_Data_Sales_Return(MAC5OBJ, dsDatas, SS, xExportType)
 
@@ -282,7 +282,7 @@ Public Class InterfaceMAC5_MIRODEX
     End Function
 
     ''' <summary>
-    ''' Exports with an empty export type and writes a CN_ file. Otherwise the flow matches
+    ''' Selects with an empty export type, builds records as RETURN and writes a CN_ file. Otherwise the flow matches
     ''' Sales_Transaction.
     ''' </summary>
     Friend Shared Function Return_Transaction__(ByRef iProgress As ProgressBar, ByRef iWork As Label, ByVal xFromDate As String, ByVal xToDate As String) As ExportData.AffectRow
@@ -314,7 +314,7 @@ Public Class InterfaceMAC5_MIRODEX
                 MAC5OBJ.Select_Transac_Header(dsDatas, "", "4", SalesNo, DocDate)
                 MAC5OBJ.Select_Transac_Detail(dsDatas, "", "4", SalesNo, DocDate)
 
-                AR.Result = Create_Data_Sales_Return(MAC5OBJ, dsDatas, SS, "")
+                AR.Result = Create_Data_Sales_Return(MAC5OBJ, dsDatas, SS, "RETURN")
 
                 AR.Count += 1
                 iProgress.Value = AR.Count
@@ -386,7 +386,7 @@ Public Class InterfaceMAC5_MIRODEX
                     .Append("H")                                            'RecordType
                     .Append("|" & CV.StringDDMMYYYY(drH("DocDate")))        'DocDate
                     ' CASH, and any type not starting with CREDIT, gets TransType 7, while CREDIT
-                    ' gets 4. The empty type passed by Return_Transaction__ falls to the last
+                    ' gets 4. The RETURN type passed by Return_Transaction__ falls to the last
                     ' branch.
                     If xExportType.StartsWith("CASH") Then
                         .Append("|7")                                       'TransType
@@ -409,9 +409,9 @@ Public Class InterfaceMAC5_MIRODEX
                     .Append("|" & CV.StringDDMMYYYY(drH("ShipDate")))       'ShipDate
                     .Append("|")                                            'ShipAddr
                     .Append("|1")                                           'CurrencyCode
-                    ' Removes CR+LF pairs so the remark stays on the header's line. Each H and L
+                    ' Removes line breaks so the remark stays on the header's line. Each H and L
                     ' record must occupy exactly one line.
-                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, ""))                 'DocRemark
+                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
                     .Append("|")                                            'PrintedRemark
                     .Append("|N")                                           'Posted
                     .Append("|")                                            'ArCode
@@ -542,6 +542,7 @@ Public Class InterfaceMAC5_MIRODEX
             Next
         Catch ex As Exception
             Result = False
+            Throw
 
         End Try
 
@@ -645,7 +646,7 @@ Public Class InterfaceMAC5_MIRODEX
             Dim LocCode As String = ""
 
             For Each drH As DataRow In dsData.Tables("Transac_Header").Rows
-                rowCount = dsData.Tables("Transac_Detail").Select(" docno = " & mFunction.CSQ(CV.String(drH("DocNo")))).Count
+                rowCount = dsData.Tables("Transac_Detail").Select(" docno = " & mFunction.CSQ(CV.String(drH("DocNo"))) & " and vanno = " & mFunction.CSQ(CV.String(drH("VanNo")))).Count
 
                 Dim VanNo As String = CV.String(drH("VanNo"))
                 Dim FromVanNo As String = CV.String(drH("FromVanNo"))
@@ -681,7 +682,7 @@ Public Class InterfaceMAC5_MIRODEX
                     .Append("|" & CV.StringDDMMYYYY(drH("DocDate")))        'ShipDate
                     .Append("|" & DocAddrCode)                              'DocAddrCode
                     .Append("|1")                                           'CurrencyCode
-                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, ""))                 'DocRemark
+                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
                     .Append("|")                                            'PrintedRemark
                     .Append("|N")                                           'Posted
                     .Append("|")                                            'ArCode
@@ -797,9 +798,9 @@ Public Class InterfaceMAC5_MIRODEX
 
             Next
         Catch ex As Exception
-            ' A failure here is shown to the user, while the sales and returns builder shows none.
-            MessageBox.Show(ex.Message, "Create_Data_Transfer", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The caller's Catch shows the failure and rolls the run back.
             Result = False
+            Throw
 
         End Try
 
