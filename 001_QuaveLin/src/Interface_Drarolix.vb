@@ -164,6 +164,11 @@ Public Class Interface_Drarolix
                 Else
                     result = Oracle_Employee.Add_Employee_Import(record_employee)
                 End If
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record_employee.EmpCode
+                    Exit Try
+                End If
 
                 ' This is an upsert. An edit that returns False is taken to mean the row is
                 ' absent, and an insert is tried. Only a failed insert stops the step.
@@ -1094,9 +1099,14 @@ Public Class Interface_Drarolix
                 Else
                     record.Ordering = 0
                 End If
-                ' The results of the header, property, item and step inserts never change
-                ' row.Result, so only an exception makes this step roll back.
+                ' A failed header, property, item or step insert ends the step through Exit Try,
+                ' and the Finally block rolls it back.
                 result = Oracle_Promotion.AddPromHeader_Import(record)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record.PromNo
+                    Exit Try
+                End If
                 Dim record_property As New Promotion.PromProperty
                 record_property.IsRecord = False
                 record_property.PromType = "DCI"
@@ -1106,6 +1116,11 @@ Public Class Interface_Drarolix
                 record_property.CreatedDate = CurrentDate
                 record_property.Priority = record.Priority
                 result = Oracle_Promotion.Save_PromProperty_Import(record_property)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record.PromNo
+                    Exit Try
+                End If
                 ' The items of this promotion are the item-table rows with the same
                 ' ACCOUNTRELATION. Steps are then filtered by both ACCOUNTRELATION and the item
                 ' code.
@@ -1117,7 +1132,11 @@ Public Class Interface_Drarolix
                     record_item.BreakBy = "Q"
                     record_item.DiscFor = "B"
                     record_item.PerPC = 0
-                    Oracle_Promotion.AddPromItem_Import(record_item)
+                    If Oracle_Promotion.AddPromItem_Import(record_item) = False Then
+                        row.Result = False
+                        row.ERR = record.PromNo & " / " & record_item.PromCode
+                        Exit Try
+                    End If
                     ' Step numbers restart at 1 for each item and follow the order of the selected
                     ' step rows.
                     Dim [Step] As Integer = 0
@@ -1166,7 +1185,11 @@ Public Class Interface_Drarolix
                         record_step.Alway = 0
                         record_step.StartDate = Left(CV.String(itemStep("FROMDATE")).Replace("-", "/"), 10)
                         record_step.EndDate = Left(CV.String(itemStep("TODATE")).Replace("-", "/"), 10)
-                        Oracle_Promotion.AddPromStep_Import(record_step)
+                        If Oracle_Promotion.AddPromStep_Import(record_step) = False Then
+                            row.Result = False
+                            row.ERR = record.PromNo & " / " & record_step.PromCode
+                            Exit Try
+                        End If
                         Application.DoEvents()
                     Next
                     Application.DoEvents()
@@ -1257,6 +1280,11 @@ Public Class Interface_Drarolix
                     record.Ordering = 0
                 End If
                 result = Oracle_Promotion.AddPromHeader_Import(record)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record.PromNo
+                    Exit Try
+                End If
                 Dim record_property As New Promotion.PromProperty
                 record_property.IsRecord = False
                 record_property.PromType = "FRI"
@@ -1266,6 +1294,11 @@ Public Class Interface_Drarolix
                 record_property.CreatedDate = CurrentDate
                 record_property.Priority = record.Priority
                 result = Oracle_Promotion.Save_PromProperty_Import(record_property)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record.PromNo
+                    Exit Try
+                End If
                 Dim rowItem() As DataRow = ds.Tables("SUPPITEMTABLE_ITEM").Select(" ACCOUNTRELATION = " & CSQ(record.PromNo))
                 For Each item As DataRow In rowItem
                     record_item.PromType = "FRI"
@@ -1274,7 +1307,11 @@ Public Class Interface_Drarolix
                     record_item.BreakBy = "Q"
                     record_item.DiscFor = "B"
                     record_item.PerPC = 0
-                    Oracle_Promotion.AddPromItem_Import(record_item)
+                    If Oracle_Promotion.AddPromItem_Import(record_item) = False Then
+                        row.Result = False
+                        row.ERR = record.PromNo & " / " & record_item.PromCode
+                        Exit Try
+                    End If
                     Dim [Step] As Integer = 0
                     Dim rowStep() As DataRow = ds.Tables("SUPPITEMTABLE_STEP").Select(" ACCOUNTRELATION = " & CSQ(record.PromNo) & " and Item_A = " & CSQ(record_item.PromCode))
                     For Each itemStep As DataRow In rowStep
@@ -1324,7 +1361,11 @@ Public Class Interface_Drarolix
                         record_step.Alway = 0
                         record_step.StartDate = Left(CV.String(itemStep("FROMDATE")).Replace("-", "/"), 10)
                         record_step.EndDate = Left(CV.String(itemStep("TODATE")).Replace("-", "/"), 10)
-                        Oracle_Promotion.AddPromStep_Import(record_step)
+                        If Oracle_Promotion.AddPromStep_Import(record_step) = False Then
+                            row.Result = False
+                            row.ERR = record.PromNo & " / " & record_step.PromCode
+                            Exit Try
+                        End If
                         Application.DoEvents()
                     Next
                     Application.DoEvents()
@@ -1355,7 +1396,7 @@ Public Class Interface_Drarolix
 
     ''' <summary>
     ''' Links customers to DCI promotions. IN_Promotion_DCI_I deleted the old links, so an empty
-    ''' source leaves none. Save results never change row.Result.
+    ''' source leaves none. A failed save ends the step and rolls it back.
     ''' </summary>
     Private Shared Function IN_Promotion_DCI_I_Mapping(ByRef SQLServer_Drarolix As SQLServer_Drarolix, ByRef progress As ProgressBar) As ImportData.AffectRow
         Dim Oracle_Customer As New Customer
@@ -1379,6 +1420,11 @@ Public Class Interface_Drarolix
                 record_Mapping.CreatedTime = CurrentTime_HHmm
                 record_Mapping.Priority = CV.String(ROW_DB("PRIORITY"))
                 result = Oracle_Customer.Save_CustPromotion(record_Mapping)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record_Mapping.CustNo & " / " & Oracle_Customer.ERR
+                    Exit Try
+                End If
                 row.Count += 1
                 progress.Value += 1
                 Application.DoEvents()
@@ -1405,7 +1451,7 @@ Public Class Interface_Drarolix
 
     ''' <summary>
     ''' Links customers to FRI promotions. IN_Promotion_DCI_II deleted the old links, so an empty
-    ''' source leaves none. Save results never change row.Result.
+    ''' source leaves none. A failed save ends the step and rolls it back.
     ''' </summary>
     Private Shared Function IN_Promotion_DCI_II_Mapping(ByRef SQLServer_Drarolix As SQLServer_Drarolix, ByRef progress As ProgressBar) As ImportData.AffectRow
         Dim Oracle_Customer As New Customer
@@ -1429,6 +1475,11 @@ Public Class Interface_Drarolix
                 record_Mapping.CreatedTime = CurrentTime_HHmm
                 record_Mapping.Priority = CV.String(ROW_DB("PRIORITY"))
                 result = Oracle_Customer.Save_CustPromotion(record_Mapping)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record_Mapping.CustNo & " / " & Oracle_Customer.ERR
+                    Exit Try
+                End If
                 row.Count += 1
                 progress.Value += 1
                 Application.DoEvents()
@@ -1688,7 +1739,12 @@ Public Class Interface_Drarolix
                 Next
                 ' The exported flag is set inside the local transaction, so it is undone together
                 ' with the ERP inserts when the step rolls back.
-                oracle_transac.Update_Export_OrderHeader(record_header.orderid, 1)
+                result = oracle_transac.Update_Export_OrderHeader(record_header.orderid, 1)
+                If result = False Then
+                    row.Result = False
+                    row.ERR = record_header.orderid & " / " & oracle_transac.ERR
+                    Exit Try
+                End If
                 row.Count += 1
                 progress.Value += 1
                 Application.DoEvents()
