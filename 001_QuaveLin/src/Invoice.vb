@@ -1312,7 +1312,7 @@ Public Class Invoice
             ' seq is read before the update runs. Some engines refuse a subquery on the table
             ' being updated unless it is wrapped like this.
             sql = " UPDATE Transac_Detail SET AvgCustDisc = AvgCustDisc + " & xAvgDiff & " WHERE" & _
-            " DocNo = " & CSQ(xDocNo) & " AND TransacType ='3' AND Seq = (select seq from (SELECT Seq FROM Transac_Detail WHERE DocNo = " & CSQ(xDocNo) & " AND TransacType ='3' AND IsFree = 0 ORDER BY AvgCustDisc DESC LIMIT 1) as detail)"
+            " DocNo = " & CSQ(xDocNo) & " AND TransacType ='3' AND IsFree = 0 AND Seq = (select seq from (SELECT Seq FROM Transac_Detail WHERE DocNo = " & CSQ(xDocNo) & " AND TransacType ='3' AND IsFree = 0 ORDER BY AvgCustDisc DESC LIMIT 1) as detail)"
             recordAffect = Execute_NonQuery(False)
             ' The affected row count is not checked. A document with no paid lines gives the
             ' subquery no seq, updates nothing and still returns True.
