@@ -57,11 +57,12 @@ Public Class InvoiceLogic
         Dim isDCG As Boolean
         Dim isF1 As Boolean
         Dim isF2 As Boolean
+        Dim stepsOk As Boolean = True
         Try
             ' Repricing runs only when this setting is "1", and before the header and totals are
             ' read, so those use the new prices.
             If LANRERO.Use_Price_Base_on_BigUnit.Equals("1") Then
-                result = Verify_UnitPrice(InvoiceObj, DocNo)
+                If Not Verify_UnitPrice(InvoiceObj, DocNo) Then stepsOk = False
             End If
             InvoiceObj.Get_Header(rHeader, DocNo)
 
@@ -74,7 +75,7 @@ Public Class InvoiceLogic
 
             ' Removes earlier free lines marked "3" before the promotions run again.
             result = InvoiceObj.Delete_Detail_Free(DocNo, "3")
-            result = Update_Detail_BeforePromotion(InvoiceObj, DocNo)
+            If Not Update_Detail_BeforePromotion(InvoiceObj, DocNo) Then stepsOk = False
 
             ' FRI and FRG priorities are looked up with the numbers stored in Use_DCI2_No and
             ' Use_DCG2_No.
@@ -226,12 +227,12 @@ Public Class InvoiceLogic
             End If
 
             result = InvoiceObj.Update_Header_Discount(rHeader)
-            result = Update_Header(InvoiceObj, rHeader)
+            If Not Update_Header(InvoiceObj, rHeader) Then stepsOk = False
 
             ' Checked after the header is saved, against the final detail amounts.
             FOC_OVER = Check_OverFOCAmount(InvoiceObj)
 
-            result = True
+            result = stepsOk
 
         Catch ex As Exception
             result = False
@@ -254,6 +255,7 @@ Public Class InvoiceLogic
             result = InvoiceObj.Delete_Detail_FreeByBLL(DocNo, "3")
 
             InvoiceObj.Get_Header(rHeader, DocNo)
+            rHeader.TotalAfterDiscOfTax = rHeader.TotalBeforeDiscOfTax
 
             TotalBeforeDisc = 0.0
             TotalBeforeDisc = InvoiceObj.Get_BeforeDisc_Sum_Detail(rHeader.DocNo)
@@ -282,11 +284,11 @@ Public Class InvoiceLogic
                 rHeader.TotalAfterDiscOfTax = rHeader.TotalAfterDiscOfTax - rHeader.DiscBaht
             End If
             result = InvoiceObj.Update_Header_Discount(rHeader)
-            result = Update_Header(InvoiceObj, rHeader)
+            Dim headerSaved As Boolean = Update_Header(InvoiceObj, rHeader)
 
             FOC_OVER = Check_OverFOCAmount(InvoiceObj)
 
-            result = True
+            result = headerSaved
         Catch ex As Exception
             result = False
             MessageBox.Show("ERROR : " & ex.Message, "Update_Invoice", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -355,11 +357,10 @@ Public Class InvoiceLogic
                         Factor6 = CV.Double(rowsUnitOfItem.Item("Factor6"))
                         Factor7 = CV.Double(rowsUnitOfItem.Item("Factor7"))
 
-                        ' VB converts the quotient to Integer with banker's rounding, so Qty 30
-                        ' over UnitFactor 12 gives 2.5 and then 2, while 42 over 12 gives 3.5 and
-                        ' then 4. A UnitFactor of zero makes the conversion throw, which is caught
+                        ' The quotient keeps its fraction, so Qty 30 over UnitFactor 12 gives 2.5.
+                        ' A UnitFactor of zero makes the division throw, which is caught
                         ' below.
-                        Dim i As Integer = Qty / UnitFactor
+                        Dim i As Double = CDec(Qty) / CDec(UnitFactor)
                         Price = Factor * UnitFactor
                         Amount = Price * i
                         NetAmount = CRound(Amount, 4)
