@@ -19,11 +19,12 @@ Public Class TargetBO
     End Sub
 
     ''' <summary>
-    ''' Processes every salesperson in turn and returns False on the first exception. Salespeople
-    ''' saved before that point stay saved.
+    ''' Processes every salesperson in turn and returns False on the first exception, which ends the
+    ''' run, or when a salesperson's month could not be saved. Salespeople saved stay saved.
     ''' </summary>
     Public Function Generate(ByRef _progress As ProgressBar) As Boolean
 
+        Dim AllSaved As Boolean = True
         Try
             MyProgress = _progress
 
@@ -50,10 +51,10 @@ Public Class TargetBO
                         GenerateSalesOrdHistByItem(SalesNo, YearMonth)
                 End Select
 
-                SaveTarget(SalesNo)
+                If SaveTarget(SalesNo) <> 0 Then AllSaved = False
 
             Next
-            Return True
+            Return AllSaved
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Generate")
             Return False
@@ -313,8 +314,8 @@ Public Class TargetBO
 
     ''' <summary>
     ''' Rewrites every target row of one salesperson for the month and rolls each row up to the
-    ''' levels above it. Returns 0 on success or -1 when a rollup failed, in which case nothing is
-    ''' kept.
+    ''' levels above it. Returns 0 on success or -1 when a rollup or write failed, in which case
+    ''' nothing is kept.
     ''' </summary>
     Function SaveTarget(ByVal _SalesNo As String) As Short
         Dim ClassCode, CategoryCode As String
@@ -349,7 +350,7 @@ Public Class TargetBO
                 vTargetData.ActualPoint = CV.Double(MyRow("ActualPoint"))
                 TargetObj.AddTarget(vTargetData)
 
-                If TargetType = "01" Then   'Class
+                If TargetType = "01" OrElse TargetType = "Class" Then   'Class
                     ' A class target rolls up to the overall row, whose code is the salesperson
                     ' number itself.
                     MyRet = UpdateTargetBySales(_SalesNo, YearMonth, _SalesNo, MyRow("TargetQty"), MyRow("TargetAmt"), MyRow("TargetPoint"), MyRow("ActualQty"), MyRow("ActualAmt"), MyRow("ActualPoint"))
@@ -357,7 +358,7 @@ Public Class TargetBO
                     ' back below, not half written.
                     If MyRet <> 0 Then Exit For
 
-                ElseIf TargetType = "02" Then   'Category
+                ElseIf TargetType = "02" OrElse TargetType = "Category" Then   'Category
                     GetClass(MyRow("TargetCode"), ClassCode)
                     MyRet = UpdateTargetByClass(_SalesNo, YearMonth, ClassCode, MyRow("TargetQty"), MyRow("TargetAmt"), MyRow("TargetPoint"), MyRow("ActualQty"), MyRow("ActualAmt"), MyRow("ActualPoint"))
                     If MyRet <> 0 Then Exit For
@@ -365,9 +366,10 @@ Public Class TargetBO
                     MyRet = UpdateTargetBySales(_SalesNo, YearMonth, _SalesNo, MyRow("TargetQty"), MyRow("TargetAmt"), MyRow("TargetPoint"), MyRow("ActualQty"), MyRow("ActualAmt"), MyRow("ActualPoint"))
                     If MyRet <> 0 Then Exit For
 
-                ElseIf TargetType = "03" Then   'SKU
+                ElseIf TargetType = "03" OrElse TargetType = "SKU" Then   'SKU
                     ' An item rolls up three levels: category, class, then the overall row. The
                     ' class code is taken from the product record, not from the category.
+                    ClassCode = Nothing : CategoryCode = Nothing
                     GetClassCate(MyRow("TargetCode"), ClassCode, CategoryCode)
                     MyRet = UpdateTargetByCategory(_SalesNo, YearMonth, CategoryCode, MyRow("TargetQty"), MyRow("TargetAmt"), MyRow("TargetPoint"), MyRow("ActualQty"), MyRow("ActualAmt"), MyRow("ActualPoint"))
                     If MyRet <> 0 Then Exit For
@@ -389,6 +391,7 @@ Public Class TargetBO
                 TargetObj.ROLLBACK_TRANS()
             End If
         Catch ex As Exception
+            MyRet = -1
             TargetObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
