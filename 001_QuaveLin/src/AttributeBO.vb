@@ -98,9 +98,9 @@ Public Class AttributeBO
     ''' </summary>
     Public Sub Filter_Data(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
         Dim dv_attr As DataView = dsRef.Tables("AttributeTable").DefaultView
-        dv_attr.RowFilter = " TableCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dv_attr.RowFilter = " TableCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dv_attr.Count = 0 Then
-            dv_attr.RowFilter = " TableDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dv_attr.RowFilter = " TableDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
         dv_attr = Nothing
     End Sub

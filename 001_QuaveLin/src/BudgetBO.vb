@@ -105,9 +105,9 @@ Public Class BudgetBO
 	''' </summary>
 	Public Sub Filter_Data(ByRef dsRef As System.Data.DataSet, ByVal Keyword As String)
 		Dim dv_Budget As DataView = dsRef.Tables("Budget").DefaultView
-		dv_Budget.RowFilter = " BudgetCode Like '" & Replace(Keyword, "'", "''") & "*'"
+		dv_Budget.RowFilter = " BudgetCode Like '" & EscapeLikeValue(Keyword) & "*'"
 		If dv_Budget.Count = 0 Then
-			dv_Budget.RowFilter = " BudgetDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+			dv_Budget.RowFilter = " BudgetDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
 		End If
 		dv_Budget = Nothing
 	End Sub

@@ -81,7 +81,7 @@ Public Class CustomerBO
     End Function
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("Customer").DefaultView.RowFilter = "CustNo Like '" & safeKeyword & "*'"
         If dsRef.Tables("Customer").DefaultView.Count = 0 Then
             dsRef.Tables("Customer").DefaultView.RowFilter = "CustName Like '*" & safeKeyword & "*'"

@@ -76,7 +76,7 @@ Public Class CustomerGroupBO
     End Function
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("CustomerGroup").DefaultView.RowFilter = "GroupCode Like '" & safeKeyword & "*'"
         If dsRef.Tables("CustomerGroup").DefaultView.Count = 0 Then
             dsRef.Tables("CustomerGroup").DefaultView.RowFilter = "GroupName Like '*" & safeKeyword & "*'"

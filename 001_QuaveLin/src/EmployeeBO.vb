@@ -62,7 +62,7 @@ Public Class EmployeeBO
     End Function
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("Employee").DefaultView.RowFilter = "EmpCode Like '" & safeKeyword & "*'"
         If dsRef.Tables("Employee").DefaultView.Count = 0 Then
             dsRef.Tables("Employee").DefaultView.RowFilter = "EmpName Like '*" & safeKeyword & "*'"

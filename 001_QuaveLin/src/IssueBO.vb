@@ -105,7 +105,7 @@ Public Class IssueBO
         Dim dv As DataView = dsRef.Tables("IssueType").DefaultView
         ' Doubling single quotes keeps the keyword inside the filter literal, e.g. O'Neil becomes
         ' O''Neil.
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         ' Codes are matched by prefix first, and descriptions by substring only when no code
         ' matches. An empty keyword matches every row.
         dv.RowFilter = " TypeCode Like '" & safeKeyword & "*'"
@@ -205,7 +205,7 @@ Public Class IssueBO
     End Sub
     Public Sub Filter_IssueMaster_Data(ByRef dsRef As DataSet, ByVal Keyword As String)
         Dim dv As DataView = dsRef.Tables("IssueMaster").DefaultView
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         dv.RowFilter = " IssueCode Like '" & safeKeyword & "*'"
         If dv.Count = 0 Then
             dv.RowFilter = " IssueDesc Like '*" & safeKeyword & "*'"

@@ -28,9 +28,9 @@ Public Class PositionBO
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Matches code prefix first. Names are searched by substring only when no code matches.
-        dsRef.Tables("Position").DefaultView.RowFilter = "PositionCode Like '" & Keyword & "*'"
+        dsRef.Tables("Position").DefaultView.RowFilter = "PositionCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Position").DefaultView.Count = 0 Then
-            dsRef.Tables("Position").DefaultView.RowFilter = "PositionName Like '*" & Keyword & "*'"
+            dsRef.Tables("Position").DefaultView.RowFilter = "PositionName Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

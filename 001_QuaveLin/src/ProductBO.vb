@@ -172,16 +172,16 @@ Public Class ProductBO
         ' barcodes starting with "885".
         If Keyword.StartsWith("*") Then
             Keyword = Keyword.Substring(1, Keyword.Length - 1)
-            dsRef.Tables("Barcode").DefaultView.RowFilter = "BarCode Like '" & Keyword & "*'"
+            dsRef.Tables("Barcode").DefaultView.RowFilter = "BarCode Like '" & EscapeLikeValue(Keyword) & "*'"
             If dsRef.Tables("Barcode").DefaultView.Count > 0 Then
                 Keyword = dsRef.Tables("Barcode").DefaultView(0).Row(1)
             End If
         End If
         ' Matches ItemCode prefix first. ItemDesc is searched by substring only when no code
         ' matches.
-        dsRef.Tables("Product").DefaultView.RowFilter = "ItemCode Like '" & Keyword & "*'"
+        dsRef.Tables("Product").DefaultView.RowFilter = "ItemCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Product").DefaultView.Count = 0 Then
-            dsRef.Tables("Product").DefaultView.RowFilter = "ItemDesc Like '*" & Keyword & "*'"
+            dsRef.Tables("Product").DefaultView.RowFilter = "ItemDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

@@ -94,7 +94,7 @@ Public Class ProductClassBO
     End Sub
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
         ' Code prefix match first; description contains-match only when no code matches. Quotes
         ' are doubled for the filter literal, so A'B becomes A''B. An empty keyword shows every
         ' row with a code.

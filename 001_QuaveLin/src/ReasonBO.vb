@@ -152,7 +152,7 @@ Public Class ReasonBO
     End Sub
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
 
         dsRef.Tables("Reason").DefaultView.RowFilter = "ReasonCode Like '" & safeKeyword & "*'"
         If dsRef.Tables("Reason").DefaultView.Count = 0 Then

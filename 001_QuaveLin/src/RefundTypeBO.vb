@@ -81,7 +81,7 @@ Public Class RefundTypeBO
     End Sub
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim safeKeyword As String = Replace(Keyword, "'", "''")
+        Dim safeKeyword As String = EscapeLikeValue(Keyword)
 
         ' Code prefix match first; description contains-match only when no code matches. Quotes
         ' are doubled for the filter literal.

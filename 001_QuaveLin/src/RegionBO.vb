@@ -35,10 +35,10 @@ Public Class RegionBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Codes match by prefix, so "N" matches "N01" but not "AN1". Single quotes are doubled so
         ' a keyword like O'Neil stays a valid filter literal.
-        dsRef.Tables("Region").DefaultView.RowFilter = "RegionCode" & " Like " & "'" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Region").DefaultView.RowFilter = "RegionCode" & " Like " & "'" & EscapeLikeValue(Keyword) & "*'"
         ' The name is searched, anywhere in the text, only when no code matches.
         If dsRef.Tables("Region").DefaultView.Count = 0 Then
-            dsRef.Tables("Region").DefaultView.RowFilter = "RegionName" & " Like " & "'*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Region").DefaultView.RowFilter = "RegionName" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

@@ -70,9 +70,9 @@ Public Class RewardBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Codes are matched by prefix first. Names are searched anywhere only when no code
         ' matches. Quotes are doubled to keep the literal valid.
-        dsRef.Tables("Reward").DefaultView.RowFilter = "RewardCode" & " Like " & "'" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Reward").DefaultView.RowFilter = "RewardCode" & " Like " & "'" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Reward").DefaultView.Count = 0 Then
-            dsRef.Tables("Reward").DefaultView.RowFilter = "RewardName" & " Like " & "'*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Reward").DefaultView.RowFilter = "RewardName" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 End Class

@@ -141,9 +141,9 @@ Public Class SalesBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' SalesNo is matched by prefix. When nothing matches, SalesName is searched anywhere.
         ' Quotes are doubled so the filter literal stays valid.
-        dsRef.Tables("Sales").DefaultView.RowFilter = "SalesNo" & " Like " & "'" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Sales").DefaultView.RowFilter = "SalesNo" & " Like " & "'" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Sales").DefaultView.Count = 0 Then
-            dsRef.Tables("Sales").DefaultView.RowFilter = "SalesName" & " Like " & "'*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Sales").DefaultView.RowFilter = "SalesName" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
         End If
 
     End Sub

@@ -78,9 +78,9 @@ Public Class ShopTypeBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Codes are matched by prefix first. Names are searched anywhere only when no code
         ' matches. Quotes are doubled to keep the literal valid.
-        dsRef.Tables("ShopType").DefaultView.RowFilter = "ShopTypeCode" & " Like " & "'" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("ShopType").DefaultView.RowFilter = "ShopTypeCode" & " Like " & "'" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("ShopType").DefaultView.Count = 0 Then
-            dsRef.Tables("ShopType").DefaultView.RowFilter = "ShopTypeName" & " Like " & "'*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("ShopType").DefaultView.RowFilter = "ShopTypeName" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

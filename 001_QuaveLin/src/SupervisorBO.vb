@@ -72,7 +72,7 @@ Public Class SupervisorBO
 
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         ' Doubling quotes keeps the keyword inside the RowFilter string literal.
-        Dim SafeKeyword As String = Replace(Keyword, "'", "''")
+        Dim SafeKeyword As String = EscapeLikeValue(Keyword)
         dsRef.Tables("Supervisor").DefaultView.RowFilter = "SupNo Like '" & SafeKeyword & "*'"
         If dsRef.Tables("Supervisor").DefaultView.Count = 0 Then
             ' Matches on the code prefix first and falls back to a name substring only when no

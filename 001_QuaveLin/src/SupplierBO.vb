@@ -29,7 +29,7 @@ Public Class SupplierBO
     End Sub
 
     Friend Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
-        Dim SafeKeyword As String = Replace(Keyword, "'", "''")
+        Dim SafeKeyword As String = EscapeLikeValue(Keyword)
         ' Quotes are doubled for the RowFilter literal. Code prefix is tried first, and the name
         ' substring is used only if no code matches.
         dsRef.Tables("Supplier").DefaultView.RowFilter = "SuppCode Like '" & SafeKeyword & "*'"

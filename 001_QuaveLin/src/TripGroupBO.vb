@@ -114,10 +114,10 @@ Public Class TripGroupBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         '-- Filter data
         '-- Search by code
-        dsRef.Tables("TripGroup").DefaultView.RowFilter = "GroupCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("TripGroup").DefaultView.RowFilter = "GroupCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("TripGroup").DefaultView.Count = 0 Then
             '-- Search by name
-            dsRef.Tables("TripGroup").DefaultView.RowFilter = "GroupName Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("TripGroup").DefaultView.RowFilter = "GroupName Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

@@ -111,10 +111,10 @@ Public Class UnitBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         '-- Filter data
         '-- Search by code
-        dsRef.Tables("Unit").DefaultView.RowFilter = "UnitCode Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Unit").DefaultView.RowFilter = "UnitCode Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Unit").DefaultView.Count = 0 Then
             '-- Search by name
-            dsRef.Tables("Unit").DefaultView.RowFilter = "UnitName Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Unit").DefaultView.RowFilter = "UnitName Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 

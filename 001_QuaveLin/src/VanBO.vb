@@ -120,10 +120,10 @@ Public Class VanBO
     Public Sub FilterData(ByRef dsRef As DataSet, ByVal Keyword As String)
         '-- Filter data
         '-- Search by code
-        dsRef.Tables("Van").DefaultView.RowFilter = "VanNo Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Van").DefaultView.RowFilter = "VanNo Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Van").DefaultView.Count = 0 Then
             '-- Search by name
-            dsRef.Tables("Van").DefaultView.RowFilter = "VanDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Van").DefaultView.RowFilter = "VanDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
@@ -234,10 +234,10 @@ Public Class VanBO
     Friend Sub Filter_WarehouseData(ByRef dsRef As DataSet, ByVal Keyword As String)
         '-- Filter data
         '-- Search by code
-        dsRef.Tables("Van").DefaultView.RowFilter = "VanNo Like '" & Replace(Keyword, "'", "''") & "*'"
+        dsRef.Tables("Van").DefaultView.RowFilter = "VanNo Like '" & EscapeLikeValue(Keyword) & "*'"
         If dsRef.Tables("Van").DefaultView.Count = 0 Then
             '-- Search by name
-            dsRef.Tables("Van").DefaultView.RowFilter = "VanDesc Like '*" & Replace(Keyword, "'", "''") & "*'"
+            dsRef.Tables("Van").DefaultView.RowFilter = "VanDesc Like '*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
