@@ -117,6 +117,26 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Class_list_search_with_a_star_in_the_keyword_finds_the_name()
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C40','Cans 6*330ml'),('C41','Bottles')")
+        Using boxes As New MessageBoxes, answer As New Timer With {.Interval = 50}
+            ' Types the keyword into the search's InputBox and presses OK.
+            AddHandler answer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                                            If f.Modal AndAlso f.Visible AndAlso box IsNot Nothing Then box.Text = "6*330" : f.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            answer.Start()
+            Dim lv = ClassList()
+            lv.SearchFilterListView(True)
+            Assert.Equal(2, lv.ViewGrid.Rows.Count)
+            Assert.Equal("C40", Cell(lv, 0))
+            lv.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Group_of_sales_product_with_no_products_deleted_from_the_list_is_gone()
         _Db.Run("DELETE FROM ProductGroup WHERE GroupCode = 'G176'")
         _Db.Run("INSERT INTO ProductGroup(GroupCode,GroupDesc) VALUES('G176','Empty group')")
