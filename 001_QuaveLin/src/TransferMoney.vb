@@ -281,6 +281,8 @@ Public Class TransferMoney : Inherits Database
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         ' Limits rows to branches linked to the logged-in employee in EmpOfBranch.
                         icmdtext &= " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
@@ -306,6 +308,8 @@ Public Class TransferMoney : Inherits Database
                         ' The user sees their own transfers plus those of employees whose
                         ' ManagerNo is the user.
                         icmdtext &= " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext &= " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
