@@ -444,6 +444,8 @@ Public Class SalesPlan
                     ' non-blank.
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext += " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
 
@@ -472,6 +474,8 @@ Public Class SalesPlan
 
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext += " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
