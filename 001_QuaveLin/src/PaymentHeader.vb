@@ -302,6 +302,8 @@ Public Class PaymentHeader
             icmdtext = icmdtext & " BranchCode IN" & _
                               " (SELECT DISTINCT BranchCode FROM EmpOfBranch" & _
                               " WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+          Else
+            icmdtext = icmdtext & " 1 = 0"
           End If
       End Select
     Catch ex As Exception
@@ -331,6 +333,8 @@ Public Class PaymentHeader
                               " (SELECT DISTINCT EmpCode FROM Employee" & _
                               " WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & _
                               " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+          Else
+            icmdtext = icmdtext & " 1 = 0"
           End If
       End Select
     Catch ex As Exception
