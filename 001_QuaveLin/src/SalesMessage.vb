@@ -274,6 +274,8 @@ Public Class SalesMessage
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         ' Limits rows to the branches the employee is linked to in EmpOfBranch.
                         icmdtext += " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
@@ -296,6 +298,8 @@ Public Class SalesMessage
                         ' Allows the employee's own rows plus those of direct reports, one level
                         ' down only.
                         icmdtext += " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
@@ -319,6 +323,8 @@ Public Class SalesMessage
                     End If
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext += " SentTo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext += " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
