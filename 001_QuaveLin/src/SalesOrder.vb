@@ -442,6 +442,8 @@ Public Class SalesOrder
                     End If
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext = icmdtext & " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext = icmdtext & " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
@@ -461,6 +463,8 @@ Public Class SalesOrder
                     End If
                     If Login_Account.UserID.Trim <> "" AndAlso Login_Account.EmpCode.Trim <> "" Then
                         icmdtext = icmdtext & " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
+                    Else
+                        icmdtext = icmdtext & " 1 = 0"
                     End If
             End Select
         Catch ex As Exception
