@@ -898,7 +898,11 @@ Public Class SalesTransac
 							 " FROM EmpOfBranch" & _
 							 " WHERE EmpCode = " & CSQ(mDeclaration.Login_Account.EmpCode) & ")"
 
+						Else
+							icmdtext &= " 1 = 0"
 						End If
+					Else
+						icmdtext &= " 1 = 0"
 					End If
 			End Select
 
