@@ -195,4 +195,35 @@ Public Class CustomerTests
             Assert.Equal("5000.00", frm.txtLimit.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Address_leaves_out_a_missing_part_and_a_shipping_address_reads_its_own_branch()
+        _Db.Clear("CustomerAddress", "Amphur", "Province")
+        _Db.Run("DELETE FROM SystemConf WHERE PropertyName IN ('Use_Print_Amphur_Province','Use_PrintPrefixAddress')")
+        _Db.Run("INSERT INTO Province(ProvCode,ProvDesc) VALUES('50','Chiang Mai')")
+        _Db.Run("INSERT INTO Amphur(ProvCode,AmphurCode,AmphurDesc) VALUES('50','5001','Mueang')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,Addr1,Addr2,AmphurCode,ProvCode,Postcode) VALUES('C007','Corner shop','1 Main road','Soi 2','5001','50','50000')")
+        _Db.Run("INSERT INTO CustomerAddress(CustNo,BranchNo,Addr1,Addr2,Tumbol,AmphurCode,ProvCode,Postcode) VALUES" &
+                "('C007','1','1 Main road','Soi 2','','5001','50','50000'),('C007','2','9 Side road','','Suthep','5001','50','50200')")
+        _Db.Run("INSERT INTO SystemConf(PropertyName,Value1) VALUES('Use_Print_Amphur_Province','1'),('Use_PrintPrefixAddress','1')")
+        Try
+            Using boxes As New MessageBoxes
+                Dim cust As New Customer
+                Assert.Equal("1 Main road Soi 2  Mueang Chiang Mai 50000", cust.GetAddress("C007"))
+                Assert.Equal("1 Main road Soi 2 อ.Mueang จ.Chiang Mai 50000", cust.GetCustomerAddress_by_Customer_Shipping("C007", "1"))
+            End Using
+        Finally
+            _Db.Run("DELETE FROM SystemConf WHERE PropertyName IN ('Use_Print_Amphur_Province','Use_PrintPrefixAddress')")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Imported_price_list_changes_only_the_customers_promotion_row_of_that_type()
+        _Db.Run("INSERT INTO CustomerPromotion(CustNo,DiscPromByItem1,DiscSeq,PriceListNo) VALUES('C008','PRL','PriceList','P01'),('C008','DSC','D01','')")
+        Dim cust As New Customer
+        Dim cmp = cust.GetCustomerPromotion("C008", "PRL")
+        cmp.PriceListNo = "P02"
+        Assert.True(cust.UpdateCustomerPromotion_Import(cmp))
+        Assert.Equal("DSC/D01/,PRL/PriceList/P02", CStr(_Db.Value("SELECT group_concat(concat(DiscPromByItem1,'/',DiscSeq,'/',PriceListNo) ORDER BY DiscPromByItem1) FROM CustomerPromotion WHERE CustNo = 'C008'")))
+    End Sub
 End Class
