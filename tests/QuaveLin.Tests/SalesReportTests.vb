@@ -226,6 +226,9 @@ Public Class SalesReportTests
             Assert.Equal("Total Net of Customer C01 (IV1)", s1.Cell(13, 4).GetString())
             Assert.Equal(100.0, s1.Cell(13, 6).GetValue(Of Double)())
             Assert.Equal(150.0, s1.Cell(26, 6).GetValue(Of Double)())
+            ' S01 gave 6 soda free.
+            Dim freeRow As Integer = s1.Column(4).CellsUsed(Function(c) c.GetString() = "Total Free Quantity").Single().Address.RowNumber
+            Assert.Equal(6.0, s1.Cell(freeRow, 7).GetValue(Of Double)())
             ' S02: 70 sold, 20 taken back, 50 net.
             Dim s2 = wb.Worksheet("S02")
             Assert.Equal(70.0, s2.Cell(24, 6).GetValue(Of Double)())
@@ -256,6 +259,7 @@ Public Class SalesReportTests
             Assert.Equal(6, ws.Cell(10, 7).GetValue(Of Integer)())
             Assert.Equal(36, ws.Cell(12, 5).GetValue(Of Integer)())
             Assert.Equal(170.0, ws.Cell(14, 6).GetValue(Of Double)())
+            Assert.Equal("Total Net of Customer C01", ws.Cell(14, 4).GetString().Trim())
         End Using
     End Sub
 
