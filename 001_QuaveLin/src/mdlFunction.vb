@@ -107,6 +107,8 @@ Module mdlFunction
                             icmdtext = icmdtext & " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
                         ElseIf Login_Account.EmpCode.Trim = "" Then
                             icmdtext = icmdtext & " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.UserID) & " OR ManagerNo = " & CSQ(Login_Account.UserID) & ")"
+                        Else
+                            icmdtext = icmdtext & " SalesNo IN (SELECT DISTINCT EmpCode FROM Employee WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & " OR ManagerNo = " & CSQ(Login_Account.EmpCode) & ")"
                         End If
                     End If
             End Select
