@@ -75,11 +75,19 @@ Public Class DataLayerTests
             Dim r As New Customer.CustomerType
             r.CustNo = "C0001" : r.CustName = "O'Neil Shop" : r.Addr1 = "1 Main Road" : r.Status = 1
             Assert.Equal(1S, c.AddCustomer(r))
+            ' The same number again is refused by the key: -1, not the count of the row just added.
+            Assert.Equal(-1S, c.AddCustomer(r))
             Assert.True(c.Exist_Customer("C0001"))
             Assert.False(c.Exist_Customer("C0002"))
             Assert.Equal("O'Neil Shop", c.GetCustomerName("C0001"))
             Dim ds As DataSet = New CustomerBO().Get_CustomerData_Filter("Neil")
             Assert.Equal("C0001", CStr(ds.Tables("Customer").Rows(0)("CustNo")))
+            ' The word Limit in a name is stored and searched as entered.
+            r.CustNo = "C0003" : r.CustName = "No Limit Shop"
+            Assert.Equal(1S, c.AddCustomer(r))
+            Assert.Equal("No Limit Shop", c.GetCustomerName("C0003"))
+            ds = New CustomerBO().Get_CustomerData_Filter("Limit")
+            Assert.Equal("C0003", CStr(ds.Tables("Customer").Rows(0)("CustNo")))
         End Using
     End Sub
 
