@@ -288,7 +288,9 @@ Public Class EndPeriod
                 rMonthlyStkBal.Period = xPeriod
             End If
             Odbc_Dr.Close()
+            Result = True
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Get_MonthlyStkBal", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Result
@@ -320,7 +322,9 @@ Public Class EndPeriod
                 rMonthlyStkBal.Damage.BFVal = 0
             End If
             Odbc_Dr.Close()
+            Result = True
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Get_MonthlyStkBal_BF", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Result
@@ -336,8 +340,9 @@ Public Class EndPeriod
                     & " ,BalanceQtyDamage,BalanceValDamage" _
                     & " FROM MonthlyStkBal WHERE Period = " & CSQ(xLast_EndPeriod) _
                     & " ORDER BY Period,VanNo,ItemCode"
-            Call Fill_DataSet(dsData, "MonthlyStkBal")
+            Result = Fill_DataSet(dsData, "MonthlyStkBal")
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Select_MonthlyStkBal", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Result
