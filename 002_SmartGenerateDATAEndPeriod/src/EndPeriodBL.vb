@@ -76,15 +76,14 @@ Public Class EndPeriodBL
                 Exit Try
             End If
 
-            ' With several periods, the bar counts periods. With a single period, it is sized by
-            ' header count instead.
+            ' The bar counts periods; it steps once per period.
             If Period_Dset.Tables("Document_Period").Rows.Count > 1 Then
                 progress.Maximum = Period_Dset.Tables("Document_Period").Rows.Count
                 progress.Minimum = 0
                 progress.Value = 0
                 progress.Update()
             Else
-                progress.Maximum = Transac_Dset.Tables("TransacHeader").Rows.Count
+                progress.Maximum = Period_Dset.Tables("Document_Period").Rows.Count
                 progress.Minimum = 0
                 progress.Value = 0
                 progress.Update()
@@ -107,6 +106,7 @@ Public Class EndPeriodBL
                 ' Balances must be carried forward before this period's documents are replayed, so
                 ' that lines without their own row start from the previous closing figures.
                 Result = EndPeriod_BF(EndPeriodObj, Document_Period)
+                If Not Result Then Exit Try
 
                 ' CSQ quotes the period for the DataTable filter expression. Only headers of this
                 ' period are replayed here.
@@ -210,6 +210,7 @@ Public Class EndPeriodBL
                             ObjMonthlyStkBal.Damage.BalanceQty = ObjMonthlyStkBal.Damage.BFQty + (ObjMonthlyStkBal.Damage.ReceivedQty - ObjMonthlyStkBal.Damage.IssuedQty)
                             ObjMonthlyStkBal.Damage.BalanceVal = ObjMonthlyStkBal.Damage.BFVal + (ObjMonthlyStkBal.Damage.ReceivedVal - ObjMonthlyStkBal.Damage.IssuedVal)
                             Result = EndPeriodObj.Save_MonthlyStkBal(ObjMonthlyStkBal)
+                            If Not Result Then Exit Try
                         End If
 
                         '-----------------------------------
@@ -310,6 +311,7 @@ Public Class EndPeriodBL
                             ObjMonthlyStkBal.Damage.BalanceQty = ObjMonthlyStkBal.Damage.BFQty + (ObjMonthlyStkBal.Damage.ReceivedQty - ObjMonthlyStkBal.Damage.IssuedQty)
                             ObjMonthlyStkBal.Damage.BalanceVal = ObjMonthlyStkBal.Damage.BFVal + (ObjMonthlyStkBal.Damage.ReceivedVal - ObjMonthlyStkBal.Damage.IssuedVal)
                             Result = EndPeriodObj.Save_MonthlyStkBal(ObjMonthlyStkBal)
+                            If Not Result Then Exit Try
                         End If
                         ' DoEvents keeps the form responsive and lets a cancel click set
                         ' User_Cancel between lines.
@@ -356,9 +358,9 @@ Public Class EndPeriodBL
     ''' </summary>
     Private Shared Function EndPeriod_BF(ByRef EndPeriodObj As EndPeriod, ByVal Document_Period As String) As Boolean
         Try
+            Result = True
             Dim MonthlyStkBal_Dset As New DataSet
-            ' An empty current period means nothing to carry forward. The shared Result is then
-            ' returned as it stands.
+            ' An empty current period means nothing to carry forward.
             Dim Current_Period As String = EndPeriodObj.Get_Current_Period_MonthlyStkBal()
 
             If Current_Period.Trim = "" Then
@@ -399,13 +401,13 @@ Public Class EndPeriodBL
                     ObjMonthlyStkBal.Damage.BalanceVal = ObjMonthlyStkBal.Damage.BFVal
 
                     Result = EndPeriodObj.Save_MonthlyStkBal(ObjMonthlyStkBal)
+                    If Not Result Then Exit Try
                     System.Windows.Forms.Application.DoEvents()
                 Next
             End If
 
         Catch ex As Exception
-            ' The error is shown but not rethrown, so the caller's loop continues inside the same
-            ' transaction.
+            ' The error is shown; the False result makes the caller roll back the whole run.
             Result = False
             MessageBox.Show(ex.Message, "EndPeriod_BF")
         End Try
