@@ -50,6 +50,34 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub ViewTransaction_ShowsANonAdminTheExchangesOfOneSalesmanOnlyInTheirBranchAndTeam()
+        ' E1 works in branch B01 and manages S1; S2 sells in branch B02 under another manager.
+        Exec("DELETE FROM Employee WHERE EmpCode IN ('S1', 'S2'); DELETE FROM EmpOfBranch WHERE EmpCode = 'E1';" &
+             " INSERT INTO Employee (EmpCode, ManagerNo) VALUES ('S1', 'E1'), ('S2', 'E9'); INSERT INTO EmpOfBranch (EmpCode, BranchCode) VALUES ('E1', 'B01');" &
+             " INSERT INTO Transac_Header (DocNo, TransacType, DocDate, DocStatus, SalesNo, BranchCode) VALUES" &
+             " ('X1', '6', '" & Day & "', 'P', 'S1', 'B01'), ('X2', '6', '" & Day & "', 'P', 'S2', 'B02')")
+        Login_Account.GroupID = "SALES"
+        Try
+            Using boxes As New MessageBoxes
+                Dim frm = Open(New frmViewTransaction With {.GroupID = "ADMIN", .TaskID = "51"}, "51.View PDA Transaction")
+                frm.chkAllSales.Checked = False
+                frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+                frm.dtpDateTo.Value = New Date(2020, 11, 5)
+                frm.txtSalesNo.Text = "S1"
+                Click(frm.btnLoadData)
+                Assert.Equal(1, frm.ExchangeHeaderGrid.Rows.Count)
+                frm.txtSalesNo.Text = "S2"
+                Click(frm.btnLoadData)
+                Assert.Equal(0, frm.ExchangeHeaderGrid.Rows.Count)
+                frm.Close()
+            End Using
+        Finally
+            Login_Account.GroupID = "ADMIN"
+            Exec("DELETE FROM Employee WHERE EmpCode IN ('S1', 'S2'); DELETE FROM EmpOfBranch WHERE EmpCode = 'E1'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UpdateCustomerGPS_MovesTheCustomerToTheVisitsLocationAndStopsTheReminder()
         Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Latitude, Longtitude, Remind, Approved) VALUES" &
              " ('S1', 'C1', 1, '" & Day & "', '10:00', '13.5', '100.5', '1', 0)")
