@@ -211,6 +211,15 @@ Public Class CustomerTests
                 Dim cust As New Customer
                 Assert.Equal("1 Main road Soi 2  Mueang Chiang Mai 50000", cust.GetAddress("C007"))
                 Assert.Equal("1 Main road Soi 2 อ.Mueang จ.Chiang Mai 50000", cust.GetCustomerAddress_by_Customer_Shipping("C007", "1"))
+                ' Branch 2 has coordinates from the GPS screens; a new phone saved in its address
+                ' dialog keeps them.
+                _Db.Run("UPDATE CustomerAddress SET Latitude = '18.79', Longitude = '98.98' WHERE CustNo = 'C007' AND BranchNo = '2'")
+                Using frm As New frmEntryCustomerAddress With {.NewRow = False, .CustNo = "C007", .BranchNo = "2"}
+                    frm.Show()
+                    frm.txtPhone.Text = "053 111 222"
+                    Click(frm.btnSave)
+                End Using
+                Assert.Equal("053 111 222/18.79/98.98", CStr(_Db.Value("SELECT concat(Phone,'/',Latitude,'/',Longitude) FROM CustomerAddress WHERE CustNo = 'C007' AND BranchNo = '2'")))
             End Using
         Finally
             _Db.Run("DELETE FROM SystemConf WHERE PropertyName IN ('Use_Print_Amphur_Province','Use_PrintPrefixAddress')")
