@@ -345,14 +345,14 @@ Public Class Database
             cmdText = cmdText.Replace("GETDATE()", "NOW()")
             cmdText = cmdText.Replace("getdate()", "NOW()")
             cmdText = cmdText.Replace("GetDate()", "NOW()")
-            ' Order matters. CreditLimit is first hidden under a placeholder so it is not turned
-            ' into Credit`Limit`. Already quoted `Limit` is then unquoted so it does not become
-            ' ``Limit``. Example: "SET CreditLimit = 5, `Limit` = 2" ends as "SET CreditLimit = 5,
-            ' `Limit` = 2", and "SET Limit = 2" becomes "SET `Limit` = 2".
-            cmdText = cmdText.Replace("CreditLimit", "CreditXXX")
-            cmdText = cmdText.Replace("`Limit`", "Limit")
-            cmdText = cmdText.Replace("Limit", "`Limit`")
-            cmdText = cmdText.Replace("CreditXXX", "CreditLimit")
+            ' Only the whole word Limit outside single-quoted literals gets backticks: CreditLimit,
+            ' an already quoted `Limit` and 'Limit' in a text value are left alone. Example:
+            ' "SET Limit = 2" becomes "SET `Limit` = 2".
+            Dim parts() As String = cmdText.Split("'"c)
+            For i As Integer = 0 To parts.Length - 1 Step 2
+                parts(i) = System.Text.RegularExpressions.Regex.Replace(parts(i), "(?<![\w`])Limit(?![\w`])", "`Limit`")
+            Next
+            cmdText = String.Join("'", parts)
         End If
 
         Try
