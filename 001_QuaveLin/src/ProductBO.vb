@@ -68,7 +68,7 @@ Public Class ProductBO
         ' the product delete reports success.
         ProdObj.DeleteBarcodeItemCode(iItemCode)
         ProdObj.DeleteUnitOfItemByItemCode(iItemCode)
-        If ProdObj.DeleteProductByItemCode(iItemCode) Then
+        If ProdObj.DeleteProductByItemCode(iItemCode) > 0 Then
             Dim drFind As DataRow = dsRef.Tables("Product").Rows.Find(iItemCode)
             drFind.Delete()
         End If

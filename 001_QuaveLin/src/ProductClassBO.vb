@@ -32,7 +32,7 @@ Public Class ProductClassBO
         Dim i As Integer = ClassObj.DeleteClass(iClassCode)
         ' The cached row is removed only when DeleteClass reports a deleted row, so a failed
         ' delete leaves the grid as it was.
-        If i <> 0 Then
+        If i > 0 Then
             dsRef.Tables("Class").Rows.Find(iClassCode).Delete()
         End If
     End Sub

@@ -487,9 +487,9 @@ Public Class Reason
             AddReason_Import = False
         End Try
 
-        ' The value set above is replaced here, and any nonzero row count gives True. No audit log
-        ' is written for imports.
-        Return CBool(recordAffect)
+        ' The value set above is replaced here, and only a row count above 0 gives True. No audit
+        ' log is written for imports.
+        Return recordAffect > 0
     End Function
     Public Function EditReason_Import(ByVal record As Reason_Record) As Boolean
         Try
@@ -511,7 +511,7 @@ Public Class Reason
             EditReason_Import = False
         End Try
 
-        Return CBool(recordAffect)
+        Return recordAffect > 0
     End Function
     Public Function GetReasonAll() As DataSet
         Try

@@ -57,7 +57,7 @@ Public Class PromGroupBO
             UnitObj.DeleteUnit(iGroupCode)
             Dim i As Integer = GroupObj.DeletePromGroup(iGroupCode)
             ' The cached row is removed only when DeletePromGroup reports a deleted row.
-            If i <> 0 Then
+            If i > 0 Then
                 dsRef.Tables("PromGroup").Rows.Find(iGroupCode).Delete()
             End If
             GroupObj.COMMIT_TRANS()

@@ -18,8 +18,8 @@ Public Class ProvinceBO
 
     Public Sub DeleteProvinceData(ByRef dsRef As DataSet, ByVal iProvCode As String)
         Dim i As Integer = ProvObj.DeleteProvince(iProvCode)
-        ' The cached row is removed only when DeleteProvince returns nonzero.
-        If i <> 0 Then
+        ' The cached row is removed only when DeleteProvince returns above 0.
+        If i > 0 Then
             dsRef.Tables("Province").Rows.Find(iProvCode).Delete()
         End If
     End Sub

@@ -30,7 +30,7 @@ Public Class ReasonBO
 
     Public Sub DeleteReasonData(ByRef dsRef As DataSet, ByVal xReasonCode As String)
         Dim i As Integer = ReasonObj.DeleteReason(xReasonCode)
-        If i <> 0 Then
+        If i > 0 Then
             dsRef.Tables("Reason").Rows.Find(xReasonCode).Delete()
         End If
     End Sub

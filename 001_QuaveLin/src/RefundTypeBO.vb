@@ -16,8 +16,8 @@ Public Class RefundTypeBO
 
     Public Sub DeleteRefundTypeData(ByRef dsRef As DataSet, ByVal iRTypeCode As String)
         Dim i As Integer = RefundTypeObj.DeleteRefundType(iRTypeCode)
-        ' The cached row is removed only when DeleteRefundType returns nonzero.
-        If i <> 0 Then
+        ' The cached row is removed only when DeleteRefundType returns above 0.
+        If i > 0 Then
             dsRef.Tables("RefundType").Rows.Find(iRTypeCode).Delete()
         End If
     End Sub

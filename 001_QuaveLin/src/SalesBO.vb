@@ -20,7 +20,7 @@ Public Class SalesBO
     Public Sub DeleteSalesData(ByRef dsRef As DataSet, ByVal iSalesNo As String)
         ' The grid row is removed only after the database delete succeeds. Find assumes the number
         ' is already in the table.
-        If SalesObj.DeleteSales(iSalesNo) Then
+        If SalesObj.DeleteSales(iSalesNo) > 0 Then
             dsRef.Tables("Sales").Rows.Find(iSalesNo).Delete()
         End If
 

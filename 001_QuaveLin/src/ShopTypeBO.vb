@@ -19,7 +19,7 @@ Public Class ShopTypeBO
     Public Sub DeleteShopTypeData(ByRef dsRef As DataSet, ByVal iShopTypeCode As String)
         ' The local row is deleted only when the database delete succeeds. Find assumes the code
         ' is present.
-        If ShopTypeObj.DeleteShopType(iShopTypeCode) Then
+        If ShopTypeObj.DeleteShopType(iShopTypeCode) > 0 Then
             dsRef.Tables("ShopType").Rows.Find(iShopTypeCode).Delete()
         End If
 

@@ -14,7 +14,7 @@ Public Class SupervisorBO
     End Function
 
     Public Sub DeleteSupervisorData(ByRef dsRef As DataSet, ByVal iSupNo As String)
-        If SupObj.DeleteSupervisor(iSupNo) Then
+        If SupObj.DeleteSupervisor(iSupNo) > 0 Then
             ' The local row is removed only after the store delete succeeds. The row must be in
             ' dsRef, or Find returns Nothing.
             dsRef.Tables("Supervisor").Rows.Find(iSupNo).Delete()

@@ -33,7 +33,7 @@ Public Class TripGroupBO
 
         ' The cached row is dropped only when the database reports a deleted row, so a failed
         ' delete leaves the list unchanged.
-        If rowseffect <> 0 Then
+        If rowseffect > 0 Then
             '-- Delete data at dataset 
             dsRef.Tables("TripGroup").Rows.Find(iGroupCode).Delete()
         End If

@@ -39,7 +39,7 @@ Public Class UnitBO
         Dim rowseffect As Integer = UnitObj.DeleteUnit(iUnitCode)
 
         ' The cached row is removed only when the database delete touched a row.
-        If rowseffect <> 0 Then
+        If rowseffect > 0 Then
             '-- Delete data at dataset 
             dsRef.Tables("Unit").Rows.Find(iUnitCode).Delete()
         End If

@@ -34,7 +34,7 @@ Public Class VanBO
         Dim rowseffect As Integer = VanObj.DeleteVan(iVanNo)
 
         ' The cached row is dropped only when the database delete touched a row.
-        If rowseffect <> 0 Then
+        If rowseffect > 0 Then
             '-- Delete data at dataset 
             dsRef.Tables("Van").Rows.Find(iVanNo).Delete()
         End If
@@ -151,7 +151,7 @@ Public Class VanBO
         '-- Delete data at database
         Dim rowseffect As Integer = VanObj.DeleteVan(iVanNo)
 
-        If rowseffect <> 0 Then
+        If rowseffect > 0 Then
             '-- Delete data at dataset 
             dsRef.Tables("Van").Rows.Find(iVanNo).Delete()
         End If

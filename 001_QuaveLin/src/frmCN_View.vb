@@ -226,7 +226,7 @@ Public Class frmCN_View
             End If
 
             ' Cancel refund return document.
-            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "C", "P") <> 0 Then
+            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "C", "P") > 0 Then
                 lblDocStatus.Text = DataModule.ShowDocStatusDesc("C"c)
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language("This document has been successfully canceled."), "Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Button_Cancel.Visible = False
@@ -246,7 +246,7 @@ Public Class frmCN_View
 
         Try
             If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to finish the document ?") & vbCrLf & mFunction.CSQ(lblDocNo.Text), "Finish Document", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then Exit Sub
-            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "F", "P") <> 0 Then
+            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "F", "P") > 0 Then
                 lblDocStatus.Text = DataModule.ShowDocStatusDesc("F"c)
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language("This document has been successfully finished."), "Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 ' Load showed only one of the two buttons, so hiding this one leaves no action on

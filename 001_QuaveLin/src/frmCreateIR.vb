@@ -97,7 +97,7 @@ Public Class frmCreateIR
                 Exit Sub
             End If
 
-            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "F", "P") Then
+            If TransacObj.UpdateDocStatus_CN(lblDocNo.Text, "F", "P") > 0 Then
                 lblDocStatus.Text = ShowDocStatusDesc("F"c)
                 MessageAlert.Show_NoHeader(Get_Language("This document has been successfully finished."), "Result", _
                             MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)

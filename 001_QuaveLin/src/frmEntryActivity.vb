@@ -129,10 +129,10 @@ Public Class frmEntryActivity
             ActDetail.ActDesc = txtActDesc.Text
 
             If _newrow Then
-                bStatus = ActObj.AddActivity(ActDetail)
+                bStatus = ActObj.AddActivity(ActDetail) > 0
 
             Else
-                bStatus = ActObj.EditActivity(ActDetail)
+                bStatus = ActObj.EditActivity(ActDetail) > 0
 
             End If
 

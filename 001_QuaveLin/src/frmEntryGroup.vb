@@ -112,9 +112,9 @@ Public Class frmEntryGroup
                     .AllItem = IIf(chbAllItem.Checked, 1, 0)
 
                     If _newrecord Then
-                        flag = GroupObj.AddPromGroup(ObjectInfo)
+                        flag = GroupObj.AddPromGroup(ObjectInfo) > 0
                     Else
-                        flag = GroupObj.EditPromGroup(ObjectInfo)
+                        flag = GroupObj.EditPromGroup(ObjectInfo) > 0
                     End If
 
                     If flag Then
@@ -163,9 +163,9 @@ Public Class frmEntryGroup
                     .AllItem = IIf(chbAllItem.Checked, 1, 0)
 
                     If _newrecord Then
-                        flag = GroupObj.AddPromGroup(ObjectInfo)
+                        flag = GroupObj.AddPromGroup(ObjectInfo) > 0
                     Else
-                        flag = GroupObj.EditPromGroup(ObjectInfo)
+                        flag = GroupObj.EditPromGroup(ObjectInfo) > 0
                     End If
 
                     If flag Then

@@ -144,11 +144,11 @@ Public Class frmEntryProv
             iProvince.ProvDesc = Me.txtDesc.Text
             iProvince.AreaCode = Me.txtAreaCode.Text
             If _newrow Then
-                ' A zero return counts as failure, which leaves the form open with focus on the
-                ' code.
-                result = (ProvObj.AddProvince(iProvince) <> 0)
+                ' A return of 0 or less counts as failure, which leaves the form open with focus on
+                ' the code.
+                result = (ProvObj.AddProvince(iProvince) > 0)
             Else
-                result = (ProvObj.EditProvince(iProvince) <> 0)
+                result = (ProvObj.EditProvince(iProvince) > 0)
             End If
             If result Then
                 ' After a save, ProvCode holds the saved code for the caller to read.

@@ -124,10 +124,10 @@ Public Class frmEntryRegion
 
             Dim result As Boolean
             If _newrow Then
-                ' Any nonzero return counts as saved.
-                result = RegionObj.AddRegion(rRegion) <> 0
+                ' Only a return above 0 counts as saved.
+                result = RegionObj.AddRegion(rRegion) > 0
             Else
-                result = RegionObj.EditRegion(rRegion) <> 0
+                result = RegionObj.EditRegion(rRegion) > 0
             End If
 
             If result Then

@@ -129,12 +129,12 @@ Partial Public Class frmEntrySales_new
                 End If
                 .GPSAutoApproved = CV.Bit(chbGPSAutoApproved.Checked)
 
-                ' The add or edit is taken as successful when the call returns non-zero. A zero
+                ' The add or edit is taken as successful when the call returns above 0. A 0 or -1
                 ' return or any exception yields False.
                 If _newrow Then
-                    result = (SalesObj.AddSales(SalesRec) <> 0)
+                    result = (SalesObj.AddSales(SalesRec) > 0)
                 Else
-                    result = (SalesObj.EditSales(SalesRec) <> 0)
+                    result = (SalesObj.EditSales(SalesRec) > 0)
                 End If
             End With
 

@@ -179,9 +179,9 @@ Partial Public Class frmEntryShopType
             shopTypeData.ShopTypeName = txtShopTypeName.Text
 
             If _newrow = True Then
-                aResult = ShopTypeObj.AddShopType(shopTypeData)
+                aResult = ShopTypeObj.AddShopType(shopTypeData) > 0
             Else
-                aResult = ShopTypeObj.EditShopType(shopTypeData)
+                aResult = ShopTypeObj.EditShopType(shopTypeData) > 0
             End If
             If aResult = True Then
                 ' Keeps the saved code in _shoptypecode so later reloads use the key that was just

@@ -144,9 +144,9 @@ Public Class frmEntryUnit
             dbrow.UnitName = txtUnitName.Text
 
             If _newrow = True Then
-                retval = UnitObj.AddUnit(dbrow)
+                retval = UnitObj.AddUnit(dbrow) > 0
             Else
-                retval = UnitObj.EditUnit(dbrow)
+                retval = UnitObj.EditUnit(dbrow) > 0
             End If
 
             If retval = True Then

@@ -373,10 +373,10 @@ Public Class frmMaintainSurveyMaster
 
         Try
             ' Details go before the header. The screen is reset only when the header delete
-            ' reports a nonzero result.
+            ' reports a deleted row.
             With New Survey
                 .DeleteSurveyMasterDetail(txtSetNo.Text)
-                If .DeleteSurveyMasterHeader(txtSetNo.Text) <> 0 Then
+                If .DeleteSurveyMasterHeader(txtSetNo.Text) > 0 Then
                     ' NewQuestionSet still runs its own save prompt and Created check before
                     ' clearing.
                     Call NewQuestionSet()

@@ -218,7 +218,7 @@ Public Class frmMaintainTripGroup
                 ' reports False.
                 Save_Customer_Trip = MemberObj.EditTripGroupMember(ObjMemberStruct)
                 If Not Save_Customer_Trip Then
-                    Save_Customer_Trip = MemberObj.AddTripGroupMember(ObjMemberStruct)
+                    Save_Customer_Trip = MemberObj.AddTripGroupMember(ObjMemberStruct) > 0
                 End If
                 icount = icount + 1
             Next

@@ -454,7 +454,7 @@ Public Class frmMaintainTripScheduleNew
             Msg = "Do you want to delete the data?"
             If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg) & vbNewLine & CSQ(GroupCode), "Confirm to delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                 ' This delete runs on its own, not inside a transaction.
-                If ScheduleObj.DeleteTripSchedule_TripGroup(txtSalesNo.Text, GroupCode) Then
+                If ScheduleObj.DeleteTripSchedule_TripGroup(txtSalesNo.Text, GroupCode) > 0 Then
                     dtVisit_View.Clear()
                     ' The local rows are removed only after the database delete reports success.
                     dtTripGroup_View.Rows.RemoveAt(Index)
@@ -510,7 +510,7 @@ Public Class frmMaintainTripScheduleNew
             End If
             Msg = "Do you want to delete the data?"
             If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Confirm to Clear", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                If ScheduleObj.DeleteTripSchedule(txtSalesNo.Text) Then
+                If ScheduleObj.DeleteTripSchedule(txtSalesNo.Text) > 0 Then
                     dtTripGroup_View.Clear()
                     dtVisit_View.Clear()
                     Msg = "The data have been successfully deleted."

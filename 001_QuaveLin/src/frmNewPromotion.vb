@@ -284,7 +284,7 @@ Public Class frmNewPromotion
             ph.CreatedDate = LANRERO.CurrentDate
             ph.Ordering = PromObj.Get_Max_Ordering(_promtype)
 
-            result = PromObj.AddPromHeader(ph)
+            result = PromObj.AddPromHeader(ph) > 0
 
             PromObj.COMMIT_TRANS()
 

@@ -157,9 +157,9 @@ Partial Public Class frmSetupProm
             header.PromDesc = txtPromDesc.Text
             header.CreatedDate = LANRERO.CurrentDate
             header.Ordering = PromObj.Get_Max_Ordering(_promtype)
-            ' A return of 0 means the header was not added. The transaction is rolled back and
-            ' nothing is committed.
-            If PromObj.AddPromHeader(header) = 0 Then
+            ' A return of 0 or less means the header was not added. The transaction is rolled back
+            ' and nothing is committed.
+            If PromObj.AddPromHeader(header) <= 0 Then
                 PromObj.ROLLBACK_TRANS()
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The new promotion cannot be created."), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Else

@@ -237,10 +237,10 @@ Public Class frmSwapTripGroup
                     ObjData.SeqNo = SeqNo
 
                     ' Tries to update an existing member first and inserts only when the update
-                    ' reports false; a non-zero insert result counts as success.
+                    ' reports false; an insert result above 0 counts as success.
                     _result = MemberObj.EditTripGroupMember(ObjData)
                     If Not _result Then
-                        _result = MemberObj.AddTripGroupMember(ObjData) <> 0 ' add new
+                        _result = MemberObj.AddTripGroupMember(ObjData) > 0 ' add new
                     End If
                     SeqNo += 1
                 Next

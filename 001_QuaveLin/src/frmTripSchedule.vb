@@ -220,7 +220,7 @@ Public Class frmTripSchedule
         ' clears the screen, which needs the create right as well.
         If txtSalesNo.Text <> "" Then
             If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to delete the data?") & vbCrLf & CSQ(txtSalesNo.Text), "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                If ScheduleObj.DeleteTripSchedule(txtSalesNo.Text) <> 0 Then
+                If ScheduleObj.DeleteTripSchedule(txtSalesNo.Text) > 0 Then
                     Call NewSchedule()
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully deleted."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
@@ -764,7 +764,7 @@ Public Class frmTripSchedule
                 _retVal = TripMemberObj.EditTripGroupMember(_type)
                 'if no record
                 If Not _retVal Then
-                    _retVal = TripMemberObj.AddTripGroupMember(_type) <> 0
+                    _retVal = TripMemberObj.AddTripGroupMember(_type) > 0
                 End If
             Next
             'message & reset flag button
