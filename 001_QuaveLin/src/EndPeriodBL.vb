@@ -90,19 +90,11 @@ Public Class EndPeriodBL
                 Exit Function
             End If
 
-            If dsPeriodTransac.Tables("Document_Period").Rows.Count > 1 Then
-                ' The bar steps once per period, so with several periods the period count is its
-                ' maximum.
-                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            Else
-                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            End If
+            ' The bar steps once per period, so the period count is its maximum.
+            progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
+            progress.Minimum = 0
+            progress.Value = 0
+            progress.Update()
 
             ' Updates the last-end-period record when one exists and inserts it otherwise. This
             ' runs before any balance is touched and commits or rolls back together with them.
@@ -454,17 +446,10 @@ Public Class EndPeriodBL
 
             End If
 
-            If dsPeriodTransac.Tables("Document_Period").Rows.Count > 1 Then
-                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            Else
-                progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            End If
+            progress.Maximum = dsPeriodTransac.Tables("Document_Period").Rows.Count
+            progress.Minimum = 0
+            progress.Value = 0
+            progress.Update()
 
             If Obj.Exist_LastEndPeriod = True Then
                 Result = Obj.Update_LastEndPeriod()

@@ -77,17 +77,10 @@ Public Class EndPeriodBL
             End If
 
             ' The bar counts periods; it steps once per period.
-            If Period_Dset.Tables("Document_Period").Rows.Count > 1 Then
-                progress.Maximum = Period_Dset.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            Else
-                progress.Maximum = Period_Dset.Tables("Document_Period").Rows.Count
-                progress.Minimum = 0
-                progress.Value = 0
-                progress.Update()
-            End If
+            progress.Maximum = Period_Dset.Tables("Document_Period").Rows.Count
+            progress.Minimum = 0
+            progress.Value = 0
+            progress.Update()
 
             ' This runs inside the transaction, so a cancel or an error also undoes it.
             Result = EndPeriodObj.Update_LastEndPeriod()
