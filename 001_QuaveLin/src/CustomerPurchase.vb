@@ -63,7 +63,6 @@ Public Class CustomerPurchase
                       CStr(.DiscPerLevel3) & ", " & _
                       CStr(.DiscBaht) & ")"
             End With
-            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
 
             ' The log stores the statement text still held in SQL, so this call must run before
@@ -105,7 +104,6 @@ Public Class CustomerPurchase
                       "AND PromNo = " & CSQ(.PromNo) & " " & _
                       "AND PromCode = " & CSQ(.PromCode)
             End With
-            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
@@ -151,7 +149,6 @@ Public Class CustomerPurchase
             SQL = "DELETE CustomerPurchase " & _
                   "WHERE PeriodID = " & CSQ(iPeriodID) & " " & _
                   "AND CustNo = " & CSQ(iCustNo)
-            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
