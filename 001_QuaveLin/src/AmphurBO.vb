@@ -23,7 +23,7 @@ Public Class AmphurBO
     Public Sub DeleteAmphurData(ByRef dsRef As System.Data.DataSet, ByVal iAmphurCode As String)
         Dim DeleteCheck As Boolean = AmphurObj.DeleteAmphur(iAmphurCode) > 0
         If Not DeleteCheck Then Exit Sub
-        For Each row As DataRow In dsRef.Tables("Amphur").Select("AmphurCode = '" & Replace(iAmphurCode, "'", "''") & "'")
+        For Each row As DataRow In dsRef.Tables("Amphur").Select("AmphurCode = " & CSQ(iAmphurCode))
             row.Delete()
         Next
     End Sub

@@ -101,12 +101,8 @@ Public Class Company
             sqlCmd += " WHERE CompanyID = " & CSQ(iCompanyID)
             recordAffect = Execute_NonQuery(False)
             ' As the other import deletes, a company that is already gone is no failure.
-            If recordAffect >= 0 Then
-                DeleteCompany = True
-                If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlCmd, 0, 0, 0, 1, 0)
-            Else
-                DeleteCompany = False
-            End If
+            DeleteCompany = recordAffect >= 0
+            If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlCmd, 0, 0, 0, 1, 0)
         Catch ex As Exception
             _ERR = ex.Message
             DeleteCompany = False

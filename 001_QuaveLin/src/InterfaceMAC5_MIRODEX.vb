@@ -411,7 +411,7 @@ Public Class InterfaceMAC5_MIRODEX
                     .Append("|1")                                           'CurrencyCode
                     ' Removes line breaks so the remark stays on the header's line. Each H and L
                     ' record must occupy exactly one line.
-                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
+                    .Append("|" & CV.String(drH("Note")).Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
                     .Append("|")                                            'PrintedRemark
                     .Append("|N")                                           'Posted
                     .Append("|")                                            'ArCode
@@ -682,7 +682,7 @@ Public Class InterfaceMAC5_MIRODEX
                     .Append("|" & CV.StringDDMMYYYY(drH("DocDate")))        'ShipDate
                     .Append("|" & DocAddrCode)                              'DocAddrCode
                     .Append("|1")                                           'CurrencyCode
-                    .Append("|" & CV.String(drH("Note")).Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
+                    .Append("|" & CV.String(drH("Note")).Replace(vbCr, "").Replace(vbLf, ""))                 'DocRemark
                     .Append("|")                                            'PrintedRemark
                     .Append("|N")                                           'Posted
                     .Append("|")                                            'ArCode
