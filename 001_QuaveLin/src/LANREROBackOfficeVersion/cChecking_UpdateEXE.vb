@@ -48,7 +48,7 @@ Public Class cChecking_UpdateEXE
             _FTPRequest.Credentials = New System.Net.NetworkCredential("anonymous", "")
             Using response As System.Net.WebResponse = _FTPRequest.GetResponse()
                 Using responseStream As System.IO.Stream = response.GetResponseStream()
-                    Dim fs As New System.IO.FileStream(ApplicationPathDownloadPath & ZIPFileName_DownloadUpdateFiles, IO.FileMode.Create)
+                    Using fs As New System.IO.FileStream(ApplicationPathDownloadPath & ZIPFileName_DownloadUpdateFiles, IO.FileMode.Create)
                     Dim ByteBuffer(2047) As Byte
                     Dim BytesRead As Integer
                     Do
@@ -60,6 +60,7 @@ Public Class cChecking_UpdateEXE
                     responseStream.Close() 'Close the response stream
                     fs.Flush()
                     fs.Close()
+                    End Using
                     responseStream.Close()
                 End Using
                 response.Close()
@@ -131,6 +132,7 @@ Public Class cChecking_UpdateEXE
                     sdName = New System.IO.FileInfo(fileName)
                     If sdName.Extension.ToUpper <> ".EXE" Then
                         Dim nsName As String = sdName.Name.Replace(sdName.Extension, "") & "_" & Now.ToString("yyyy") & Now.ToString("MM") & Now.ToString("dd") & sdName.Extension
+                        Directory.CreateDirectory(sdName.DirectoryName)
                         File.Copy(sourceFile, fileName, True)
                     End If
                 Next
