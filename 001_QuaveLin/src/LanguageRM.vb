@@ -290,9 +290,8 @@ Public Class LanguageRM
                     If CV.String(Value) <> "" Then
                         ResultAll &= Value & " - "
                     Else
-                        ' Untranslated parts keep their own surrounding spaces, and " - " is added
-                        ' after every part.
-                        ResultAll &= _Txt & " - "
+                        ' Untranslated parts are trimmed, and " - " is added after every part.
+                        ResultAll &= Key & " - "
                     End If
                     Application.DoEvents()
                 Next
