@@ -18,7 +18,7 @@ Public Class MAC5_MIRODEX : Inherits Database
         End Get
     End Property
     ''' <summary>
-    ''' Reads only the first SysConf row. Any error returns "", the same as an empty setting.
+    ''' Reads only the first SysConf row. On error it shows a message box and returns "".
     ''' </summary>
     Friend Function Get_VATTYPE() As String
         Dim VATType As String = ""
@@ -27,11 +27,13 @@ Public Class MAC5_MIRODEX : Inherits Database
             VATType = Execute_Scalar_String()
         Catch ex As Exception
             VATType = ""
+            _err = ex.Message
+            MessageBox.Show(ex.Message, "Get_VATTYPE", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return VATType
     End Function
     ''' <summary>
-    ''' Any error returns 0, so a failed read can't be told apart from a zero tax rate.
+    ''' On error it shows a message box and returns 0.
     ''' </summary>
     Friend Function Get_VatRate() As Double
         Dim VatRate As Double = 0
@@ -40,6 +42,8 @@ Public Class MAC5_MIRODEX : Inherits Database
             VatRate = Execute_Scalar_Double()
         Catch ex As Exception
             VatRate = 0
+            _err = ex.Message
+            MessageBox.Show(ex.Message, "Get_VatRate", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return VatRate
     End Function
