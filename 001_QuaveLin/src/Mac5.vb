@@ -545,7 +545,9 @@ Public Class MAC5
                 Exist_Employee = False
             End If
         Catch ex As Exception
+            _err = ex.Message
             Exist_Employee = False
+            Throw
         End Try
     End Function
 #End Region
