@@ -99,6 +99,7 @@ Public Class Machine
             Else
                 _DEVICE_ID = _HDD_SN
             End If
+            Result = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Read_Information", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -108,11 +109,14 @@ Public Class Machine
         Dim tmp_value As String
         Try
             tmp_value = "select " & name & " from " & Win32
-            Dim searcher As New ManagementObjectSearcher(tmp_value)
-            For Each info As ManagementObject In searcher.Get()
-                value = info(name).ToString.Trim
-                Application.DoEvents()
-            Next
+            Using searcher As New ManagementObjectSearcher(tmp_value)
+                Using results As ManagementObjectCollection = searcher.Get()
+                    For Each info As ManagementObject In results
+                        value = info(name).ToString.Trim
+                        Application.DoEvents()
+                    Next
+                End Using
+            End Using
         Catch ex As Exception
             value = ""
         End Try
