@@ -52,7 +52,8 @@ Public Class Menu : Inherits Database
         sSQL = "UPDATE GroupTaskList SET "
         sSQL += " IsPermission = " & CStr(record.IsPermission)
         sSQL += " WHERE GroupID = " & mFunction.CSQ(record.GroupID)
-        sSQL += " AND " & mFunction.CSQ(record.TaskID)
+        sSQL += " AND TaskID = " & mFunction.CSQ(record.TaskID)
+        iResult = Execute_NonQuery(False)
         Return CShort(iResult)
     End Function
 
@@ -64,7 +65,8 @@ Public Class Menu : Inherits Database
         Dim iResult As Integer = 0
         sSQL = "DELETE FROM GroupTaskList"
         sSQL += " WHERE GroupID = " & mFunction.CSQ(iGroupID)
-        sSQL += " AND " & mFunction.CSQ(iTaskID)
+        sSQL += " AND TaskID = " & mFunction.CSQ(iTaskID)
+        iResult = Execute_NonQuery(False)
         Return CShort(iResult)
     End Function
 
@@ -100,11 +102,11 @@ Public Class Menu : Inherits Database
     Function EditTask(ByVal record As TaskType) As Short
         Dim iResult As Integer = 0
         sSQL = "UPDATE TaskProgram SET"
-        sSQL += ", TaskDesc = & CSQ(record.TaskDesc)"
-        sSQL += ", SectionCode = & CSQ(record.SectionCode)"
+        sSQL += " TaskDesc = " & mFunction.CSQ(record.TaskDesc)
+        sSQL += ", SectionCode = " & mFunction.CSQ(record.SectionCode)
         sSQL += ", TaskKey2 = " & CStr(record.TaskKey2)
         sSQL += " WHERE TaskID = " & mFunction.CSQ(record.TaskID)
-
+        iResult = Execute_NonQuery(False)
         Return CShort(iResult)
     End Function
 
