@@ -15,8 +15,8 @@ Friend Class MessageAlert
                 Case "FALSE"
                     _CaptionHeader = ""
             End Select
-            ' Only four arguments are passed, so the box always uses its default button.
-            Return MessageBox.Show(_MessageDetail, _CaptionHeader, _Buttons, _Icon)
+            ' The requested default button is passed through to the box.
+            Return MessageBox.Show(_MessageDetail, _CaptionHeader, _Buttons, _Icon, _defaultButton)
         Catch ex As Exception
             ' After this fallback box the function returns DialogResult.None, so callers testing
             ' for OK or Yes treat it as not confirmed.
@@ -34,7 +34,7 @@ Friend Class MessageAlert
                            , Optional ByVal _defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1 _
                                    ) As DialogResult
         Try
-            Return MessageBox.Show(_MessageDetail, _CaptionHeader, _Buttons, _Icon)
+            Return MessageBox.Show(_MessageDetail, _CaptionHeader, _Buttons, _Icon, _defaultButton)
         Catch ex As Exception
             MessageBox.Show(ex.Message & vbNewLine & "MessageDetail>>" & vbNewLine & _MessageDetail, "Verify_NoHeader")
         End Try
