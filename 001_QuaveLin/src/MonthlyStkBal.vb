@@ -37,15 +37,15 @@ Public Class MonthlyStkBal : Inherits Database
             mySQL += ", " & CSQ(record.ItemCode)
             mySQL += ", " & CSQ(record.Period)
             mySQL += ", " & record.PackSize
-            mySQL += ", " & record.Cost
+            mySQL += ", " & record.Cost.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", " & record.BFQty
-            mySQL += ", " & record.BFVal
+            mySQL += ", " & record.BFVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", " & record.ReceivedQty
-            mySQL += ", " & record.ReceivedVal
+            mySQL += ", " & record.ReceivedVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", " & record.IssuedQty
-            mySQL += ", " & record.IssuedVal
+            mySQL += ", " & record.IssuedVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", " & record.BalanceQty
-            mySQL += ", " & record.BalanceVal
+            mySQL += ", " & record.BalanceVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ")"
 
             recordAffect = Execute_NonQuery(False)
