@@ -166,6 +166,7 @@ Public Class OrderHistory : Inherits Database
             mySQL = " SELECT OH.CustNo, C.CustName, C.GroupCode FROM OrderHistory OH INNER JOIN Customer C ON OH.CustNo = C.CustNo" & _
                     " GROUP BY OH.CustNo, C.CustName, C.GroupCode ORDER BY OH.CustNo"
             Fill_DataSet(dsData, "OrderHistoryCustomer")
+            Select_OrderHistory_Customer = True
         Catch ex As Exception
             Select_OrderHistory_Customer = False
             MessageBox.Show(ex.Message, "Select_OrderHistory_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -182,6 +183,7 @@ Public Class OrderHistory : Inherits Database
                     " GROUP BY OH.CustNo, C.CustName, C.GroupCode HAVING C.GroupCode = " & CSQ(xGroupCode) & _
                     " ORDER BY OH.CustNo"
             Fill_DataSet(dsData, "OrderHistoryCustomer")
+            Select_OrderHistory_Customer = True
         Catch ex As Exception
             Select_OrderHistory_Customer = False
             MessageBox.Show(ex.Message, "Select_OrderHistory_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -198,6 +200,7 @@ Public Class OrderHistory : Inherits Database
                     " WHERE OH.CustNo = " & CSQ(xCustNo) & _
                     " ORDER BY OH.InvDate,OH.ItemCode"
             Fill_DataSet(dsData, "OrderHistoryItem")
+            Select_OrderHistory_Item = True
         Catch ex As Exception
             Select_OrderHistory_Item = False
             MessageBox.Show(ex.Message, "Select_OrderHistory_Item", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
