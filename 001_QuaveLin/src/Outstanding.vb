@@ -62,6 +62,7 @@ Public Class Outstanding : Inherits Database
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlStr, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to outstanding!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -114,6 +115,7 @@ Public Class Outstanding : Inherits Database
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlStr, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to outstanding!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
