@@ -129,6 +129,7 @@ Public Class Payment
             sSQL &= " AND InvNumber = " & mFunction.CSQ(iInvNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to Payment!" & ControlChars.CrLf & ex.Message _
             , "EditCustNoOfPayment", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -257,6 +258,7 @@ Public Class Payment
             sSQL &= " WHERE PayDate Between " & mFunction.CSQ(iFromDate) & " And " & mFunction.CSQ(iToDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update Export Flag (Payment)!" & ControlChars.CrLf & ex.Message _
                             , "UpdateExportFlag", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
