@@ -26,7 +26,7 @@ Public Class PaymentDetail
     Try
       ssql = "INSERT INTO PaymentDetail(PaymentNo, InvNo, PaymentType, PaymentAmt, CheqNo, CheqDate, BankCode) " & _
                 "VALUES(" & CSQ(record.PaymentNo) & ", " & CSQ(record.InvNo) & ", " & CSQ(record.PaymentType) & ", " & _
-                record.PaymentAmt & ", " & CSQ(record.CheqNo) & ", " & CSQ(record.CheqDate) & ", " & CSQ(record.BankCode) & ")"
+                record.PaymentAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & CSQ(record.CheqNo) & ", " & CSQ(record.CheqDate) & ", " & CSQ(record.BankCode) & ")"
 
       recordAffect = Execute_NonQuery(False)
     Catch ex As Exception
@@ -44,7 +44,7 @@ Public Class PaymentDetail
   ''' </summary>
   Public Function EditPaymentDetail(ByVal record As PaymentDetailType) As Short
     Try
-      ssql = "UPDATE PaymentDetail SET PaymentAmt = " & record.PaymentAmt & ", CheqNo = " & CSQ(record.CheqNo) & ", CheqDate = " & CSQ(record.CheqDate) & ", BankCode = " & CSQ(record.BankCode) & _
+      ssql = "UPDATE PaymentDetail SET PaymentAmt = " & record.PaymentAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", CheqNo = " & CSQ(record.CheqNo) & ", CheqDate = " & CSQ(record.CheqDate) & ", BankCode = " & CSQ(record.BankCode) & _
                 " WHERE PaymentNo = " & CSQ(record.PaymentNo) & " AND InvNo = " & CSQ(record.InvNo) & " AND PaymentType = " & CSQ(record.PaymentType)
 
       recordAffect = Execute_NonQuery(False)
