@@ -305,7 +305,7 @@ Public Class Person
             d = " select m.vcode,m.position,m.name,m.vanno  " & vbCrLf & _
                 "                 , case when ifnull(w.d" & xDD & ",'0') in ('1','2') then true else false end  as worked " & vbCrLf & _
                 ", case when ifnull(w.d" & xDD & ",'0') in ('0','1','2') then '' else replace(w.d" & xDD & ",'2|','') end  as dd " & vbCrLf & _
-                ", ifnull((select name from person_master where branchcode=w.branchcode and vcode=w.d" & xDD & "),'') as dd_name " & vbCrLf & _
+                ", ifnull((select name from person_master where branchcode=w.branchcode and vcode=replace(w.d" & xDD & ",'2|','')),'') as dd_name " & vbCrLf & _
                 ", case when ifnull(w.d" & xDD & ",'0') like '2%' then true else false end  as only " & _
                 " from person_master m " & vbCrLf & _
                       "left join  (select '1' as id,'Salesman' as position" & vbCrLf & _
@@ -383,7 +383,7 @@ Public Class Person
                 ",sum(d21) as '21',sum(d22) as '22',sum(d23) as '23',sum(d24) as '24',sum(d25) as '25',sum(d26) as '26',sum(d27) as '27',sum(d28) as '28',sum(d29) as '29',sum(d30) as '30'" & vbCrLf & _
                 ",sum(d31) as '31' " & vbCrLf & _
                 "from person_work w" & vbCrLf & _
-                "inner join person_master m on w.vcode=m.vcode " & vbCrLf & _
+                "inner join person_master m on w.vcode=m.vcode and w.branchcode=m.branchcode " & vbCrLf & _
                 "where w.period = " & CSQ(xPeriod) & _
                 " and m.branchcode = " & CSQ(xBranchCode) & " "
             Fill_DataSet(dsData, "WorkDay")
