@@ -78,6 +78,7 @@ Public Class PriceList
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not add New record to price list!" & vbNewLine & ex.Message, "AddPriceList", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -130,6 +131,7 @@ Public Class PriceList
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not edit record to price list!" & vbNewLine & ex.Message, "EditPriceList", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -305,6 +307,7 @@ Public Class PriceList
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record from price list!" & vbNewLine & ex.Message, "DeletePriceListByPriceNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -833,9 +836,10 @@ Public Class PriceList
             ' Exports every GroupPriceList column plus item description, unit name and standard
             ' price, ordered by item and then unit factor.
             sc = " select g.*, item.itemdesc,unit.unitname,ui.unitprice as stdprice from grouppricelist g inner join item On g.itemcode = item.itemcode inner Join unit on g.unitcode = unit.unitcode inner join unitofitem ui on g.itemcode = ui.itemcode and g.unitcode = ui.unitcode where pricelistno = " & CSQ(xPriceListNo) & " order by g.itemcode,g.unitfactor"
-            Fill_DataSet(dsDetail, "PriceListItem")
+            Return Fill_DataSet(dsDetail, "PriceListItem")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_PriceListItem_Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
 
     End Function
