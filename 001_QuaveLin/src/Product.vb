@@ -178,10 +178,10 @@ Public Class Product : Inherits Database
             SQL = SQL & " WHERE ItemCode = " & CSQ(iItemCode)
 
             recordAffect = Execute_NonQuery(False)
-            rResult = True
+            rResult = recordAffect >= 0
         Catch ex As Exception
             _ERR = ex.Message
-            rResult = True
+            rResult = False
         End Try
         Return rResult
     End Function
@@ -1511,6 +1511,7 @@ Public Class Product : Inherits Database
         Try
             SQL = " UPDATE Item SET SuperSKU = '' WHERE SuperSKU = " & CSQ(xSuperSKU)
             recordAffect = Execute_NonQuery(False)
+            rResult = recordAffect >= 0
             If recordAffect > 0 Then
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
@@ -1524,6 +1525,7 @@ Public Class Product : Inherits Database
         Try
             SQL = " UPDATE Item SET SuperSKU = " & CSQ(xSuperSKU) & " WHERE ItemCode = " & CSQ(xItemCode)
             recordAffect = Execute_NonQuery(False)
+            rResult = recordAffect >= 0
             If recordAffect > 0 Then
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
@@ -1537,6 +1539,7 @@ Public Class Product : Inherits Database
         Try
             SQL = " UPDATE Item SET SuperSKU = " & CSQ(xSuperSKU) & " WHERE ItemCode IN (" & xSelected_ItemCode & ")"
             recordAffect = Execute_NonQuery(False)
+            rResult = recordAffect >= 0
             If recordAffect > 0 Then
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
