@@ -54,6 +54,7 @@ Public Class ProductClass
             sql &= ", " & CSQ([record].ClassName)
             sql &= ")"
 
+            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
             ' A log entry is written only when a row was inserted. Edit and delete put the 1 in a
             ' different flag argument.
