@@ -43,8 +43,8 @@ Public Class Range
                     " VALUES( " & _
                       CSQ(rRange.RangeCode) & "," & _
                       rRange.RangeSeq & "," & _
-                      rRange.RangeStart & "," & _
-                      rRange.RangeEnd & "," & _
+                      rRange.RangeStart.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+                      rRange.RangeEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
                       CSQ(rRange.RangeName) & _
                       ")"
 
@@ -58,7 +58,7 @@ Public Class Range
                 Save_RangeSet = False
             End If
         Catch ex As Exception
-            Save_RangeSet = True
+            Save_RangeSet = False
             MessageBox.Show(ex.Message, "Save_RangeSet", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -82,7 +82,7 @@ Public Class Range
                 Delete_RangeSet = False
             End If
         Catch ex As Exception
-            Delete_RangeSet = True
+            Delete_RangeSet = False
             MessageBox.Show(ex.Message, "Save_RangeSet", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -210,7 +210,7 @@ Public Class Range
             ' BETWEEN includes both ends, so a value equal to RangeStart or RangeEnd counts as
             ' inside. With a band of 10 to 20, both 10 and 20 return True.
             bSQL &= " WHERE RangeCode = " & CSQ(iRangeCode) & " AND " & _
-                    iRange & " BETWEEN RangeStart AND RangeEnd"
+                    iRange.ToString(System.Globalization.CultureInfo.InvariantCulture) & " BETWEEN RangeStart AND RangeEnd"
             recordAffect = Execute_Scalar_Integer(False)
 
             If recordAffect > 0 Then
@@ -423,6 +423,7 @@ Public Class Reason
                 Call Save_Log(CurrentTask, "", bSQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to reason!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -443,6 +444,7 @@ Public Class Reason
                 Call Save_Log(CurrentTask, "", bSQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to reason!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -460,6 +462,7 @@ Public Class Reason
                 Call Save_Log(CurrentTask, "", bSQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from reason!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -484,6 +487,7 @@ Public Class Reason
             ' The import variants keep the error text in ERR instead of showing a message box. A
             ' caller must read ERR after a False result.
             _ERR = ex.Message
+            recordAffect = 0
             AddReason_Import = False
         End Try
 
