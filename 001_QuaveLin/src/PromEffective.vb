@@ -33,6 +33,7 @@ Public Class PromEffective
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not add new record to PromEffective!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         Return recordAffect
