@@ -31,7 +31,7 @@ Public Class PromGroup
     End Structure
     ''' <summary>
     ''' Returns the number of rows inserted. If the insert throws, a message is shown and the return
-    ''' is whatever recordAffect already held, since the assignment never ran.
+    ''' is 0.
     ''' </summary>
     Public Function AddPromGroup(ByVal record As PromGroupType) As Short
         Try
@@ -46,6 +46,7 @@ Public Class PromGroup
             End If
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to PromGroup table!" & VB.vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         AddPromGroup = recordAffect
