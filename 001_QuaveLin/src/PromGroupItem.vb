@@ -45,6 +45,7 @@ Public Class PromGroupItem
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of PromGroupItem table!" & VB.vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         DeletePromGroupItem = recordAffect
     End Function
