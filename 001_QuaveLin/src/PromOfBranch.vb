@@ -33,6 +33,7 @@ Public Class PromOfBranch
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to PromOfBranch!" & VB.vbNewLine & ex.Message, "AddPromOfBranch", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         AddPromOfBranch = recordAffect
     End Function
