@@ -141,6 +141,7 @@ Partial Public Class Promotion
                 Save_Log(CurrentTask, "", sSQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not add New record to PromStep!" & vbCrLf & ex.Message, "AddPromStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         AddPromStep = recordAffect
@@ -184,6 +185,7 @@ Partial Public Class Promotion
             ' no row had that key.
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not edit record to PromStep!" & vbCrLf & ex.Message, "EditPromStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         EditPromStep = recordAffect
@@ -261,6 +263,7 @@ Partial Public Class Promotion
             sSQL = sSQL & " And PromNo = " & CSQ(iPromNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record from PromStep!" & vbCrLf & ex.Message, "DeletePromStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         DeletePromStep = recordAffect
@@ -279,6 +282,7 @@ Partial Public Class Promotion
             sSQL = sSQL & " And Step = " & iStep
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record from PromStep!" & vbCrLf & ex.Message, "DeletePromStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         DeletePromStep = recordAffect
@@ -296,6 +300,7 @@ Partial Public Class Promotion
                 Save_Log(CurrentTask, "", sSQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record from PromStep!" & vbCrLf & ex.Message, "DeletePromStep", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         DeletePromStep = recordAffect
