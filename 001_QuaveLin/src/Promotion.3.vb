@@ -531,9 +531,9 @@ Partial Public Class Promotion
     Friend Function Select_PromItem_Group(ByRef dsData As DataSet, ByVal iGroupCode As String) As DataSet
         Try
             ' Headers are linked to a group through PromItem.PromCode, which holds the group code.
-            ' The subquery matches on PromNo alone, and the header filter still limits the result
+            ' The subquery matches on PromType and PromNo, and the header filter still limits the result
             ' to the five listed types.
-            SQL = " SELECT PromType,PromNo FROM PromHeader WHERE PromType IN ('DCG', 'FRG', 'DSG', 'POG', 'PUG') AND PromNo IN (SELECT DISTINCT PromNo FROM PromItem WHERE PromCode = " & CSQ(iGroupCode) & ") ORDER BY PromType,PromNo"
+            SQL = " SELECT PromType,PromNo FROM PromHeader WHERE PromType IN ('DCG', 'FRG', 'DSG', 'POG', 'PUG') AND EXISTS (SELECT 1 FROM PromItem WHERE PromItem.PromType = PromHeader.PromType AND PromItem.PromNo = PromHeader.PromNo AND PromItem.PromCode = " & CSQ(iGroupCode) & ") ORDER BY PromType,PromNo"
             Fill_DataSet(dsData, "PromItem")
         Catch ex As Exception
             MessageBox.Show("Could not read promotion item data!" & vbCrLf & ex.Message, "Select_PromItem_Group", MessageBoxButtons.OK, MessageBoxIcon.Error)
