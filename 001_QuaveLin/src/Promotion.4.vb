@@ -278,6 +278,7 @@ Partial Public Class Promotion
     Friend Function Save_PromProperty(ByVal rPromProperty As PromProperty) As Boolean
         Try
             ' Properties are only ever inserted here; there is no UPDATE branch.
+            If rPromProperty.IsRecord Then Return False
             If Not rPromProperty.IsRecord Then
                 d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
@@ -363,6 +364,7 @@ Partial Public Class Promotion
     ''' </summary>
     Friend Function Save_PromProperty_Import(ByVal rPromProperty As PromProperty) As Boolean
         Try
+            If rPromProperty.IsRecord Then Return False
             If Not rPromProperty.IsRecord Then
                 d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
@@ -485,6 +487,7 @@ Partial Public Class Promotion
         Try
             ' Exclusions are insert-only; Delete_PromExclude removes all exclusions of a promotion
             ' together.
+            If rPromExclude.IsRecord Then Return False
             If Not rPromExclude.IsRecord Then
                 d = " INSERT INTO PromExclude(PromType,PromNo,CustNo,CreatedDate)" _
                   & " VALUES( " & CSQ(rPromExclude.PromType) _
