@@ -149,10 +149,10 @@ Partial Public Class Promotion
     Friend Function Get_Piority(ByVal iCustNo As String, ByVal iPromType As String) As String
         Dim ResultPromo As String = ""
         Try
-            Sql = " SELECT C.CustNo,C.PromType,C.PromNo" & _
+            Sql = " SELECT P.Priority,C.CustNo,C.PromType,C.PromNo" & _
                   " ,P.Alway,P.StartDate,P.EndDate" & _
                   " FROM CustPromotion C" & _
-                  " INNER JOIN PromHeader P ON C.PromType = P.PromType AND C.PromNo = P.PromType" & _
+                  " INNER JOIN PromHeader P ON C.PromType = P.PromType AND C.PromNo = P.PromNo" & _
                   " WHERE C.CustNo =" & CSQ(iCustNo) & _
                   " AND C.PromType =" & CSQ(iPromType) & _
                   " AND (" & CSQ(CurrentDate) & " BETWEEN P.StartDate AND P.EndDate OR P.Alway = 1)"
