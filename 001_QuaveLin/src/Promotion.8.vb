@@ -445,7 +445,7 @@ Partial Public Class Promotion
                     Else
                         ' When no row qualifies, only IsRecord and DiscSeq are assigned. Every
                         ' other field keeps whatever rDetail held on entry.
-                        rDetail.IsRecord = True
+                        rDetail.IsRecord = False
                         rDetail.DiscSeq = rHeader.DiscSeq
                     End If
                     Odbc_Dr.Close()
@@ -501,7 +501,7 @@ Partial Public Class Promotion
                     Else
                         ' On no match, Step is also set to the requested number, so the caller
                         ' sees the step it asked for. The other fields stay as passed in.
-                        rDetail.IsRecord = True
+                        rDetail.IsRecord = False
                         rDetail.DiscSeq = xDiscSeq
                         rDetail.Step = xStep
                     End If
