@@ -123,7 +123,7 @@ Public Class PromotionLogic
                 xPrority(0) = "FRG"
                 If DiscItem_P >= FreeItem_P AndAlso DiscItem_P >= DiscGroup_P Then
                     xPrority(1) = "DCI"
-                    If FreeItem_P >= DiscGroup_P Then
+                    If FreeItem_P > DiscGroup_P Then
                         xPrority(2) = "FRI"
                         xPrority(3) = "DCG"
                     Else
@@ -391,7 +391,7 @@ Public Class PromotionLogic
                                     DiscLevel1 = DiscLevel1 + ((xPromDisc.DiscBaht / xQty) * xTotalQty)
                                     ItemDiscBaht = ((xPromDisc.DiscBaht / xQty) * xTotalQty)
                                 Else
-                                    DiscLevel1 = (xPromDisc.AllDisc / xQty) * xTotalQty
+                                    DiscLevel1 = (xPromDisc.DiscBaht / xQty) * xTotalQty
                                     ItemDiscBaht = (xPromDisc.DiscBaht / xQty) * xTotalQty
                                     ItemDiscPerAmt = 0
                                     DiscLevel1 = DiscLevel1 + ((xPromDisc.DiscPerAmt / xAmount) * xTotalAmount)
