@@ -111,6 +111,7 @@ Public Class Province
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to province!" & vbCrLf & ex.Message, "AddProvince", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -147,6 +148,7 @@ Public Class Province
             End If
         Catch ex As Exception
             MessageBox.Show("Could not edit record to province!" & vbCrLf & ex.Message, "EditProvince", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -190,6 +192,7 @@ Public Class Province
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record from province!" + vbCrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
