@@ -142,6 +142,7 @@ Public Class PurchaseOrder
             End If
         Catch ex As Exception
             ' The error is shown to the user and swallowed. The caller sees only the return value.
+            recordAffect = -1
             MessageBox.Show("Could not add new record to Transac_Header!" & vbCrLf & ex.Message, "AddPO_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -170,6 +171,7 @@ Public Class PurchaseOrder
                 Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not edit record to Transac_Header!" & vbCrLf & ex.Message, "EditPO_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -223,6 +225,7 @@ Public Class PurchaseOrder
                 Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not add new record to Transac_Header!" & vbCrLf & ex.Message, "AddPO_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -495,7 +498,7 @@ Public Class PurchaseOrder
             MessageBox.Show(ex.Message, "Update_ReceivedQty", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return If(f, CShort(1), CShort(0))
     End Function
 
 
@@ -741,6 +744,7 @@ Public Class PurchaseOrder
                 f = False
             End If
         Catch ex As Exception
+            f = False
             MessageBox.Show(ex.Message, "Exist_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
