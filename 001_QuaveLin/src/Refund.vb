@@ -61,6 +61,7 @@ Public Class Refund
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not add new record to RefundHeader!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -87,6 +88,7 @@ Public Class Refund
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not edit record to RefundHeader!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -101,6 +103,7 @@ Public Class Refund
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of RefundHeader!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -192,6 +195,7 @@ Public Class Refund
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not add new record to RefundDetail!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
