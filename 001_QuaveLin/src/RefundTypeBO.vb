@@ -33,7 +33,7 @@ Public Class RefundTypeBO
         ' Reloads the saved type; IsIncrement is copied with code and description, so the cached
         ' table needs that column.
         dsTx = RefundTypeObj.GetRefundTypeByCode(iRTypeCode)
-        If dsTx.Tables(0).Rows.Count > 0 Then    'Found
+        If dsTx IsNot Nothing AndAlso dsTx.Tables.Count > 0 AndAlso dsTx.Tables(0).Rows.Count > 0 Then    'Found
             Try
                 drTmp = dsTx.Tables(0).Rows(0)       'Get first row
                 If NewRecord Then
