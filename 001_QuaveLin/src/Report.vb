@@ -342,7 +342,7 @@ Public Class Report
             strPeriod = ""
         End Try
 
-        Return CBool(strPeriod)
+        Return strPeriod <> ""
     End Function
 
     ''' <summary>
@@ -507,12 +507,15 @@ Public Class Report
                         total_salesvalue = 0.0
                         total_invoice = 0
                 End Select
+                _result = True
             Catch ex As Exception
+                _result = False
                 ' The reader is closed here only on the failure path. The success path closes it
                 ' at the end of the ODBC case.
                 Odbc_Dr.Close()
             End Try
         Catch ex As Exception
+            _result = False
             total_customer = 0
             total_salesvalue = 0.0
             total_invoice = 0
@@ -555,10 +558,13 @@ Public Class Report
                         total_salesvalue = 0.0
                         total_invoice = 0
                 End Select
+                _result = True
             Catch ex As Exception
+                _result = False
                 Odbc_Dr.Close()
             End Try
         Catch ex As Exception
+            _result = False
             total_customer = 0
             total_salesvalue = 0.0
             total_invoice = 0
@@ -665,14 +671,14 @@ Public Class Report
         Try
             ' Qty is the net quantity in the item's smallest unit, with '4' rows negated so they
             ' subtract. Qty_Default is that net divided by the factor of the unitstatus '2' unit
-            ' and floored. Qty_1 is the leftover after that division. With a net of 27 and a
+            ' and truncated toward zero. Qty_1 is the leftover after that division. With a net of 27 and a
             ' factor of 12 this gives Qty_Default 2 and Qty_1 3. When more is subtracted than
-            ' added, floor rounds down, so a net of -27 gives Qty_Default -3. If the item has no
+            ' added, both round toward zero, so a net of -27 gives Qty_Default -2 and Qty_1 -3. If the item has no
             ' unitstatus '2' row, the divisor is NULL and the ifnull turns both split columns into
             ' 0, while Qty still carries the full net.
             _cmd = " select " & _
                    "ifnull( sum(case when d.transactype='4' then -d.qty else d.qty end), 0) as Qty , " & _
-                   "ifnull( floor(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_Default , " & _
+                   "ifnull( truncate(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1), 0 ), 0) as Qty_Default , " & _
                    "ifnull( (sum(case when d.transactype='4' then -d.qty else d.qty end) % (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_1 , " & _
                    "ifnull( (sum(case when d.transactype='4' then -(d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) else (d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) end) ), 0) as TotalNetAmount "
             ' Only lines with amount > 0 and isfree = 0 enter these sums. The branch-wide
@@ -725,7 +731,7 @@ Public Class Report
         Try
             _cmd = " select " & _
                    "ifnull( sum(case when d.transactype='4' then -d.qty else d.qty end), 0) as Qty , " & _
-                   "ifnull( floor(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_Default , " & _
+                   "ifnull( truncate(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1), 0 ), 0) as Qty_Default , " & _
                    "ifnull( (sum(case when d.transactype='4' then -d.qty else d.qty end) % (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_1 "
             ' This is the branch-wide counterpart of Get_TotalQuantity_Product. It filters on
             ' h.branchcode instead of the salesman and returns no net amount.
@@ -861,7 +867,7 @@ Public Class Report
         Try
             _cmd = " select " & _
                    "ifnull( sum(case when d.transactype='4' then -d.qty else d.qty end), 0) as Qty , " & _
-                   "ifnull( floor(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_Default , " & _
+                   "ifnull( truncate(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1), 0 ), 0) as Qty_Default , " & _
                    "ifnull( (sum(case when d.transactype='4' then -d.qty else d.qty end) % (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_1 , " & _
                    "ifnull( (sum(case when d.transactype='4' then -(d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) else (d.netamount-d.AvgShopTypeDisc-d.AvgCustDisc-d.AvgDiscBaht-d.AvgDiscPer) end) ), 0) as TotalNetAmount "
             _cmd += " from transac_detail d inner Join transac_header h on d.docno=h.docno and d.transactype=h.transactype and d.transactype in ('3','4') and h.docstatus='P' and d.isfree=0 and d.amount>0 " & _
@@ -938,7 +944,7 @@ Public Class Report
         Try
             _cmd = " select " & _
                    "ifnull( sum(case when d.transactype='4' then -d.qty else d.qty end), 0) as Qty , " & _
-                   "ifnull( floor(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_Default , " & _
+                   "ifnull( truncate(sum(case when d.transactype='4' then -d.qty else d.qty end) / (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1), 0 ), 0) as Qty_Default , " & _
                    "ifnull( (sum(case when d.transactype='4' then -d.qty else d.qty end) % (select max(unitfactor) from unitofitem where itemcode=" & mFunction.CSQ(xItemCode) & " and unitstatus ='2' limit 1) ), 0) as Qty_1 "
             _cmd += " from transac_detail d inner Join transac_header h on d.docno=h.docno and d.transactype=h.transactype and d.transactype in ('3','4') and h.docstatus='P' and d.isfree=0 " & _
                             " where h.branchcode=" & mFunction.CSQ(xBranchCode) & " and h.docdate between " & mFunction.CSQ(xFromDate) & " and " & mFunction.CSQ(xToDate) & " and d.itemcode=" & mFunction.CSQ(xItemCode) & " and ifnull(h.flag1,'Tablet') like " & mFunction.CSQ(xFromInvoice & "%") & ""
