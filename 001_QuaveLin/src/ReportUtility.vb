@@ -85,7 +85,7 @@ Public Class ReportUtility
             With _report.ExportOptions
                 .DestinationOptions = diskOpts
                 .ExportDestinationType = ExportDestinationType.DiskFile
-                .ExportFormatType = ExportFormatType.Excel
+                .ExportFormatType = ExportFormatType.PortableDocFormat
             End With
 
             _report.Export()
