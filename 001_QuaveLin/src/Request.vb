@@ -291,6 +291,7 @@ Public Class Request
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag (Request)!" & vbCrLf & ex.Message, _
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -588,7 +589,7 @@ Public Class Request
             d &= " ,OrderNo AS ReqNo,VanNo,BranchCode,SalesNo" & _
                " FROM OrderHeader" & _
                " WHERE OrderStatus IN ('P') AND OrderNo IN " & _
-               "(SELECT OrderNo FROM irdetail_refdoc WHERE OrderStatus= 'P' AND )"
+               "(SELECT OrderNo FROM irdetail_refdoc WHERE OrderStatus= 'P')"
 
             If Filter_Security_Branch(d, False, "") Then
                 Filter_Security_Sales(d, False, "")
