@@ -36,6 +36,7 @@ Public Class RewardPeriod
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to RewardPeriod!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -55,6 +56,7 @@ Public Class RewardPeriod
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to RewardPeriod!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -70,6 +72,7 @@ Public Class RewardPeriod
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record out of RewardPeriod!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
