@@ -28,6 +28,7 @@ Public Class RewardPromBO
     ''' </summary>
     Function LoadPromotionData(ByVal iPromNo As String) As DataSet
         Try
+            ds = New DataSet
             'Load Header
             ds.Tables.Add(RewardHeaderObj.GetRewardPromHeader(iPromNo))
             'Detail
