@@ -77,6 +77,7 @@ Public Class RewardPromDetail
 
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of RewardPromDetail!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
         Return recordAffect
