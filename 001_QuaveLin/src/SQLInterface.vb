@@ -292,7 +292,7 @@ Public Class SQLInterface
         Try
             cmdText = " SELECT CustNo,DiscSeq,PriceListNo " & _
                       ",Status,TimeIn,TimeOut FROM CustomerPromotion WHERE RTRIM(Status) IN ('U','u') ORDER BY CustNo"
-            Call Fill_DataSet(dsData, "Class")
+            Call Fill_DataSet(dsData, "CustomerPromotion")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_CustomerPromotion")
         End Try
