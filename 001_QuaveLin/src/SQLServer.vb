@@ -208,10 +208,12 @@ Public Class SQLServer
 
         Try
             ReOpen_SQL()
-            ' This adapter's command never gets _transaction. SqlClient refuses it while a
-            ' transaction is pending on the connection, and that InvalidOperationException is not
-            ' caught here.
+            ' While a transaction is pending on the connection, the adapter's command must carry
+            ' _transaction or SqlClient refuses it.
             _da = New SqlDataAdapter(cmdText, _conn_SQL)
+            If _HasTransaction Then
+                _da.SelectCommand.Transaction = _transaction
+            End If
             ' Rows matched by primary key are replaced. A table without a key gets duplicate rows
             ' when filled again.
             _da.FillLoadOption = LoadOption.OverwriteChanges
@@ -266,7 +268,7 @@ Public Class SQLServer
     End Function
 
     ''' <summary>
-    ''' Errors give "" with no message. No row gives Nothing, and a DBNull value makes CType throw
+    ''' Errors show a message and give "". No row gives Nothing, and a DBNull value makes CType throw
     ''' InvalidCastException.
     ''' </summary>
     Protected Friend Function Execute_Scalar_String() As String
@@ -280,6 +282,7 @@ Public Class SQLServer
             _cmd_SQL.CommandText = cmdText
             _object = _cmd_SQL.ExecuteScalar
         Catch ex As SqlException
+            MessageBox.Show(ex.Message, "SQL_Execute_Scalar_String")
             _object = ""
         End Try
         Return CType(_object, String)
@@ -298,6 +301,7 @@ Public Class SQLServer
             _cmd_SQL.CommandText = cmdText
             _object = _cmd_SQL.ExecuteScalar
         Catch ex As SqlException
+            MessageBox.Show(ex.Message, "SQL_Execute_Scalar_Integer")
             _object = 0
         End Try
         Return CType(_object, Int32)
@@ -313,6 +317,7 @@ Public Class SQLServer
             _cmd_SQL.CommandText = cmdText
             _object = _cmd_SQL.ExecuteScalar
         Catch ex As SqlException
+            MessageBox.Show(ex.Message, "SQL_Execute_Scalar_Double")
             _object = 0
         End Try
         Return CType(_object, Double)
@@ -331,6 +336,7 @@ Public Class SQLServer
             _cmd_SQL.CommandText = cmdText
             _object = _cmd_SQL.ExecuteScalar
         Catch ex As SqlException
+            MessageBox.Show(ex.Message, "SQL_Execute_Scalar_Date")
             _object = Nothing
         End Try
         Return CType(_object, Date)
