@@ -20,6 +20,7 @@ Public Class SalesArea
             cmdText += CSQ(record.AreaCode)
             cmdText += ", " & CSQ(record.AreaDesc)
             cmdText += ")"
+            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
             ' Only a statement that changed a row is logged, with the SQL text itself as the log
             ' entry.
@@ -43,6 +44,7 @@ Public Class SalesArea
             cmdText = "UPDATE SalesArea SET"
             cmdText += " AreaDesc = " & CSQ(record.AreaDesc)
             cmdText += " WHERE AreaCode = " & CSQ(record.AreaCode)
+            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 Save_Log(CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
@@ -60,6 +62,7 @@ Public Class SalesArea
         Try
             cmdText = "DELETE FROM SalesArea"
             cmdText += " WHERE AreaCode = " & CSQ(iAreaCode)
+            recordAffect = 0
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 Save_Log(CurrentTask, "", cmdText, 0, 0, 0, 1, 0)
