@@ -607,7 +607,7 @@ Public Class SalesOrder
                    " ,D.NetAmount,D.VatAmount" & _
                    " ,D.BudgetCode,D.AccountCode,D.SubAccountCode,D.CostCenterCode" & _
                    " ,(D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc) AS myDiscBaht" & _
-                   " ,((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/D.Amount*100) AS myDiscPercent" & _
+                   " ,((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/NULLIF(D.Amount,0)*100) AS myDiscPercent" & _
                    " FROM OrderDetail D" & _
                    " INNER JOIN Item ON D.ItemCode = Item.ItemCode" & _
                    " WHERE D.OrderNo = " & CSQ(xOrderNo) & _
