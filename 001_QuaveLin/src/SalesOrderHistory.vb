@@ -40,12 +40,13 @@ Public Class SalesOrderHistory
             sqlString &= ", " & record.ActualQty
             sqlString &= ", " & record.TargetAmt
             sqlString &= ", " & record.ActualAmt
-            sqlString &= ", " & record.Progressive
+            sqlString &= ", " & record.Progressive.ToString(System.Globalization.CultureInfo.InvariantCulture)
             sqlString &= ")"
             recordAffect = Me.Execute_NonQuery(False)
 
         Catch ex As Exception
             ' The error is shown here and not rethrown, so callers only see the returned value.
+            recordAffect = -1
             MessageBox.Show("Could not add new record to SalesOrderHistory!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -72,6 +73,7 @@ Public Class SalesOrderHistory
             recordAffect = Me.Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not edit record to SalesOrderHistory!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
