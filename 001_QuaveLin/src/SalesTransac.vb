@@ -322,7 +322,7 @@ Public Class SalesTransac
 			Me.sqlCommandText = "SELECT td.DocNo, td.Seq, td.ItemCode, i.ItemDesc, td.IsFree, td.Qty, (td.Qty / td.UnitFactor) as QtyDisplay" & _
 			 ", td.UnitCode, u.UnitName, td.Price, td.Amount, (ISNULL(td.ItemDisc,0) + ISNULL(td.AvgGroupDisc,0) + ISNULL(td.FreeItemDisc,0) + ISNULL(td.FreeAvgGroupDisc,0) + ISNULL(AvgDiscComboSet,0)) As Discount" & _
 			 ",(ISNULL(AvgDiscPer,0) + ISNULL(AvgDiscBaht,0) + ISNULL(AvgDiscCoupon,0) + ISNULL(AvgCustDisc,0) + ISNULL(AvgShopTypeDisc,0)) AS myBillDisc" & _
-			 ",(NetAmount - (ISNULL(AvgDiscPer,0) + ISNULL(AvgDiscBaht,0) + ISNULL(AvgDiscCoupon,0)) + ISNULL(AvgCustDisc,0) + ISNULL(AvgShopTypeDisc,0)) myNetAmount" & _
+			 ",(NetAmount - (ISNULL(AvgDiscPer,0) + ISNULL(AvgDiscBaht,0) + ISNULL(AvgDiscCoupon,0) + ISNULL(AvgCustDisc,0) + ISNULL(AvgShopTypeDisc,0))) myNetAmount" & _
 			 ", td.Cost, td.VatAmount " & _
 			 ",td.BudgetCode,td.AccountCode,td.SubAccountCode,td.CostCenterCode" & _
 			 " FROM Transac_Detail td INNER JOIN Item i ON (td.ItemCode = i.ItemCode)" & _
@@ -583,7 +583,7 @@ Public Class SalesTransac
 			Me.sqlCommandText &= " AND d.ItemCode = " & CSQ(iItemCode)
 			Me.sqlCommandText &= " AND d.IsFree = 0"
 
-			Return CInt(Me.Execute_Scalar_Double)
+			Return Me.Execute_Scalar_Double
 		Catch ex As Exception
 			Return 0
 		End Try
@@ -935,6 +935,11 @@ Public Class SalesTransac
 							" FROM Employee" & _
 							" WHERE EmpCode = " & CSQ(mDeclaration.Login_Account.UserID) & _
 							" OR ManagerNo = " & CSQ(mDeclaration.Login_Account.UserID) & ")"
+						Else
+							icmdtext &= " SalesNo IN (SELECT DISTINCT EmpCode" & _
+							" FROM Employee" & _
+							" WHERE EmpCode = " & CSQ(mDeclaration.Login_Account.EmpCode) & _
+							" OR ManagerNo = " & CSQ(mDeclaration.Login_Account.EmpCode) & ")"
 						End If
 					End If
 			End Select
