@@ -89,6 +89,7 @@ Public Class ShopType
             ' holds after the catch, not an exception.
             MessageBox.Show("Could not add new record to shoptype!" & _
                             ControlChars.NewLine & ex.Message, "AddShopType", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         Return recordAffect
@@ -374,8 +375,8 @@ Public Class ShopType
                             ControlChars.NewLine & ex.Message, "GetDiscSeq", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        ' A DBNull result is returned as an empty string.
-        If IsDBNull(objResult) Then
+        ' A missing or DBNull result is returned as an empty string.
+        If objResult Is Nothing OrElse IsDBNull(objResult) Then
             Return ""
         Else
             Return objResult.ToString
