@@ -112,6 +112,7 @@ Public Class StockOnVan
                             "Error",
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
+            RecordAffect = 0
         End Try
         EditStockOnVan = RecordAffect
 
@@ -153,6 +154,7 @@ Public Class StockOnVan
                             "Error",
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
+            RecordAffect = 0
         End Try
         DeleteStockOnVan = RecordAffect
     End Function
