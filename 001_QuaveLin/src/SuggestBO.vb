@@ -166,6 +166,9 @@ Public Class SuggestBO
                 OnhandFax = AverageSales * SaftyFactor / 100
                 RequisitionQty = TransacObj.GetRequisitionQty(iSalesNo, iLastRequisitionDate, drAverageSales2("ItemCode"))
                 TotalOnhand = OnhandQty + RequisitionQty
+            Else
+                AverageSales = 0
+                TotalOnhand = OnhandQty
             End If
             ' Diff is stock still expected after the earlier period's average demand: on-hand plus
             ' requisitioned minus that average.
