@@ -143,6 +143,7 @@ Public Class Supervisor
             recordAffect = Me.Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of Supervisor!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         DeleteSupervisor = recordAffect
     End Function
