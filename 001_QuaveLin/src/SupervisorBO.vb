@@ -6,6 +6,7 @@ Public Class SupervisorBO
 
     Public Function GetSupervisorData() As DataSet
         ds = SupObj.GetSupervisor
+        If ds Is Nothing Then Return ds
         ' Keys the table on SupNo so the delete and update methods can use Rows.Find.
         Dim PrimaryKeyColumn(1) As DataColumn
         PrimaryKeyColumn(0) = ds.Tables("Supervisor").Columns("SupNo")
@@ -30,7 +31,7 @@ Public Class SupervisorBO
         ' Re-reads the saved record so the grid shows what the store holds. If the store has no
         ' row, it returns False without touching dsRef.
         ds = SupObj.GetSupervisor(iSupNo)
-        If ds.Tables(0).Rows.Count > 0 Then
+        If ds IsNot Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
             Try
                 dr = ds.Tables(0).Rows(0)
                 If NewRecord Then
