@@ -111,12 +111,12 @@ Public Class Survey : Inherits Database
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to SurveyMasterHeader!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         ' The narrowing to Short happens after End Try. If recordAffect is wider than Short and
-        ' holds more than 32767, the OverflowException reaches the caller uncaught. This method
-        ' never clears recordAffect before the statement runs, so a failed statement returns
-        ' whatever the field last held.
+        ' holds more than 32767, the OverflowException reaches the caller uncaught. A failed
+        ' statement returns 0.
         Return CType(recordAffect, Short)
     End Function
 
@@ -384,8 +384,8 @@ Public Class Survey : Inherits Database
 #Region " Transac "
 
     ''' <summary>
-    ''' Answer writes are never logged. If the insert fails, the return value follows the same
-    ''' recordAffect rule as the header add.
+    ''' Answer writes are never logged. If the insert fails, the return value is whatever
+    ''' recordAffect last held.
     ''' </summary>
     Public Function AddSurveyTransac(ByVal record As SurveyTransacType) As Short
         Try
@@ -629,6 +629,7 @@ Public Class Survey : Inherits Database
 
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
         End Try
 
         Return CType(recordAffect, Short)
@@ -646,7 +647,7 @@ Public Class Survey : Inherits Database
             fSQLStmt &= " WHERE SalesNo = " & CSQ(OldCode)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
-
+            recordAffect = 0
         End Try
 
         Return CType(recordAffect, Short)
