@@ -148,7 +148,7 @@ Public Class SyncStat : Inherits Database
             mSQL &= "  where  SyncStat.UserName = " & CSQ(iSalesNo)
             mSQL &= "  and  SyncStat.SyncDate = " & CSQ(iDateSync)
             mSQL &= "  and  SyncStat.SyncType = " & CSQ(iSyncType)
-            mSQL &= "  and  SyncStat.bytes > 1 order by"
+            mSQL &= "  and  SyncStat.bytes > 0 order by"
             mSQL &= "   SyncStat.UserName asc,"
             mSQL &= "   SyncStat.TableName asc"
 
