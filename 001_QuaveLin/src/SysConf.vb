@@ -60,6 +60,7 @@ Public Class SysConf : Inherits Database
     End Structure
 
     Public Function Checking_Detault_Data() As Boolean
+        Checking_Detault_Data = True
 
 
         Try
@@ -89,6 +90,7 @@ Public Class SysConf : Inherits Database
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Checking_Detault_Data-position")
+            Checking_Detault_Data = False
             ' If the batch fails partway, rolling back drops any positions already inserted.
             ROLLBACK_TRANS()
         End Try
@@ -109,6 +111,7 @@ Public Class SysConf : Inherits Database
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Checking_Detault_Data-VAN")
+            Checking_Detault_Data = False
             ROLLBACK_TRANS()
         End Try
     End Function
@@ -668,9 +671,11 @@ Public Class SysConf : Inherits Database
 
             ' The value is returned as stored, without decryption.
             LANRERO_Use = Execute_Scalar_String()
+            OK = True
 
         Catch ex As Exception
             LANRERO_Use = ""
+            OK = False
         End Try
 
         Return OK
@@ -682,10 +687,11 @@ Public Class SysConf : Inherits Database
             sqlstr = " SELECT Value1 FROM SystemConf" & _
                      " WHERE PropertyName = " & CSQ(xPropertyName)
 
-            LANRERO_Use = Execute_Scalar_Integer(False)
-            LANRERO_Use = CInt(S3DES.DecryptData(CStr(LANRERO_Use)))
+            LANRERO_Use = CInt(S3DES.DecryptData(Execute_Scalar_String()))
+            OK = True
         Catch ex As Exception
             LANRERO_Use = 0
+            OK = False
         End Try
 
         Return OK
@@ -701,9 +707,11 @@ Public Class SysConf : Inherits Database
 
             ' Unlike Get_SystemConfig_Value3, this returns Value3 as stored, without decryption.
             LANRERO_Use = Execute_Scalar_String()
+            OK = True
 
         Catch ex As Exception
             LANRERO_Use = ""
+            OK = False
         End Try
 
         Return OK
@@ -716,7 +724,7 @@ Public Class SysConf : Inherits Database
 
         Try
 
-            sqlstr = " SELECT PropertyName FROM SystemConf" & _
+            sqlstr = " SELECT COUNT(*) FROM SystemConf" & _
                      " WHERE PropertyName = " & CSQ(xPropertyName)
 
             recordAffect = Execute_Scalar_Integer(False)
