@@ -36,7 +36,7 @@ Public Class Target
 
     ''' <summary>
     ''' Returns the affected row count. If the insert throws, an error box is shown and recordAffect
-    ''' is not reassigned, so the value returned is whatever the field already held.
+    ''' is set to 0, so the value returned is 0.
     ''' </summary>
     Public Function AddTarget(ByVal record As TargetType) As Short
         Try
@@ -47,14 +47,14 @@ Public Class Target
                              CSQ(record.TargetCode) & ", " & _
                              record.TargetQty & ", " & _
                              CSQ(record.TargetUnit) & ", " & _
-                             record.TargetUnitFactor & ", " & _
+                             record.TargetUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                              record.ActualQty & ", " & _
-                             record.TargetAmt & ", " & _
-                             record.ActualAmt & ", " & _
+                             record.TargetAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
+                             record.ActualAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & _
                              record.TargetPoint & ", " & _
                              record.ActualPoint & ", " & _
                              CSQ(record.ActualUnit) & ", " & _
-                             record.ActualUnitFactor & ")"
+                             record.ActualUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             recordAffect = Execute_NonQuery(False)
             ' A log entry is written only when at least one row was inserted.
             If recordAffect > 0 Then
@@ -65,6 +65,7 @@ Public Class Target
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to target!" + ControlChars.CrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -77,14 +78,14 @@ Public Class Target
         Try
             sql = "UPDATE Target SET TargetQty = " & record.TargetQty & _
                                  ", TargetUnit = " & CSQ(record.TargetUnit) & _
-                                 ", TargetUnitFactor = " & record.TargetUnitFactor & _
+                                 ", TargetUnitFactor = " & record.TargetUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                                  ", ActualQty = " & record.ActualQty & _
-                                 ", TargetAmt = " & record.TargetAmt & _
-                                 ", ActualAmt = " & record.ActualAmt & _
+                                 ", TargetAmt = " & record.TargetAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+                                 ", ActualAmt = " & record.ActualAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                                  ", TargetPoint = " & record.TargetPoint & _
                                  ", ActualPoint = " & record.ActualPoint & _
                                  ", ActualUnit = " & CSQ(record.ActualUnit) & _
-                                 ", ActualUnitFactor = " & record.ActualUnitFactor & _
+                                 ", ActualUnitFactor = " & record.ActualUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                   " WHERE SalesNo = " & CSQ(record.SalesNo) & _
                   " AND YearMonth = " & CSQ(record.YearMonth) & _
                   " AND TargetType = " & CSQ(record.TargetType) & _
@@ -96,6 +97,7 @@ Public Class Target
             End If
         Catch ex As Exception
             MessageBox.Show("Could not edit record to target!" + ControlChars.CrLf + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
