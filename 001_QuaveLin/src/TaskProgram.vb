@@ -69,7 +69,7 @@ Public Class TaskProgram
         strSQL = "UPDATE GroupTaskList SET " & _
                  " IsPermission = " & record.IsPermission & _
                  " WHERE GroupID = " & CSQ(record.GroupID) & _
-                 " AND " & CSQ(record.TaskID)
+                 " AND TaskID = " & CSQ(record.TaskID)
 
         Return ErrorCode
 
@@ -86,7 +86,7 @@ Public Class TaskProgram
         Dim strSQL As String
         strSQL = "DELETE GroupTaskList" & _
                  " WHERE GroupID = " & CSQ(iGroupID) & _
-                 " AND " & CSQ(iTaskID)
+                 " AND TaskID = " & CSQ(iTaskID)
 
         Return ErrorCode
     End Function
@@ -117,8 +117,8 @@ Public Class TaskProgram
 
         Dim strSQL As String
         strSQL = "UPDATE TaskProgram SET" & _
-                 ", TaskDesc = & CSQ(record.TaskDesc)" & _
-                 ", SectionCode = & CSQ(record.SectionCode)" & _
+                 " TaskDesc = " & CSQ(record.TaskDesc) & _
+                 ", SectionCode = " & CSQ(record.SectionCode) & _
                  ", TaskKey2 = " & record.TaskKey2 & _
                  " WHERE TaskID = " & CSQ(record.TaskID)
 
