@@ -396,7 +396,7 @@ Partial Public Class Transac
 
         Try
 
-            mStrSql = " SELECT H.DocNo,H.SalesNo,H.TotalAfterDisc " & _
+            mStrSql = " SELECT * FROM (SELECT H.DocNo,H.SalesNo,H.TotalAfterDisc " & _
                       ",H.CustDisc,H.ShopTypeDisc,H.DiscPerAmt,H.DiscBaht,H.TotalCoupon " & _
                       ",(SELECT SUM(AvgCustDisc) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_CustDisc " & _
                       ",(SELECT SUM(AvgShopTypeDisc) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_ShopTypeDisc " & _
@@ -405,8 +405,8 @@ Partial Public Class Transac
                       ",(SELECT SUM(AvgDiscCoupon) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_DiscCoupon " & _
                       "FROM Transac_Header H " & _
                       "WHERE H.TransacType = '3' AND H.DocStatus = 'P' " & _
-                      "AND H.DocDate >= " & CSQ(xFromDocDate) & " " & _
-                      "AND (H.CustDisc <> Detail_CustDisc OR H.ShopTypeDisc <> Detail_ShopTypeDisc " & _
+                      "AND H.DocDate >= " & CSQ(xFromDocDate) & ") H " & _
+                      "WHERE (H.CustDisc <> Detail_CustDisc OR H.ShopTypeDisc <> Detail_ShopTypeDisc " & _
                       "OR H.DiscPerAmt <> Detail_DiscPerAmt OR H.DiscBaht <> Detail_DiscBaht " & _
                       "OR H.TotalCoupon <> Detail_DiscCoupon) " & _
                       "ORDER BY H.SalesNo,H.DocNo"
