@@ -114,6 +114,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to Transac_Detail!" & vbCrLf & ex.Message, "AddTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Returns the number of rows inserted, so 1 means the line was saved.
@@ -185,6 +186,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbCrLf & ex.Message, "UpdateDocStatus_OB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -251,6 +253,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's selected status!" & vbCrLf & ex.Message, "Update selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Returns how many lines were marked, so 0 means nothing matched.
@@ -365,6 +368,7 @@ Partial Public Class Transac
             d = " SELECT DocNo FROM Transac_Header WHERE RefNo = " & CSQ(xRefNo)
             d &= " AND TransacType = '3'"
             Fill_DataSet(dsData, "Transac_Header")
+            f = True
         Catch ex As Exception
             MessageBox.Show("Could not read Transac_Header data!" & vbCrLf & ex.Message, "Exist_RefNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
             f = False
