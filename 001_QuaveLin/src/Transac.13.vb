@@ -183,6 +183,7 @@ Partial Public Class Transac
             Next
             SQL &= " ORDER BY branchcode,transactype,docdate"
             Me.Fill_DataSet(dsdata, "Transaction")
+            Select_Transaction = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -203,6 +204,7 @@ Partial Public Class Transac
             Next
             SQL &= " ORDER BY branchcode,vanno,itemcode"
             Me.Fill_DataSet(dsdata, "StockBalance")
+            Select_Distributor_Stock_Balance = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Distributor_Stock_Balance", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -218,16 +220,16 @@ Partial Public Class Transac
                         " , s.branchcode,b.branchname,s.salesname,c.custname,c.addr1,c.addr2,c.tumbol,c.amphurcode,a.amphurdesc,c.provcode,p.provdesc,c.postcode " & _
                         " , d.itemcode,d.countqty,d.unitcode,ui.unitfactor " & _
                         " , item.itemdesc,h.latitude,h.longitude" & _
-                        " FROM custstockheader h" & _
-                        " INNER JOIN custstockdetail d ON h.countno = d.countno " & _
+                        " FROM " & xDB & ".custstockheader h" & _
+                        " INNER JOIN " & xDB & ".custstockdetail d ON h.countno = d.countno " & _
                         " AND h.countdate BETWEEN " & CSQ(xfromdate) & " AND " & CSQ(xtodate) & _
-                        " LEFT JOIN sales s ON h.salesno = s.salesno" & _
-                        " LEFT JOIN branch b ON s.branchcode = b.branchcode" & _
-                        " LEFT JOIN customer c ON h.custno = c.custno" & _
-                        " LEFT JOIN amphur a ON c.amphurcode = a.amphurcode" & _
-                        " LEFT JOIN province p ON c.provcode = p.provcode" & _
-                        " LEFT JOIN item ON d.itemcode = item.itemcode" & _
-                        " LEFT JOIN unitofitem ui ON d.unitcode = ui.unitcode AND d.itemcode = ui.itemcode"
+                        " LEFT JOIN " & xDB & ".sales s ON h.salesno = s.salesno" & _
+                        " LEFT JOIN " & xDB & ".branch b ON s.branchcode = b.branchcode" & _
+                        " LEFT JOIN " & xDB & ".customer c ON h.custno = c.custno" & _
+                        " LEFT JOIN " & xDB & ".amphur a ON c.amphurcode = a.amphurcode" & _
+                        " LEFT JOIN " & xDB & ".province p ON c.provcode = p.provcode" & _
+                        " LEFT JOIN " & xDB & ".item ON d.itemcode = item.itemcode" & _
+                        " LEFT JOIN " & xDB & ".unitofitem ui ON d.unitcode = ui.unitcode AND d.itemcode = ui.itemcode"
             Next
             SQL &= " ORDER BY branchcode,countno"
             Me.Fill_DataSet(dsdata, "CustomerStockBalance")
@@ -302,7 +304,7 @@ Partial Public Class Transac
             If iModifiedOnly Then Me.SQL &= " AND (H.Export = 0 Or H.Export IS NULL)"
             Me.SQL &= " group by H.DocNo,H.TransacType,H.DocDate,H.CustNo,H.RefNo,H.RefDate,H.Note" & _
                      " ,H.TotalBeforeDisc,H.CustDisc,H.ShopTypeDisc,H.DiscPer,H.DiscPerAmt,H.DiscBaht" & _
-                     " ,HeaderDiscount" & _
+                     " ,(H.CustDisc + H.ShopTypeDisc + H.DiscPerAmt + H.DiscBaht)" & _
                      " ,H.TotalAfterDisc,H.VatTotal,H.NetTotal" & _
                      ",D.ItemCode,D.Price,B.ItemBarCode"
             Me.SQL &= " ORDER BY D.ItemCode"
