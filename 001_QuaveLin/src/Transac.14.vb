@@ -427,7 +427,7 @@ Partial Public Class Transac
                                  ",D.BudgetCode,D.AccountCode,D.SubAccountCode,D.CostCenterCode " &
                                  ",D.RTypeCode,RT.RTypeDesc,RT.IsIncrement " &
                                  ",(D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc) AS myDiscBaht " &
-                                 ",((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/D.Amount*100) AS myDiscPercent " &
+                                 ",((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/NULLIF(D.Amount,0)*100) AS myDiscPercent " &
                                  ",H.CompanyID " &
                                  "FROM " & tmpDBName & ".Transac_Detail D INNER JOIN " & tmpDBName & ".Transac_Header H " &
                                  "ON D.DocNo = H.DocNo AND D.TransacType = H.TransacType " &
@@ -474,7 +474,7 @@ Partial Public Class Transac
                                  ",D.BudgetCode,D.AccountCode,D.SubAccountCode,D.CostCenterCode " &
                                  ",D.RTypeCode,RT.RTypeDesc,RT.IsIncrement " &
                                  ",(D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc) AS myDiscBaht " &
-                                 ",((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/D.Amount*100) AS myDiscPercent " &
+                                 ",((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/NULLIF(D.Amount,0)*100) AS myDiscPercent " &
                                  ",H.CompanyID " &
                                  "FROM " & xDBName & ".Transac_Detail D INNER JOIN " & xDBName & ".Transac_Header H " &
                                  "ON D.DocNo = H.DocNo AND D.TransacType = H.TransacType " &
@@ -665,7 +665,7 @@ Partial Public Class Transac
             ' MAX over a CASE with an '' or 0 default picks the value from the matching type,
             ' because the default never exceeds a real value. Qty and ExQty are totals: two type
             ' '3' lines of 4 and 2 give Qty 6, and ExQty stays 0 if there is no type '6' line.
-            ' Amount and ExAmount use MAX, so they hold the largest single line, not a total.
+            ' Amount and ExAmount use SUM, so they hold totals like Qty and ExQty.
             ' Amount is net of ItemDisc and AvgGroupDisc; ExAmount is gross.
             myQueryString = " SELECT DISTINCT" &
                             " d.ItemCode,Item.ItemDesc,d.UnitCode" &
@@ -678,8 +678,8 @@ Partial Public Class Transac
                             ", MAX(CASE d.TransacType WHEN '3' THEN h.Note ELSE '' END) AS Note" &
                             ", SUM(CASE d.TransacType WHEN '3' THEN d.Qty ELSE 0 END) AS Qty" &
                             ", SUM(CASE d.TransacType WHEN '6' THEN d.Qty ELSE 0 END) AS ExQty" &
-                            ", MAX(CASE d.TransacType WHEN '3' THEN (d.Amount-d.ItemDisc-d.AvgGroupDisc) ELSE 0 END) AS Amount" &
-                            ", MAX(CASE d.TransacType WHEN '6' THEN d.Amount ELSE 0 END) AS ExAmount" &
+                            ", SUM(CASE d.TransacType WHEN '3' THEN (d.Amount-d.ItemDisc-d.AvgGroupDisc) ELSE 0 END) AS Amount" &
+                            ", SUM(CASE d.TransacType WHEN '6' THEN d.Amount ELSE 0 END) AS ExAmount" &
                             " FROM Transac_Detail d INNER JOIN Transac_Header h" &
                             " ON d.DocNo = h.DocNo AND d.TransacType = h.TransacType" &
                             " LEFT JOIN Item ON d.ItemCode = Item.ItemCode" &
