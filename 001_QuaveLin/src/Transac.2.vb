@@ -11,6 +11,7 @@ Partial Public Class Transac
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
+			recordAffect = 0
 			MessageBox.Show("Could not add new record to Transac_Detail!" & vbNewLine & e.Message, "AddARDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
@@ -51,6 +52,7 @@ Partial Public Class Transac
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
+			recordAffect = 0
 			MessageBox.Show("Could not edit record to Transac_Detail!" & vbNewLine & e.Message, "EditARDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
@@ -163,6 +165,7 @@ Partial Public Class Transac
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
+			recordAffect = 0
 			MessageBox.Show("Could not edit record to Transac_Header!" & vbNewLine & e.Message, "EditCustNoOfOrder", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
@@ -205,6 +208,7 @@ Partial Public Class Transac
 			End If
 		Catch e As Exception 
 			' The error is shown but not rethrown, so the caller sees only the returned count.
+			recordAffect = 0
 			MessageBox.Show("Could Not add New record to Transac_Detail!" & vbNewLine & e.Message, "AddTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
