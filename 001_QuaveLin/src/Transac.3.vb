@@ -186,6 +186,7 @@ Partial Public Class Transac
             ' Here iDocType is the comma list, so several transac types are read in one call. The
             ' result also carries OrderType.
             SQL &= " AND TransacType In (" & QuotedInList(iDocType) & ")"
+            SQL &= " AND DocStatus In (" & QuotedInList(iDocStatus) & ")"
             If iModifiedOnly Then
                 SQL &= " AND (Export = 0 Or Export IS NULL)"
             End If
