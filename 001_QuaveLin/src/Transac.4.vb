@@ -352,6 +352,7 @@ Partial Public Class Transac
             SQL &= " AND DocDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             Me.recordAffect = Me.Execute_NonQuery(False)
         Catch ex As Exception
+            Me.recordAffect = 0
             MessageBox.Show("Could not update Export Flag!" & vbNewLine & ex.Message, "UpdateExportFlag", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Me.recordAffect
