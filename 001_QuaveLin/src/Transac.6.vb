@@ -271,8 +271,8 @@ Partial Public Class Transac : Inherits Database
                     " AND PaymentType = 'CN'"
             ReturnValue = Execute_Scalar_Double()
         Catch ex As Exception
-            ' Any error is reported as 0 with no message, the same as an invoice with no credit
-            ' notes.
+            ' Any error is shown to the user and 0 is returned.
+            MessageBox.Show(ex.Message, "Get_Payment_CN", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ReturnValue = 0
         End Try
         Return ReturnValue
@@ -393,11 +393,11 @@ Partial Public Class Transac : Inherits Database
             recordAffect = Execute_NonQuery(False)
         Catch Ex As Exception
             MessageBox.Show("Could not update Export Flag!" & vbCrLf & Ex.Message, "Update_Export_OrderHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
-        ' This line is outside the Try, so CShort throws OverflowException above 32,767 rows.
-        ' After an error recordAffect is not reset, so the value returned is whatever the previous
-        ' statement left.
-        Return CShort(recordAffect)
+        ' Counts above 32,767 rows are returned as 32,767, the largest Short value.
+        ' After an error recordAffect is reset, so 0 is returned.
+        Return CShort(Math.Min(recordAffect, Short.MaxValue))
     End Function
 
     ''' <summary>
