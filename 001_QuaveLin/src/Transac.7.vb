@@ -118,6 +118,7 @@ Partial Public Class Transac
             cmdtext = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE DocDate Between " & mFunction.CSQ(iFromDate) & " And " & mFunction.CSQ(iToDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update Export Flag!" + vbCrLf + ex.Message, "Update_Export_TransMoneyHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Update_Export_TransMoneyHeader = CShort(recordAffect)
@@ -268,6 +269,7 @@ Partial Public Class Transac
             End If
 
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Update_Approved_IRHeader")
         End Try
         Return Result
@@ -293,6 +295,7 @@ Partial Public Class Transac
             End If
 
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "UPDATE_IRHeader")
         End Try
         Return Result
@@ -349,6 +352,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdtext, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show(ex.Message, "Insert_IRDetail_Qty")
         End Try
         ' Returns the affected-row count rather than a Boolean, and logging happens only when it
@@ -368,6 +372,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdtext, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show(ex.Message, "Insert_IRDetail")
         End Try
         Insert_IRDetail = recordAffect
@@ -394,6 +399,7 @@ Partial Public Class Transac
                 Result = False
             End If
         Catch ex As Exception
+            Result = False
             MessageBox.Show(ex.Message, "Insert_IRHeader")
         End Try
         Return Result
