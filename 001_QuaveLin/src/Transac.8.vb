@@ -356,7 +356,7 @@ Partial Public Class Transac : Inherits Database
             mSql &= " WHERE d.OrderNo IN (" & QuoteInList(iDocNo_IN) & ")"
             ' Quantities are summed across all listed orders, so an item ordered on several orders
             ' appears on one row.
-            mSql &= " GROUP BY i.ClassCode,i.CategoryCode,d.ItemCode ORDER BY d.ItemCode"
+            mSql &= " GROUP BY i.ClassCode,i.CategoryCode,d.ItemCode,i.ItemDesc ORDER BY d.ItemCode"
 
             Fill_DataTable(rd, "Detail")
 
