@@ -252,10 +252,11 @@ Partial Public Class Transac
 
     Friend Function Get_Coverage(ByVal iVanNo As String, ByVal iFromYM As String, ByVal iToYM As String) As Long
         Try
-            mySQL = " SELECT SUM(Qty) FROM Transac_Detail " & _
-                    "WHERE DocNo IN (SELECT DISTINCT DocNo FROM Transac_Header " & _
-                                    "WHERE VanNo = " & CSQ(iVanNo) & _
-                                    " AND LEFT(DocDate,7) BETWEEN " & CSQ(iFromYM) & _
+            mySQL = " SELECT SUM(D.Qty) FROM Transac_Detail D " & _
+                    "WHERE EXISTS (SELECT 1 FROM Transac_Header H " & _
+                                    "WHERE H.DocNo = D.DocNo AND H.TransacType = D.TransacType" & _
+                                    " AND H.VanNo = " & CSQ(iVanNo) & _
+                                    " AND LEFT(H.DocDate,7) BETWEEN " & CSQ(iFromYM) & _
                                     " AND " & CSQ(iToYM) & ")"
 
             Return Execute_Scalar_Long()
@@ -321,6 +322,14 @@ Partial Public Class Transac
 
             If iSalesNo.Length > 0 Then
                 mySQL &= " AND SalesNo  IN  (" & iSalesNo & ")"
+            End If
+
+            If iCustomerPayType.Length > 0 Then
+                mySQL &= " AND C.Paytype in (" & iCustomerPayType & ")"
+            End If
+
+            If iBusinessType.Length > 0 Then
+                mySQL &= " AND C.BusinessType in (" & iBusinessType & ")"
             End If
 
             If iDocStatus.Length > 0 Then
@@ -389,7 +398,7 @@ Partial Public Class Transac
                     " ,D.BudgetCode,D.AccountCode,D.SubAccountCode,D.CostCenterCode" & _
                     " ,D.RTypeCode,RT.RTypeDesc,RT.IsIncrement" & _
                     " ,(D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc) AS myDiscBaht" & _
-                    " ,((D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/D.Amount*100) AS myDiscPercent" & _
+                    " ,(CASE WHEN D.Amount = 0 THEN 0 ELSE (D.ItemDisc + D.AvgGroupDisc + D.FreeItemDisc + D.FreeAvgGroupDisc)/D.Amount*100 END) AS myDiscPercent" & _
                     " FROM Transac_Detail D" & _
                     " INNER JOIN Item ON D.ItemCode = Item.ItemCode" & _
                     " LEFT OUTER JOIN RefundType RT ON D.RTypeCode=RT.RTypeCode" & _
