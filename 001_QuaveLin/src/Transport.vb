@@ -684,7 +684,7 @@ Public Class Transport
            & vbCrLf & ", (case when h.salesno='WH' then '' else (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.address2 else c.addr2 end) else ca.addr2 end) end) as addr2" _
            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.postcode else c.postcode end) else ca.postcode end) as postcode" _
            & vbCrLf & ", (case when h.custno='' then e.contact1 else c.contact1 end) as contact1 " _
-           & vbCrLf & ", (case when h.salesno='WH' then b.tel else (case when (h.branchno is null or h.branchno='') then (case when h.custno='' then e.phone else c.phone end) else ca.phone end) end) as phone" _
+           & vbCrLf & ", (case when h.salesno='WH' then b.tel else (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.phone else c.phone end) else ca.phone end) end) as phone" _
            & vbCrLf & ", (case when h.custno='' then '' else c.taxid end) as taxid " _
            & vbCrLf & ", (case when h.custno='' then '' else c.taxbranchid end) as taxbranchid " _
            & vbCrLf & ", (case when h.transactype='3' then 'Invoice' when h.transactype='4' then 'ใบลดหนี้' " _
@@ -729,7 +729,7 @@ Public Class Transport
            & vbCrLf & ", (case when h.salesno='WH' then '' else (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.address2 else c.addr2 end) else ca.addr2 end) end) as addr2" _
            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.postcode else c.postcode end) else ca.postcode end) as postcode" _
            & vbCrLf & ", (case when h.custno='' then e.contact1 else c.contact1 end) as contact1 " _
-           & vbCrLf & ", (case when h.salesno='WH' then b.tel else (case when (h.branchno is null or h.branchno='') then (case when h.custno='' then e.phone else c.phone end) else ca.phone end) end) as phone" _
+           & vbCrLf & ", (case when h.salesno='WH' then b.tel else (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.phone else c.phone end) else ca.phone end) end) as phone" _
            & vbCrLf & ", (case when h.custno='' then '' else c.taxid end) as taxid" _
            & vbCrLf & ", (case when h.custno='' then '' else c.taxbranchid end) as taxbranchid" _
            & vbCrLf & ", (case when h.transactype='3' then 'Invoice' when h.transactype='4' then 'ใบลดหนี้' " _
