@@ -220,6 +220,7 @@ Public Class TripGroup
 
         Catch ex As Exception
 
+            recordAffect = 0
             MessageBox.Show("Could not delete record out of TripGroup!" + vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
@@ -565,6 +566,7 @@ Public Class TripGroup
 
         Catch ex As Exception
 
+            _ERR = ex.Message
             blnExecuted = False
 
         End Try
