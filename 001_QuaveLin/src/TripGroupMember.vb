@@ -44,6 +44,7 @@ Public Class TripGroupMember
             ' delete, as in the other methods.
             If (RecordAffect > 0) Then Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
         Catch ex As Exception
+            RecordAffect = 0
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "AddTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -97,6 +98,7 @@ Public Class TripGroupMember
             d = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            RecordAffect = 0
             MessageBox.Show("Could not delete record out of TripGroupMember!" & vbCrLf & ex.Message, "DeleteTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -231,6 +233,7 @@ Public Class TripGroupMember
 
             If (RecordAffect > 0) Then f = True Else f = False
         Catch ex As Exception
+            f = False
             MessageBox.Show("Could not read TripGroupMember data!" & vbCrLf & ex.Message, "Has_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return f
