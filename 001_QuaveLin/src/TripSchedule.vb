@@ -37,7 +37,13 @@ Public Class TripSchedule
     ''' </summary>
     Public Function AddTripSchedule(ByVal record As TripScheduleType) As Boolean
         Try
-            d = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ", Now() )"
+            d = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate)
+            Select Case LANRERO.DB_DRIVER
+                Case "MySQL ODBC"
+                    d &= ", Now() )"
+                Case Else
+                    d &= ", GETDATE() )"
+            End Select
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
@@ -115,6 +121,7 @@ Public Class TripSchedule
             d = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND VisitDate = " & CSQ(iVisitDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record out of TripSchedule!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -177,10 +184,17 @@ Public Class TripSchedule
     End Function
     Public Function GetTripSchedule(ByVal iSalesNo As String, ByVal iGroupCode As String) As DataTable
         Try
-            ' CONVERT style 103 gives dd/mm/yyyy. The CAST to DATETIME needs every matched
+            ' Outside MySQL, CONVERT style 103 gives dd/mm/yyyy. The CAST to DATETIME needs every matched
             ' VisitDate to parse as a date; otherwise the whole query fails, a dialog shows and
             ' Nothing is returned.
-            d = "SELECT SalesNo, GroupCode , VisitDate, CONVERT(VARCHAR(10), CAST(VisitDate AS DATETIME), 103) As VisitDateDisplay FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " ORDER BY VisitDate"
+            d = "SELECT SalesNo, GroupCode , VisitDate"
+            Select Case LANRERO.DB_DRIVER
+                Case "MySQL ODBC"
+                    d &= ", concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
+                Case Else
+                    d &= ", CONVERT(VARCHAR(10), CAST(VisitDate AS DATETIME), 103) As VisitDateDisplay"
+            End Select
+            d &= " FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " ORDER BY VisitDate"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -376,8 +390,8 @@ Public Class TripSchedule
 
     Friend Function Select_TripSchedule(ByRef dsData As DataSet, ByVal xSalesNo As String) As Boolean
         Try
-            d = " SELECT distinct SalesNo, GroupCode, count()  FROM TripSchedule WHERE SalesNo = " & CSQ(xSalesNo) & " ORDER BY SalesNo, GroupCode"
-            Fill_DataSet(dsData, "TripSchedule")
+            d = " SELECT distinct SalesNo, GroupCode, count(*)  FROM TripSchedule WHERE SalesNo = " & CSQ(xSalesNo) & " GROUP BY SalesNo, GroupCode ORDER BY SalesNo, GroupCode"
+            f = Fill_DataSet(dsData, "TripSchedule")
         Catch ex As Exception
             f = False
             MessageBox.Show(ex.Message(), "Select_TripSchedule", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -388,7 +402,7 @@ Public Class TripSchedule
     Friend Function Select_VisitDate(ByRef dsData As DataSet, ByVal xSalesNo As String, ByVal xTripGroupCode As String) As Boolean
         Try
             d = "  "
-            Fill_DataSet(dsData, "VisitDate")
+            f = Fill_DataSet(dsData, "VisitDate")
         Catch ex As Exception
             f = False
             MessageBox.Show(ex.Message(), "Select_VisitDate", MessageBoxButtons.OK, MessageBoxIcon.Error)
