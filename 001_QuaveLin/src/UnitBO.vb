@@ -20,16 +20,18 @@ Public Class UnitBO
     End Sub
 
     ''' <summary>
-    ''' The returned set must contain a table named "Unit", or the key setup below fails.
+    ''' The primary key is set only when the returned set contains a table named "Unit".
     ''' </summary>
     Public Function GetUnitData() As DataSet
         'Load data from database
         ds = UnitObj.GetUnit
 
         'Define the primary key
-        Dim pk(1) As DataColumn
-        pk(0) = ds.Tables("Unit").Columns("UnitCode")
-        ds.Tables("Unit").PrimaryKey = pk
+        If ds IsNot Nothing AndAlso ds.Tables.Contains("Unit") Then
+            Dim pk(1) As DataColumn
+            pk(0) = ds.Tables("Unit").Columns("UnitCode")
+            ds.Tables("Unit").PrimaryKey = pk
+        End If
 
         Return ds
     End Function
@@ -58,7 +60,7 @@ Public Class UnitBO
         ds = UnitObj.GetUnit(iUnitCode)
 
         '-- Copy a unit row from database to dataset
-        If ds.Tables(0).Rows.Count > 0 Then
+        If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
             Try
                 rowThis = ds.Tables(0).Rows(0)
 
@@ -132,7 +134,7 @@ Public Class UnitBO
     End Sub
 
     Public Sub LoadGroupUnitToCombo(ByRef ComboObj As ComboBox, ByVal iGroupCode As String)
-        ds = UnitItemObj.GetUnit(iGroupCode)
+        ds = UnitGroupObj.GetUnit(iGroupCode)
 
         '-- Load to the combo box.
         ComboObj.DataSource = ds.Tables(0)
