@@ -27,10 +27,11 @@ Public Class UnitOfGroup
 		Try
 			' Execute_NonQuery takes no statement argument, so sSQL must be set before it is
 			' called.
-			sSQL = "INSERT INTO UnitOfGroup (GroupCode, UnitCode, UnitFactor) " & "VALUES(" & CSQ(record.GroupCode) & "," & CSQ(record.UnitCode) & "," & record.UnitFactor & ")"
+			sSQL = "INSERT INTO UnitOfGroup (GroupCode, UnitCode, UnitFactor) " & "VALUES(" & CSQ(record.GroupCode) & "," & CSQ(record.UnitCode) & "," & record.UnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			recordAffect = Execute_NonQuery(False)
 		Catch excep As System.Exception
 			MessageBox.Show("Could not add new record to UnitOfGroup table!" & vbNewLine & excep.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			recordAffect = 0
 		End Try
 		Return recordAffect
 	End Function
@@ -42,6 +43,7 @@ Public Class UnitOfGroup
 			recordAffect = Execute_NonQuery(False)
 		Catch excep As System.Exception
 			MessageBox.Show("Could not edit record to UnitOfGroup table!" & vbNewLine & excep.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			recordAffect = 0
 		End Try
 		Return recordAffect
 	End Function
@@ -59,6 +61,7 @@ Public Class UnitOfGroup
 			If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", sSQL, 0, 0, 0, 1, 0)
 		Catch excep As System.Exception
 			MessageBox.Show("Could not delete record out of UnitOfGroup table!" & vbNewLine & excep.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			recordAffect = 0
 		End Try
 		Return recordAffect
 	End Function
@@ -157,7 +160,7 @@ Public Class UnitOfGroup
 	Friend Function Save_UnitOfGroup(ByVal record As UnitOfGroupType) As Boolean
 		
 		Try
-			sSQL = " INSERT INTO UnitOfGroup(GroupCode,UnitCode,UnitFactor,UnitPrice)" & " VALUES( " & CSQ(record.GroupCode) & "," & CSQ(record.UnitCode) & "," & record.UnitFactor & "," & record.UnitPrice & ")"
+			sSQL = " INSERT INTO UnitOfGroup(GroupCode,UnitCode,UnitFactor,UnitPrice)" & " VALUES( " & CSQ(record.GroupCode) & "," & CSQ(record.UnitCode) & "," & record.UnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & record.UnitPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect >= 1 Then
 				Save_UnitOfGroup = True
