@@ -43,6 +43,8 @@ Public Class UnitOfItem
             If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", strSQL, 0, 1, 0, 0, 0)
 
         Catch ex As Exception
+            recordAffect = 0
+            MessageBox.Show("Could not add new record to UnitOfItem table!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
     End Function
@@ -134,6 +136,7 @@ Public Class UnitOfItem
             If recordAffect > 0 Then
                 Return True
             Else
+                _ERR = "No UnitOfItem record was updated."
                 Return False
             End If
 
@@ -601,6 +604,7 @@ Public Class UnitOfItem
             End Select
 
         Catch ex As Exception
+            If Odbc_Dr IsNot Nothing AndAlso Not Odbc_Dr.IsClosed Then Odbc_Dr.Close()
             MessageBox.Show(ex.Message, "GetUnitOfItemRecord", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -714,6 +718,7 @@ Public Class UnitOfItem
         Catch ex As Exception
             ' A failed query reads as "not present". An import that uses this check to choose
             ' between insert and edit would then try an insert.
+            _ERR = ex.Message
             Return False
         End Try
     End Function
@@ -722,7 +727,7 @@ Public Class UnitOfItem
         Try
             strSQL = " SELECT UI.UnitCode,UI.UnitFactor,UI.UnitStatus"
             strSQL += " ,ifnull(PL.UnitPrice,UI.UnitPrice) AS UnitPrice"
-            strSQL += " ,ifnull(PL.UnitPrice,UI.UnitCost) AS UnitCost"
+            strSQL += " ,UI.UnitCost"
             strSQL += " ,Unit.UnitName"
             strSQL += " FROM UnitOfItem UI"
             ' RTRIM on both sides lets codes padded with trailing spaces in one table match
@@ -848,7 +853,7 @@ Public Class UnitOfItem
         Try
             strSQL = " SELECT UI.UnitCode,UI.UnitFactor,UI.UnitStatus"
             strSQL += " ,ifnull(PL.UnitPrice,UI.UnitPrice) AS UnitPrice"
-            strSQL += " ,ifnull(PL.UnitPrice,UI.UnitCost) AS UnitCost"
+            strSQL += " ,UI.UnitCost"
             strSQL += " ,Unit.UnitName"
             strSQL += " FROM UnitOfItem UI"
             strSQL += " INNER JOIN Unit ON RTRIM(UI.UnitCode) = RTRIM(Unit.UnitCode)"
