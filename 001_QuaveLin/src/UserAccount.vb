@@ -253,6 +253,8 @@ Public Class UserAccount : Inherits Database
             cmdtext = " SELECT DISTINCT UserID FROM UserAccount WHERE RTRIM(EmpCode) = " & CSQ(iEmpCode.Trim) & " ORDER BY UserID"
             Get_UserAccountID = Execute_Scalar_String()
         Catch ex As Exception
+            _ERR = ex.Message
+            MessageBox.Show(ex.Message, "Get_UserAccountID", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Get_UserAccountID = ""
         End Try
     End Function
