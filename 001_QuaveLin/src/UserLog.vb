@@ -60,7 +60,8 @@ Public Class UserLog
                       "Deleted = " & rUserLog.Deleted & "," & _
                       "Approved = " & rUserLog.Approved & "," & _
                       "Status = " & CSQ(rUserLog.Status) & _
-                      " WHERE RTRIM(UserID) = " & CSQ(rUserLog.UserID.Trim())
+                      " WHERE RTRIM(UserID) = " & CSQ(rUserLog.UserID.Trim()) & _
+                      " AND Seq = " & rUserLog.Seq
             Else
                 SQL = " INSERT INTO UserLOG(" & _
                       "UserID," & _
