@@ -236,7 +236,7 @@ Public Class Van
             Return True
         Catch ex As Exception
             _ERR = ex.Message
-            Return True
+            Return False
         End Try
     End Function
     ''' <summary>
@@ -253,6 +253,7 @@ Public Class Van
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record from van!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return CType(recordAffect, Int16)
     End Function
@@ -544,7 +545,7 @@ Public Class Van
                    " WHERE VanNo = " & CSQ(iVanNo)
             Return CType(Me.Execute_Scalar_Integer(False), Int16)
         Catch ex As Exception
-            Return ""
+            Return 0
         End Try
     End Function
     Friend Function Get_CompanyName(ByVal iCompanyID As String) As String
