@@ -34,6 +34,7 @@ Public Class WS
     ''' </summary>
     Friend Shared Function BackOffice_Login() As Boolean
         _response_data = ""
+        Result = False
         Try
             Dim responseStream As Stream
             Dim ResponseReader As StreamReader
@@ -68,6 +69,7 @@ Public Class WS
                         ResponseReader = New StreamReader(responseStream)
                         _response_data = ResponseReader.ReadToEnd()
                     Catch ex As Exception
+                        If Response IsNot Nothing Then Response.Close()
                         Continue For
                     End Try
                     ResponseReader.Close()
@@ -199,6 +201,7 @@ Public Class WS
     ''' </summary>
     Friend Shared Function BackOffice_Version() As Boolean
         _response_data = ""
+        Result = False
         Try
             Dim requestStream As Stream
             Dim responseStream As Stream
@@ -216,6 +219,7 @@ Public Class WS
             ' only the remembered server is asked.
             If LANRERO.Current_LANRERO_Server.Equals("") Then
                 For Each tURL As String In LANRERO.ServerURL
+                    If tURL.Equals("") Then Continue For
                     Dim HttpWRequest As WebRequest = WebRequest.Create(tURL & "/smartsales/backofficeversion.php")
                     HttpWRequest.Method = "POST"
                     HttpWRequest.ContentType = "application/x-www-form-urlencoded"
@@ -223,9 +227,12 @@ Public Class WS
                     ' This send is outside the inner Try. A failure here leaves the loop through
                     ' the outer Catch instead of trying the next address.
                     requestStream = HttpWRequest.GetRequestStream()
-                    ' Send the data.
-                    requestStream.Write(byte_request, 0, byte_request.Length)
-                    requestStream.Close()
+                    Try
+                        ' Send the data.
+                        requestStream.Write(byte_request, 0, byte_request.Length)
+                    Finally
+                        requestStream.Close()
+                    End Try
                     Try
                         Response = HttpWRequest.GetResponse()
                         responseStream = Response.GetResponseStream()
@@ -281,6 +288,7 @@ Public Class WS
                     Dim SP() As String = Split(_response_data, "::")
                     LANRERO.Update_To_NewVersion = True
                     LANRERO.NewVersion = SP(1).Trim
+                    Result = True
                 Else
                     LANRERO.Update_To_NewVersion = False
                     LANRERO.NewVersion = ""
@@ -394,13 +402,14 @@ Public Class WS
             str_request = str_request & "&company=" & LANRERO.DB_DATABASE
             str_request = str_request & "&type=" & xtype
             str_request = str_request & "&fname=" & xfilename
-            str_request = str_request & "&image=" & ximagebase64
+            str_request = str_request & "&image=" & WebUtility.UrlEncode(ximagebase64)
 
             Dim byte_request() As Byte = System.Text.Encoding.UTF8.GetBytes(str_request)
             ' Same routing as the version check: search all addresses only until a server has been
             ' remembered.
             If LANRERO.Current_LANRERO_Server.Equals("") Then
                 For Each tURL As String In LANRERO.ServerURL
+                    If tURL.Equals("") Then Continue For
                     Dim HttpWRequest As WebRequest = WebRequest.Create(tURL & "/smartsales/uploadimage.php")
                     HttpWRequest.Method = "POST"
                     HttpWRequest.ContentType = "application/x-www-form-urlencoded"
