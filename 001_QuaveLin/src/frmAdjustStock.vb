@@ -290,7 +290,6 @@ Public Class frmAdjustStock
         Dim DocNo As New DocNumber
         Dim dsTransacDetail As New DataSet
         'Begin Transaction
-        Me.IsLoading = True
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         If _New_Document Then
             '-------------------
@@ -308,6 +307,7 @@ Public Class frmAdjustStock
         End If
         dsTransacDetail = TransacObj.Select_Detail(dsTransacDetail, lblDocNo.Text, varTransacType)
         TransacObj.BEGIN_TRANS()
+        Me.IsLoading = True
         Try
             With TransacHeaderRecord
                 .DocNo = lblDocNo.Text
@@ -606,6 +606,7 @@ Public Class frmAdjustStock
             Try
 
                 TransacObj.Select_Detail(dsTransacDetail, lblDocNo.Text, varTransacType)
+                stkResult = True
                 'Update Stock
                 If lblUpdateStk.Text = "Yes" Then
                     ' The reversal uses the saved lines, not the grid. It makes the same stock
@@ -629,9 +630,9 @@ Public Class frmAdjustStock
                         i += 1
                     Next
                 End If
-                ' i counts reversed lines, and the document is marked cancelled only if every line
-                ' was reversed.
-                If stkResult And i = dsTransacDetail.Tables("TransacDetail").Rows.Count Then
+                ' i counts reversed lines, and the document is marked cancelled only if its stock
+                ' was not posted or every line was reversed.
+                If stkResult And (lblUpdateStk.Text <> "Yes" Or i = dsTransacDetail.Tables("TransacDetail").Rows.Count) Then
                     'Update Document
                     stkResult = TransacObj.Cancel_Document(lblDocNo.Text, varTransacType)
                 End If
@@ -1197,7 +1198,11 @@ Public Class frmAdjustStock
 
                 Dim itemVanQty As Integer = 0
                 Dim itemFdQty As Integer = 0
-                itemVanQty = StockObj.GetOnhandQty(lblVanNo.Text.Trim, txtItemCode.Text.Trim)
+                If rdoReturnDamage.Checked Then
+                    itemVanQty = StockObj.Get_DamageQty(lblVanNo.Text.Trim, txtItemCode.Text.Trim)
+                Else
+                    itemVanQty = StockObj.GetOnhandQty(lblVanNo.Text.Trim, txtItemCode.Text.Trim)
+                End If
                 itemFdQty = CInt(varQty * varUnitFactor)
                 '-----------------------------------------
                 For Each dr In dsDetail.Tables("TransacDetail").Rows
@@ -1210,7 +1215,7 @@ Public Class frmAdjustStock
                     End If
                 Next
                 '------------------------------------------------------------------
-                If itemFdQty > itemVanQty Then
+                If itemFdQty + itemVanQty < 0 Then
                     msg = "Item decrease over stock.!!!"
                     Call MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg) + vbCrLf + mFunction.CSQ(txtItemCode.Text.Trim), "OverStock", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
@@ -1734,8 +1739,8 @@ Public Class frmAdjustStock
                 Adjust_AllDamageProuduct()
             End If
             Call Enable_Return()
-            Me.btnEditItem.Enabled = sender.Checked
-            Me.btnDeleteItem.Enabled = sender.Checked
+            Me.btnEditItem.Enabled = Not (sender.Checked)
+            Me.btnDeleteItem.Enabled = Not (sender.Checked)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "chbAllProduct")
         Finally
