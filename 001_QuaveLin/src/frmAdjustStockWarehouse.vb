@@ -259,7 +259,7 @@ Public Class frmAdjustStockWarehouse
             Do
                 _SecondFind += 1
                 _DocNo = _DocNumberObj.GenDocNo(_BrnCode, DocNumber.TransactionType.AdjustStockType, True, _SecondFind)
-            Loop While TransacObj.Exist_Document(_DocNo, "5")
+            Loop While TransacObj.Exist_Document(_DocNo, varTransacType)
             lblDocNo.Text = _DocNo
             ' An empty number means no document format is set up. lblDocNo has already been
             ' overwritten with the empty value at this point.
@@ -534,6 +534,7 @@ Public Class frmAdjustStockWarehouse
                 TransacObj.Select_Detail(_Document_Line, lblDocNo.Text, varTransacType)
                 ' Stock is reversed only when the document was posted. The same update calls are
                 ' used with False as the fourth argument, where posting passes True.
+                _Response = True
                 If lblUpdateStk.Text = "Yes" Then
                     For Each Drow As DataRow In _Document_Line.Tables("TransacDetail").Rows
                         _ItemCode = CV.String(Drow("ItemCode"))
@@ -554,9 +555,9 @@ Public Class frmAdjustStockWarehouse
                     Next
                 End If
 
-                ' The document is cancelled only when the previous step succeeded and every line
-                ' was handled.
-                If _Response = True And _Count_Row = _Document_Line.Tables("TransacDetail").Rows.Count Then
+                ' The document is cancelled only when the previous step succeeded and its stock was
+                ' not posted or every line was handled.
+                If _Response = True And (lblUpdateStk.Text <> "Yes" Or _Count_Row = _Document_Line.Tables("TransacDetail").Rows.Count) Then
                     _Response = TransacObj.Cancel_Document(lblDocNo.Text, varTransacType)
                 End If
 
@@ -911,7 +912,7 @@ Public Class frmAdjustStockWarehouse
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language(_Message) & vbCrLf & _ListOverStock, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-            _Ret = False
+            _Ret = True
             MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return _Ret
@@ -1032,7 +1033,11 @@ Public Class frmAdjustStockWarehouse
             If CV.Integer(txtQty.Text) < 0 Then
                 Dim stock As Integer = 0
                 Dim _to_stock As Integer = 0
-                stock = StockObj.GetOnhandQty(txtWarehouse.Text.Trim, txtItemCode.Text.Trim)
+                If rdoReturnDamage.Checked = True Then
+                    stock = StockObj.Get_DamageQty(txtWarehouse.Text.Trim, txtItemCode.Text.Trim)
+                Else
+                    stock = StockObj.GetOnhandQty(txtWarehouse.Text.Trim, txtItemCode.Text.Trim)
+                End If
                 ' The typed quantity is turned into base units so it can be summed with the stored
                 ' Qty of the other lines, which are already in base units.
                 _to_stock = (_Qty * _UnitFactor)
@@ -1314,8 +1319,8 @@ Public Class frmAdjustStockWarehouse
         ElseIf rdoReturnDamage.Checked Then
             _ReturnType = "B"
         End If
-        ' True means at least one line would take stock below zero. In that case the update is
-        ' skipped after the warning has been shown.
+        ' True means at least one line would take stock below zero, or the check could not be
+        ' completed. In that case the update is skipped after the warning has been shown.
         Dim _Over As Boolean = Check_Over_Stock(_ReturnType)
 
         If _Over = False Then
@@ -1495,8 +1500,8 @@ Public Class frmAdjustStockWarehouse
             End If
             Enable_Return()
 
-            btnEditItem.Enabled = sender.Checked
-            btnDeleteItem.Enabled = sender.Checked
+            btnEditItem.Enabled = Not sender.Checked
+            btnDeleteItem.Enabled = Not sender.Checked
         Catch ex As Exception
             MessageBox.Show(ex.Message, "chbAllProduct")
         Finally
