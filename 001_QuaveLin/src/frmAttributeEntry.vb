@@ -347,8 +347,10 @@ Public Class frmAttributeEntry
             Exit Sub
         End If
 
+        Dim TransOpen As Boolean = False
         Try
             AttrObj.BEGIN_TRANS()
+            TransOpen = True
 
             With TableRecord
                 If txtTableCode.Text.Trim = "" Then
@@ -375,6 +377,8 @@ Public Class frmAttributeEntry
 
             ' This ends up as the DataCode of the last row iterated.
             Dim DataCode_lastedit As String = ""
+            btnAdd.Enabled = False
+            btnDelete.Enabled = False
             For Each r As DataRow In dsData.Tables("AttributeData").Rows
                 With DataRecord
                     ' IsRecord is looked up for each row, because grid row states carry no added
@@ -400,6 +404,7 @@ Public Class frmAttributeEntry
             End If
 
             AttrObj.COMMIT_TRANS()
+            TransOpen = False
 
             ' The group code is kept so the form now refers to the saved group.
             _attribute_table_code = txtTableCode.Text.Trim
@@ -408,7 +413,11 @@ Public Class frmAttributeEntry
             IsModified = False
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
+            If TransOpen Then AttrObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            btnAdd.Enabled = True
+            btnDelete.Enabled = True
         End Try
     End Sub
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
