@@ -808,9 +808,13 @@ Public Class frmBillDiscountMaintain
             Dim crow As DataRow
 
             dt = dsDetail.Tables("DiscSeqDetail")
-            ' A new step gets count + 1 for both SeqNo and Step; with three rows it becomes step
-            ' 4.
+            ' A new step gets count + 1 for SeqNo, and a Step above every Step already in the
+            ' table.
             iSeqNo = dt.Rows.Count + 1
+            Dim iStep As Integer = iSeqNo
+            For Each crow In dt.Rows
+                If CV.Integer(crow.Item("Step")) >= iStep Then iStep = CV.Integer(crow.Item("Step")) + 1
+            Next
 
             ' _stepno holds the Step of the row picked by double-click, and Step is the table's
             ' primary key. When _stepno is 0 or is not found, a new row is added; otherwise that
@@ -828,7 +832,7 @@ Public Class frmBillDiscountMaintain
                 Else
                     crow.Item("Promotion") = 0
                 End If
-                crow.Item("Step") = iSeqNo
+                crow.Item("Step") = iStep
                 crow.Item("BreakAmt") = CV.Double(txtBreakAmt.Text)
                 crow.Item("BreakQty") = 0
                 crow.Item("DiscAmt") = CV.Double(txtDiscAmt.Text)
@@ -1029,17 +1033,17 @@ Public Class frmBillDiscountMaintain
     Private Sub txtBreakAmt_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBreakAmt.Leave
         If txtBreakAmt.TextLength = 0 Then txtBreakAmt.Text = "0.0000"
         ' Rewrites the value with four decimals: "12.5" becomes "12.5000".
-        txtBreakAmt.Text = Format(CDbl(txtBreakAmt.Text), "###0.0000")
+        txtBreakAmt.Text = Format(CV.Double(txtBreakAmt.Text), "###0.0000")
     End Sub
 
     Private Sub txtDiscAmt_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDiscAmt.Leave
         If txtDiscAmt.TextLength = 0 Then txtDiscAmt.Text = "0.0000"
-        txtDiscAmt.Text = Format(CDbl(txtDiscAmt.Text), "###0.0000")
+        txtDiscAmt.Text = Format(CV.Double(txtDiscAmt.Text), "###0.0000")
     End Sub
 
     Private Sub txtDiscPer_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDiscPer.Leave
         If txtDiscPer.TextLength = 0 Then txtDiscPer.Text = "0.0000"
-        txtDiscPer.Text = Format(CDbl(txtDiscPer.Text), "###0.0000")
+        txtDiscPer.Text = Format(CV.Double(txtDiscPer.Text), "###0.0000")
     End Sub
 
     ''' <summary>
