@@ -158,6 +158,7 @@ Public Class frmBroadCast_Ver1
                     r.IsRead = "0"
 
                     status = BroadCastObj.Save_BroadCast(r)
+                    If status = False Then Throw New Exception("Cannot save the data.")
 
                 End If
             Next
@@ -211,7 +212,14 @@ Public Class frmBroadCast_Ver1
             If status = True Then
                 BroadCastObj.COMMIT_TRANS()
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully deleted."), "Confirm Delete", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                CreateNewBroad()
+                ' The form is cleared here directly, so it does not depend on create rights.
+                ClearDataInForm(Me, "lb*")
+                dtpBroadDate.Enabled = True
+                dtpBroadDate.Value = Now
+                txtMessage.Text = ""
+                txtMessage.Focus()
+                Show_SalesList()
+                IsModified = False
             Else
                 BroadCastObj.ROLLBACK_TRANS()
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Cannot delete the data."), "Delete", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
