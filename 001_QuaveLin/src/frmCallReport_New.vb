@@ -349,9 +349,9 @@ Public Class frmCallReport_New
                     ' Target and visit are read from CustNo in the first row of the Customer and
                     ' SalesPlan tables.
                     dsCallRpt = CallReport.GetCountVisitDateTarget(sSales, CallDate)
-                    Dim IntTarget As Integer
+                    Dim IntTarget As Integer = 0
                     If (dsCallRpt.Tables("Customer").Rows.Count > 0) Then IntTarget = dsCallRpt.Tables("Customer").Rows(0).Item("CustNo")
-                    Dim IntVisit As Integer
+                    Dim IntVisit As Integer = 0
                     dsVisit = CallReport.GetCountVisitDateActually(sSales, CallDate)
                     If (dsVisit.Tables("SalesPlan").Rows.Count > 0) Then IntVisit = dsVisit.Tables("SalesPlan").Rows(0).Item("CustNo")
 
@@ -580,6 +580,7 @@ Public Class frmCallReport_New
         Dim totalSumNetTotal, totalSumNetTotal_Sub As Double
         Dim totalSumTran2 As Double
 
+        Dim fs As FileStream = Nothing
         Try
             Dim doc As iTextSharp.text.Document = New iTextSharp.text.Document()
 
@@ -597,9 +598,13 @@ Public Class frmCallReport_New
             Dim Font_Thai8_tahoma As iTextSharp.text.Font = New iTextSharp.text.Font(basefont, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
             Dim Font_Thai8_Bold_tahoma As iTextSharp.text.Font = New iTextSharp.text.Font(basefont, 8, iTextSharp.text.Font.BOLD, BaseColor.BLACK)
 
-            ' REPORT_PDF is not created here, so the folder must already exist. FileMode.Create
+            ' The REPORT_PDF folder is created on demand. FileMode.Create
             ' replaces an earlier report.
-            PdfWriter.GetInstance(doc, New FileStream(Application.StartupPath & "\REPORT_PDF\" & "Call_Report.PDF", FileMode.Create))
+            If Not System.IO.Directory.Exists(Application.StartupPath & "\REPORT_PDF") Then
+                System.IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_PDF")
+            End If
+            fs = New FileStream(Application.StartupPath & "\REPORT_PDF\" & "Call_Report.PDF", FileMode.Create)
+            PdfWriter.GetInstance(doc, fs)
             doc.Open()
             doc.ResetPageCount()
             Dim InvNO As String = ""
@@ -658,11 +663,11 @@ Public Class frmCallReport_New
                     CallDate = CV.StringDateEN(dt.AddDays(i))
                     If (i = 0) Then StartRow = 6
 
-                    Dim IntTarget As Integer
+                    Dim IntTarget As Integer = 0
                     dsCallRpt = CallReport.GetCountVisitDateTarget(sSales, CallDate)
                     If (dsCallRpt.Tables("Customer").Rows.Count > 0) Then IntTarget = dsCallRpt.Tables("Customer").Rows(0).Item("CustNo")
 
-                    Dim IntVisit As Integer
+                    Dim IntVisit As Integer = 0
                     dsVisit = CallReport.GetCountVisitDateActually(sSales, CallDate)
                     If (dsVisit.Tables("SalesPlan").Rows.Count > 0) Then IntVisit = dsVisit.Tables("SalesPlan").Rows(0).Item("CustNo")
 
@@ -764,6 +769,7 @@ Public Class frmCallReport_New
             ' Both outcomes clear ChooseRpt_PDF, which the next press sets again.
             ChooseRpt_PDF = False
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             Thai_Font_For_PDF = False
             ChooseRpt_PDF = False
             MessageBox.Show(ex.Message, "Generate_Excel_ShopType", MessageBoxButtons.OK, MessageBoxIcon.Error)
