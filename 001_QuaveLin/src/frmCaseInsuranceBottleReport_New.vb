@@ -337,7 +337,7 @@ Public Class frmCaseInsuranceBottleReport_New
         Dim FromAmphur As String = ""
         Dim FromSalesNo, FromSalesNo_D As String
         Dim FromSalesNo2 As String
-        Dim StringSalesNo As String
+        Dim StringSalesNo As String = ""
         Dim strFillCust As String
 
         ' The same ReportObj is reused for every preview, so the previous report is closed before
@@ -368,7 +368,9 @@ Public Class frmCaseInsuranceBottleReport_New
                 FromSalesNo2 = dt.Rows(jj)("EmpCode").ToString
                 StringSalesNo = StringSalesNo & FromSalesNo2 & ","
             Next
-            StringSalesNo = StringSalesNo.Substring(0, StringSalesNo.Length - 1)
+            If StringSalesNo <> "" Then
+                StringSalesNo = StringSalesNo.Substring(0, StringSalesNo.Length - 1)
+            End If
             FromSalesNo = StringSalesNo
             FromSalesNo_D = sALL
         Else
