@@ -8,6 +8,7 @@ Public Class frmClearBroadcast
     Private ds As DataSet
     Private dr As DataRow
     Private intCurrentRowIndex As Integer
+    Private _loadVersion As Integer = 0
     Public LookupSelected As String = ""
 
     Friend WriteOnly Property GroupID() As String
@@ -68,6 +69,10 @@ Public Class frmClearBroadcast
         Dim item As ListViewItem
         Dim dtFrom As String
         Dim dtTo As String
+        Dim myVersion As Integer
+
+        _loadVersion += 1
+        myVersion = _loadVersion
 
         Try
             ds = New DataSet
@@ -88,6 +93,7 @@ Public Class frmClearBroadcast
                 lvwSales.Items.Add(item)
                 ' DoEvents lets the screen repaint while rows are added.
                 Application.DoEvents()
+                If myVersion <> _loadVersion Then Exit For
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_BroadCast", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -127,15 +133,18 @@ Public Class frmClearBroadcast
 
         Try
             ' Deletion is by message text, so every broadcast with the same text, within the range
-            ' when one is chosen, is removed.
+            ' when one is chosen, is removed; a text listed on several dates is deleted once.
+            OK = True
+            Dim doneMessages As New List(Of String)
             For Each lvi As ListViewItem In lvwSales.Items
-                If lvi.Checked Then
+                If lvi.Checked AndAlso Not doneMessages.Contains(lvi.SubItems(1).Text) Then
+                    doneMessages.Add(lvi.SubItems(1).Text)
                     If optSelected.Checked Then
                         dtFrom = CV.StringDateEN(dtpFrom.Value)
                         dtTo = CV.StringDateEN(dtpTo.Value)
-                        OK = BroadCastObj.Delete_BroadCast_ByMessage(lvi.SubItems(1).Text, dtFrom, dtTo)
+                        OK = BroadCastObj.Delete_BroadCast_ByMessage(lvi.SubItems(1).Text, dtFrom, dtTo) AndAlso OK
                     Else
-                        OK = BroadCastObj.Delete_BroadCast_ByMessage(lvi.SubItems(1).Text)
+                        OK = BroadCastObj.Delete_BroadCast_ByMessage(lvi.SubItems(1).Text) AndAlso OK
                     End If
                 End If
             Next
