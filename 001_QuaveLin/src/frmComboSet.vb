@@ -65,15 +65,15 @@ Public Class frmComboSet
 
     ''' <summary>
     ''' Clear_Screen runs first because Show_ComboSet_Data fills header fields only when a record
-    ''' exists. Set_Permission therefore sees an empty promotion number at this point.
+    ''' exists. Set_Permission runs after loading so that it sees the shown promotion number.
     ''' </summary>
     Private Sub frmComboSet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
 
         LanguageRM.Set_Language(Me)
         Clear_Screen()
-        Set_Permission()
         Show_ComboSet_Data(_CSetNo)
+        Set_Permission()
 
         Cursor.Current = Cursors.Default
     End Sub
@@ -118,10 +118,14 @@ Public Class frmComboSet
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
 
             With rGroupPermission
-                ' Admin group names, compared trimmed and lower-case, skip every check, so their
-                ' buttons keep their designer state.
+                ' Admin group names, compared trimmed and lower-case, skip every permission check.
+                ' They get the approve button only when an unapproved promotion number is shown.
                 Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
+                        If Me.txtCSetNo.Text.Trim <> "" AndAlso rHeader.Approved <> 1 Then
+                            Me.btnApproved.Enabled = True
+                            Me.btnApproved.Visible = True
+                        End If
                     Case Else
                         If .Created = 1 Then
                             Me.btnSave.Enabled = True
@@ -131,20 +135,20 @@ Public Class frmComboSet
                             Me.btnNewGroup.Enabled = False
                         End If
 
-                        ' This assignment overrides the one made for Created, so btnSave ends up
-                        ' following Modified alone.
+                        ' Without Modified, btnSave stays enabled only for a new promotion that
+                        ' Created allows.
                         If .Modified = 1 Then
                             Me.btnSave.Enabled = True
                             Me.btnEditGroup.Enabled = True
                         Else
-                            Me.btnSave.Enabled = False
+                            Me.btnSave.Enabled = (.Created = 1 AndAlso _NewRecord)
                             Me.btnEditGroup.Enabled = False
                         End If
 
-                        ' The approve button appears only for approvers and only when a promotion
-                        ' number is already shown.
+                        ' The approve button appears only for approvers and only when an
+                        ' unapproved promotion number is already shown.
                         If .Approved = 1 Then
-                            If Me.txtCSetNo.Text.Trim = "" Then
+                            If Me.txtCSetNo.Text.Trim = "" OrElse rHeader.Approved = 1 Then
                                 Me.btnApproved.Enabled = False
                                 Me.btnApproved.Visible = False
                             Else
@@ -269,7 +273,7 @@ Public Class frmComboSet
                 If MessageAlert.Show_NoHeader(LanguageRM.Get_Language(xMsg), "Comfirm", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                     Exit Function
                 Else
-                    Call Save_ComboSet_Promotion()
+                    If Not Save_ComboSet_Promotion() Then Exit Function
                 End If
             End If
 
@@ -347,6 +351,7 @@ Public Class frmComboSet
                     ' Groups are rewritten by deleting all stored rows for the number and
                     ' inserting every row now in dsData. RowState is never consulted, so the
                     ' AcceptChanges call in btnAddAndEdit_Click does not affect what is saved.
+                    Me.Enabled = False
                     ComboSetObj.Delete_ComboSetGroup(txtCSetNo.Text.Trim)
                     For Each rowdata As DataRow In dsData.Tables("ComboSetGroup").Rows
                         With rDetailGroup
@@ -358,8 +363,9 @@ Public Class frmComboSet
 
                             Save_ComboSet_Promotion = ComboSetObj.Save_ComboSetGroup(rDetailGroup)
                         End With
-                        ' Lets queued UI messages run between rows, so other handlers can run
-                        ' while the transaction is still open.
+                        If Not Save_ComboSet_Promotion Then Exit For
+                        ' Lets queued UI messages run between rows. The form is disabled meanwhile,
+                        ' so no other handler runs while the transaction is still open.
                         Application.DoEvents()
                     Next
                 End If
@@ -378,6 +384,7 @@ Public Class frmComboSet
 
             MessageBox.Show(ex.Message, "Save_ComboSet_Promotion", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            Me.Enabled = True
             ' Covers the exception path and any path that left the transaction open. After a
             ' commit or rollback above, this does nothing.
             If ComboSetObj.Exist_Transaction Then
@@ -534,6 +541,10 @@ Public Class frmComboSet
 
             Me.Close()
         Catch ex As Exception
+            If ComboSetObj.Exist_Transaction Then
+                ComboSetObj.ROLLBACK_TRANS()
+            End If
+
             MessageBox.Show(ex.Message, "btnClose", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -887,10 +898,10 @@ Public Class frmComboSet
             ComboSetObj.BEGIN_TRANS()
 
             Dim result As Boolean = ComboSetObj.Approved_Promotion(txtCSetNo.Text.Trim)
-            ' The customer update runs only when customers are linked. When it runs, its result
-            ' replaces the approval result in deciding the commit.
+            ' The customer update runs only when customers are linked. When it runs, both it and
+            ' the approval must succeed for the commit.
             If CustObj.Exist_Customer_ComboSet(txtCSetNo.Text.Trim) Then
-                result = CustObj.Update_Customer_ComboSet(txtCSetNo.Text.Trim)
+                result = result AndAlso CustObj.Update_Customer_ComboSet(txtCSetNo.Text.Trim)
             End If
 
             If result Then
