@@ -170,10 +170,10 @@ Partial Public Class frmComboSet_Wizard
             If ComboSetObj.Exist_Transaction Then ComboSetObj.ROLLBACK_TRANS()
             ComboSetObj.BEGIN_TRANS()
             ' Approving the promotion and updating linked customers share one transaction. When
-            ' linked customers exist, the result of the customer update decides whether to commit.
+            ' linked customers exist, both the approval and the customer update must succeed to commit.
             Dim flag As Boolean = ComboSetObj.Approved_Promotion(lblCSetNo.Text.Trim)
             If CustObj.Exist_Customer_ComboSet(lblCSetNo.Text.Trim) Then
-                flag = CustObj.Update_Customer_ComboSet(lblCSetNo.Text.Trim)
+                flag = flag AndAlso CustObj.Update_Customer_ComboSet(lblCSetNo.Text.Trim)
             End If
             ' A commit happens only when flag is True. Otherwise the work is rolled back and no
             ' message is shown.
