@@ -116,6 +116,7 @@ Public Class frmCooperate
                 Exit Sub
             End If
             '----begin-----
+            btnUpdate.Enabled = False
             CooperateObj.BEGIN_TRANS()
             Dim ToChar As String = ""
 
@@ -166,6 +167,7 @@ Public Class frmCooperate
             If CooperateObj.Exist_Transaction Then
                 CooperateObj.ROLLBACK_TRANS()
             End If
+            btnUpdate.Enabled = True
         End Try
     End Sub
 
