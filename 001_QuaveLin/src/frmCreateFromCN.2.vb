@@ -81,7 +81,7 @@ Partial Public Class frmCreateFromCN
             Use_Print_CompanyAddress = SysConfObj.Get_SystemConfig_Value1_Encypt_Check("Use_Print_CompanyAddress")
             Use_35Invoice_Select_Van_Only = SysConfObj.Get_SystemConfig_Value1("Use_35Invoice_Select_Van_Only")
             ' The van checkbox is offered only when the setting is exactly "1".
-            If Use_35Invoice_Select_Van_Only.Equals("1") Then
+            If "1".Equals(Use_35Invoice_Select_Van_Only) Then
                 chbSelectVan.Enabled = True
                 chbSelectVan.Visible = True
             Else
@@ -91,6 +91,7 @@ Partial Public Class frmCreateFromCN
             Sys_VatRate = CStr(SysConfObj.GetVatRate)
             Sys_VatType = SysConfObj.GetVatType
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "frmCreateFromCN_Load", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         '' Set Language
