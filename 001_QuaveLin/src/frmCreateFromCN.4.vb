@@ -219,7 +219,7 @@ Partial Public Class frmCreateFromCN
                     NetTotal = CV.Double(DrT.Item("NetTotal"))
 
                     txtDiscPerH.Text = CV.Double((DrT.Item("DiscPer"))).ToString("#,##0.00")
-                    txtDiscBahtH.Text = CV.Double((DrT.Item("DiscBaht"))).ToString("#,##0.00") + CV.Double(DrT.Item("CustDisc")) + CV.Double(DrT.Item("ShopTypeDisc"))
+                    txtDiscBahtH.Text = (CV.Double((DrT.Item("DiscBaht"))) + CV.Double(DrT.Item("CustDisc")) + CV.Double(DrT.Item("ShopTypeDisc"))).ToString("#,##0.00")
                     lblManualDiscount.Text = TotalDisc.ToString("#,##0.00")
                     lblSubTotal.Text = TotalBeforeDisc.ToString("#,##0.00")
                     lblTotalBillDiscount.Text = TotalDisc.ToString("#,##0.00")
