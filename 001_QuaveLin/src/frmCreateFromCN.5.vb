@@ -70,8 +70,10 @@ Partial Public Class frmCreateFromCN
                 TotalWeight = TotalWeight + CV.Double(_Weight * _CYCnt)
             Next
 
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_OnVan_Volume")
+            Return False
         End Try
     End Function
     Public Function Display_PayType(ByVal _Paytype As String) As String
@@ -188,8 +190,8 @@ Partial Public Class frmCreateFromCN
         Dim _CoverageDays As Integer
         Dim _EndDate, _WildEndDate As String
         Try
-            _EndDate = Today.Year.ToString("0000") & "/" & Today.AddMonths(-iMonth).Month.ToString("00")
-            _WildEndDate = Today.Year.ToString("0000") & "/" & Today.AddMonths(-1).Month.ToString("00")
+            _EndDate = Today.AddMonths(-iMonth).Year.ToString("0000") & "/" & Today.AddMonths(-iMonth).Month.ToString("00")
+            _WildEndDate = Today.AddMonths(-1).Year.ToString("0000") & "/" & Today.AddMonths(-1).Month.ToString("00")
             _TotalSales = TransacObj.Get_Coverage(iVanNo, iItemCode, _EndDate, _WildEndDate)
 
             _StockValue = New StockOnVan
