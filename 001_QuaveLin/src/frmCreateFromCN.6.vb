@@ -385,14 +385,13 @@ Partial Public Class frmCreateFromCN
                         TransacHeader.DiscBaht = 0
                     End If
 
-                    ' Only the referenced-document path assigns these variables, so here they are
-                    ' still at their Double default of 0.
-                    TransacHeader.TotalBeforeDisc = nIndirect
-                    TransacHeader.TotalAfterDisc = nIndirectAfter
-                    TransacHeader.VatTotal = nValue
+                    ' The totals come from the on-screen summary, which is built from the grid lines.
+                    TransacHeader.TotalBeforeDisc = CV.Double(lblSubTotal.Text)
+                    TransacHeader.TotalAfterDisc = CV.Double(lblNetTotal.Text) - CV.Double(lblVatTotal.Text)
+                    TransacHeader.VatTotal = CV.Double(lblVatTotal.Text)
 
-                    TransacHeader.NetTotal = nNetTotal
-                    TransacHeader.SumNetTotal = nNetTotal
+                    TransacHeader.NetTotal = CV.Double(lblNetTotal.Text)
+                    TransacHeader.SumNetTotal = CV.Double(lblNetTotal.Text)
 
                     TransacHeader.Flag1 = "PC"
                     TransacHeader.UniversalDateTime = LANRERO.UniversalDateTime
@@ -532,7 +531,7 @@ Partial Public Class frmCreateFromCN
                 TransacHeader.VatTotal = CV.Double(lblVatTotal.Text)
 
                 TransacHeader.NetTotal = CV.Double(lblNetTotal.Text)
-                TransacHeader.SumNetTotal = nNetTotal
+                TransacHeader.SumNetTotal = CV.Double(lblNetTotal.Text)
 
                 TransacHeader.Flag1 = "PC"
                 TransacHeader.UniversalDateTime = LANRERO.UniversalDateTime
