@@ -168,7 +168,7 @@ Partial Public Class frmCreateFromOrderBooking
                         .Item(lastRow, "ColFreeGroupDiscLevel1") = CV.Double(Row("FreeGroupDiscLevel1"))
                         .Item(lastRow, "ColFreeGroupDiscLevel2") = CV.Double(Row("FreeGroupDiscLevel2"))
                         .Item(lastRow, "ColFreeGroupDiscLevel3") = CV.Double(Row("FreeGroupDiscLevel3"))
-                        .Item(lastRow, "ColFreeGroupDiscPerAmt") = CV.Double(Row("FreeGroupDiscPerAmt"))
+                        .Item(lastRow, "ColFreeGroupDiscPerAmt") = CV.Double(Row("FreeGroupDiscPerAmt")) / cOrderQty * cPendingQty
                         .Item(lastRow, "ColFreeGroupDiscBaht") = CV.Double(Row("FreeGroupDiscBaht")) / cOrderQty * cPendingQty
 
                         .Item(lastRow, "ColFreeBy") = CV.String(Row("FreeBy"))
