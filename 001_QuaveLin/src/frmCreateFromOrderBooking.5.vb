@@ -168,6 +168,7 @@ Partial Public Class frmCreateFromOrderBooking
                             ' An empty number means no back office document format is assigned for
                             ' the branch.
                             If sDocNo = "" Then
+                                Call TransacObj.ROLLBACK_TRANS()
                                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("You must to assign 'Back Office Document Format'."), "Document Format", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Exit Function
                             End If
