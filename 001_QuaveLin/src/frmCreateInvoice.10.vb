@@ -194,7 +194,7 @@ Partial Public Class frmCreateInvoice
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("ERROR : " & ex.Message, "Calculate_AvgBillDisc", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
