@@ -276,11 +276,11 @@ Partial Public Class frmCreateInvoice
     ''' </summary>
     Friend Sub Create_NewDoc()
 
-        LoadedForm = False
         If rGroupPermission.Created <> 1 Then
             Call LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
+        LoadedForm = False
         IsModified = False
         ClearDataInForm(Me, "lb*")
         ClearDetailGrid()
