@@ -199,6 +199,7 @@ Partial Public Class frmCreateInvoice
                 ' An empty number means no document format is set up for the branch.
                 If sDocNo = "" Then
                     msg = "You must to assign 'Back Office Document Format'."
+                    TransacObj.ROLLBACK_TRANS()
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg), "Document Format", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Exit Function
                 End If
