@@ -61,7 +61,7 @@ Partial Public Class frmCreateInvoice
                     Try
                         TransacObj.BEGIN_TRANS()
                         Result = TransacObj.Cancel_Document(lblDocNo.Text, "3", "N")
-                        If txtRefDocNo.Text.Trim <> "" Then
+                        If Result AndAlso txtRefDocNo.Text.Trim <> "" Then
                             Result = TransacObj.UpdateDocStatus_OB(txtRefDocNo.Text, "P", "")
                         End If
                         If Result Then
@@ -120,7 +120,7 @@ Partial Public Class frmCreateInvoice
                         ' count keeps a loop left by Exit For from reaching the status change.
                         If Result And N = ds.Tables("TransacDetail").Rows.Count Then 'Update Document Status
                             Result = TransacObj.Cancel_Document(lblDocNo.Text, "3", "P")
-                            If txtRefDocNo.Text.Trim <> "" Then
+                            If Result AndAlso txtRefDocNo.Text.Trim <> "" Then
                                 Result = TransacObj.UpdateDocStatus_OB(txtRefDocNo.Text, "P", "")
                             End If
                             ' The customer's open balance for this invoice is removed inside the
@@ -135,7 +135,7 @@ Partial Public Class frmCreateInvoice
                             Msg = "This document has been successfully canceled."
                             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Cancel Document", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                             Create_NewDoc()
-                        Else
+                        ElseIf N = ds.Tables("TransacDetail").Rows.Count Then
                             TransacObj.ROLLBACK_TRANS()
                             Msg = "Cannot cancel the document."
                             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Roll back", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -223,8 +223,6 @@ Partial Public Class frmCreateInvoice
                             Msg = "You must to assign 'Back Office Document Format'."
                             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Document Format", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                             ValidQuantity = False
-                        Else
-                            ValidQuantity = True
                         End If
                     End If
                     ' Without an LANRERO number, ValidQuantity is still True from the start of this
@@ -273,13 +271,13 @@ Partial Public Class frmCreateInvoice
                             Else
                                 ValidQuantity = DocObj.UpdateDocNo(DocumentFormat, NewDocNo, DocNumber.TransactionType.CreateInvoice)
                             End If
-                            ValidQuantity = TransacObj.Update_LANRERONo_to_DocNo(LANRERONo, NewDocNo, "3")
+                            If ValidQuantity Then ValidQuantity = TransacObj.Update_LANRERONo_to_DocNo(LANRERONo, NewDocNo, "3")
                             lblDocNo.Text = NewDocNo
                         End If
 
                         ' Status moves from N to P only when at least one row is affected; zero
                         ' affected rows counts as failure.
-                        If TransacObj.UpdateDocStatus1(lblDocNo.Text, "3", "P", "N") > 0 Then
+                        If ValidQuantity AndAlso TransacObj.UpdateDocStatus1(lblDocNo.Text, "3", "P", "N") > 0 Then
                             If TransacObj.UpdateTransac_Detail_SelectedField(lblDocNo.Text, "3") > 0 Then
                                 lblDocStatus.Text = DataModule.ShowDocStatusDesc("P"c)
                                 ''Insert data to OutStanding
@@ -415,7 +413,7 @@ Partial Public Class frmCreateInvoice
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language(Msg) & vbCrLf & WrongItem, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-            result = False
+            result = True
             MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Check_Over_Stock = result
