@@ -344,7 +344,8 @@ Partial Public Class frmCreateInvoice
 
 
                     Dim _dgv As DataGridView = dgvDetail
-                    _dgv.Rows.RemoveAt(_row.Index)
+                    Dim _RemovedIndex As Integer = _row.Index
+                    _dgv.Rows.RemoveAt(_RemovedIndex)
 
                     ' Sequences are renumbered 1..n so that ColSeq stays equal to row position +
                     ' 1, which AddItem relies on when it indexes rows by sequence − 1.
@@ -355,7 +356,7 @@ Partial Public Class frmCreateInvoice
                         Application.DoEvents()
                     Next
 
-                    If CV.Integer(_row.Index) = CV.Integer(lblSeq.Text) Then
+                    If _RemovedIndex + 1 = CV.Integer(lblSeq.Text) Then
                         NewRecord = True
                         _Edit_ItemCode = ""
                     End If
