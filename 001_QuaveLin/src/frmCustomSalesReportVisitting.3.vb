@@ -173,7 +173,7 @@ Partial Public Class frmCustomSalesReportVisitting
             ' total rows below.
             ef.GroupMethodsAffectedCellsLimit = 200000
             ef.DefaultFontName = "Tahoma"
-            ef.DefaultFontSize = 8 * 50
+            ef.DefaultFontSize = 8 * 20
 
             Dim csHeader As New CellStyle
             csHeader.Font.Weight = ExcelFont.BoldWeight
