@@ -65,15 +65,15 @@ Public Class MonthlyStkBal : Inherits Database
         Try
             mySQL = "UPDATE MonthlyStkBal SET "
             mySQL += " PackSize = " & record.PackSize
-            mySQL += ", Cost = " & record.Cost
+            mySQL += ", Cost = " & record.Cost.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", BFQty = " & record.BFQty
-            mySQL += ", BFVal = " & record.BFVal
+            mySQL += ", BFVal = " & record.BFVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", ReceivedQty = " & record.ReceivedQty
-            mySQL += ", ReceivedVal = " & record.ReceivedVal
+            mySQL += ", ReceivedVal = " & record.ReceivedVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", IssuedQty = " & record.IssuedQty
-            mySQL += ", IssuedVal = " & record.IssuedVal
+            mySQL += ", IssuedVal = " & record.IssuedVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += ", BalanceQty = " & record.BalanceQty
-            mySQL += ", BalanceVal = " & record.BalanceVal
+            mySQL += ", BalanceVal = " & record.BalanceVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
             mySQL += " WHERE VanNo = " & CSQ(record.VanNo)
             mySQL += " AND ItemCode = " & CSQ(record.ItemCode)
             mySQL += " AND Period = " & CSQ(record.Period)
