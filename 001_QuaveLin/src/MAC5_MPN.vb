@@ -519,6 +519,8 @@ Public Class MAC5_MPN
             Get_VATTYPE = Execute_Scalar_String()
         Catch ex As Exception
             Get_VATTYPE = ""
+            _err = ex.Message
+            MessageBox.Show(ex.Message, "Get_VATTYPE", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -534,6 +536,8 @@ Public Class MAC5_MPN
             Get_VatRate = Execute_Scalar_Double()
         Catch ex As Exception
             Get_VatRate = 0
+            _err = ex.Message
+            MessageBox.Show(ex.Message, "Get_VatRate", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
