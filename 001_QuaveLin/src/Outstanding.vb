@@ -154,6 +154,7 @@ Public Class Outstanding : Inherits Database
             sqlStr += " WHERE CustNo = " & CSQ(iCustNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from outstanding!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -168,6 +169,7 @@ Public Class Outstanding : Inherits Database
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlStr, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not delete record from outstanding!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -185,6 +187,7 @@ Public Class Outstanding : Inherits Database
             sqlStr += " AND InvNumber = " & CSQ(iInvNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to Outstanding!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
