@@ -239,6 +239,7 @@ Public Class WS
                         ResponseReader = New StreamReader(responseStream)
                         _response_data = ResponseReader.ReadToEnd()
                     Catch ex As Exception
+                        If Response IsNot Nothing Then Response.Close()
                         Continue For
                     End Try
                     ResponseReader.Close()
@@ -271,9 +272,12 @@ Public Class WS
                 HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                 HttpWRequest.ContentLength = byte_request.Length
                 requestStream = HttpWRequest.GetRequestStream()
-                ' Send the data.
-                requestStream.Write(byte_request, 0, byte_request.Length)
-                requestStream.Close()
+                Try
+                    ' Send the data.
+                    requestStream.Write(byte_request, 0, byte_request.Length)
+                Finally
+                    requestStream.Close()
+                End Try
                 Try
                     Response = HttpWRequest.GetResponse()
                     responseStream = Response.GetResponseStream()
@@ -415,15 +419,19 @@ Public Class WS
                     HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                     HttpWRequest.ContentLength = byte_request.Length
                     requestStream = HttpWRequest.GetRequestStream()
-                    ' Send the data.
-                    requestStream.Write(byte_request, 0, byte_request.Length)
-                    requestStream.Close()
+                    Try
+                        ' Send the data.
+                        requestStream.Write(byte_request, 0, byte_request.Length)
+                    Finally
+                        requestStream.Close()
+                    End Try
                     Try
                         Response = HttpWRequest.GetResponse()
                         responseStream = Response.GetResponseStream()
                         ResponseReader = New StreamReader(responseStream)
                         _response_data = ResponseReader.ReadToEnd()
                     Catch ex As Exception
+                        If Response IsNot Nothing Then Response.Close()
                         Continue For
                     End Try
                     ResponseReader.Close()
@@ -445,9 +453,12 @@ Public Class WS
                 HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                 HttpWRequest.ContentLength = byte_request.Length
                 requestStream = HttpWRequest.GetRequestStream()
-                ' Send the data.
-                requestStream.Write(byte_request, 0, byte_request.Length)
-                requestStream.Close()
+                Try
+                    ' Send the data.
+                    requestStream.Write(byte_request, 0, byte_request.Length)
+                Finally
+                    requestStream.Close()
+                End Try
                 Try
                     Response = HttpWRequest.GetResponse()
                     responseStream = Response.GetResponseStream()
