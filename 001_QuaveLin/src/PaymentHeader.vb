@@ -37,8 +37,7 @@ Public Class PaymentHeader
 
   ''' <summary>
   ''' Returns the count from Execute_NonQuery. If an exception occurs, the message box is shown and
-  ''' the inherited recordAffect is returned unchanged, so it can still hold the count from an
-  ''' earlier call on this instance.
+  ''' 0 is returned.
   ''' </summary>
   Public Function AddPaymentHeader(ByVal record As PaymentHeaderType) As Short
     Try
@@ -49,6 +48,7 @@ Public Class PaymentHeader
 
       recordAffect = Execute_NonQuery(False)
     Catch ex As Exception
+      recordAffect = 0
       MessageBox.Show("Could not add new record to PaymentHeader!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     Finally
     End Try
