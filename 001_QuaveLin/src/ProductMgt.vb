@@ -512,6 +512,7 @@ Public Class Reason
             End If
         Catch ex As Exception
             _ERR = ex.Message
+            recordAffect = 0
             EditReason_Import = False
         End Try
 
