@@ -92,6 +92,25 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
+    Public Sub Person_work_day_names_the_substitute_and_counts_only_its_branch()
+        _Db.Clear("person_master", "person_work")
+        _Db.Run("INSERT INTO person_master(branchcode,vcode,position,name) VALUES('B01','V01','Salesman','Ann'),('B01','S01','Salesman','Sam'),('B02','V01','Salesman','Bob')")
+        _Db.Run("INSERT INTO person_work(branchcode,vcode,period,d05,d07) VALUES('B01','V01','2026-12','2|S01',NULL),('B02','V01','2026-12',NULL,'1')")
+        Using boxes As New MessageBoxes
+            Dim p As New Person
+            Dim ds As New DataSet
+            Assert.True(p.Select_Person_Work(ds, "B01", "2026-12", "05"))
+            Dim row As DataRow = ds.Tables("PersonWork").Select("vcode = 'V01'")(0)
+            Assert.Equal("S01", CStr(row("dd")))
+            Assert.Equal("Sam", CStr(row("dd_name")))
+            ' Day 07 was worked only in branch B02.
+            ds = New DataSet
+            Assert.True(p.Select_WorkDay(ds, "B01", "2026-12"))
+            Assert.Equal(0, CV.Integer(ds.Tables("WorkDay").Rows(0)("07")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GroupPermission_is_saved_read_and_updated()
         _Db.Run("DELETE FROM GroupPermission WHERE GroupID = 'SALES'")
         Using boxes As New MessageBoxes
