@@ -1519,7 +1519,7 @@ Public Class PromotionLogic
 
                                                         DiscPerAmt = 0
                                                     Else
-                                                        DiscLevel1 = (xPromDisc.AllDisc / xPromQty) * xQuantity
+                                                        DiscLevel1 = (xPromDisc.DiscBaht / xPromQty) * xQuantity
                                                         DiscBaht = (xPromDisc.DiscBaht / xPromQty) * xQuantity
                                                         DiscPerAmt = 0
                                                     End If
@@ -1696,7 +1696,7 @@ Public Class PromotionLogic
                                     DiscLevel1 = DiscLevel1 + ((xPromDisc.DiscBaht / xQty) * xTotalQty)
                                     ItemDiscBaht = ((xPromDisc.DiscBaht / xQty) * xTotalQty)
                                 Else
-                                    DiscLevel1 = (xPromDisc.AllDisc / xQty) * xTotalQty
+                                    DiscLevel1 = (xPromDisc.DiscBaht / xQty) * xTotalQty
                                     ItemDiscBaht = (xPromDisc.DiscBaht / xQty) * xTotalQty
                                     ItemDiscPerAmt = 0
                                     DiscLevel1 = DiscLevel1 + ((xPromDisc.DiscPerAmt / xAmount) * xTotalAmount)
@@ -1965,7 +1965,7 @@ Public Class PromotionLogic
 
                                                         DiscPerAmt = 0
                                                     Else
-                                                        DiscLevel1 = (xPromDisc.AllDisc / xPromQty) * xQuantity
+                                                        DiscLevel1 = (xPromDisc.DiscBaht / xPromQty) * xQuantity
                                                         DiscBaht = (xPromDisc.DiscBaht / xPromQty) * xQuantity
                                                         DiscPerAmt = 0
                                                     End If
