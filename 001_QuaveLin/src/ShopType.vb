@@ -171,6 +171,7 @@ Public Class ShopType
 
             MessageBox.Show("Could not edit record to shoptype!" & _
                             ControlChars.NewLine & ex.Message, "EditShopType", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
 
         End Try
 
@@ -240,6 +241,7 @@ Public Class ShopType
 
             MessageBox.Show("Could not edit record to shoptype!" & _
                          ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
 
         End Try
 
@@ -262,6 +264,7 @@ Public Class ShopType
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of shoptype!" & _
                             ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
         Return recordAffect
