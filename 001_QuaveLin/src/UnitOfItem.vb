@@ -70,6 +70,7 @@ Public Class UnitOfItem
             If recordAffect > 0 Then
                 Return True
             Else
+                _ERR = "No UnitOfItem record was added."
                 Return False
             End If
 
