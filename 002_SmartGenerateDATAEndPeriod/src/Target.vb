@@ -32,7 +32,7 @@ Public Class Target
     ''' </summary>
     Public Function AddTarget(ByVal record As TargetType) As Int16
         Try
-            cmdText = "INSERT INTO Target(SalesNo, YearMonth, TargetType, TargetCode, TargetQty, TargetUnit, TargetUnitFactor, ActualQty, TargetAmt, ActualAmt, TargetPoint, ActualPoint, ActualUnit, ActualUnitFactor) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.YearMonth) & ", " & CSQ(record.TargetTypeCode) & ", " & CSQ(record.TargetCode) & ", " & record.TargetQty & ", " & CSQ(record.TargetUnit) & ", " & record.TargetUnitFactor & ", " & record.ActualQty & ", " & record.TargetAmt & ", " & record.ActualAmt & ", " & record.TargetPoint & ", " & record.ActualPoint & ", " & CSQ(record.ActualUnit) & ", " & record.ActualUnitFactor & ")"
+            cmdText = "INSERT INTO Target(SalesNo, YearMonth, TargetType, TargetCode, TargetQty, TargetUnit, TargetUnitFactor, ActualQty, TargetAmt, ActualAmt, TargetPoint, ActualPoint, ActualUnit, ActualUnitFactor) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.YearMonth) & ", " & CSQ(record.TargetTypeCode) & ", " & CSQ(record.TargetCode) & ", " & record.TargetQty & ", " & CSQ(record.TargetUnit) & ", " & record.TargetUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & record.ActualQty & ", " & record.TargetAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & record.ActualAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & record.TargetPoint & ", " & record.ActualPoint & ", " & CSQ(record.ActualUnit) & ", " & record.ActualUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             recordAffect = Execute_NonQuery()
             If recordAffect > 0 Then
                 ' Add, edit and delete logging differ only in which of these flag positions holds
@@ -41,6 +41,7 @@ Public Class Target
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to target!" & ControlChars.CrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
@@ -49,13 +50,14 @@ Public Class Target
         Try
             ' The four key fields in record choose the row and are never changed by this update.
             ' If no row matches, 0 rows are affected and nothing is logged.
-            cmdText = "UPDATE Target SET TargetQty = " & record.TargetQty & ", TargetUnit = " & CSQ(record.TargetUnit) & ", TargetUnitFactor = " & record.TargetUnitFactor & ", ActualQty = " & record.ActualQty & ", TargetAmt = " & record.TargetAmt & ", ActualAmt = " & record.ActualAmt & ", TargetPoint = " & record.TargetPoint & ", ActualPoint = " & record.ActualPoint & ", ActualUnit = " & CSQ(record.ActualUnit) & ", ActualUnitFactor = " & record.ActualUnitFactor & " WHERE SalesNo = " & CSQ(record.SalesNo) & " AND YearMonth = " & CSQ(record.YearMonth) & " AND TargetType = " & CSQ(record.TargetTypeCode) & " AND TargetCode = " & CSQ(record.TargetCode)
+            cmdText = "UPDATE Target SET TargetQty = " & record.TargetQty & ", TargetUnit = " & CSQ(record.TargetUnit) & ", TargetUnitFactor = " & record.TargetUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ActualQty = " & record.ActualQty & ", TargetAmt = " & record.TargetAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", ActualAmt = " & record.ActualAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", TargetPoint = " & record.TargetPoint & ", ActualPoint = " & record.ActualPoint & ", ActualUnit = " & CSQ(record.ActualUnit) & ", ActualUnitFactor = " & record.ActualUnitFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE SalesNo = " & CSQ(record.SalesNo) & " AND YearMonth = " & CSQ(record.YearMonth) & " AND TargetType = " & CSQ(record.TargetTypeCode) & " AND TargetCode = " & CSQ(record.TargetCode)
             recordAffect = Execute_NonQuery()
             If recordAffect > 0 Then
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not edit record to target!" & ControlChars.CrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
         Return recordAffect
     End Function
