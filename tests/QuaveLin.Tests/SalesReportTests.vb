@@ -294,6 +294,25 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Summary_by_branch_workbook_splits_more_returns_than_sales_into_cases_and_pieces_of_the_net()
+        ' S02 also takes back 27 water on the 1st: 12 - 3 - 27 = -18 pieces, one case (12) and 6 pieces back.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,CustNo,BranchCode,VanNo,DocDate,DocTime,NetTotal,TotalBeforeDisc) VALUES('RT2','4','P','S02','C02','B01','V02','" & Y & "/12/01','10:00',40,40)")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES('RT2','4',1,'W1',27,12,40,40,40,0)")
+        Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.cboBranch.SelectedIndex = 1
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.dtToDate.Value = Day(2)
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("Generate report success."))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F1.xlsx"))
+            ' Water's quantity (column N) of S02: -1 case and -6 pieces, not -2 cases and -6 pieces (-30).
+            Dim cell = wb.Worksheet("Branch B01").Cell(9, 14).GetString()
+            Assert.Equal({"-1", "-6"}, cell.Split(" "c).Where(Function(p) p.StartsWith("-")).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sales_by_shop_type_pdf_holds_each_salesmans_orders_and_amount()
         Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "SalesByShopType.PDF")
         If File.Exists(pdf) Then File.Delete(pdf)
