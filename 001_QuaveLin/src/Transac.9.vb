@@ -268,12 +268,13 @@ Partial Public Class Transac
 
     Friend Function Get_Coverage(ByVal iVanNo As String, ByVal iItemCode As String, ByVal iFromYM As String, ByVal iToYM As String) As Long
         Try
-            mySQL = " SELECT SUM(Qty) FROM Transac_Detail " & _
-                    "WHERE DocNo IN (SELECT DISTINCT DocNo FROM Transac_Header " & _
-                                    "WHERE VanNo = " & CSQ(iVanNo) & _
-                                    " AND LEFT(DocDate,7) BETWEEN " & CSQ(iFromYM) & _
+            mySQL = " SELECT SUM(D.Qty) FROM Transac_Detail D " & _
+                    "WHERE EXISTS (SELECT 1 FROM Transac_Header H " & _
+                                    "WHERE H.DocNo = D.DocNo AND H.TransacType = D.TransacType" & _
+                                    " AND H.VanNo = " & CSQ(iVanNo) & _
+                                    " AND LEFT(H.DocDate,7) BETWEEN " & CSQ(iFromYM) & _
                                     " AND " & CSQ(iToYM) & ")" & _
-                    " AND ItemCode = " & CSQ(iItemCode)
+                    " AND D.ItemCode = " & CSQ(iItemCode)
 
             Return Execute_Scalar_Long()
         Catch ex As Exception
