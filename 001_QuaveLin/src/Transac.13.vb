@@ -233,6 +233,7 @@ Partial Public Class Transac
             Next
             SQL &= " ORDER BY branchcode,countno"
             Me.Fill_DataSet(dsdata, "CustomerStockBalance")
+            Select_Customer_Stock_Balance = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_Stock_Balance", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
