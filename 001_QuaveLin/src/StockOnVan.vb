@@ -136,6 +136,7 @@ Public Class StockOnVan
                             "Error",
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
+            RecordAffect = 0
         End Try
         AdjustStockOnVan = RecordAffect
     End Function
