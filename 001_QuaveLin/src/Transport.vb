@@ -869,9 +869,9 @@ Public Class Transport
             d = " select h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
             & vbCrLf & ", (case when h.salesno='WH' then b.branchcode else (case when h.custno='' then h.salesno else h.custno end) end) as custno " _
             & vbCrLf & ", (case when h.salesno='WH' then b.branchname else (case when h.custno='' then e.empname else c.custname end) end) as custname " _
-            & vbCrLf & ", (case when (h.branchno is null or h.branchno='') then (case when h.custno='' then e.tumbol else c.tumbol end) else ca.tumbol end) as tumbol " _
-            & vbCrLf & ", (case when (h.branchno is null or h.branchno='') then (case when h.custno='' then a1.amphurdesc else a.amphurdesc end) else a2.amphurdesc end) as amphurdesc " _
-            & vbCrLf & ", (case when (h.branchno is null or h.branchno='') then (case when h.custno='' then p1.provdesc else p.provdesc end) else p2.provdesc end) as provdesc " _
+            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.tumbol else c.tumbol end) else ca.tumbol end) as tumbol " _
+            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then a1.amphurdesc else a.amphurdesc end) else a2.amphurdesc end) as amphurdesc " _
+            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then p1.provdesc else p.provdesc end) else p2.provdesc end) as provdesc " _
             & vbCrLf & ", (case when h.transactype='3' then 'Invoice' when h.transactype='4' then 'ใบลดหนี้' " _
              & " when h.transactype='1' then 'ใบเบิก' when h.transactype='7' then 'ใบโอนสาขา' else '' end) as transactype " _
             & vbCrLf & "from transac_header h " _
