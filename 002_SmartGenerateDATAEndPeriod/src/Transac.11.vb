@@ -234,6 +234,7 @@ Partial Public Class Transac
                 Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to Transac_Detail!" & ControlChars.NewLine & ex.Message, "AddTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -289,6 +290,7 @@ Partial Public Class Transac
                 Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & ControlChars.NewLine & ex.Message, "UpdateDocStatus_OB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -339,6 +341,7 @@ Partial Public Class Transac
                 Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's selected status!" & ControlChars.NewLine & ex.Message, "Update selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)

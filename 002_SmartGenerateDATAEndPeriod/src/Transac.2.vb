@@ -90,6 +90,7 @@ Partial Public Class Transac
 
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to Transac_Detail!" & ControlChars.CrLf & ex.Message, "AddARDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -150,6 +151,7 @@ Partial Public Class Transac
 
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to Transac_Detail!" & ControlChars.CrLf & ex.Message, "EditARDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -259,6 +261,7 @@ Partial Public Class Transac
             cmdText = cmdText & " AND TransacType = '3'"
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to Transac_Header!" & ControlChars.CrLf & ex.Message, "EditCustNoOfOrder", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -334,6 +337,7 @@ Partial Public Class Transac
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to Transac_Detail!" & ControlChars.CrLf & ex.Message, "AddTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect

@@ -406,6 +406,7 @@ Partial Public Class Transac
             cmdText = cmdText & " AND DocDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update Export Flag!" & vbNewLine & ex.Message, "UpdateExportFlag", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' CShort throws OverflowException above 32,767 rows. This line is outside the Try, so that

@@ -472,7 +472,8 @@ Partial Public Class Transac
             cmdText = " SELECT SUM(PaymentAmt) FROM PaymentDetail WHERE PaymentNo IN (SELECT DISTINCT PaymentNo FROM PaymentDetail WHERE InvNo = " & mFunction.CSQ(iInvNo) & ") AND PaymentType = 'CN'"
             Get_Payment_CN = Execute_Scalar_Double()
         Catch ex As Exception
-            ' A failed query reads as zero credit, the same as having no CN lines.
+            ' Any error is shown to the user and 0 is returned.
+            MessageBox.Show(ex.Message, "Get_Payment_CN", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Get_Payment_CN = 0
         End Try
     End Function
@@ -563,9 +564,11 @@ Partial Public Class Transac
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag!" & vbCrLf & ex.Message, "Update_Export_OrderHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            recordAffect = 0
         End Try
 
-        Return recordAffect
+        ' Counts above 32,767 rows are returned as 32,767, the largest Short value.
+        Return CShort(Math.Min(recordAffect, Short.MaxValue))
     End Function
 #End Region
 

@@ -158,6 +158,7 @@ Partial Public Class Transac
             cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE DocDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update Export Flag!" & vbCrLf & ex.Message, "Update_Export_TransMoneyHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Returns the affected row count, so 0 means nothing in the range was marked.
