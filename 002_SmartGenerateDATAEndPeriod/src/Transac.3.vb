@@ -234,7 +234,7 @@ Partial Public Class Transac
 
     ''' <summary>
     ''' Same shape as GetTransacHeaderByDateByStatus, plus OrderType. iDocType is a comma-separated
-    ''' list of transaction types, and no DocStatus filter is applied.
+    ''' list of transaction types, and iDocStatus may be a comma list too.
     ''' </summary>
     Public Function GetTransacHeaderByDateByStatus11111(ByVal iDocType As String, ByVal iFromDate As String, ByVal iToDate As String, ByVal iDocStatus As String, ByVal iModifiedOnly As Boolean) As DataSet
 
@@ -249,6 +249,7 @@ Partial Public Class Transac
             Me.cmdText &= " FROM Transac_Header"
             Me.cmdText &= " WHERE (DocDate Between " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & ")"
             Me.cmdText &= " AND TransacType In (" & QuoteInList(iDocType) & ")"
+            Me.cmdText &= " AND DocStatus In (" & QuoteInList(iDocStatus) & ")"
             If iModifiedOnly = True Then
                 Me.cmdText &= " AND (Export = 0 Or Export IS NULL)"
             End If

@@ -75,9 +75,9 @@ Partial Public Class Transac
     Friend Function Get_Coverage(ByVal iVanNo As String, ByVal iFromYM As String, ByVal iToYM As String) As Long
         Dim r As Long
         Try
-            cmdText = " SELECT SUM(Qty) FROM Transac_Detail WHERE DocNo IN (" & _
-                      "SELECT DISTINCT DocNo FROM Transac_Header WHERE VanNo = " & CSQ(iVanNo) & _
-                      " AND LEFT(DocDate,7) BETWEEN " & CSQ(iFromYM) & " AND " & CSQ(iToYM) & ")"
+            cmdText = " SELECT SUM(D.Qty) FROM Transac_Detail D WHERE EXISTS (" & _
+                      "SELECT 1 FROM Transac_Header H WHERE H.DocNo = D.DocNo AND H.TransacType = D.TransacType AND H.VanNo = " & CSQ(iVanNo) & _
+                      " AND LEFT(H.DocDate,7) BETWEEN " & CSQ(iFromYM) & " AND " & CSQ(iToYM) & ")"
             r = Me.Execute_Scalar_Long
         Catch ex As Exception
             r = 0
@@ -90,10 +90,10 @@ Partial Public Class Transac
     Friend Function Get_Coverage(ByVal iVanNo As String, ByVal iItemCode As String, ByVal iFromYM As String, ByVal iToYM As String) As Long
         Dim r As Long
         Try
-            cmdText = " SELECT SUM(Qty) FROM Transac_Detail WHERE DocNo IN (" & _
-                      "SELECT DISTINCT DocNo FROM Transac_Header WHERE VanNo = " & CSQ(iVanNo) & _
-                      " AND LEFT(DocDate,7) BETWEEN " & CSQ(iFromYM) & " AND " & CSQ(iToYM) & _
-                      ") AND ItemCode = " & CSQ(iItemCode)
+            cmdText = " SELECT SUM(D.Qty) FROM Transac_Detail D WHERE EXISTS (" & _
+                      "SELECT 1 FROM Transac_Header H WHERE H.DocNo = D.DocNo AND H.TransacType = D.TransacType AND H.VanNo = " & CSQ(iVanNo) & _
+                      " AND LEFT(H.DocDate,7) BETWEEN " & CSQ(iFromYM) & " AND " & CSQ(iToYM) & _
+                      ") AND D.ItemCode = " & CSQ(iItemCode)
             r = Me.Execute_Scalar_Long
         Catch ex As Exception
             r = 0
@@ -136,6 +136,9 @@ Partial Public Class Transac
             cmdText = "SELECT RefundNo AS DocNo FROM RefundHeader H INNER JOIN Customer C ON H.CustNo = C.CustNo"
             cmdText &= " WHERE (RefundDate Between " & mFunction.CSQ(iFromDate) & " AND " & mFunction.CSQ(iToDate) & ")"
             cmdText &= " AND SalesNo  IN  (" & iSalesNo & ")"
+            If iCustomerPayType.Length > 0 Then cmdText &= " AND C.Paytype in (" & iCustomerPayType & ")"
+            If iBusinessType.Length > 0 Then cmdText &= " AND C.BusinessType in (" & iBusinessType & ")"
+            If iDocStatus.Length > 0 Then cmdText &= " AND RefundStatus IN (" & iDocStatus & ")"
             cmdText &= " ORDER BY RefundNo"
             Dim oDt As New Data.DataTable("RefundHeader")
             Me.Fill_DataTable(oDt, "RefundHeader")
@@ -399,7 +402,7 @@ Partial Public Class Transac
 
     Friend Function Select_Transac_Diff(ByRef dsData As DataSet, ByVal xFromDocDate As String) As DataSet
         Try
-            cmdText = " SELECT H.DocNo,H.SalesNo,H.TotalAfterDisc" & _
+            cmdText = " SELECT * FROM (SELECT H.DocNo,H.SalesNo,H.TotalAfterDisc" & _
                       " ,H.CustDisc,H.ShopTypeDisc,H.DiscPerAmt,H.DiscBaht,H.TotalCoupon" & _
                       " ,(SELECT SUM(AvgCustDisc) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_CustDisc" & _
                       " ,(SELECT SUM(AvgShopTypeDisc) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_ShopTypeDisc" & _
@@ -407,7 +410,7 @@ Partial Public Class Transac
                       " ,(SELECT SUM(AvgDiscBaht) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_DiscBaht" & _
                       " ,(SELECT SUM(AvgDiscCoupon) FROM Transac_Detail WHERE DocNo = H.DocNo) AS Detail_DiscCoupon" & _
                       " FROM Transac_Header H" & _
-                      " WHERE H.TransacType = '3' AND H.DocStatus = 'P' AND H.DocDate >= " & CSQ(xFromDocDate) & " AND (H.CustDisc <> Detail_CustDisc OR H.ShopTypeDisc <> Detail_ShopTypeDisc OR H.DiscPerAmt <> Detail_DiscPerAmt OR H.DiscBaht <> Detail_DiscBaht OR H.TotalCoupon <> Detail_DiscCoupon)" & _
+                      " WHERE H.TransacType = '3' AND H.DocStatus = 'P' AND H.DocDate >= " & CSQ(xFromDocDate) & ") H WHERE (H.CustDisc <> Detail_CustDisc OR H.ShopTypeDisc <> Detail_ShopTypeDisc OR H.DiscPerAmt <> Detail_DiscPerAmt OR H.DiscBaht <> Detail_DiscBaht OR H.TotalCoupon <> Detail_DiscCoupon)" & _
                       " ORDER BY H.SalesNo,H.DocNo"
             Me.Fill_DataSet(dsData, "Transac_Header")
         Catch ex As Exception
