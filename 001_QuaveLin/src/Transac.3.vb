@@ -53,6 +53,7 @@ Partial Public Class Transac
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not edit record to Transac_Detail!" & vbNewLine & ex.Message(), "EditTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -72,6 +73,7 @@ Partial Public Class Transac
             If recordAffect >= 1 Then Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record out of Transac_Detail!" & vbNewLine & ex.Message(), "DeleteTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -95,6 +97,7 @@ Partial Public Class Transac
             recordAffect = Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could Not delete record out of Transac_Detail!" & vbNewLine & ex.Message(), "DeleteTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

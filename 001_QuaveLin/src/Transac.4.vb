@@ -370,6 +370,7 @@ Partial Public Class Transac
             ' text.
             If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.SQL, 0, 0, 1, 0, 0)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbNewLine & ex.Message, "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Me.recordAffect
@@ -385,6 +386,7 @@ Partial Public Class Transac
             recordAffect = Me.Execute_NonQuery(False)
             If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.SQL, 0, 0, 1, 0, 0)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbNewLine & ex.Message, "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Me.recordAffect
@@ -399,6 +401,7 @@ Partial Public Class Transac
             recordAffect = Me.Execute_NonQuery(False)
             If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.SQL, 0, 0, 1, 0, 0)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbNewLine & ex.Message, "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Me.recordAffect

@@ -27,6 +27,7 @@ Partial Public Class Transac
 
             recordAffect = Execute_NonQuery()
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not edit record to Transac_Header!" & ControlChars.CrLf & ex.Message, "EditARHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect

@@ -118,6 +118,7 @@ Partial Public Class Transac
 
             Me.recordAffect = Me.Execute_NonQuery()
         Catch e As Exception
+            Me.recordAffect = 0
             MessageBox.Show("Could not edit record to Transac_Detail!" & vbCrLf & e.Message, "EditTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
@@ -140,6 +141,7 @@ Partial Public Class Transac
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.cmdText, 0, 0, 0, 1, 0)
             End If
         Catch e As Exception
+            Me.recordAffect = 0
             MessageBox.Show("Could not delete record out of Transac_Detail!" & vbCrLf & e.Message, "DeleteTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
@@ -160,6 +162,7 @@ Partial Public Class Transac
             Me.cmdText &= " AND IsFree = " & CStr(iIsFree)
             Me.recordAffect = Me.Execute_NonQuery()
         Catch e As Exception
+            Me.recordAffect = 0
             MessageBox.Show("Could not delete record out of Transac_Detail!" & vbCrLf & e.Message, "DeleteTransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 

@@ -433,6 +433,7 @@ Partial Public Class Transac
                 Save_Log(CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbNewLine & ex.Message, _
                             "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -19,6 +19,7 @@ Partial Public Class Transac : Inherits Database
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbCrLf & ex.Message, _
                             "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -41,6 +42,7 @@ Partial Public Class Transac : Inherits Database
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not update document's status!" & vbCrLf & ex.Message, _
                             "UpdateDocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
