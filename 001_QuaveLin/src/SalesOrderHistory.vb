@@ -65,7 +65,7 @@ Public Class SalesOrderHistory
             sqlString &= " , ActualQty = " & record.ActualQty
             sqlString &= " , TargetAmt = " & record.TargetAmt
             sqlString &= " , ActualAmt = " & record.ActualAmt
-            sqlString &= " , Progressive = " & record.Progressive
+            sqlString &= " , Progressive = " & record.Progressive.ToString(System.Globalization.CultureInfo.InvariantCulture)
             sqlString &= " WHERE SalesNo = " & mFunction.CSQ(record.SalesNo)
             sqlString &= " AND YearMonth = " & mFunction.CSQ(record.YearMonth)
             sqlString &= " AND TargetType = " & mFunction.CSQ(record.TargetType)
@@ -89,6 +89,7 @@ Public Class SalesOrderHistory
             recordAffect = Me.Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not edit record to SalesOrderHistory!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
@@ -106,6 +107,7 @@ Public Class SalesOrderHistory
             recordAffect = Me.Execute_NonQuery(False)
 
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not edit record to SalesOrderHistory!" & ControlChars.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
