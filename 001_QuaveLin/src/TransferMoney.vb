@@ -145,9 +145,9 @@ Public Class TransferMoney : Inherits Database
             Else
                 Select Case DB_DRIVER
                     Case "MySQL ODBC"
-                        cmdText &= " AND date_format(Document_Modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        cmdText &= " AND date_format(h.last_modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                     Case Else
-                        cmdText &= " AND CONVERT(VARCHAR(10), document_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        cmdText &= " AND CONVERT(VARCHAR(10), h.last_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                 End Select
             End If
 
@@ -258,6 +258,7 @@ Public Class TransferMoney : Inherits Database
             cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & ", last_modified = last_modified WHERE DocDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not update Export Flag!" & vbNewLine & ex.Message, "Update_Export_TransMoneyHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Update_Export_TransMoneyHeader = recordAffect
