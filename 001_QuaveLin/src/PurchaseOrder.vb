@@ -194,6 +194,7 @@ Public Class PurchaseOrder
                 Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not delete record out of Transac_Header!" & vbCrLf & ex.Message, "DeletePO_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -254,6 +255,7 @@ Public Class PurchaseOrder
             ' This method writes no Save_Log entry, unlike the other write methods.
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not edit record to Transac_Detail!" & vbCrLf & ex.Message, "EditPO_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -281,6 +283,7 @@ Public Class PurchaseOrder
                 Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not delete record out of Transac_Header!" & vbCrLf & ex.Message, "DeletePO_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -298,6 +301,7 @@ Public Class PurchaseOrder
                 Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
+            recordAffect = -1
             MessageBox.Show("Could not delete record out of Transac_Header!" & vbCrLf & ex.Message, "DeletePO_Detail_All", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
