@@ -222,8 +222,10 @@ Partial Public Class frmCreateFromOrderBooking
                 TotalVolume = TotalVolume + CV.Double(dblVolume * intUnit)
                 TotalWeight = TotalWeight + CV.Double(dblWeight * intUnit)
             Next
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_OnVan_Volume")
+            Return False
         End Try
     End Function
 
