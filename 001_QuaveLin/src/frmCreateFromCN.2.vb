@@ -191,12 +191,12 @@ Partial Public Class frmCreateFromCN
     Friend Sub Create_NewDoc()
 
         '*** Permission
-        LoadedForm = False
         ' Without create permission, nothing is cleared and the current document stays as it was.
         If rGroupPermission.Created <> 1 Then
             Show_MSG_Permission()
             Exit Sub
         End If
+        LoadedForm = False
 
         isQtyError = False
         qtyError = ""
