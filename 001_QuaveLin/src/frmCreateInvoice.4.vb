@@ -31,7 +31,7 @@ Partial Public Class frmCreateInvoice
                 End If
 
                 ' Any status other than "N" locks every editing panel; only status "D" turns on
-                ' btnChangeStatus, and other locked statuses leave that button as it already was.
+                ' btnChangeStatus, and other locked statuses turn it off.
                 If CV.String(DR_Transac_Header.Item("DocStatus")) <> "N" Then
                     pnlRef.Enabled = False
                     pnlWarehouse.Enabled = False
@@ -48,6 +48,8 @@ Partial Public Class frmCreateInvoice
                     pnlNote.Enabled = False
                     If CV.String(DR_Transac_Header.Item("DocStatus")) = "D" Then
                         btnChangeStatus.Enabled = True
+                    Else
+                        btnChangeStatus.Enabled = False
                     End If
                 Else
                     btnEditItem.Enabled = True
