@@ -203,7 +203,6 @@ Public Class WS
         _response_data = ""
         Result = False
         Try
-            Dim requestStream As Stream
             Dim responseStream As Stream
             Dim ResponseReader As StreamReader
             Dim Response As WebResponse
@@ -226,13 +225,10 @@ Public Class WS
                     HttpWRequest.ContentLength = byte_request.Length
                     ' This send is outside the inner Try. A failure here leaves the loop through
                     ' the outer Catch instead of trying the next address.
-                    requestStream = HttpWRequest.GetRequestStream()
-                    Try
+                    Using requestStream = HttpWRequest.GetRequestStream()
                         ' Send the data.
                         requestStream.Write(byte_request, 0, byte_request.Length)
-                    Finally
-                        requestStream.Close()
-                    End Try
+                    End Using
                     Try
                         Response = HttpWRequest.GetResponse()
                         responseStream = Response.GetResponseStream()
@@ -271,13 +267,10 @@ Public Class WS
                 HttpWRequest.Method = "POST"
                 HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                 HttpWRequest.ContentLength = byte_request.Length
-                requestStream = HttpWRequest.GetRequestStream()
-                Try
+                Using requestStream = HttpWRequest.GetRequestStream()
                     ' Send the data.
                     requestStream.Write(byte_request, 0, byte_request.Length)
-                Finally
-                    requestStream.Close()
-                End Try
+                End Using
                 Try
                     Response = HttpWRequest.GetResponse()
                     responseStream = Response.GetResponseStream()
@@ -395,7 +388,6 @@ Public Class WS
     Friend Shared Function BackOffice_Upload_Image(ByVal xtype As String, ByVal xfilename As String, ByVal ximagebase64 As String) As Boolean
         _response_data = ""
         Try
-            Dim requestStream As Stream
             Dim responseStream As Stream
             Dim ResponseReader As StreamReader
             Dim Response As WebResponse
@@ -418,13 +410,10 @@ Public Class WS
                     HttpWRequest.Method = "POST"
                     HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                     HttpWRequest.ContentLength = byte_request.Length
-                    requestStream = HttpWRequest.GetRequestStream()
-                    Try
+                    Using requestStream = HttpWRequest.GetRequestStream()
                         ' Send the data.
                         requestStream.Write(byte_request, 0, byte_request.Length)
-                    Finally
-                        requestStream.Close()
-                    End Try
+                    End Using
                     Try
                         Response = HttpWRequest.GetResponse()
                         responseStream = Response.GetResponseStream()
@@ -452,13 +441,10 @@ Public Class WS
                 HttpWRequest.Method = "POST"
                 HttpWRequest.ContentType = "application/x-www-form-urlencoded"
                 HttpWRequest.ContentLength = byte_request.Length
-                requestStream = HttpWRequest.GetRequestStream()
-                Try
+                Using requestStream = HttpWRequest.GetRequestStream()
                     ' Send the data.
                     requestStream.Write(byte_request, 0, byte_request.Length)
-                Finally
-                    requestStream.Close()
-                End Try
+                End Using
                 Try
                     Response = HttpWRequest.GetResponse()
                     responseStream = Response.GetResponseStream()
