@@ -184,14 +184,19 @@ Partial Public Class frmCustomSalesReportVisitting
                             End If
 
                             ' `\` converts both operands to Long, rounding to nearest with ties to
-                            ' even, before dividing. So a factor that rounds to 0 throws, and the
-                            ' Catch below drops the whole workbook. Example: 27 pieces with factor
+                            ' even, before dividing. A factor that rounds to 0 cannot divide, so
+                            ' that product is shown in pieces only. Example: 27 pieces with factor
                             ' 12 give 2 cases.
+                            If CLng(_Factor) = 0 Then
+                                _Qty_CS = 0
+                                _Qty_PC = _Qty1
+                            Else
                             _Qty_CS = _Qty1 \ _Factor
                             ' The remainder keeps the sign of _Qty1. If the subtracted amount is
                             ' larger than the sale, e.g. -5 with factor 12, the cell reads "0 /
                             ' -5".
                             _Qty_PC = _Qty1 Mod _Factor
+                            End If
 
                             ' Months with nothing stay blank on the product row but still add zero
                             ' below, so the total rows always fill all twelve months.
@@ -266,9 +271,13 @@ Partial Public Class frmCustomSalesReportVisitting
             ef.SaveXlsx(filename)
 
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("The report has been successfully generated."), "Excel", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
-            ' This line is still inside the Try. If opening fails, the method returns False even
-            ' though the file is already saved.
-            System.Diagnostics.Process.Start(filename)
+            ' Opening is tried on its own, so a failure here still returns True because the file
+            ' is already saved.
+            Try
+                System.Diagnostics.Process.Start(filename)
+            Catch exOpen As Exception
+                MessageBox.Show(exOpen.Message, "Excel", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End Try
             Return True
 
         Catch ex As Exception
@@ -428,8 +437,13 @@ Partial Public Class frmCustomSalesReportVisitting
                                 _Qty1 = _Qty1 - SalesObj.RPT_GetFreeItem_bySalesNo_byItemCode(_SalesNo, "4", Format(i, "00"), _Year, _ItemCode)
                             End If
 
-                            _Qty_CS = _Qty1 \ _Factor
-                            _Qty_PC = _Qty1 Mod _Factor
+                            If CLng(_Factor) = 0 Then
+                                _Qty_CS = 0
+                                _Qty_PC = _Qty1
+                            Else
+                                _Qty_CS = _Qty1 \ _Factor
+                                _Qty_PC = _Qty1 Mod _Factor
+                            End If
 
                             If _Qty_CS = 0 And _Qty_PC = 0 Then
 
