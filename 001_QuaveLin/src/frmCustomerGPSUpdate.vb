@@ -70,9 +70,9 @@ Public Class frmCustomerGPSUpdate
 
             Dim dsCustomer As DataSet = CustObj.GetCustomerByCustNo(txtCustNo.Text)
             Dim dsShipping As DataTable
-            If dsCustomer.Tables.Count > 0 Then
-                ' If the first table exists but has no rows, Rows(0) raises. The catch below then
-                ' reports the error.
+            If dsCustomer.Tables.Count > 0 AndAlso dsCustomer.Tables(0).Rows.Count > 0 Then
+                ' A first table with at least one row is required; otherwise the Else branch
+                ' clears the shown customer.
                 With dsCustomer.Tables(0).Rows(0)
                     lblCustName.Text = CV.String(.Item("CustName"))
                     lblLatitude.Text = CV.String(.Item("Latitude"))
@@ -116,6 +116,9 @@ Public Class frmCustomerGPSUpdate
 
                 lblAddress.Text = ""
                 custAddress = ""
+                DataGridView1.DataSource = Nothing
+                cmbShipping.DataSource = Nothing
+                cmbShipping.Enabled = False
             End If
 
             isLoadShippingAddress = True
