@@ -273,11 +273,14 @@ Public Class frmCustomerGPSUpdatebySales
 
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         Try
+            ' A header click gives RowIndex -1. It picks no row, and on an empty grid there is no
+            ' CurrentRow to read.
+            If e.RowIndex < 0 Then Exit Sub
             ' Column 0 is colUpdate. CellClick runs before the checkbox edit is committed, so the
             ' value read here is the state before the click. A 0 or False there means the row is
             ' being ticked, so Do Not Remind is forced on and locked.
             If e.ColumnIndex = 0 Then
-                Dim i As Integer = DataGridView1.SelectedRows(0).Index
+                Dim i As Integer = e.RowIndex
                 If DataGridView1.Item(0, i).Value = 0 Or DataGridView1.Item(0, i).Value = False Then
                     Me.DataGridView1.Rows(e.RowIndex).Cells("colRemindNot").Value = 1
                     Me.DataGridView1.Rows(e.RowIndex).Cells("colRemindNot").ReadOnly = True
@@ -288,12 +291,14 @@ Public Class frmCustomerGPSUpdatebySales
             End If
 
             ' Runs for a click on any column, so the map follows the last clicked row. An
-            ' exception above skips these lines, and the previous point stays selected.
+            ' exception above skips these lines and clears the selected point.
             SelectedLatitude = CV.String(sender.CurrentRow.Cells("ColLatitude").Value)
             SelectedLongitude = CV.String(sender.CurrentRow.Cells("ColLongtitude").Value)
 
         Catch ex As Exception
-
+            SelectedLatitude = ""
+            SelectedLongitude = ""
+            MessageBox.Show(ex.Message, "DataGridView1_CellClick")
         End Try
     End Sub
 
