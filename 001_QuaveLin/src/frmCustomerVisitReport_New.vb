@@ -308,6 +308,7 @@ Public Class frmCustomerVisitReport_New
                 Try
                     ExcelReport.SalesOnTime_Tracking_Customer(XpCaption1.Text, strFromDate, strToDate, mDeclaration.Lp_SalesCode, strVatType, rdoIncludingCN.Checked)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "SalesOnTime_Tracking_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 Finally
                     ' Finally restores the panel, the button and the cursor whether or not the
@@ -409,11 +410,13 @@ Public Class frmCustomerVisitReport_New
                     style.HorizontalAlignment = HorizontalAlignmentStyle.Center
                     style.Borders.SetBorders(MultipleBorders.Around, System.Drawing.Color.Black, LineStyle.Thin)
 
+                    k = 0
                     dsCallRpt = CallReport.GetCountVisitDateTarget(SalesNo, Formular_Date)
                     If dsCallRpt.Tables("Customer").Rows.Count > 0 Then
                         k = dsCallRpt.Tables("Customer").Rows(0)("CustNo")
                     End If
 
+                    n = 0
                     dsVisit = CallReport.GetCountVisitDateActually(SalesNo, Formular_Date)
                     If dsVisit.Tables("SalesPlan").Rows.Count > 0 Then
                         n = dsVisit.Tables("SalesPlan").Rows(0)("CustNo")
