@@ -57,7 +57,7 @@ Public Class frmEntryActivity
                 Case Windows.Forms.DialogResult.Yes
                     btnSave.PerformClick()
                     ' IsModified is still True only if the save stopped at validation or the
-                    ' duplicate check, or threw, so closing is cancelled to keep the user's input.
+                    ' duplicate check, failed, or threw, so closing is cancelled to keep the user's input.
                     If IsModified = True Then
                         e.Cancel = True
                     End If
@@ -136,9 +136,9 @@ Public Class frmEntryActivity
 
             End If
 
-            ' Runs whether bStatus is True or False. Only the early exits and the Catch leave
+            ' Runs only when bStatus is True. The early exits, a failed save and the Catch leave
             ' IsModified set, and the closing prompt relies on that.
-            IsModified = False
+            If bStatus Then IsModified = False
             If bStatus Then
                 ' Lets the caller read the saved code through ActCode.
                 _actcode = txtActCode.Text
