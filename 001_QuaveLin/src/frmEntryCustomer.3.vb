@@ -60,14 +60,14 @@ Partial Public Class frmEntryCustomer
     Private Sub txtRegionCode_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRegionCode.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.F2 Then
             e.Handled = True
-            btnAreaLookup_Click(Me, System.EventArgs.Empty)
+            btnRegionLookup_Click(Me, System.EventArgs.Empty)
         End If
     End Sub
 
     Private Sub txtRegionCode_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRegionCode.KeyPress
         If Asc(e.KeyChar) = 13 Then
             e.Handled = True
-            Me.lblAreaDesc.Text = AreaObj.GetAreaDesc(Me.txtAreaCode.Text)
+            Me.lblRegionDesc.Text = RegionObj.GetRegionDesc(Me.txtRegionCode.Text)
         End If
     End Sub
 
@@ -319,6 +319,7 @@ Partial Public Class frmEntryCustomer
                 fr.Close()
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "btnLookupCustomerForOneTime", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ' The default cursor is restored even after an error or a cancelled lookup.
                 Me.Cursor = Cursors.Default
@@ -431,6 +432,7 @@ Partial Public Class frmEntryCustomer
 
             ' The customer photo is resized to 400 by 400. The shop photo below uses 200 by 200.
             Dim Img As Image = CV.ResizeImage(bm, New Size(400, 400), True)
+            bm.Dispose()
             picCustomer.Image = Img
 
             ' The Tag keeps the chosen file path. The clear buttons set it to "deleted" instead,
@@ -459,6 +461,7 @@ Partial Public Class frmEntryCustomer
             End If
 
             Dim Img As Image = CV.ResizeImage(bm, New Size(200, 200), True)
+            bm.Dispose()
             picShop.Image = Img
 
             picShop.Tag = ofile.FileName
