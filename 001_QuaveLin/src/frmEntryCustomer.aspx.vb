@@ -73,15 +73,16 @@ Partial Public Class frmEntryCustomer
                                             bmap = Nothing
                                         Finally
                                             ' Being inside Finally, this runs whether or not the
-                                            ' fallback download succeeded, so ResizeImage may
-                                            ' receive Nothing while Tag still holds the fallback
-                                            ' URL.
-                                            picCustomer.Image = ResizeImage(bmap, New Size(400, 400), True)
-                                            ' Upload_Image posts a picture whenever its Tag is not
-                                            ' empty, so a photo loaded here is posted again on the
-                                            ' next upload, not only a changed one.
-                                            picCustomer.Tag = photoPath
-                                            Found_Image = True
+                                            ' fallback download succeeded, so the picture is set
+                                            ' only when bmap holds an image.
+                                            If bmap IsNot Nothing Then
+                                                picCustomer.Image = ResizeImage(bmap, New Size(400, 400), True)
+                                                ' Upload_Image posts a picture whenever its Tag is not
+                                                ' empty, so a photo loaded here is posted again on the
+                                                ' next upload, not only a changed one.
+                                                picCustomer.Tag = photoPath
+                                                Found_Image = True
+                                            End If
                                         End Try
                                     Else
                                         picCustomer.Image = ResizeImage(bmap, New Size(400, 400), True)
@@ -110,9 +111,13 @@ Partial Public Class frmEntryCustomer
                                         Catch ex As Exception
                                             bmap_shop = Nothing
                                         Finally
-                                            picShop.Image = ResizeImage(bmap_shop, New Size(400, 400), True)
-                                            picShop.Tag = photoPath
-                                            Found_Image = True
+                                            ' As for the customer photo, the picture is set only when
+                                            ' bmap_shop holds an image.
+                                            If bmap_shop IsNot Nothing Then
+                                                picShop.Image = ResizeImage(bmap_shop, New Size(400, 400), True)
+                                                picShop.Tag = photoPath
+                                                Found_Image = True
+                                            End If
                                         End Try
                                     Else
                                         picShop.Image = ResizeImage(bmap_shop, New Size(400, 400), True)
@@ -150,8 +155,8 @@ Partial Public Class frmEntryCustomer
         If Not PhotoPath_BackOffice.StartsWith("http") Then Return True
 
         Try
-            ' Result starts True, so it stays True when neither Tag is pending. Each post
-            ' overwrites Result, so the return value reflects the last picture posted.
+            ' Result starts True, so it stays True when neither Tag is pending. A failed post
+            ' sets Result False, and a later successful post does not set it back.
             Result = True
             'Passing Document No. and Image
             If Not picCustomer.Tag.ToString.Equals("") Then
@@ -211,7 +216,6 @@ Partial Public Class frmEntryCustomer
                     Dim response As Byte() = W.UploadValues(PhotoPath_BackOffice & "/uploadimage.php", "POST", postData)
 
                     If System.Text.Encoding.UTF8.GetString(response).StartsWith("true") Then
-                        Result = True
                         If picShop.Tag.ToString.Equals("deleted") Then
                             Found_Image = False
                         Else
