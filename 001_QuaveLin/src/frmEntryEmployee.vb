@@ -258,7 +258,7 @@ Public Class frmEntryEmployee
                         cboEmpStatus.SelectedIndex = 1
                     End If
 
-                    If .PositionCode.Trim <> "" OrElse .PositionCode <> "OTHER" Then
+                    If .PositionCode.Trim <> "" AndAlso .PositionCode <> "OTHER" Then
                         cboPosition.SelectedValue = .PositionCode
                         _PositionLevel = EmployeeObj.Get_PositionLevel(cboPosition.SelectedValue.ToString)
                         If _PositionLevel = 1 Then
@@ -743,14 +743,15 @@ Public Class frmEntryEmployee
                 If EmployeeObj.Exist_Employee(txtEmpCode.Text) Then
                     Msg = "Duplicate record."
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language(Msg), "Exist Employee", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                    Me.txtUserID.Focus()
-                    Me.txtUserID.SelectAll()
+                    Me.txtEmpCode.Focus()
+                    Me.txtEmpCode.SelectAll()
                     Return False
                 End If
             End If
 
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Validate_EmployeeData", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
@@ -932,7 +933,7 @@ Public Class frmEntryEmployee
                     ElseIf _PositionLevel = 2 And chbSupervisorSales.Checked = True Then
                         saveret = Save_Sales()
                     End If
-                    If txtUserID.Text.Trim <> "" Then
+                    If saveret AndAlso txtUserID.Text.Trim <> "" Then
                         saveret = Save_UserAccount()
                     End If
                 End If
