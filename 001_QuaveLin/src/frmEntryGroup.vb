@@ -107,7 +107,8 @@ Public Class frmEntryGroup
                     End If
                     .BigUnit = IIf(chkBigUnit.Checked, 1, 0)
                     ' The EqualPackSize column is filled from the Super SKU check box here, not
-                    ' from chkEqualPackSize.
+                    ' from chkEqualPackSize: the promotion logic reads EqualPackSize 1 as a group
+                    ' of super SKUs.
                     .EqualPackSize = IIf(chbSuperSKU.Checked, 1, 0)
                     .AllItem = IIf(chbAllItem.Checked, 1, 0)
 
@@ -124,16 +125,21 @@ Public Class frmEntryGroup
                         If chbAllItem.Checked Then
                             GroupMemberObj.DeletePromGroupItem(txtGroupCode.Text.Trim)
                         Else
-                            Call Save_PromGroupItem()
+                            flag = Save_PromGroupItem()
                         End If
 
                     End If
 
                 End With
             End With
-            GroupObj.COMMIT_TRANS()
+            If flag Then
+                GroupObj.COMMIT_TRANS()
+            Else
+                GroupObj.ROLLBACK_TRANS()
+            End If
         Catch ex As Exception
             GroupObj.ROLLBACK_TRANS()
+            flag = False
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -336,9 +342,9 @@ Public Class frmEntryGroup
             End If
         End If
 
-        ' This check applies even when Affect All Items is checked, so at least one listed item is
-        ' always needed to save.
-        If ds.Tables("PromGroupItem").Rows.Count = 0 Then
+        ' This check is skipped when Affect All Items is checked, because the listed items are
+        ' ignored then.
+        If Not chbAllItem.Checked AndAlso ds.Tables("PromGroupItem").Rows.Count = 0 Then
             strMsg = "Please select at least one item."
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(strMsg), "Item list", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -642,12 +648,13 @@ Public Class frmEntryGroup
 
                     ElseIf _Edit_Mode Then
                         With ds.Tables("PromGroupItem")
-                            ' _Selected_Index is the grid row index captured in MemberGrid_Click,
-                            ' and it is used here directly as the table row index.
-                            .Rows(_Selected_Index).BeginEdit()
+                            ' The edited table row is the one holding the item code shown in the
+                            ' input.
+                            Dim editRow As DataRow = .Select("GroupCode = " & mFunction.CSQ(txtGroupCode.Text) & " AND ItemCode = " & mFunction.CSQ(txtItemCode.Text))(0)
+                            editRow.BeginEdit()
                             If txtMinimumOrder.Text = "" Then
 
-                                .Rows(_Selected_Index)("MinimumOrder") = 0
+                                editRow("MinimumOrder") = 0
                             Else
                                 If chkBigUnit.Checked Then
                                     i = CInt(txtMinimumOrder.Text)
@@ -655,10 +662,10 @@ Public Class frmEntryGroup
                                     i = CInt(txtMinimumOrder.Text) * UnitItemObj.GetUnitFactor(txtItemCode.Text, ComboItemUnit.SelectedValue)
                                 End If
 
-                                .Rows(_Selected_Index)("MinimumOrder") = i
+                                editRow("MinimumOrder") = i
                             End If
 
-                            .Rows(_Selected_Index).EndEdit()
+                            editRow.EndEdit()
                             ' AcceptChanges marks the edited row unchanged. This does not matter
                             ' to the save, because Save_PromGroupItem deletes the group's members
                             ' and inserts every row again.
@@ -690,9 +697,9 @@ Public Class frmEntryGroup
 
             Try
                 With ds.Tables("PromGroupItem")
-                    ' This removes the table row at the selected grid index. With no row selected,
+                    ' This removes the table row bound to the selected grid row. With no row selected,
                     ' SelectedRows(0) fails and the Catch asks for a selection.
-                    .Rows.RemoveAt(MemberGrid.SelectedRows(0).Index)
+                    .Rows.Remove(CType(MemberGrid.SelectedRows(0).DataBoundItem, DataRowView).Row)
                 End With
             Catch
                 strMsg = "Please select an item from the list first."
@@ -1081,10 +1088,12 @@ Public Class frmEntryGroup
 
         Try
             Dim iMinimum As Integer
-            With ds.Tables("PromGroupItem").Rows
-                txtItemCode.Text = CV.String(.Item(_Selected_Index)("ItemCode"))
-                lbItemDesc.Text = CV.String(.Item(_Selected_Index)("ItemDesc"))
-                iMinimum = CV.Integer(.Item(_Selected_Index)("MinimumOrder"))
+            ' The table row is the one bound to the clicked grid row. Once the grid is sorted, the
+            ' grid index differs from the table index.
+            With CType(MemberGrid.Rows(_Selected_Index).DataBoundItem, DataRowView).Row
+                txtItemCode.Text = CV.String(.Item("ItemCode"))
+                lbItemDesc.Text = CV.String(.Item("ItemDesc"))
+                iMinimum = CV.Integer(.Item("MinimumOrder"))
                 txtMinimumOrder.Text = iMinimum.ToString("##0")
 
             End With
