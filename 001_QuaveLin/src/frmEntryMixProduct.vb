@@ -245,11 +245,11 @@ Public Class frmEntryMixProduct
                 d.Qty = CV.Integer(dgr.Cells("ColQty").Value)
                 d.UnitCode = CV.String(dgr.Cells("ColUnitCode").Value)
                 d.UnitFactor = CV.Double(dgr.Cells("ColUnitFactor").Value)
-                result = ProdObj.Save_MixProduct(d)
+                result = ProdObj.Save_MixProduct(d) AndAlso result
 
                 Application.DoEvents()
             Next
-            ' result holds the value from the last call made before this point.
+            ' result is True only when the delete and every insert made before this point succeeded.
             If result Then
                 ProdObj.COMMIT_TRANS()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -270,8 +270,8 @@ Public Class frmEntryMixProduct
 
     ''' <summary>
     ''' Pressing Enter (character 13) performs the same lookup as the lookup button: upper-case the
-    ''' code, fetch its name, load its units and move focus to quantity. Any exception here is
-    ''' discarded without a message.
+    ''' code, fetch its name, load its units and move focus to quantity. Any exception here clears
+    ''' the name and units and is shown in a message.
     ''' </summary>
     Private Sub txtItemCode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtItemCode.KeyPress
         Try
@@ -289,6 +289,9 @@ Public Class frmEntryMixProduct
             End Select
 
         Catch ex As Exception
+            lblItemDesc.Text = ""
+            ComboUnit.DataSource = Nothing
+            MessageBox.Show(ex.Message, "txtItemCode", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
