@@ -264,9 +264,9 @@ Public Class frmEntryProductGroup
             PGObj.BEGIN_TRANS()
 
             With rProductGroup
-                ' An existing record keeps its stored code. The text box only supplies the code
-                ' when the record has none, which is the new-group case.
-                If CV.String(.GroupCode).Trim = "" Then
+                ' An existing record keeps its stored code. The text box supplies the code for a
+                ' new group, or when the record has none.
+                If _newrow OrElse CV.String(.GroupCode).Trim = "" Then
                     .GroupCode = txtGroupCode.Text.Trim
                 End If
                 .GroupDesc = txtGroupDesc.Text.Trim
@@ -393,6 +393,7 @@ Public Class frmEntryProductGroup
                     iCount = iCount + 1
                     _salesno = dgSalesman.Item("ColSalesNo", I).Value.ToString
                     blnComplete = PGObj.Save_Salesman(txtGroupCode.Text.Trim, _salesno)
+                    If Not blnComplete Then Return False
                 End If
                 Application.DoEvents()
             Next
@@ -438,6 +439,20 @@ Public Class frmEntryProductGroup
 
     End Sub
 
+    Private Sub dgSalesman_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgSalesman.CellValueChanged
+        Try
+            ' An unticked salesman loses the hidden group code, so returning to the tab keeps
+            ' the untick.
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso dgSalesman.Columns(e.ColumnIndex).Name = "ColCheckedSalesman" Then
+                If Not CBool(dgSalesman.Item(e.ColumnIndex, e.RowIndex).Value) Then
+                    dgSalesman.Item("ColGroupCodeSalesman", e.RowIndex).Value = ""
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
     Private Sub chbSelectAllSalesman_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbSelectAllSalesman.CheckedChanged
 
     End Sub
@@ -469,7 +484,7 @@ Public Class frmEntryProductGroup
 
                 Case 1
                     ' Each time the salesman tab is shown, every salesman whose hidden group code
-                    ' matches is ticked again, even one the user had unticked.
+                    ' matches is ticked again. Unticking clears that code, so an untick is kept.
                     If _newrow Then Exit Try
                     For I As Integer = 0 To dgSalesman.RowCount - 1
                         If dgSalesman.Item("ColGroupCodeSalesman", I).Value.ToString.Equals(_groupcode) Then
