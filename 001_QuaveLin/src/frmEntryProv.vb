@@ -199,9 +199,11 @@ Public Class frmEntryProv
         frm.LookupFor = txtAreaCode.Text
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtAreaCode.Text = frm.LookupSelected
-            ' An empty selection clears the code but leaves the description label as it was.
+            ' An empty selection clears both the code and the description label.
             If txtAreaCode.TextLength > 0 Then
                 lblAreaDesc.Text = AreaObj.GetAreaDesc(txtAreaCode.Text)
+            Else
+                lblAreaDesc.Text = ""
             End If
             IsModified = True
             System.Windows.Forms.SendKeys.Send("{TAB}")
