@@ -9,11 +9,11 @@ Partial Public Class frmEntrySales_new
 
 #Region "Public Function"
     Private Sub Clear_Screen()
-        ' The comparison ignores case, so any casing of this user ID shows both password fields
-        ' unmasked. For other users the mask is left as it is.
+        ' The comparison ignores case, so any casing of this user ID keeps both password fields
+        ' masked. For other users the mask is left as it is.
         If Login_Account.UserID.ToLower.Equals("melvero") Then
-            txtPassword.PasswordChar = ""
-            txtConfirmPassword.PasswordChar = ""
+            txtPassword.PasswordChar = "*"c
+            txtConfirmPassword.PasswordChar = "*"c
         End If
 
         chbActive.Checked = True
