@@ -87,6 +87,8 @@ Partial Public Class frmEntrySales_new
 
                 .UseGPS = CV.Bit(chkUseGPS.Checked)
                 .UseRePrint = CV.Bit(chbUseRePrint.Checked)
+                ' The Sales table has no re-print column: ItemDisc holds it, and Sales reads
+                ' UseRePrint back from ItemDisc.
                 .ItemDisc = .UseRePrint
 
                 .InvoiceTBFormat = txtInvoiceTBFormat.Text.Trim
@@ -236,7 +238,6 @@ Partial Public Class frmEntrySales_new
                 .OneTime = 1
 
                 result = cust.Save_Customer_OneTime(rec)
-                result = True
             End With
 
         Catch ex As Exception
