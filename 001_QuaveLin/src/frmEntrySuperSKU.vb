@@ -131,6 +131,7 @@ Public Class frmEntrySuperSKU
                 btnAddProduct.Enabled = True
                 btnRemoveProduct.Enabled = True
                 btnSave.Enabled = True
+                Call Set_Permission()
 
             End If
             frmNew.Dispose()
@@ -246,6 +247,7 @@ Public Class frmEntrySuperSKU
     ''' </summary>
     Private Function Save_Product_SuperSKU() As Boolean
         Dim Success As Boolean = False
+        Dim transStarted As Boolean = False
 
         Try
             Dim strProduct As String
@@ -263,6 +265,7 @@ Public Class frmEntrySuperSKU
             ' Clearing and reassigning run in one transaction, which is committed only when
             ' Success is True.
             ProductObj.BEGIN_TRANS()
+            transStarted = True
 
             ProductObj.Clear_Product_SuperSKU(_supersku)
 
@@ -270,20 +273,26 @@ Public Class frmEntrySuperSKU
             ' value.
             If strProduct.Trim <> "" Then
                 Success = ProductObj.Update_Product_SuperSKU(_supersku, _supersku)
-                Success = ProductObj.Update_Product_SuperSKU_Selected(_supersku, strProduct)
+                Success = Success AndAlso ProductObj.Update_Product_SuperSKU_Selected(_supersku, strProduct)
             Else
                 Success = ProductObj.Update_Product_SuperSKU(_supersku, "")
             End If
 
             If Success = True Then
                 ProductObj.COMMIT_TRANS()
+                transStarted = False
                 Call MessageAlert.Show_NoHeader(LanguageRM.Get_Language("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Else
+                transStarted = False
                 ProductObj.ROLLBACK_TRANS()
             End If
 
         Catch ex As Exception
             Success = False
+            If transStarted = True Then
+                transStarted = False
+                ProductObj.ROLLBACK_TRANS()
+            End If
             MessageBox.Show(ex.Message, "Save_Product_SuperSKU", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -303,6 +312,7 @@ Public Class frmEntrySuperSKU
                 ' After a save the buttons are disabled again, so a new lookup is needed before
                 ' further edits.
                 Me.Clear_Screen()
+                _modified_mode = False
 
                 Try
                     dsData.Tables("Product").Clear()
@@ -321,7 +331,7 @@ Public Class frmEntrySuperSKU
             If _modified_mode = True Then
                 Dim mRes As DialogResult = MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Do you want to save the changes?"), Me.Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 If mRes = Windows.Forms.DialogResult.Cancel Then
-                    Me.DialogResult = Windows.Forms.DialogResult.Cancel
+                    Me.DialogResult = Windows.Forms.DialogResult.None
                     Exit Sub
                 ElseIf mRes = Windows.Forms.DialogResult.Yes Then
                     btnSave.PerformClick()
