@@ -51,6 +51,7 @@ Public Class frmEntrySupplier
       Select Case (e.KeyCode)
          Case Keys.Enter
             e.Handled = True
+            e.SuppressKeyPress = True
             SendKeys.Send("{TAB}")
          Case Keys.Escape
             e.Handled = False
