@@ -63,8 +63,8 @@ Public Class frmEntryTransport
         Cursor.Current = Cursors.Default
     End Sub
     ''' <summary>
-    ''' The Modified check runs after the Created check and overwrites btnSave. The Save button's
-    ''' final state therefore follows Modified alone, while Created only governs New.
+    ''' The Modified check runs after the Created check and sets btnSave again. Save is enabled by
+    ''' either right, while Created alone governs New.
     ''' </summary>
     Private Sub Set_Permission()
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
@@ -76,7 +76,7 @@ Public Class frmEntryTransport
                 btnNew.Enabled = False
                 btnSave.Enabled = False
             End If
-            If .Modified = 1 Then
+            If .Created = 1 OrElse .Modified = 1 Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -134,7 +134,7 @@ Public Class frmEntryTransport
                 dgvTransport_F.DataSource = dsData.Tables("Factory").DefaultView
             End Try
         Catch ex As Exception
-
+            MessageBox.Show("ERROR : " + ex.Message, "Load_Transport_Master", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub dgvTransport_T_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvTransport_T.CellClick
@@ -145,6 +145,7 @@ Public Class frmEntryTransport
             Else
                 _newrow = False
             End If
+            Me.txtCode.Enabled = _newrow
             Show_Transport_Info(dgvTransport_T.CurrentRow)
             Me.pnlAddress.Visible = True
         Catch ex As Exception
@@ -185,6 +186,7 @@ Public Class frmEntryTransport
             Else
                 _newrow = False
             End If
+            Me.txtCode.Enabled = _newrow
             Show_Transport_Info(dgvTransport_F.CurrentRow)
             Me.pnlAddress.Visible = True
 
@@ -200,6 +202,7 @@ Public Class frmEntryTransport
             ' Switching tabs drops any entry in progress and starts a new one for that tab's list.
             Clear_Screen()
             _newrow = True
+            Me.txtCode.Enabled = _newrow
 
             If Me.TabControl1.SelectedIndex = 0 Then
                 Me.txtType.Text = "T"
@@ -369,6 +372,7 @@ Public Class frmEntryTransport
             ' The form resets and the lists reload whether the delete succeeded or threw.
             Clear_Screen()
             _newrow = True
+            Me.txtCode.Enabled = _newrow
             If Me.TabControl1.SelectedIndex = 0 Then
                 Me.txtType.Text = "T"
 
@@ -384,8 +388,8 @@ Public Class frmEntryTransport
     End Sub
     ''' <summary>
     ''' The grid column names differ per tab, so the current tab decides which set of cells is read.
-    ''' A DBNull cell cannot be assigned to a String. That raises an exception, shown in the message
-    ''' box, and every field after it is left as it was.
+    ''' Optional cells are read with Convert.ToString, so an empty one shows as blank. Any other
+    ''' failure is shown in the message box.
     ''' </summary>
     Private Sub Show_Transport_Info(ByVal xRow As DataGridViewRow)
         Cursor.Current = Cursors.WaitCursor
@@ -395,39 +399,39 @@ Public Class frmEntryTransport
                 Me.txtType.Text = "T"
                 txtCode.Text = xRow.Cells("ColCode_T").Value
                 txtDescription.Text = xRow.Cells("ColDesc_T").Value
-                txtAddress1.Text = xRow.Cells("ColAddr1_T").Value
-                txtAddress2.Text = xRow.Cells("ColAddr2_T").Value
-                txtContact1.Text = xRow.Cells("ColContact1_T").Value
-                txtContact2.Text = xRow.Cells("ColContact2_T").Value
-                txtTel.Text = xRow.Cells("ColTel_T").Value
-                txtTaxID.Text = xRow.Cells("ColTaxID_T").Value
-                txtTaxBranchID.Text = xRow.Cells("ColTaxBranchID_T").Value
+                txtAddress1.Text = Convert.ToString(xRow.Cells("ColAddr1_T").Value)
+                txtAddress2.Text = Convert.ToString(xRow.Cells("ColAddr2_T").Value)
+                txtContact1.Text = Convert.ToString(xRow.Cells("ColContact1_T").Value)
+                txtContact2.Text = Convert.ToString(xRow.Cells("ColContact2_T").Value)
+                txtTel.Text = Convert.ToString(xRow.Cells("ColTel_T").Value)
+                txtTaxID.Text = Convert.ToString(xRow.Cells("ColTaxID_T").Value)
+                txtTaxBranchID.Text = Convert.ToString(xRow.Cells("ColTaxBranchID_T").Value)
 
             ElseIf Me.TabControl1.SelectedIndex = 1 Then
 
                 Me.txtType.Text = "C"
                 txtCode.Text = xRow.Cells("ColCode_C").Value
                 txtDescription.Text = xRow.Cells("ColDesc_C").Value
-                txtAddress1.Text = xRow.Cells("ColAddr1_C").Value
-                txtAddress2.Text = xRow.Cells("ColAddr2_C").Value
-                txtContact1.Text = xRow.Cells("ColContact1_C").Value
-                txtContact2.Text = xRow.Cells("ColContact2_C").Value
-                txtTel.Text = xRow.Cells("ColTel_C").Value
-                txtTaxID.Text = xRow.Cells("ColTaxID_C").Value
-                txtTaxBranchID.Text = xRow.Cells("ColTaxBranchID_C").Value
+                txtAddress1.Text = Convert.ToString(xRow.Cells("ColAddr1_C").Value)
+                txtAddress2.Text = Convert.ToString(xRow.Cells("ColAddr2_C").Value)
+                txtContact1.Text = Convert.ToString(xRow.Cells("ColContact1_C").Value)
+                txtContact2.Text = Convert.ToString(xRow.Cells("ColContact2_C").Value)
+                txtTel.Text = Convert.ToString(xRow.Cells("ColTel_C").Value)
+                txtTaxID.Text = Convert.ToString(xRow.Cells("ColTaxID_C").Value)
+                txtTaxBranchID.Text = Convert.ToString(xRow.Cells("ColTaxBranchID_C").Value)
 
             ElseIf Me.TabControl1.SelectedIndex = 2 Then
 
                 Me.txtType.Text = "F"
                 txtCode.Text = xRow.Cells("ColCode_F").Value
                 txtDescription.Text = xRow.Cells("ColDesc_F").Value
-                txtAddress1.Text = xRow.Cells("ColAddr1_F").Value
-                txtAddress2.Text = xRow.Cells("ColAddr2_F").Value
-                txtContact1.Text = xRow.Cells("ColContact1_F").Value
-                txtContact2.Text = xRow.Cells("ColContact2_F").Value
-                txtTel.Text = xRow.Cells("ColTel_F").Value
-                txtTaxID.Text = xRow.Cells("ColTaxID_F").Value
-                txtTaxBranchID.Text = xRow.Cells("ColTaxBranchID_F").Value
+                txtAddress1.Text = Convert.ToString(xRow.Cells("ColAddr1_F").Value)
+                txtAddress2.Text = Convert.ToString(xRow.Cells("ColAddr2_F").Value)
+                txtContact1.Text = Convert.ToString(xRow.Cells("ColContact1_F").Value)
+                txtContact2.Text = Convert.ToString(xRow.Cells("ColContact2_F").Value)
+                txtTel.Text = Convert.ToString(xRow.Cells("ColTel_F").Value)
+                txtTaxID.Text = Convert.ToString(xRow.Cells("ColTaxID_F").Value)
+                txtTaxBranchID.Text = Convert.ToString(xRow.Cells("ColTaxBranchID_F").Value)
 
             End If
         Catch ex As Exception
