@@ -257,10 +257,9 @@ Public Class frmEntryVan
                 Else
                     success = VanObj.Update_Van(rVan)
                 End If
-                ' This updates the salesman's warehouse from the van's branch and warehouse codes.
-                VanObj.Update_Sales_WH(rVan.VanNo, rVan.BranchCode, rVan.WHCode)
-
                 If success Then
+                    ' This updates the salesman's warehouse from the van's branch and warehouse codes.
+                    VanObj.Update_Sales_WH(rVan.VanNo, rVan.BranchCode, rVan.WHCode)
                     _vanno = txtVanNo.Text
                     gUpdateStatus = UpdateRecord.COMPLETE
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
