@@ -56,6 +56,7 @@ Public Class frmEntryWarehouse
         Select Case e.KeyCode
             Case Keys.Enter
                 e.Handled = True
+                e.SuppressKeyPress = True
                 ' Enter moves focus to the next control, the same as Tab.
                 SendKeys.Send("{TAB}")
             Case Keys.F10
