@@ -96,9 +96,9 @@ Public Class frmExpenseMaster
                 btnNew.Enabled = False
                 btnSave.Enabled = False
             End If
-            ' This runs after the Created check, so Save ends up enabled only when Modified is 1,
-            ' whatever Created was.
-            If .Modified = 1 Then
+            ' This runs after the Created check, so Save ends up enabled when either Created or
+            ' Modified is 1, matching the save handler.
+            If .Modified = 1 OrElse .Created = 1 Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -199,8 +199,10 @@ Public Class frmExpenseMaster
                 ExpenseType = "P"
             End If
 
-            ' The in-memory table is updated before the database save. The grid shows the edited
-            ' or added row even when Save_Expense returns False.
+            'Save Expense Master
+            ' The in-memory table is updated only after the database save succeeds, so the grid
+            ' does not show an edited or added row that Save_Expense did not store.
+            If Not Save_Expense(ExpenseType, txtExpenseCode.Text.Trim, txtExpenseDesc.Text.Trim) Then Exit Sub
             Dim row() As DataRow = ds.Tables("ExpenseMaster").Select("ExpenseType = " & CSQ(ExpenseType) _
                                                                     & " AND ExpenseCode = " & CSQ(txtExpenseCode.Text))
             Dim Row_i As DataRow
@@ -221,13 +223,10 @@ Public Class frmExpenseMaster
                 ds.Tables("ExpenseMaster").Rows.Add(Row_i)
             End If
 
-            'Save Expense Master
-            If Save_Expense(ExpenseType, txtExpenseCode.Text.Trim, txtExpenseDesc.Text.Trim) Then
-                IsModified = False
-                ' Clears the inputs and fetches the next automatic code for the current type,
-                ' ready for another entry.
-                btnNew.PerformClick()
-            End If
+            IsModified = False
+            ' Clears the inputs and fetches the next automatic code for the current type,
+            ' ready for another entry.
+            btnNew.PerformClick()
         Catch ex As Exception
             MessageBox.Show("Cannot save the expense master data.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -258,12 +257,12 @@ Public Class frmExpenseMaster
                 If row.Length > 0 Then
                     'Delete
                     Dim Row_i As DataRow = row(0)
-                    ' The row leaves the grid before the database delete runs. A failing delete
-                    ' reaches the catch after the row is already gone.
-                    ds.Tables("ExpenseMaster").Rows.Remove(Row_i)
-
+                    ' The database delete runs first, and the row leaves the grid only when
+                    ' Delete_ExpenseMaster reports it deleted.
                     'Delete Database
-                    ExpenseObj.Delete_ExpenseMaster(ExpenseType, ExpenseCode)
+                    If ExpenseObj.Delete_ExpenseMaster(ExpenseType, ExpenseCode) Then
+                        ds.Tables("ExpenseMaster").Rows.Remove(Row_i)
+                    End If
                 End If
             Catch ex As Exception
                 MessageBox.Show("Cannot delete the expense master data.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -287,6 +286,7 @@ Public Class frmExpenseMaster
     Private Sub ExpenseGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExpenseGrid.DoubleClick
         ' MultiSelect is off with full-row selection, so SelectedRows(0) is the clicked row. Its
         ' type always matches the combo because the grid is filtered by it.
+        If ExpenseGrid.SelectedRows.Count = 0 Then Exit Sub
         txtExpenseCode.Text = ExpenseGrid.SelectedRows(0).Cells("colExpenseCode").Value
         txtExpenseDesc.Text = ExpenseGrid.SelectedRows(0).Cells("colExpenseDesc").Value
     End Sub
