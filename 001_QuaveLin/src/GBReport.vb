@@ -998,8 +998,8 @@ Public Class GBReport
             ' passed as given.
             cTransac.Select_Customer_For_ExportGB(ds, CSQ(xBranchCode), xQueryTripGroup, xFromDate, xToDate)
             ' With no header rows the function leaves before any workbook is created or saved,
-            ' without a message, returning False.
-            If ds.Tables("Header").Rows.Count = 0 Then Exit Function
+            ' without a message, returning True: there was nothing to export.
+            If ds.Tables("Header").Rows.Count = 0 Then Return True
             iProgress.Maximum = ds.Tables("Header").Rows.Count
             iProgress.Minimum = 0
             iProgress.Value = 0
@@ -1339,6 +1339,7 @@ Public Class GBReport
             ExcelFileH.SaveXlsx(_FileH)
             Dim _FileD As String = _Path & "\" & xBranchCode & "_GB_Detail_" & Now.ToString("yyyyMMdd_HHmmss") & ".xlsx"
             ExcelFileD.SaveXlsx(_FileD)
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Sales_And_Exchange_Transaction")

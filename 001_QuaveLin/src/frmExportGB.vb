@@ -151,11 +151,10 @@ Public Class frmExportGB
             Cursor.Current = Cursors.WaitCursor
             ' The branch and trip groups go in as comma lists of codes, and the dates as strings
             ' from CV.StringDateEN.
-            GBReport.Sales_And_Exchange_Transaction(_InterfaceINI, pgbImport, Selected_BranchCode, Selected_GroupCode, CV.StringDateEN(dtFromDate.Value), CV.StringDateEN(dtToDate.Value))
+            Row.Result = GBReport.Sales_And_Exchange_Transaction(_InterfaceINI, pgbImport, Selected_BranchCode, Selected_GroupCode, CV.StringDateEN(dtFromDate.Value), CV.StringDateEN(dtToDate.Value))
             Export_GB = Export_Information("Sales Transaction", Row)
             Cursor.Current = Cursors.Default
             If Row.Result = False Then Export_GB = Row.Result
-            Export_GB = True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_GB", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -217,9 +216,13 @@ Public Class frmExportGB
         Dim objFrm As New frmLookupTripGroup_New
         If objFrm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             lbTripGroupCode.Text = objFrm.ReturnCode
-            ' Replaces the full list with the one code picked. A later branch change rebuilds the
-            ' full list.
-            Selected_GroupCode = objFrm.ReturnCode
+            ' Replaces the full list with the quoted codes picked; "ALL" rebuilds the full list. A
+            ' later branch change rebuilds the full list too.
+            If objFrm.ReturnCode = "ALL" Then
+                Call LoadTripGroupShow()
+            Else
+                Selected_GroupCode = objFrm.ReturnCode
+            End If
             SendKeys.Send("{TAB}")
         End If
         objFrm.Dispose()
