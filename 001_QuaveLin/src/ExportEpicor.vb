@@ -367,6 +367,8 @@ Public Class ExportEpicor
             MessageBox.Show(ex.Message, "Sales_Transaction>>Select_Transac_Sales_Epicor")
             Return Nothing
         End Try
+        ' Result stays True unless a salesperson's export fails.
+        mTotal.Result = True
 
         ' Each salesperson gets its own folder, its own pair of files and its own transaction.
         For Each tRow As DataRow In q_Ret.Tables("Header_SalesNo").Rows
@@ -715,6 +717,7 @@ Public Class ExportEpicor
                     TRn.ROLLBACK_TRANS()
                     mRow.Result = False
                 End If
+                If mRow.Result = False Then mTotal.Result = False
                 ' Streams are opened only after Total is known to be above zero, so a salesperson
                 ' with no rows has nothing to close.
                 If mRow.Total > 0 Then
@@ -759,6 +762,7 @@ Public Class ExportEpicor
             Return Nothing
         End Try
         mRow = Nothing
+        mRow.Result = True
         For Each tRow As DataRow In q_Ret.Tables("Header_SalesNo").Rows
             ' Here mTotal holds one salesperson's figures and mRow the running total, the reverse
             ' of Sales_Transaction.
@@ -1044,6 +1048,7 @@ Public Class ExportEpicor
                     TRn.ROLLBACK_TRANS()
                     mTotal.Result = False
                 End If
+                If mTotal.Result = False Then mRow.Result = False
                 If mTotal.Total > 0 Then
                     If streamHT IsNot Nothing Then streamHT.Close()
                     If fileHT IsNot Nothing Then fileHT.Close()

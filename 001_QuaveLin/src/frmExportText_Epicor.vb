@@ -131,6 +131,7 @@ Public Class frmExportText_Epicor
     Private Function Export_Epicor(Optional ByVal use_backup_before_export As Boolean = False) As Boolean
         Dim BackupPTPath As String
         Dim rows As New ExportData.AffectRow
+        Dim isExported As Boolean = True
 
         Cursor.Current = Cursors.WaitCursor
         Try
@@ -174,25 +175,25 @@ Public Class frmExportText_Epicor
             lblWork.Text = "<Sales Transaction(VS,IR)>"
             rows = ExportEpicor.Sales_Transaction(pgbImport)
             Export_Epicor = Export_Information("Sales Transaction(VS,IR)", rows)
-            If rows.Result = False Then
-                Export_Epicor = rows.Result
+            If rows.Result = False Or Export_Epicor = False Then
+                isExported = False
             End If
 
             lblWork.Text = "<Sales Transaction(OB)>"
             rows = ExportEpicor.Sales_Transaction_OB(pgbImport)
             Export_Epicor = Export_Information("Sales Transaction(OB)", rows)
-            If rows.Result = False Then
-                Export_Epicor = rows.Result
+            If rows.Result = False Or Export_Epicor = False Then
+                isExported = False
             End If
 
             lblWork.Text = "<Promotion>"
             rows = ExportEpicor.Promotion(pgbImport)
             Export_Epicor = Export_Information("Promotion", rows)
-            If rows.Result = False Then
-                Export_Epicor = rows.Result
+            If rows.Result = False Or Export_Epicor = False Then
+                isExported = False
             End If
 
-            Export_Epicor = True
+            Export_Epicor = isExported
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Export_Epicor = False
