@@ -28,9 +28,9 @@ Public Class frmExportText_Express
         ' fetch the permission record.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            ' This check runs after Read_InterfaceINI, so its result decides the final state of
-            ' btnExport, even when Read_InterfaceINI disabled it.
-            If .Created = 1 OrElse .Modified = 1 Then
+            ' This check runs after Read_InterfaceINI, so btnExport is enabled only when the user
+            ' has permission and an interface path was read.
+            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI.Trim() <> "" Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False
@@ -144,6 +144,7 @@ Public Class frmExportText_Express
                 End If
             End If
             Dim Date_From As String = "", Date_To As String = ""
+            Dim allSucceeded As Boolean = True
             ' When All Date is ticked, empty strings are passed instead of a date range. The
             ' master data exports below take no dates at all.
             If chbAllDate.Checked = True Then
@@ -159,6 +160,7 @@ Public Class frmExportText_Express
                     lblOrderBooking.Text = "Success."
                 Else
                     lblOrderBooking.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblOrderBooking.Visible = True
             End If
@@ -169,6 +171,7 @@ Public Class frmExportText_Express
                     lblSalesInvoice.Text = "Success."
                 Else
                     lblSalesInvoice.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblSalesInvoice.Visible = True
             End If
@@ -179,6 +182,7 @@ Public Class frmExportText_Express
                     lblCreditNote.Text = "Success."
                 Else
                     lblCreditNote.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCreditNote.Visible = True
             End If
@@ -189,6 +193,7 @@ Public Class frmExportText_Express
                     lblCollection.Text = "Success."
                 Else
                     lblCollection.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCollection.Visible = True
             End If
@@ -199,6 +204,7 @@ Public Class frmExportText_Express
                     lblStockTransfer.Text = "Success."
                 Else
                     lblStockTransfer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblStockTransfer.Visible = True
             End If
@@ -209,6 +215,7 @@ Public Class frmExportText_Express
                     lblStockAdjust.Text = "Success."
                 Else
                     lblStockAdjust.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblStockAdjust.Visible = True
             End If
@@ -219,6 +226,7 @@ Public Class frmExportText_Express
                     lblSalesman.Text = "Success."
                 Else
                     lblSalesman.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblSalesman.Visible = True
             End If
@@ -229,6 +237,7 @@ Public Class frmExportText_Express
                     lblProduct.Text = "Success."
                 Else
                     lblProduct.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblProduct.Visible = True
             End If
@@ -239,14 +248,15 @@ Public Class frmExportText_Express
                     lblCustomer.Text = "Success."
                 Else
                     lblCustomer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCustomer.Visible = True
             End If
 
-            ' True means only that no exception was thrown. Each selected export writes its own
-            ' result to its label, and each call overwrites rows, so a failed item still ends with
-            ' an overall True.
-            Return True
+            ' True means no exception was thrown and every selected export succeeded. Each selected
+            ' export writes its own result to its label, and any failed item makes the overall
+            ' result False.
+            Return allSucceeded
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_Express", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
