@@ -181,40 +181,38 @@ Public Class frmExport_SQL
             '============================================================= Customer OneTime Transaction 
             Me.lblImport.Text = "LANRERO.RBSAM2<Customer OneTime Transaction>"
             rows = ExportLogic.New_Customer_OneTime(Me.pgbImport)
-            Export_Data = Export_Information("Customer OneTime Transaction <LANRERO.RBSAM2>", rows)
+            Export_Data = Export_Information("Customer OneTime Transaction <LANRERO.RBSAM2>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
 
             '============================================================= Refund Transaction 
             Me.lblImport.Text = "LANRERO.RBSAM2<Refund Transaction>"
             rows = ExportLogic.Refund_TransacHeader(Me.pgbImport)
-            Export_Data = Export_Information("Refund Transaction <LANRERO.RBSAM2>", rows)
+            Export_Data = Export_Information("Refund Transaction <LANRERO.RBSAM2>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
 
             '============================================================= Payment Transaction
             Me.lblImport.Text = "LANRERO.RBSAMR<Payment Transaction>"
             rows = ExportLogic.PaymentHeader(Me.pgbImport)
-            Export_Data = Export_Information("Payment Transaction <LANRERO.RBSAMR>", rows)
+            Export_Data = Export_Information("Payment Transaction <LANRERO.RBSAMR>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
 
             '============================================================= Count Transaction
             Me.lblImport.Text = "LANRERO.RBSPC1<Count Transaction>"
             rows = ExportLogic.CountStockHeader(Me.pgbImport)
-            Export_Data = Export_Information("Count Transaction <LANRERO.RBSPC1>", rows)
+            Export_Data = Export_Information("Count Transaction <LANRERO.RBSPC1>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
 
             '============================================================= TransferMoney Transaction
             Me.lblImport.Text = "LANRERO.JALNOREX75H<TransferMoney Transaction>"
             rows = ExportLogic.TransMoneyHeader(Me.pgbImport)
-            Export_Data = Export_Information("Transfer Money Transaction <LANRERO.JALNOREX75H>", rows)
+            Export_Data = Export_Information("Transfer Money Transaction <LANRERO.JALNOREX75H>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
 
             '============================================================= Transfer Transaction 
             Me.lblImport.Text = "LANRERO.RBSAM2<Transfer Transaction>"
             rows = ExportLogic.Transfer_TransacHeader(Me.pgbImport)
-            Export_Data = Export_Information("Transfer Transaction <LANRERO.RBSAM2>", rows)
+            Export_Data = Export_Information("Transfer Transaction <LANRERO.RBSAM2>", rows) AndAlso Export_Data
             If rows.Result = False Then Export_Data = rows.Result
-
-            Export_Data = True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_Data", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
