@@ -901,7 +901,7 @@ Public Class GBReport
                     Application.DoEvents()
                 End If
             Next
-
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Sales_And_Return_Transaction")

@@ -127,7 +127,7 @@ Public Class frmExport_To_TL
             Cursor.Current = Cursors.WaitCursor
             ' The totals shown in the list come from affected_rows and total_rows as they stand
             ' after this call.
-            GBReport.Sales_And_Return_Transaction(_InterfaceINI, pgbImport, affected_rows, total_rows)
+            I.Result = GBReport.Sales_And_Return_Transaction(_InterfaceINI, pgbImport, affected_rows, total_rows)
 
             I.Total = total_rows : I.Inserted = affected_rows
             R = Export_Information("Sales Transaction", I)
@@ -135,7 +135,6 @@ Public Class frmExport_To_TL
             Cursor.Current = Cursors.Default
 
             If I.Result = False Then R = I.Result
-            R = True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_QAD", MessageBoxButtons.OK, MessageBoxIcon.Error)
