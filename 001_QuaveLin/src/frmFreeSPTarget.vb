@@ -94,8 +94,8 @@ Public Class frmFreeSPTarget
                 btnAddTarget.Enabled = True
                 btnEditTarget.Enabled = True
             Else
-                btnAddTarget.Enabled = True
-                btnEditTarget.Enabled = True
+                btnAddTarget.Enabled = (.Created = 1)
+                btnEditTarget.Enabled = False
             End If
             If .Deleted = 1 Then
                 btnDeleteTarget.Enabled = True
@@ -638,7 +638,7 @@ Public Class frmFreeSPTarget
                         DetailRec.ActualAmt = 0
                         DetailRec.TargetQty = 0
                         DetailRec.ActualQty = 0
-                        boo = FreeSPTargetObj.Save_TargetDetail(DetailRec)
+                        boo = boo AndAlso FreeSPTargetObj.Save_TargetDetail(DetailRec)
                     Next
                     If Not boo Then FreeSPTargetObj.ROLLBACK_TRANS() : Exit Function
                     '------------------------------
@@ -650,7 +650,7 @@ Public Class frmFreeSPTarget
                         For Each RowDtl As DataRow In dsProduct.Tables("PromTargetDetail").Rows
                             TargetSalesRec.ItemCode = CV.String(RowDtl("ItemCode"))
                             TargetSalesRec.ActualAmt = 0
-                            boo = FreeSPTargetObj.Save_TargetSales(TargetSalesRec)
+                            boo = boo AndAlso FreeSPTargetObj.Save_TargetSales(TargetSalesRec)
                         Next
                     Next
                     If Not boo Then FreeSPTargetObj.ROLLBACK_TRANS() : Exit Function
@@ -662,6 +662,7 @@ Public Class frmFreeSPTarget
                     Create_NewTarget()
                     IsModified = False
                 Catch ex As Exception
+                    FreeSPTargetObj.ROLLBACK_TRANS()
                     boo = False : MessageBox.Show(ex.Message, "Update_FreeSPTarget", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
@@ -694,6 +695,7 @@ Public Class frmFreeSPTarget
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully deleted."), "Delete", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Create_NewTarget()
             Catch ex As Exception
+                FreeSPTargetObj.ROLLBACK_TRANS()
                 boo = False : MessageBox.Show(ex.Message, "Cancel_FreeSPTarget", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
