@@ -322,6 +322,7 @@ Public Class frmGPSApproved
         Try
             Dim SalesNo, CustNo, VisitedDate, Time, PwdHEX As String
             PwdHEX = ""
+            Dim AllUpdated As Boolean = True
 
             For Each dgr As DataGridViewRow In dgDetail.Rows
                 If CBool(dgr.Cells("ColAll").Value) Then
@@ -339,15 +340,21 @@ Public Class frmGPSApproved
                         ' together, plus the date and time joined with a single space.
                         PwdHEX = GPSOBJ.HEX_PWD(SalesNo & CustNo, VisitedDate & " " & Time)
                         Result = GPSOBJ.Update_Approved_Password(SalesNo, CustNo, VisitedDate, Time, PwdHEX)
+                        If Not Result Then AllUpdated = False
                     End If
                 End If
 
                 Application.DoEvents()
             Next
 
-            ' Completing the loop returns True. An exception stops the loop part-way, returns
+            ' Completing the loop returns True only when every update succeeded; otherwise the user
+            ' is told and False is returned. An exception stops the loop part-way, returns
             ' False, and rows updated before it stay approved.
-            Result = True
+            Result = AllUpdated
+            If Not Result Then
+                Dim msg As String = "Some data could not be approved."
+                MessageBox.Show(LanguageRM.Get_Language(msg), "GPS_Approved_All", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         Catch ex As Exception
             Result = False
             MessageBox.Show(ex.Message, "GPS_Approved_All", MessageBoxButtons.OK, MessageBoxIcon.Error)
