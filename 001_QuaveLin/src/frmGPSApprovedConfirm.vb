@@ -38,6 +38,9 @@ Public Class frmGPSApprovedConfirm
         ' Clear_Screen replaces the designer placeholder texts, such as "lblSalesNo", and shows
         ' today's date.
         Call Clear_Screen()
+        If Not String.IsNullOrEmpty(_salesno) Then
+            Call Show_GPSApproved()
+        End If
 
         Cursor.Current = Cursors.Default
     End Sub
