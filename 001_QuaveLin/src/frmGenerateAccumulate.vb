@@ -142,7 +142,7 @@ Public Class frmGenerateAccumulate
             Else
 
                 lblPleaseWait.Text = LanguageRM.Get_Language("Not Success.")
-                lblWorking.Text = riReturn.SuccessText
+                lblWorking.Text = riReturn.ErrorText
 
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Cannot generate the accumulate promotion data."), "Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
