@@ -65,8 +65,13 @@ Public Class frmGenerateData
                 Dim AvgItem As Int16
                 Dim AvgAmt As Double
                 Dim OrderAmt As Double = 0
+                lastDate = Nothing
 
                 For Each RDate In vwDate    'each docdate
+                    ' With NumOrder = 4, the loop stops after the fourth distinct date.
+                    If DateCount = NumOrder AndAlso lastDate <> RDate.Item("InvDate") Then    'cal only  last  period
+                        Exit For
+                    End If
 
                     ' Only dates with a positive net total add order lines; stock counts below are
                     ' still read for every date.
@@ -95,7 +100,7 @@ Public Class frmGenerateData
                         End If
                     Next
 
-                    If vwOrderHis.Count > 0 Then
+                    If RDate.Item("SumNetTotal") > 0 AndAlso vwOrderHis.Count > 0 Then
                         VisitCount = VisitCount + 1
                     End If
                     ' Every date's total adds to the amount, including non-positive ones.
@@ -104,10 +109,6 @@ Public Class frmGenerateData
                     If lastDate <> RDate.Item("InvDate") Then
                         DateCount = DateCount + 1
                         lastDate = RDate.Item("InvDate")
-                    End If
-                    ' With NumOrder = 4, the loop stops after the fourth distinct date.
-                    If DateCount = NumOrder Then    'cal only  last  period
-                        Exit For
                     End If
                 Next
                 ' No visits gives zero averages and avoids dividing by zero.
@@ -179,7 +180,7 @@ Public Class frmGenerateData
             MessageBox.Show("Finished", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
     End Sub
