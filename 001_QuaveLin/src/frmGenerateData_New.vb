@@ -68,6 +68,7 @@ Public Class frmGenerateData_New
                 Dim AvgNoOfItem As Int16
                 Dim AvgNetTotal As Double
                 Dim TotalPrice As Double = 0
+                sDocDate = Nothing
 
                 For Each drDate1 In drDate
                     If drDate1("SumNetTotal") > 0 Then
@@ -92,7 +93,7 @@ Public Class frmGenerateData_New
                         End If
                     Next
 
-                    If dvItem.Count > 0 Then
+                    If drDate1("SumNetTotal") > 0 AndAlso dvItem.Count > 0 Then
                         NoOfSales_Low = NoOfSales_Low + 1
                     End If
 
@@ -159,7 +160,7 @@ Public Class frmGenerateData_New
 
 
     ''' <summary>
-    ''' Jobs run in this fixed order. The empty Catch means an exception escaping one job skips the
+    ''' Jobs run in this fixed order. An exception escaping one job is shown and skips the
     ''' later jobs and the "Finished" message.
     ''' </summary>
     Private Sub Button_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Ok.Click
@@ -189,6 +190,7 @@ Public Class frmGenerateData_New
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Finished"), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
