@@ -188,7 +188,7 @@ Partial Public Class frmGoodsReceivedSupplier
         gbProduct.Enabled = True
         btnAddItem.Enabled = True
         btnEditItem.Enabled = True
-        btnDeleteItem.Enabled = True
+        btnDeleteItem.Enabled = (rGroupPermission.Deleted = 1)
         ' Unlike Clear_Screen, this also resets the document date, re-enables the unit combo and
         ' shows grid columns 7 and 10.
         ComboUnit.Enabled = True
@@ -240,8 +240,8 @@ Partial Public Class frmGoodsReceivedSupplier
                     txtItemCode.Enabled = False
                     gbProduct.Enabled = True
                     btnAddAllPending.Enabled = True
-                    btnEditItem.Enabled = True
-                    btnDeleteItem.Enabled = True
+                    btnEditItem.Enabled = (rGroupPermission.Created = 1 Or rGroupPermission.Modified = 1)
+                    btnDeleteItem.Enabled = (rGroupPermission.Deleted = 1)
                     ComboUnit.Enabled = False
                     btnApproved.Enabled = False
                     btnApproved.Visible = False
@@ -360,6 +360,7 @@ Partial Public Class frmGoodsReceivedSupplier
             End If
             frmlook.Dispose()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnLookupItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
