@@ -136,7 +136,7 @@ Partial Public Class frmGoodsReceivedSupplier
 		Catch ex As Exception
 			MessageBox.Show(ex.Message(), "Display_PODocument", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		Finally
-			Cursor.Current = Cursors.WaitCursor
+			Cursor.Current = Cursors.Default
 
 		End Try
 	End Sub
@@ -300,7 +300,7 @@ Partial Public Class frmGoodsReceivedSupplier
 		Catch ex As Exception
 			MessageBox.Show(ex.Message(), "Display_PODocument", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		Finally
-			Cursor.Current = Cursors.WaitCursor
+			Cursor.Current = Cursors.Default
 
 		End Try
 	End Sub
