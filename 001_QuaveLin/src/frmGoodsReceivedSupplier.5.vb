@@ -456,7 +456,7 @@ Partial Public Class frmGoodsReceivedSupplier
                                 TransacDetailRec.DiscLevel1 = CV.Double(.Rows(i).Cells("colDiscLevel1").Value)
                                 TransacDetailRec.DiscLevel2 = CV.Double(.Rows(i).Cells("colDiscLevel2").Value)
                                 TransacDetailRec.DiscLevel3 = CV.Double(.Rows(i).Cells("colDiscLevel3").Value)
-                                TransacDetailRec.ItemDiscPerAmt = CV.Double(txtPer1.Text)
+                                TransacDetailRec.ItemDiscPerAmt = CV.Double(.Rows(i).Cells("colItemDiscPerAmtX").Value)
                                 TransacDetailRec.ItemDiscBaht = CV.Double(.Rows(i).Cells("colItemDiscBaht").Value)
                                 TransacDetailRec.ItemDisc = 0
 
