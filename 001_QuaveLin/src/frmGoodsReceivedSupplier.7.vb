@@ -32,16 +32,17 @@ Partial Public Class frmGoodsReceivedSupplier
             lbAmtSubTotal1.Text = CV.StringMoney(intTotal, 2)
             Call CalDiscPercent_Bill()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "SummaryBill", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub CalItemAmt()
         Dim decAmt As Double, nQty As Integer = 0
-        If txtQty.Text = "" Then
-            nQty = 0
-        Else
-            nQty = CInt(txtQty.Text)
-        End If
         Try
+            If txtQty.Text = "" Then
+                nQty = 0
+            Else
+                nQty = CInt(txtQty.Text)
+            End If
 
             ' A free item is always valued at zero, whatever the quantity and price.
             If chbIsFree.Checked Then
@@ -354,6 +355,7 @@ Partial Public Class frmGoodsReceivedSupplier
             Me.txtPer1.Tag = Math.Round(DiscPer_Total, 2)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "CalDiscPercent", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub CalDiscPercent_Bill()
