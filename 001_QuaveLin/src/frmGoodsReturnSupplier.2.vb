@@ -201,6 +201,7 @@ Partial Public Class frmGoodsReturnSupplier
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Go = False
         End Try
 
         Return (Go)
