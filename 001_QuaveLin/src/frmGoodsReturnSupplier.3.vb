@@ -103,7 +103,6 @@ Partial Public Class frmGoodsReturnSupplier
                             End Select
 
                             If result_UpdateStk = False Then
-                                TransacObj.ROLLBACK_TRANS()
                                 Cursor.Current = Cursors.Default
                                 MessageBox.Show("Update canceled stock  Failed!" & vbNewLine & "ItemCode =" & itemCode, "Canceled Failed", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                                 Exit For
@@ -550,6 +549,7 @@ Partial Public Class frmGoodsReturnSupplier
             MessageBox.Show("Can not update stock!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.IsLoading = False
+            If Me.lblUpdateStk.Text <> "Yes" Then Me.btnUpdateStk.Enabled = True
             Cursor.Current = Cursors.Default
         End Try
 
