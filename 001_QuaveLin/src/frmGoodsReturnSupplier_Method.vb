@@ -28,7 +28,7 @@ Partial Public Class frmGoodsReturnSupplier
             ' Any status other than new locks editing whatever UpdateStk says. UpdateStk then only
             ' sets the label text.
             If HeaderRow("DocStatus") <> "N" Then
-                If CBool(HeaderRow("UpdateStk")) Then
+                If Not IsDBNull(HeaderRow("UpdateStk")) AndAlso CBool(HeaderRow("UpdateStk")) Then
                     lblUpdateStk.Text = "Yes"
 
                 Else
@@ -285,11 +285,11 @@ Partial Public Class frmGoodsReturnSupplier
     End Sub
 
     ''' <summary>
-    ''' The return type can be changed only while the grid has at most one row. Once lines are added
+    ''' The return type can be changed only while the grid holds just row 0 and the bottom row. Once lines are added
     ''' it is locked.
     ''' </summary>
     Private Sub Enable_Return()
-        If DetailGrid.Rows.Count > 1 Then
+        If DetailGrid.Rows.Count > 2 Then
             pnlReturn.Enabled = False
         Else
             pnlReturn.Enabled = True
