@@ -40,9 +40,8 @@ Public Class frmGoogleMaps
                 WebBrowser1.Navigate(New Uri(_url_string))
             Else
                 WebBrowser1.Navigate("about:blank")  'a blank HTML file.
-                ' Write goes into whatever Document exists right after Navigate. The Navigating
-                ' handler stops any about:blank navigation and turns AllowNavigation off, and
-                ' Navigated turns it back on.
+                ' Write goes into the Document that the blank page gives, as in
+                ' frmEntryCustomer.Show_Maps.
                 WebBrowser1.Document.Write(_html_script) 'insert our own html string and its script.
             End If
         Catch ex As Exception
@@ -95,8 +94,6 @@ Public Class frmGoogleMaps
         Try
             ' Contains matches about:blank anywhere in the address.
             If e.Url.ToString.Contains("about:blank") Then
-                WebBrowser1.Stop()
-                WebBrowser1.AllowNavigation = False
             End If
 
         Catch ex As Exception
