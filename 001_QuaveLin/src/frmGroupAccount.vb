@@ -128,6 +128,7 @@ Public Class frmGroupAccount
             ' the same Modified permission as the button.
             btnProperties.PerformClick()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "lvwGroup_DoubleClick", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
