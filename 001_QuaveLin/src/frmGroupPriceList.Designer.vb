@@ -773,7 +773,7 @@ Partial Class frmGroupPriceList
         '
         Me.btnDelPrice.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.btnDelPrice.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.btnDelPrice.Location = New System.Drawing.Point(14, -37)
+        Me.btnDelPrice.Location = New System.Drawing.Point(14, 39)
         Me.btnDelPrice.Name = "btnDelPrice"
         Me.btnDelPrice.Size = New System.Drawing.Size(90, 30)
         Me.btnDelPrice.TabIndex = 4
