@@ -53,6 +53,7 @@ Public Class frmGroupPriceList
     Private Sub ClearHeader()
         txtPriceListNo.Text = ""
         txtPriceListDesc.Text = ""
+        chbUsePriceRequest.Checked = False
         chkAlway.Checked = True
         dtStartDate.Enabled = (Not chkAlway.Checked)
         dtEndDate.Enabled = (Not chkAlway.Checked)
@@ -533,7 +534,9 @@ Public Class frmGroupPriceList
         btnAddPriceList.Enabled = False
 
         Try
-            AddPriceList()
+            If Not AddPriceList() Then
+                Exit Try
+            End If
             If dgShowProduct.Rows.Count > 0 Then
                 ' The new item is appended last, so the last row shows it.
                 dgShowProduct.Rows(dgShowProduct.Rows.Count - 1).Selected = True
@@ -683,7 +686,7 @@ Public Class frmGroupPriceList
     End Function
 
     ''' <summary>
-    ''' Removes the item at _SelectedRowIndexList_ItemCode from PriceListItem, then removes its
+    ''' Removes the item _ItemCode from PriceListItem, then removes its
     ''' units by key. It relies on dgShowUnit showing exactly the units of _ItemCode.
     ''' </summary>
     Private Function RemovePriceList() As Boolean
@@ -692,10 +695,9 @@ Public Class frmGroupPriceList
             Dim strUnitCode As String
             Dim objRow As DataRow
             With dsPriceList.Tables("PriceListItem")
-                ' This is a table row index taken from the grid. It matches the grid row only
-                ' while the grid's view is neither sorted nor filtered. A value of -1 means no row
-                ' was clicked.
-                intPos = _SelectedRowIndexList_ItemCode
+                ' The table row is looked up by _ItemCode, so any sort or filter of the grid's
+                ' view does not matter. A value of -1 means no row was clicked or no row matched.
+                intPos = If(_SelectedRowIndexList_ItemCode = -1, -1, .Rows.IndexOf(.Rows.Find(_ItemCode)))
                 If intPos = -1 Then
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The item data are not found."), "Item", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Try
@@ -780,11 +782,10 @@ Public Class frmGroupPriceList
                 .EndDate = CV.StringDateEN(Me.dtEndDate.Value)
                 ' The record is always sent with Approved = 0, whether the list is new or edited.
                 .Approved = 0
-                ' blnNewGroup picks insert or update. It is cleared after the insert, so a second
+                ' blnNewGroup picks insert or update. It is cleared after the commit, so a second
                 ' save of the same list edits it.
                 If blnNewGroup Then
                     PriceListObj.AddPriceList(PriceListRecord)
-                    blnNewGroup = False
                 Else
                     PriceListObj.EditPriceList(PriceListRecord)
                 End If
@@ -811,7 +812,13 @@ Public Class frmGroupPriceList
                         PriceListItemRecord.UnitFactor = CV.Double(oRow.Item("UnitFactor"))
                         PriceListItemRecord.UnitPrice = CV.Double(oRow.Item("UnitPrice"))
                         PriceListItemRecord.UnitVat = CV.Double(oRow.Item("UnitVat"))
-                        blnResult = PriceListObj.AddPriceListItem(PriceListItemRecord)
+                        blnResult = PriceListObj.AddPriceListItem(PriceListItemRecord) > 0
+                        If Not blnResult Then
+                            MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Please try again later, because the transaction cannot be saved now."),
+                                                       "Begin Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                            PriceListObj.ROLLBACK_TRANS()
+                            Exit Function
+                        End If
                         Application.DoEvents()
                     Next
                     Application.DoEvents()
@@ -819,6 +826,7 @@ Public Class frmGroupPriceList
             End With
 
             PriceListObj.COMMIT_TRANS()
+            blnNewGroup = False
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Update", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             blnResult = True
 
@@ -881,7 +889,12 @@ Public Class frmGroupPriceList
 
         PriceListObj.BEGIN_TRANS()
         Try
-            PriceListObj.DeletePriceListItemByPriceNo(txtPriceListNo.Text)
+            If PriceListObj.DeletePriceListItemByPriceNo(txtPriceListNo.Text) = -1 Then
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Please try again later, because the transaction cannot be saved now(Delete)."),
+                                           "Delete Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                PriceListObj.ROLLBACK_TRANS()
+                Exit Function
+            End If
             PriceListObj.DeletePriceListByPriceNo(txtPriceListNo.Text)
             PriceListObj.COMMIT_TRANS()
             ClearDataGrid()
@@ -903,8 +916,8 @@ Public Class frmGroupPriceList
             If myYes Then Exit Try
             myYes = PriceListObj.Exist_Use_By_Customer(xPriceListNo)
         Catch ex As Exception
-            ' A failed check is reported and counts as not in use.
-            myYes = False
+            ' A failed check is reported and counts as in use.
+            myYes = True
             MessageBox.Show(ex.Message, "Exist_Use_PriceList", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return myYes
