@@ -166,6 +166,7 @@ Public Class frmImport_Excel
     ''' </summary>
     Private Function Imports_Excel() As Boolean
         Dim au As New ImportData.AffectRow
+        Dim failed As Boolean = False
         Cursor.Current = Cursors.WaitCursor
 
         Try
@@ -179,99 +180,111 @@ Public Class frmImport_Excel
             ' because calling Equals on null throws and the Catch below then ends the whole import
             ' with False.
             If au.ERR.Equals("Nothing") = False Then
-                ' The result is reassigned by each section that reports, so the return value
-                ' follows the last such section. If no section reports, the function returns its
+                ' The result is reassigned by each section that reports, and stays False once any
+                ' such section has failed. If no section reports, the function returns its
                 ' default of False.
-                Imports_Excel = Import_Information("<Item>", au)
+                Imports_Excel = Import_Information("<Item>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             ' UnitOfItem
             lblImport.Text = "<UnitOfItem>"
             au = ImportExcel.Import_UnitOfItem(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<UnitOfItem>", au)
+                Imports_Excel = Import_Information("<UnitOfItem>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             ' Customer
             lblImport.Text = "<Customer>"
             au = ImportExcel.Import_Customer(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Customer>", au)
+                Imports_Excel = Import_Information("<Customer>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             ' TripGroup
             lblImport.Text = "<Trip Group>"
             au = ImportExcel.Import_TripGroup(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Trip Group>", au)
+                Imports_Excel = Import_Information("<Trip Group>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             ' TripSchedule
             lblImport.Text = "<Trip Schedule>"
             au = ImportExcel.Import_TripSchedule(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Trip Schedule>", au)
+                Imports_Excel = Import_Information("<Trip Schedule>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             ' PriceList
             lblImport.Text = "<Price List>"
             au = ImportExcel.Import_PriceList(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Price List>", au)
+                Imports_Excel = Import_Information("<Price List>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Van
             lblImport.Text = "<Van>"
             au = ImportExcel.Import_Van(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Van>", au)
+                Imports_Excel = Import_Information("<Van>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Salesman
             lblImport.Text = "<Salesman>"
             au = ImportExcel.Import_Salesman(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Salesman>", au)
+                Imports_Excel = Import_Information("<Salesman>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Salesman Product
             lblImport.Text = "<Salesman Product>"
             au = ImportExcel.Import_Salesman_Product(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Salesman Product>", au)
+                Imports_Excel = Import_Information("<Salesman Product>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Begin Stock WH
             lblImport.Text = "<Begin Stock WH>"
             au = ImportExcel.Import_Stock_WH(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Begin Stock WH>", au)
+                Imports_Excel = Import_Information("<Begin Stock WH>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Begin Stock Van
             lblImport.Text = "<Begin Stock Van>"
             au = ImportExcel.Import_Stock_Van(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Begin Stock Van>", au)
+                Imports_Excel = Import_Information("<Begin Stock Van>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
             'Sales Target
             lblImport.Text = "<Sales Target>"
             au = ImportExcel.Import_SalesTarget(pgbImport, txtImportPath.Text)
             If au.ERR.Equals("Nothing") = False Then
-                Imports_Excel = Import_Information("<Sales Target>", au)
+                Imports_Excel = Import_Information("<Sales Target>", au) AndAlso Not failed
                 If au.Result = False Then Imports_Excel = au.Result
+                failed = Not Imports_Excel
             End If
 
         Catch ex As Exception
