@@ -158,122 +158,123 @@ Public Class frmImport_SQL
             lsvInfo.Items.Clear()
             ' A new interface object is created for every run.
             InterfaceObj = New SQLInterface
+            Import_Data = True
 
             ' Company
             lblImport.Text = "LANRERO.IASCMP<Company>"
             imRows = ImportLogic.Company(pgbImport)
-            Import_Data = Import_Information("Company <LANRERO.IASCMP>", imRows)
+            Import_Data = Import_Information("Company <LANRERO.IASCMP>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Branch
             lblImport.Text = "LANRERO.IASCMP<Branch>"
             imRows = ImportLogic.Branch(pgbImport)
-            Import_Data = Import_Information("Branch <LANRERO.IASCMP>", imRows)
+            Import_Data = Import_Information("Branch <LANRERO.IASCMP>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Van
             lblImport.Text = "LANRERO.IASWHT<Van>"
             imRows = ImportLogic.Van(pgbImport)
-            Import_Data = Import_Information("Van <LANRERO.IASWHT>", imRows)
+            Import_Data = Import_Information("Van <LANRERO.IASWHT>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Sales
             lblImport.Text = "LANRERO.IASEMP<Sales>"
             imRows = ImportLogic.Sales(pgbImport)
-            Import_Data = Import_Information("Sales <LANRERO.IASEMP>", imRows)
+            Import_Data = Import_Information("Sales <LANRERO.IASEMP>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Class
             lblImport.Text = "LANRERO.IASITC<Class>"
             imRows = ImportLogic.[Class](pgbImport)
-            Import_Data = Import_Information("Class <LANRERO.IASITC>", imRows)
+            Import_Data = Import_Information("Class <LANRERO.IASITC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Category
             lblImport.Text = "LANRERO.IASIMC<Category>"
             imRows = ImportLogic.Category(pgbImport)
-            Import_Data = Import_Information("Category <LANRERO.IASIMC>", imRows)
+            Import_Data = Import_Information("Category <LANRERO.IASIMC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Item
             lblImport.Text = "LANRERO.IASPM1<Item>"
             imRows = ImportLogic.Item(pgbImport)
-            Import_Data = Import_Information("Item <LANRERO.IASPM1>", imRows)
+            Import_Data = Import_Information("Item <LANRERO.IASPM1>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Unit
             lblImport.Text = "LANRERO.IASUNT<Unit>"
             imRows = ImportLogic.Unit(pgbImport)
-            Import_Data = Import_Information("Unit <LANRERO.IASUNT>", imRows)
+            Import_Data = Import_Information("Unit <LANRERO.IASUNT>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' UnitOfItem
             lblImport.Text = "LANRERO.IASUOM<UnitOfItem>"
             imRows = ImportLogic.UnitOfItem(pgbImport)
-            Import_Data = Import_Information("UnitOfItem <LANRERO.IASUOM>", imRows)
+            Import_Data = Import_Information("UnitOfItem <LANRERO.IASUOM>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
 
             ' Region
             lblImport.Text = "LANRERO.IASRGC<Region>"
             imRows = ImportLogic.Region(pgbImport)
-            Import_Data = Import_Information("Region <LANRERO.IASRGC>", imRows)
+            Import_Data = Import_Information("Region <LANRERO.IASRGC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Area
             lblImport.Text = "LANRERO.IASARC<Area>"
             imRows = ImportLogic.Area(pgbImport)
-            Import_Data = Import_Information("Area <LANRERO.IASARC>", imRows)
+            Import_Data = Import_Information("Area <LANRERO.IASARC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Province
             lblImport.Text = "LANRERO.IASSAC<Province>"
             imRows = ImportLogic.Province(pgbImport)
-            Import_Data = Import_Information("Province <LANRERO.IASSAC>", imRows)
+            Import_Data = Import_Information("Province <LANRERO.IASSAC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Amphur
             lblImport.Text = "LANRERO.IASCWC<Amphur>"
             imRows = ImportLogic.Amphur(pgbImport)
-            Import_Data = Import_Information("Amphur <LANRERO.IASCWC>", imRows)
+            Import_Data = Import_Information("Amphur <LANRERO.IASCWC>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' Customer
             If chbCustomer.Checked = True Then
                 lblImport.Text = "LANRERO.IASCM1<Customer>"
                 imRows = ImportLogic.Customer(pgbImport)
-                Import_Data = Import_Information("Customer <LANRERO.IASCM1>", imRows)
+                Import_Data = Import_Information("Customer <LANRERO.IASCM1>", imRows) AndAlso Import_Data
                 If imRows.Result = False Then Import_Data = imRows.Result
 
                 ' Customer Address
                 lblImport.Text = "LANRERO.IASSTO<CustomerAddress>"
                 imRows = ImportLogic.CustomerAddress(pgbImport)
-                Import_Data = Import_Information("CustomerAddress <LANRERO.IASSTO>", imRows)
+                Import_Data = Import_Information("CustomerAddress <LANRERO.IASSTO>", imRows) AndAlso Import_Data
                 If imRows.Result = False Then Import_Data = imRows.Result
             End If
 
             ' Price Group
             lblImport.Text = "LANRERO.IASPT0<GroupPrice>"
             imRows = ImportLogic.GroupPrice(pgbImport)
-            Import_Data = Import_Information("GroupPrice <LANRERO.IASPT0>", imRows)
+            Import_Data = Import_Information("GroupPrice <LANRERO.IASPT0>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' ARHeader
             lblImport.Text = "LANRERO.IASAM2<ARHeader>"
             imRows = ImportLogic.ARHeader(pgbImport)
-            Import_Data = Import_Information("ARHeader <LANRERO.IASAM2>", imRows)
+            Import_Data = Import_Information("ARHeader <LANRERO.IASAM2>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' coupon
             lblImport.Text = "LANRERO.IASCUP<Coupon>"
             imRows = ImportLogic.Coupon(pgbImport)
-            Import_Data = Import_Information("Coupon <LANRERO.IASCUP>", imRows)
+            Import_Data = Import_Information("Coupon <LANRERO.IASCUP>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             'Bank
             lblImport.Text = "LANRERO.IASBNK<Bank>"
             imRows = ImportLogic.Bank(pgbImport)
-            Import_Data = Import_Information("Bank <LANRERO.IASBNK>", imRows)
+            Import_Data = Import_Information("Bank <LANRERO.IASBNK>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
             ' ToVanHeader
@@ -281,10 +282,10 @@ Public Class frmImport_SQL
             ' ToVanHeader is the only step given the stock flag. The designer leaves that box
             ' hidden and checked, so from this screen its value stays True.
             imRows = ImportLogic.ToVanHeader(pgbImport, chbUpdateStock.Checked)
-            Import_Data = Import_Information("ToVanHeader <LANRERO.IASIM0>", imRows)
+            Import_Data = Import_Information("ToVanHeader <LANRERO.IASIM0>", imRows) AndAlso Import_Data
             If imRows.Result = False Then Import_Data = imRows.Result
 
-            Return True
+            Return Import_Data
 
         Catch ex As Exception
             ' An exception stops the remaining steps. Rows already added for finished steps stay
