@@ -27,12 +27,12 @@ Public Class frmInterface_Express
         Clear_Screen()
         Read_InterfaceINI()
 
-        ' The permission check sets btnExport.Enabled last, so it replaces whatever Clear_Screen
-        ' or Read_InterfaceINI left there. Either the Created or the Modified flag equal to 1 is
+        ' The permission check sets btnExport.Enabled last, and keeps it off when Read_InterfaceINI
+        ' found no export path. Either the Created or the Modified flag equal to 1 is
         ' enough to allow export.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI_Export.Trim <> "" Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False
@@ -76,8 +76,8 @@ Public Class frmInterface_Express
     Private Use_Export_CHIN As String = "0"
     ''' <summary>
     ''' Reads Interface.ini from the startup folder, using key Text in sections Import and Export.
-    ''' An empty Import entry exits at once, so the Export entry is never read,
-    ''' ExportExpress.InterfacePath stays unset and no folder is created.
+    ''' An empty Import entry still lets the Export entry be read. Each folder is created when
+    ''' its entry is present.
     ''' </summary>
     Private Sub Read_InterfaceINI()
         Try
@@ -88,7 +88,6 @@ Public Class frmInterface_Express
             If _InterfaceINI_Import.Trim = "" Then
                 MessageBox.Show("Interface path not found.!!!", "Import")
                 btnImport.Enabled = False
-                Exit Sub
             Else
                 Import.InterfacePath = _InterfaceINI_Import
             End If
@@ -102,8 +101,7 @@ Public Class frmInterface_Express
                 ExportExpress.InterfacePath = _InterfaceINI_Export
             End If
 
-            ' Folders are created only when both entries are present.
-            If Not System.IO.Directory.Exists(_InterfaceINI_Import) Then
+            If _InterfaceINI_Import.Trim <> "" AndAlso Not System.IO.Directory.Exists(_InterfaceINI_Import) Then
                 System.IO.Directory.CreateDirectory(_InterfaceINI_Import)
             End If
             If Not System.IO.Directory.Exists(_InterfaceINI_Export) Then
@@ -183,13 +181,14 @@ Public Class frmInterface_Express
     End Sub
 
     ''' <summary>
-    ''' Returns True whenever no exception escapes, even if some parts showed "Not Success."; the
-    ''' outcome of each part is visible only in its label. Each checked part runs in the order
+    ''' Returns False if any part showed "Not Success." or an exception escaped; the
+    ''' outcome of each part is visible in its label. Each checked part runs in the order
     ''' below.
     ''' </summary>
     Private Function Export_Express(ByVal use_backup_before_export As Boolean) As Boolean
         ' This local hides the class-level rows field.
         Dim rows As New ExportData.AffectRow
+        Dim allSucceeded As Boolean = True
         Cursor.Current = Cursors.WaitCursor
 
         Try
@@ -257,6 +256,7 @@ Public Class frmInterface_Express
                     lblOrderBooking.Text = "Success."
                 Else
                     lblOrderBooking.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblOrderBooking.Visible = True
             End If
@@ -271,6 +271,7 @@ Public Class frmInterface_Express
                     lblSalesInvoice.Text = "Success."
                 Else
                     lblSalesInvoice.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblSalesInvoice.Visible = True
             End If
@@ -284,6 +285,7 @@ Public Class frmInterface_Express
                     lblCreditNote.Text = "Success."
                 Else
                     lblCreditNote.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCreditNote.Visible = True
             End If
@@ -297,6 +299,7 @@ Public Class frmInterface_Express
                     lblCollection.Text = "Success."
                 Else
                     lblCollection.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCollection.Visible = True
             End If
@@ -310,6 +313,7 @@ Public Class frmInterface_Express
                     lblStockTransfer.Text = "Success."
                 Else
                     lblStockTransfer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblStockTransfer.Visible = True
             End If
@@ -334,6 +338,7 @@ Public Class frmInterface_Express
                     lblStockAdjust.Text = "Success."
                 Else
                     lblStockAdjust.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblStockAdjust.Visible = True
             End If
@@ -346,6 +351,7 @@ Public Class frmInterface_Express
                     lblPO.Text = "Success."
                 Else
                     lblPO.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblPO.Visible = True
             End If
@@ -363,6 +369,7 @@ Public Class frmInterface_Express
                     lblSalesman.Text = "Success."
                 Else
                     lblSalesman.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblSalesman.Visible = True
             End If
@@ -377,6 +384,7 @@ Public Class frmInterface_Express
                     lblProduct.Text = "Success."
                 Else
                     lblProduct.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblProduct.Visible = True
             End If
@@ -390,13 +398,14 @@ Public Class frmInterface_Express
                     lblCustomer.Text = "Success."
                 Else
                     lblCustomer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCustomer.Visible = True
             End If
             '=======================================================================
 
 
-            Return True
+            Return allSucceeded
         Catch ex As Exception
             ' An exception stops the remaining parts. Labels of parts that already ran keep their
             ' status.
@@ -414,6 +423,7 @@ Public Class frmInterface_Express
     ''' </summary>
     Private Function Export_Express_Cooperate(ByVal use_backup_before_export As Boolean) As Boolean
         Dim rows As New ExportData.AffectRow
+        Dim allSucceeded As Boolean = True
         Cursor.Current = Cursors.WaitCursor
 
         Try
@@ -478,6 +488,7 @@ Public Class frmInterface_Express
                     lblSalesInvoice.Text = "Success."
                 Else
                     lblSalesInvoice.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblSalesInvoice.Visible = True
 
@@ -492,6 +503,7 @@ Public Class frmInterface_Express
                     lblCreditNote.Text = "Success."
                 Else
                     lblCreditNote.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCreditNote.Visible = True
 
@@ -506,6 +518,7 @@ Public Class frmInterface_Express
                     lblStockTransfer.Text = "Success."
                 Else
                     lblStockTransfer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblStockTransfer.Visible = True
 
@@ -521,12 +534,13 @@ Public Class frmInterface_Express
                     lblCustomer.Text = "Success."
                 Else
                     lblCustomer.Text = "Not Success."
+                    allSucceeded = False
                 End If
                 lblCustomer.Visible = True
             End If
             '=======================================================================
 
-            Return True
+            Return allSucceeded
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_Express", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -632,8 +646,8 @@ Public Class frmInterface_Express
     End Sub
 
     ''' <summary>
-    ''' Imports every SORD_H_SD*.txt file in the import folder. rows keeps only the last file's
-    ''' result, so an earlier failing file does not stop the backup.
+    ''' Imports every SORD_H_SD*.txt file in the import folder. Import stops at the first failing
+    ''' file, and its failed result stops the backup.
     ''' </summary>
     Private Function Import_Text() As Boolean
         Dim rows As New ImportData.AffectRow
@@ -647,6 +661,7 @@ Public Class frmInterface_Express
                     ' The label is refreshed for each file before Import_PO_Header runs.
                     lblWork.Text = "<PO Header Data>"
                     rows = Import.Import_PO_Header(pgbImport, lblWork, referencePath)
+                    If rows.Result = False Then Exit For
                 Next
             End If
 
