@@ -43,6 +43,8 @@ Public Class frmInvoiceEditItemFree
     Dim PromotionObj As New Promotion
     Dim UOIObj As New UnitOfItem
     Dim rPromotionStep As Promotion.PromotionStep
+    ' Slot index, 0 to 3, of each combo entry, in combo order.
+    Private _free_slots As New System.Collections.Generic.List(Of Integer)
     Dim rUnitOfitem As UnitOfItem.UnitOfItemType
     Dim rDiscSeqDetail As DiscSeqHeader.DETAIL_Row
     Dim dsFreeGroup As New DataSet
@@ -95,29 +97,30 @@ Public Class frmInvoiceEditItemFree
                 PromotionObj.Get_PromotionStep(rPromotionStep, .Cells("ColFreeByPromType").Value.ToString, .Cells("ColFreeByPromNo").Value.ToString, .Cells("ColFreeByPromCode").Value.ToString, .Cells("ColFreeByStepNo").Value)
             End With
             cboFreeItem.Items.Clear()
+            _free_slots.Clear()
             ' Empty slots are skipped, so the combo holds one entry for each filled free-item
             ' code.
-            If Not rPromotionStep.FreeItemCode1.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode1)
-            If Not rPromotionStep.FreeItemCode2.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode2)
-            If Not rPromotionStep.FreeItemCode3.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode3)
-            If Not rPromotionStep.FreeItemCode4.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode4)
+            If Not rPromotionStep.FreeItemCode1.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode1) : _free_slots.Add(0)
+            If Not rPromotionStep.FreeItemCode2.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode2) : _free_slots.Add(1)
+            If Not rPromotionStep.FreeItemCode3.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode3) : _free_slots.Add(2)
+            If Not rPromotionStep.FreeItemCode4.Equals("") Then cboFreeItem.Items.Add(rPromotionStep.FreeItemCode4) : _free_slots.Add(3)
             ' Setting SelectedIndex fires SelectedIndexChanged, which runs Show_FreeItem. Index -1
             ' matches no case there, so nothing is filled in unless a slot below matches.
             cboFreeItem.SelectedIndex = -1
-            ' Show_FreeItem reads slot 1 to 4 as index 0 to 3, so the index set here is the slot
-            ' number. If one code fills several slots, the last matching slot wins.
+            ' The index set here is the combo entry holding that slot. If one code fills several
+            ' slots, the last matching slot wins.
             If rPromotionStep.FreeItemCode1.Equals(_current_row_edit.Cells("ColItemCode").Value.ToString) Then
-                cboFreeItem.SelectedIndex = 0
+                cboFreeItem.SelectedIndex = _free_slots.IndexOf(0)
             End If
 
             If rPromotionStep.FreeItemCode2.Equals(_current_row_edit.Cells("ColItemCode").Value.ToString) Then
-                cboFreeItem.SelectedIndex = 1
+                cboFreeItem.SelectedIndex = _free_slots.IndexOf(1)
             End If
             If rPromotionStep.FreeItemCode3.Equals(_current_row_edit.Cells("ColItemCode").Value.ToString) Then
-                cboFreeItem.SelectedIndex = 2
+                cboFreeItem.SelectedIndex = _free_slots.IndexOf(2)
             End If
             If rPromotionStep.FreeItemCode4.Equals(_current_row_edit.Cells("ColItemCode").Value.ToString) Then
-                cboFreeItem.SelectedIndex = 3
+                cboFreeItem.SelectedIndex = _free_slots.IndexOf(3)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Load_FreeItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -191,7 +194,7 @@ Public Class frmInvoiceEditItemFree
     End Sub
 
     ''' <summary>
-    ''' xFreeSeqNo is the combo index, 0 to 3, and maps to slots 1 to 4. The limit is the slot's
+    ''' xFreeSeqNo is the slot index, 0 to 3, and maps to slots 1 to 4. The limit is the slot's
     ''' quantity times _free_round. For example, FreeQty2 = 2 and ColFreeBy = 3 give a limit of 6.
     ''' txtQty starts at that full limit. rUnitOfitem is kept for Save.
     ''' </summary>
@@ -251,7 +254,7 @@ Public Class frmInvoiceEditItemFree
     Private Sub cboFreeItem_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFreeItem.SelectedIndexChanged
         Try
             ' Show_FreeItem catches its own errors, so this Catch only guards the call itself.
-            Show_FreeItem(cboFreeItem.SelectedIndex)
+            Show_FreeItem(If(cboFreeItem.SelectedIndex < 0, -1, _free_slots(cboFreeItem.SelectedIndex)))
         Catch ex As Exception
 
         End Try
