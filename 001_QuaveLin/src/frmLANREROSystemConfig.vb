@@ -36,8 +36,19 @@ Public Class frmLANREROSystemConfig
             For Each DR As DataRow In dsSystemConfig.Tables("SystemConfig").Rows
                 ' Value1 and Value2 are decrypted in place, so the table holds plain text while
                 ' the form is open. The save step encrypts them again from these plain values.
-                DR("Value1") = S3DES.DecryptData(CV.String(DR("Value1")))
-                DR("Value2") = S3DES.DecryptData(CV.String(DR("Value2")))
+                Select Case CV.String(DR("PropertyName"))
+                    Case "Use_FirstTrip_PWD", "Use_Exit_PWD", "Use_CountStock_PWD", "LastEndPeriod", "Use_Online_Tracking"
+
+                    Case Else
+                        If CV.String(DR("Value2")) <> "NoEncrypt" Then
+                            If Not CV.String(DR("Value1")).StartsWith("http") AndAlso CV.String(DR("Value1")).Trim() <> "" Then
+                                DR("Value1") = S3DES.DecryptData(CV.String(DR("Value1")))
+                            End If
+                            If Not CV.String(DR("Value2")).StartsWith("http") AndAlso CV.String(DR("Value2")).Trim() <> "" Then
+                                DR("Value2") = S3DES.DecryptData(CV.String(DR("Value2")))
+                            End If
+                        End If
+                End Select
                 Application.DoEvents()
             Next
 
@@ -154,7 +165,7 @@ Public Class frmLANREROSystemConfig
 
             txtPropertyName.Text = ""
             txtValue1.Text = ""
-
+            txtValue2.Text = ""
             txtValue3.Text = ""
             chkNoEncrypt.Checked = False
             _Edit_Seq = 0
