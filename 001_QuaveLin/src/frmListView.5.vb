@@ -263,6 +263,7 @@ Partial Public Class frmListView
                     SearchFilterListView(False)
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf gListViewName = "Category" Then
