@@ -23,7 +23,7 @@ Partial Public Class frmListView
         ' The grid's first row is the header, so a count above 1 means at least one data row
         ' exists.
         If ViewGrid.Rows.Count > 1 Then
-            If Mode = "Edit" Then
+            If Mode <> "New" Then
                 ' Column 0 always holds the first key. The second key comes from column 2 for
                 ' Amphur and Issue Master, and from column 1 for every other list.
                 Select Case gListViewName
