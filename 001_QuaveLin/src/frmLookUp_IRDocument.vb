@@ -103,7 +103,7 @@ Public Class frmLookUp_IRDocument
 
     End Sub
 
-    Private Sub LookupGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LookupGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDocument.DoubleClick
         btnSelect_Click(Me, System.EventArgs.Empty)
     End Sub
 
