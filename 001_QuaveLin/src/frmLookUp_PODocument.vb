@@ -89,7 +89,7 @@ Public Class frmLookUp_PODocument
 
         End Try
     End Sub
-    Private Sub DTPFromDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DTPFromDate.ValueChanged
+    Private Sub DTPFromDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DTPFromDate.ValueChanged, DTPToDate.ValueChanged
         Call ShowPODocList()
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
