@@ -230,14 +230,21 @@ Public Class frmLookup
             Case "Area" : LookArea()
         End Select
 
-        ' FindString is a case-insensitive prefix match that returns -1 when nothing matches. For
-        ' example, LookupFor "A1" selects whichever of "A1<Tab>..." or "A10<Tab>..." comes first.
-        ListBox1.SelectedIndex = ListBox1.FindString(LookupFor)
+        ' FindString is a case-insensitive prefix match that returns -1 when nothing matches. The
+        ' code is tried with its tab first, so LookupFor "A1" selects "A1<Tab>..." over "A10<Tab>...".
+        Dim intFound As Integer = ListBox1.FindString(LookupFor & vbTab)
+        If intFound = -1 Then
+            intFound = ListBox1.FindString(LookupFor)
+        End If
+        ListBox1.SelectedIndex = intFound
 
         ' Falls back to the first item so Select always has a selection when the list is not
         ' empty.
         If ListBox1.SelectedIndex = -1 And ListBox1.Items.Count > 0 Then
             ListBox1.SelectedIndex = 0
+        End If
+        If ListBox1.Items.Count = 0 Then
+            btnSelect.Enabled = False
         End If
     End Sub
 
