@@ -49,6 +49,7 @@ Public Class frmLookupBranch_New
         Dim Code As String
 
         Lp_BranchCode = ""
+        IsFlag = False
 
         For i = 0 To dgvLookUp.Rows.Count - 1
 
