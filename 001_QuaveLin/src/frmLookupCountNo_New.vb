@@ -52,6 +52,7 @@ Public Class frmLookupCountNo_New
         ' This must be set before ShowSalesOrder binds the table, so that only the designer
         ' columns show. ColDocNo reads the DocNo field.
         dgvLookUp.AutoGenerateColumns = False
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         Call ShowSalesOrder()
 
