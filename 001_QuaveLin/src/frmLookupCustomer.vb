@@ -95,6 +95,7 @@ Public Class frmLookupCustomer
             Dim ds As New DataSet
             AccumulateObj.Select_Customer_Accumulate(ds)
             CustomerGrid.DataSource = ds.Tables("Customer").DefaultView
+            dt = ds.Tables("Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Customer_by_Accumulate", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -105,8 +106,8 @@ Public Class frmLookupCustomer
         CustomerGrid.Enabled = False
         Dim dvFilter As DataView
         Try
-            ' This is a fresh view over dt, so its RowFilter replaces any search filter on the
-            ' grid rather than adding to it.
+            ' This is a fresh view over dt; any search filter on dt's default view is added to
+            ' its RowFilter.
             dvFilter = New DataView(dt)
             If rdoBtnAll.Checked = True Then
                 dvFilter.RowFilter = ""
@@ -116,6 +117,13 @@ Public Class frmLookupCustomer
                 dvFilter.RowFilter = " DiscSeq = ''"
             ElseIf rdoBtnSet.Checked = True Then
                 dvFilter.RowFilter = " DiscSeq <> ''"
+            End If
+            If dt.DefaultView.RowFilter <> "" Then
+                If dvFilter.RowFilter = "" Then
+                    dvFilter.RowFilter = dt.DefaultView.RowFilter
+                Else
+                    dvFilter.RowFilter = "(" & dvFilter.RowFilter & ") AND (" & dt.DefaultView.RowFilter & ")"
+                End If
             End If
             CustomerGrid.DataSource = dvFilter
         Catch ex As Exception
@@ -152,7 +160,7 @@ Public Class frmLookupCustomer
             ShowCustomerData_HaveAccPur(_periodid)
         End If
 
-        ' The accumulate path does not load dt, so this count comes from dt as it stood before.
+        ' The accumulate path loads dt from the accumulate data set, so this count covers it too.
         xpcTotalRecord.Text = "Total  " & dt.Rows.Count & " Record"
         txtSearch.Focus()
     End Sub
@@ -207,11 +215,15 @@ Public Class frmLookupCustomer
     Private Sub Filter_Product_Text()
         Try
 
-            ' The search acts on dt.DefaultView, so it shows only while the grid is bound to that
-            ' view or to dt itself. A view built by ShowCustomerFilter or taken from the
-            ' accumulate data set is not affected.
+            ' The search acts on dt.DefaultView. While the grid shows a view built by
+            ' ShowCustomerFilter, that view is rebuilt so it takes the search as well.
             dt.DefaultView.RowFilter = " CustNo LIKE '*" & EscapeLikeValue(txtSearch.Text.Trim) & "*' OR CustName LIKE '*" & EscapeLikeValue(txtSearch.Text.Trim) & "*'"
-            xpcTotalRecord.Text = "Total  " & dt.DefaultView.Count & " Record"
+            If TypeOf CustomerGrid.DataSource Is DataView AndAlso CustomerGrid.DataSource IsNot dt.DefaultView Then
+                ShowCustomerFilter()
+                xpcTotalRecord.Text = "Total  " & CType(CustomerGrid.DataSource, DataView).Count & " Record"
+            Else
+                xpcTotalRecord.Text = "Total  " & dt.DefaultView.Count & " Record"
+            End If
         Catch ex As Exception
 
         End Try
