@@ -62,6 +62,7 @@ Public Class frmLookupCustomer_New
         Dim i As Integer
         Dim j As Integer = 0
         mDeclaration.Lp_CustCode = ""
+        mDeclaration._CustCode = ""
         For i = 0 To dgvLookUp.Rows.Count - 1
             Dim _CustCode As String = ""
             Dim _Comma As String
