@@ -4,7 +4,7 @@ Public Class frmLookupFreeSPTarget
     Private dsPromTarget As New DataSet
 
     ''' <summary>
-    ''' This is empty until a row is clicked, and callers should read it only after DialogResult.OK.
+    ''' This is empty until a row is selected, and callers should read it only after DialogResult.OK.
     ''' </summary>
     Friend ReadOnly Property TargetCode() As String
         Get
@@ -29,7 +29,7 @@ Public Class frmLookupFreeSPTarget
 
     Private Sub dgPromTarget_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgPromTarget.CellContentClick
     End Sub
-    Private Sub dgPromTarget_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgPromTarget.Click
+    Private Sub dgPromTarget_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgPromTarget.Click, dgPromTarget.SelectionChanged
         Try
             With dgPromTarget
                 If .RowCount > 0 Then
