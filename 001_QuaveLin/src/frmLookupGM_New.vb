@@ -32,6 +32,7 @@ Public Class frmLookupGM_New
     Private Sub frmLookupGM_New_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '//Call Language Setting
         Call LanguageRM.Set_Language(Me)
+        Me.KeyPreview = True
 
         Call ShowEmpData()
 
