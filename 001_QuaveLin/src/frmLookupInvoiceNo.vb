@@ -274,7 +274,7 @@ Public Class frmLookupInvoiceNo
                     ' FindRow searches ColOB_Seq for OB_Seq from row _seek and may wrap. A hit
                     ' above _seek therefore means every match has been seen, so the loop stops
                     ' there and cannot revisit rows.
-                    _seek2 = Grid_CN.FindRow(OB_Seq, _seek, g_obseq, False, False, True)
+                    _seek2 = Grid_CN.FindRow(OB_Seq, _seek, g_obseq, False, True, True)
 
                     If _seek2 >= 0 And _seek2 >= _seek Then
                         ' Jump to the matched row. The For step then resumes the search on the row
