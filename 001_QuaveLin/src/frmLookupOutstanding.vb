@@ -175,7 +175,9 @@ Public Class frmLookupOutstanding
             Dim status As Boolean = CBool(dgvLookup.Item(0, e.RowIndex).Value)
             dgvLookup.Item(0, e.RowIndex).Value = Not (status)
             If status = True Then
+                RemoveHandler chbSelectAll.CheckedChanged, AddressOf chbSelectAll_CheckedChanged
                 chbSelectAll.Checked = False
+                AddHandler chbSelectAll.CheckedChanged, AddressOf chbSelectAll_CheckedChanged
             End If
         Catch ex As Exception
         Finally
