@@ -113,10 +113,9 @@ Public Class frmLookupProduct2
 
     Private Sub txtKeyword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtKeyword.TextChanged
         Try
-            ' Each quote is doubled to escape it inside the filter literal, and the keyword is
-            ' matched anywhere in ItemCode or ItemDesc. If the expression parser rejects the
-            ' keyword, the catch skips the row count update.
-            dt.DefaultView.RowFilter = " ItemCode LIKE '*" & Me.txtKeyword.Text.Trim().Replace("'", "''") & "*' OR ItemDesc LIKE '*" & Me.txtKeyword.Text.Trim().Replace("'", "''") & "*'"
+            ' EscapeLikeValue doubles quotes and brackets the LIKE wildcards, and the keyword is
+            ' matched anywhere in ItemCode or ItemDesc.
+            dt.DefaultView.RowFilter = " ItemCode LIKE '*" & EscapeLikeValue(Me.txtKeyword.Text.Trim()) & "*' OR ItemDesc LIKE '*" & EscapeLikeValue(Me.txtKeyword.Text.Trim()) & "*'"
             Me.lblTotalRows.Text = "Rows : " & dt.DefaultView.Count
         Catch ex As Exception
 
@@ -238,9 +237,8 @@ Public Class frmLookupProduct2
             If _count_itemcode = 1 Then
                 _itemcode = _selected_itemcode.Replace("'", "")
             End If
-            ' The caller receives "ALL" instead of a list, even if the keyword filter hid some
-            ' rows.
-            If chbSelectAll.Checked Then
+            ' The caller receives "ALL" instead of a list only when every product is ticked.
+            If chbSelectAll.Checked AndAlso _count_itemcode = dt.Rows.Count Then
 
                 Me._newItemCode = "ALL"
             Else
