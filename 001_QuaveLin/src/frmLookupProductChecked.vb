@@ -281,8 +281,12 @@ Public Class frmLookupProductChecked
         Try
             cboClass.Enabled = Not chbAllClass.Checked
             ' Ticking All Class also ticks All Category. The reload happens in chbAllCategory's
-            ' handler, which runs only if its state actually changes.
-            chbAllCategory.Checked = chbAllClass.Checked
+            ' handler when its state changes, and here when it is already the same.
+            If chbAllCategory.Checked = chbAllClass.Checked Then
+                If _LoadedProduct = True Then Show_Product()
+            Else
+                chbAllCategory.Checked = chbAllClass.Checked
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "chbAllClass", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
