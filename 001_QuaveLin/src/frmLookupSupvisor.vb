@@ -17,6 +17,7 @@ Public Class frmLookupSupvisor
         End If
     End Sub
     Private Sub frmLookupSupvisor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         ShowSupervisorData()
     End Sub
