@@ -86,7 +86,7 @@ Public Class frmLookupTarget
     ''' With no rows, OK does nothing and the dialog stays open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If LookupGrid.Rows.Count > 0 Then
+        If LookupGrid.Rows.Count > 1 Then
             With LookupGrid
                 Dim row As Int16 = CType(.Row, Int16)
                 _salesno = .Item(.Row, "SalesNo")
