@@ -122,7 +122,9 @@ Public Class frmLookupTransport
             dgvLookup.Item(0, e.RowIndex).Value = Not v_Checked
 
             If v_Checked = True Then
+                RemoveHandler chbSelectAll.CheckedChanged, AddressOf chbSelectAll_CheckedChanged
                 chbSelectAll.Checked = False
+                AddHandler chbSelectAll.CheckedChanged, AddressOf chbSelectAll_CheckedChanged
             End If
         Catch ex As Exception
 
