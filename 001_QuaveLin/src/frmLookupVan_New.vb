@@ -60,6 +60,7 @@ Public Class frmLookupVan_New
         Dim B As Integer = 0
         Dim Sgn As String
         mDeclaration.Lp_VanNo = ""
+        mDeclaration._VanNo = ""
 
         For A = 0 To dgvLookUp.Rows.Count - 1
             Sgn = ""
