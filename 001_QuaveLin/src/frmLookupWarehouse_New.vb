@@ -80,6 +80,7 @@ Public Class frmLookupWarehouse_New
         Dim VanNO As String
         Dim Myvar As String
         mDeclaration.Lp_VanNo = ""
+        mDeclaration._VanNo = ""
 
 
         For i = 0 To dgvLookUp.Rows.Count - 1
