@@ -334,9 +334,13 @@ Partial Public Class frmLookup_Customer
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         Dim tabPos As Short
         tabPos = InStr(ListBox1.SelectedItem, vbTab, CompareMethod.Text)
+        If tabPos < 1 Then
+            Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Exit Sub
+        End If
         ' The returned code is the text before the first tab, e.g. "C001" & vbTab & "Shop A" gives
-        ' "C001". Every loader builds items this way, so a tab is always found; an item without
-        ' one would make Left fail with a length of -1.
+        ' "C001". Every loader builds items this way. When nothing is selected no tab is found,
+        ' and the form stays open.
         LookupSelected = Microsoft.VisualBasic.Left(ListBox1.SelectedItem, tabPos - 1)
     End Sub
 
