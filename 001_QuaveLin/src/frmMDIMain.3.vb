@@ -50,9 +50,9 @@ Partial Public Class frmMDIMain
             ' Get Name of Menu
             Dim OldMenuItemName As String
 
-            ' This keeps everything after the first dot, including any bracket part. After
-            ' trimming, that whole text is what gets replaced.
-            OldMenuItemName = menuItem.Text.Split("."c)(1)
+            ' This keeps the text after the first dot, cut before any bracket part. After
+            ' trimming, that text is what gets replaced.
+            OldMenuItemName = menuItem.Text.Split("."c)(1).Split("["c)(0)
 
             ' Set Name of Menu
             MenuItemName = RM.GetString(MenuHeadText.Trim())
