@@ -109,7 +109,7 @@ Partial Class frmMDIMain
                         Case "23" : menuSalesTarget.Enabled = Viewed : menuSalesTarget.Visible = Visible
                         Case "24" : childmenuBroadCast.Enabled = Viewed : childmenuBroadCast.Visible = Visible
                         Case "241" : menuCreateMessage.Enabled = Viewed : menuCreateMessage.Visible = Visible
-                        Case "242" : menuClearMessage.Enabled = Visible : menuClearMessage.Visible = Visible
+                        Case "242" : menuClearMessage.Enabled = Viewed : menuClearMessage.Visible = Visible
                         Case "25" : childmenuPromotion.Enabled = Viewed : childmenuPromotion.Visible = Visible
                         Case "251" : menuBudget.Enabled = Viewed : menuBudget.Visible = Visible
                         Case "252" : menuGroupOfPromotion.Enabled = Viewed : menuGroupOfPromotion.Visible = Visible
