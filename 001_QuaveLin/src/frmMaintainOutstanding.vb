@@ -6,9 +6,10 @@ Public Class frmMaintainOutstanding
     Dim GroupPermissionObj As New GroupPermission
     Dim rGroupPermission As New GroupPermission.GroupPermissionRecord
     ''' <summary>
-    ''' Save adds a new record while this is True. Edit and Delete set it False.
+    ''' Save adds a new record while this is True. Edit sets it False; a completed Delete sets it True.
     ''' </summary>
     Private NewRecord As Boolean = True
+    Private EditRowIndex As Integer
     Private Outstd As New Outstanding
     Private CustObj As New Customer
     Private OnetimeObj As New CustOneTime
@@ -134,10 +135,15 @@ Public Class frmMaintainOutstanding
     End Sub
     Private Sub frmMaintainOutstanding_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' KeyPreview is on, so this runs before the controls' own KeyPress handlers. Enter becomes
-        ' Tab, and every other key except Esc marks the form as modified.
+        ' Tab, except in boxes whose own handler moves focus, and every other key except Esc marks
+        ' the form as modified.
         If Asc(e.KeyChar) = 13 Then
             e.Handled = False
-            SendKeys.Send("{TAB}")
+            If Not (Me.ActiveControl Is Me.txtCustNo OrElse Me.ActiveControl Is Me.txtInvNo OrElse _
+                    Me.ActiveControl Is Me.C1InvDate OrElse Me.ActiveControl Is Me.txtBalance OrElse _
+                    Me.ActiveControl Is Me.txtPaytotal OrElse Me.ActiveControl Is Me.chkComplete) Then
+                SendKeys.Send("{TAB}")
+            End If
         ElseIf Asc(e.KeyChar) <> 27 Then
             IsModified = True
         End If
@@ -171,14 +177,14 @@ Public Class frmMaintainOutstanding
                 Me.btnNew.Enabled = False
                 Me.btnSave.Enabled = False
             End If
-            ' This block runs after the Created check and overwrites btnSave.Enabled, so Save's
-            ' final state follows Modified alone.
+            ' This block runs after the Created check, so Save stays enabled when either the
+            ' create or the modify right is granted.
             If .Modified = 1 Then
                 Me.btnEdit.Enabled = True
                 Me.btnSave.Enabled = True
             Else
                 Me.btnEdit.Enabled = False
-                Me.btnSave.Enabled = False
+                Me.btnSave.Enabled = (.Created = 1)
             End If
             If .Deleted = 1 Then
                 Me.btnDelete.Enabled = True
@@ -233,6 +239,7 @@ Public Class frmMaintainOutstanding
             Exit Sub
         End If
 
+        EditRowIndex = rowindex
         With Me.OutstdGrid
             Me.txtCustNo.Text = CStr(.Item(rowindex, "CustNo"))
             Me.lbCustName.Text = CStr(.Item(rowindex, "CustName"))
@@ -274,7 +281,7 @@ Public Class frmMaintainOutstanding
             Me.txtPaytotal.Focus()
             Exit Sub
         ElseIf CV.Double(Me.txtBalance.Text) > 0 Then
-            If CDbl(Me.txtPaytotal.Text) > CDbl(Me.txtBalance.Text) Then
+            If CV.Double(Me.txtPaytotal.Text) > CV.Double(Me.txtBalance.Text) Then
                 Show_NoHeader(Get_Language_ExactData("The payment amount is over the balance amount."), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Me.txtPaytotal.Focus()
                 Me.txtPaytotal.SelectAll()
@@ -299,10 +306,10 @@ Public Class frmMaintainOutstanding
         rOT.CustNo = Me.txtCustNo.Text
         rOT.InvNumber = Me.txtInvNo.Text
         rOT.InvDate = ConvertDateToLANREROFormat(CDate(Me.C1InvDate.Value))
-        rOT.Balance = CDbl(Me.txtBalance.Text)
+        rOT.Balance = CV.Double(Me.txtBalance.Text)
         ' The stored paid total includes this payment: 40 already paid plus 60 now is saved as
         ' 100.
-        rOT.PayTotal = CDbl(Me.txtPaytotal.Text) + CV.Double(Me.txtPay.Text)
+        rOT.PayTotal = CV.Double(Me.txtPaytotal.Text) + CV.Double(Me.txtPay.Text)
         rOT.Completely = CShort(IIf(Me.chkComplete.Checked, 1, 0))
 
         ' Pay type and credit balance are read before the record is written. They are used only if
@@ -319,6 +326,7 @@ Public Class frmMaintainOutstanding
             End If
 
             If Me.Outstd.AddOutstanding(rOT) > 0 Then
+                IsModified = False
                 Dim rowindex As Integer
                 With Me.OutstdGrid
                     rowindex = .Rows.Count - 1
@@ -347,11 +355,11 @@ Public Class frmMaintainOutstanding
             End If
         Else
             If Me.Outstd.EditOutstanding(rOT) > 0 Then
+                IsModified = False
                 Dim rowindex As Integer
                 With Me.OutstdGrid
-                    ' Updates whichever row is selected at save time, not necessarily the row that
-                    ' Edit loaded.
-                    rowindex = .Row
+                    ' Updates the row that Edit loaded.
+                    rowindex = EditRowIndex
                     .Item(rowindex, "CustNo") = rOT.CustNo
                     .Item(rowindex, "CustName") = Me.lbCustName.Text
                     .Item(rowindex, "InvNumber") = rOT.InvNumber
@@ -371,13 +379,11 @@ Public Class frmMaintainOutstanding
                 Me.txtCustNo.Focus()
             End If
         End If
-        ' Reached even when the add or edit returned 0, so IsModified is cleared in that case too.
+        ' Reached even when the add or edit returned 0; IsModified is cleared only on success above.
         ' The next save adds a record unless Edit is clicked again.
         NewRecord = True
-        IsModified = False ' Initialize as false
     End Sub
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        NewRecord = False
         Dim rowindex As Integer
         rowindex = Me.OutstdGrid.Row
 
@@ -392,6 +398,7 @@ Public Class frmMaintainOutstanding
                     ' affected.
                     .Rows.Remove(rowindex)
                     Me.ClearOutstandingInfo()
+                    NewRecord = True
                 End If
             End If
         End With
