@@ -220,20 +220,20 @@ Public Class frmMaintainRange
         Dim LowerRangeStart, LowerRangeEnd, HighRangeStart, HighRangeEnd As Integer
         Try
             Try
-                ' Neighbours are read through RangeObj at seq-1 and seq+1, not from dsRange. If no
-                ' row comes back, that neighbour's start and end stay 0.
-                dsLower = RangeObj.Get_ChekNotLower(dsLower, CInt(lblSeq.Text.Trim) - 1)
-                If dsLower.Tables("Range").Rows.Count > 0 Then
-                    LowerRangeSeq = dsLower.Tables("Range").Rows(0)("RangeSeq")
-                    LowerRangeStart = dsLower.Tables("Range").Rows(0)("RangeStart")
-                    LowerRangeEnd = dsLower.Tables("Range").Rows(0)("RangeEnd")
+                ' Neighbours are read from dsRange at seq-1 and seq+1. If no row is found, that
+                ' neighbour's start and end stay 0.
+                Dim drLower As DataRow = dsRange.Tables("Range").Rows.Find(CInt(lblSeq.Text.Trim) - 1)
+                If drLower IsNot Nothing Then
+                    LowerRangeSeq = drLower("RangeSeq")
+                    LowerRangeStart = drLower("RangeStart")
+                    LowerRangeEnd = drLower("RangeEnd")
                 End If
 
-                dsHigh = RangeObj.Get_ChekNotLower(dsHigh, CInt(lblSeq.Text.Trim) + 1)
-                If dsHigh.Tables("Range").Rows.Count > 0 Then
-                    HighRangeSeq = dsHigh.Tables("Range").Rows(0)("RangeSeq")
-                    HighRangeStart = dsHigh.Tables("Range").Rows(0)("RangeStart")
-                    HighRangeEnd = dsHigh.Tables("Range").Rows(0)("RangeEnd")
+                Dim drHigh As DataRow = dsRange.Tables("Range").Rows.Find(CInt(lblSeq.Text.Trim) + 1)
+                If drHigh IsNot Nothing Then
+                    HighRangeSeq = drHigh("RangeSeq")
+                    HighRangeStart = drHigh("RangeStart")
+                    HighRangeEnd = drHigh("RangeEnd")
                 End If
 
                 ' A following band with start and end both 0 counts as none, so only the lower
@@ -535,7 +535,7 @@ Public Class frmMaintainRange
                 Next
 
                 RangeObj.COMMIT_TRANS()
-                btnAddRange.Enabled = True
+                btnAddRange.Enabled = (.Created = 1)
                 _newset = False
                 msg = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -581,6 +581,8 @@ Public Class frmMaintainRange
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     txtRangeCode.Text = _RangeCode
                     Call Show_RangeSet()
+                Else
+                    myResult = False
                 End If
 
             Catch ex As Exception
