@@ -174,6 +174,10 @@ Public Class frmMaintainReserveOrder
         Me.gbProduct.Enabled = True
         Me.pnlShipping.Enabled = True
         Me.pnlNote.Enabled = True
+        Me.gbDocument.Enabled = True
+        Me.pnlDocument.Enabled = True
+        Me.btnEditItem.Enabled = True
+        Me.btnDeleteItem.Enabled = True
 
         Me._Edit_ItemCode = ""
 
@@ -1241,6 +1245,9 @@ LoopAgain:
                 If Me._Edit_ItemCode <> Me.txtItemCode.Text.Trim Then
                     .Rows.Insert(xSeqNo)
                     .Rows(xSeqNo).Cells("ColSeq").Value = xSeqNo + 1
+                    For iRow As Integer = xSeqNo + 1 To .Rows.Count - 1
+                        .Rows(iRow).Cells("ColSeq").Value = iRow + 1
+                    Next
                 Else
                     .Rows(xSeqNo).Cells("ColSeq").Value = xSeqNo + 1
                 End If
