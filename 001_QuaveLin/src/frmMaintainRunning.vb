@@ -366,7 +366,7 @@ Public Class frmMaintainRunning
 
     ''' <summary>
     ''' Builds one INSERT or UPDATE from every field on the form and hands it to RunningObj. Any
-    ''' exception is caught here without a message, and IsModified and NewRecord then keep their
+    ''' exception is caught and shown here, and IsModified and NewRecord then keep their
     ''' values.
     ''' </summary>
     Private Function SaveData()
@@ -474,7 +474,7 @@ Public Class frmMaintainRunning
                 NewRecord = False
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "SaveData", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
@@ -485,7 +485,7 @@ Public Class frmMaintainRunning
     End Sub
 
     Private Sub SetStateSaveButton()
-        If btnSave.Enabled = False Then btnSave.Enabled = True
+        If btnSave.Enabled = False AndAlso Loaded AndAlso (rGroupPermission.Created = 1 Or rGroupPermission.Modified = 1 Or rGroupPermission.Deleted = 1) Then btnSave.Enabled = True
     End Sub
 
     ''' <summary>
