@@ -2,6 +2,7 @@ Imports C1.Win.C1FlexGrid
 Public Class frmMaintainSurveyMaster
 
     Private _newset As Boolean, _newrow As Boolean
+    Private _editrow As Integer
     Private _GroupID As String
     Private _TaskID As String
 
@@ -377,9 +378,9 @@ Public Class frmMaintainSurveyMaster
             With New Survey
                 .DeleteSurveyMasterDetail(txtSetNo.Text)
                 If .DeleteSurveyMasterHeader(txtSetNo.Text) > 0 Then
-                    ' NewQuestionSet still runs its own save prompt and Created check before
-                    ' clearing.
-                    Call NewQuestionSet()
+                    ' The deleted set is cleared from the screen with no save prompt.
+                    Call Clear_Screen()
+                    IsModified = False
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data has been successfully deleted."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
                 End If
             End With
@@ -594,13 +595,13 @@ Public Class frmMaintainSurveyMaster
         With GridQuestionDetail
             Dim p As Short
 
-            ' _newrow is False only after Edit; then the currently selected row is overwritten
+            ' _newrow is False only after Edit; then the row chosen at Edit is overwritten
             ' instead of a row being appended.
-            If _newrow = True Then
+            If _newrow = True OrElse _editrow > .Rows.Count - 2 Then
                 p = .Rows.Count - 1
                 .Rows.Insert(p)
             Else
-                p = .Row
+                p = _editrow
             End If
 
             ' The question number is the grid row index. Example: with two questions, a new one
@@ -653,7 +654,8 @@ Public Class frmMaintainSurveyMaster
             txtChoice10.Text = .Item(i, "Choice10")
         End With
 
-        ' The next Add writes back into the selected row.
+        ' The next Add writes back into the row selected here.
+        _editrow = i
         _newrow = False
         txtQuesDesc.Focus()
 
@@ -671,6 +673,7 @@ Public Class frmMaintainSurveyMaster
         GridQuestionDetail.RemoveItem(i)
         Call ShiftQuestNo(i)
         Call ClearQuestionDetail()
+        _newrow = True
         txtQuesDesc.Focus()
 
         IsModified = True
