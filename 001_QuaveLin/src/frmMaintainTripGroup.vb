@@ -220,6 +220,8 @@ Public Class frmMaintainTripGroup
                 If Not Save_Customer_Trip Then
                     Save_Customer_Trip = MemberObj.AddTripGroupMember(ObjMemberStruct) > 0
                 End If
+                ' A member that could not be written fails the whole save.
+                If Not Save_Customer_Trip Then Exit Function
                 icount = icount + 1
             Next
 
@@ -289,7 +291,7 @@ Public Class frmMaintainTripGroup
                 ' With an empty grid, the member list is not touched at all, so existing member
                 ' rows are not deleted.
                 If dgCustomer.Rows.Count > 0 Then
-                    Call Save_Customer_Trip(txtGroupCode.Text)
+                    If Not Save_Customer_Trip(txtGroupCode.Text) Then Exit Try
                 End If
 
                 TripGroupObj.COMMIT_TRANS()
@@ -328,7 +330,7 @@ Public Class frmMaintainTripGroup
             If dgCustomer.RowCount = 0 Then Exit Sub
             Dim Table As DataTable
             Dim icount, iselected As Integer
-            Dim cust_no, cust_name, addr1 As String
+            Dim cust_no, cust_name, addr1 As Object
 
             Table = dsCustomer.Tables("Customer")
             ' MultiSelect is off and FullRowSelect is on, so at most one row is selected.
