@@ -71,6 +71,7 @@ Public Class frmMaintainTripScheduleNew
     Private Sub Clear_Screen()
         Call ClearDataInForm(Me, "lb*")
         txtGroupCode.Text = ""
+        txtGroupCode.Tag = ""
         lbName.Text = ""
         chkVisitEveryDays.Checked = False
         dtVisit_View.Clear()
@@ -328,9 +329,10 @@ Public Class frmMaintainTripScheduleNew
             Call ScheduleObj.BEGIN_TRANS()
 
             ' Deletes all existing rows of this group for the salesman first, so the inserts below
-            ' form the complete new set.
-            IsComplete = ScheduleObj.DeleteTripSchedule_TripGroup(txtSalesNo.Text, txtGroupCode.Text)
-            IsComplete = Save_Customer_Trip(txtGroupCode.Text)
+            ' form the complete new set. The result is a row count, and 0 (a group not yet
+            ' scheduled) is no failure.
+            Call ScheduleObj.DeleteTripSchedule_TripGroup(txtSalesNo.Text, txtGroupCode.Text)
+            Call Save_Customer_Trip(txtGroupCode.Text)
             rTripSchedule = New TripSchedule.TripScheduleType
 
             If chkVisitEveryDays.Checked Then
@@ -340,7 +342,7 @@ Public Class frmMaintainTripScheduleNew
                 ' Writes the marker row that ShowVisitDate and the view tab recognise.
                 rTripSchedule.VisitDate = "NONE"
 
-                IsComplete = ScheduleObj.AddTripSchedule(rTripSchedule)
+                IsComplete = IsComplete AndAlso ScheduleObj.AddTripSchedule(rTripSchedule)
             Else
                 For Each rows As DataRow In dtVisit_Setting.Rows
                     ' Rows removed through the grid are still in the table as Deleted and must not
@@ -352,7 +354,7 @@ Public Class frmMaintainTripScheduleNew
                         rTripSchedule.GroupCode = txtGroupCode.Text
                         rTripSchedule.VisitDate = CStr(rows.Item("VisitDate"))
 
-                        IsComplete = ScheduleObj.AddTripSchedule(rTripSchedule)
+                        IsComplete = IsComplete AndAlso ScheduleObj.AddTripSchedule(rTripSchedule)
                         Application.DoEvents()
                     End If
                 Next
@@ -457,7 +459,7 @@ Public Class frmMaintainTripScheduleNew
                 If ScheduleObj.DeleteTripSchedule_TripGroup(txtSalesNo.Text, GroupCode) > 0 Then
                     dtVisit_View.Clear()
                     ' The local rows are removed only after the database delete reports success.
-                    dtTripGroup_View.Rows.RemoveAt(Index)
+                    dtTripGroup_View.Rows.Remove(CType(ScheduleGrid_View.Rows(Index).DataBoundItem, DataRowView).Row)
                     Msg = "The data have been successfully deleted."
                     Call MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(Msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
