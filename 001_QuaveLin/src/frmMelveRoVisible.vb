@@ -221,17 +221,19 @@ Public Class frmMelveRoVisible
             For Each rootNode As TreeNode In _treeview.Nodes
                 MenuID = rootNode.Tag.ToString
                 Visible = CV.Bit(rootNode.Checked)
-                ' Only an exception makes this function return False. Each row's result is
-                ' overwritten by the next one and then by the final True. Errors inside the
-                ' recursive call are shown there and are not passed back up.
+                ' A row that is not updated, or a False from the recursive call, makes this
+                ' function return False and stops saving this tree.
                 Update_Menu_Visible_ByTreeView = MenuObj.Update_Menu_Visible(MenuID, Visible)
+                If Update_Menu_Visible_ByTreeView = False Then Exit Try
 
                 If rootNode.GetNodeCount(True) > 0 Then
                     For Each subNode As TreeNode In rootNode.Nodes
                         MenuID_Sub = subNode.Tag.ToString
                         Visible_Sub = CV.Bit(subNode.Checked)
                         Update_Menu_Visible_ByTreeView = MenuObj.Update_Menu_Visible(MenuID_Sub, Visible_Sub)
-                        Call Update_Menu_SubMenu_Visible_ByTreeView(subNode)
+                        If Update_Menu_Visible_ByTreeView = False Then Exit Try
+                        Update_Menu_Visible_ByTreeView = Update_Menu_SubMenu_Visible_ByTreeView(subNode)
+                        If Update_Menu_Visible_ByTreeView = False Then Exit Try
                         Application.DoEvents()
                     Next
                 End If
@@ -259,7 +261,9 @@ Public Class frmMelveRoVisible
                     MenuID = rootNode.Tag.ToString
                     Visible = CV.Bit(rootNode.Checked)
                     Update_Menu_SubMenu_Visible_ByTreeView = MenuObj.Update_Menu_Visible(MenuID, Visible)
-                    Call Update_Menu_SubMenu_Visible_ByTreeView(rootNode)
+                    If Update_Menu_SubMenu_Visible_ByTreeView = False Then Exit Try
+                    Update_Menu_SubMenu_Visible_ByTreeView = Update_Menu_SubMenu_Visible_ByTreeView(rootNode)
+                    If Update_Menu_SubMenu_Visible_ByTreeView = False Then Exit Try
                     Application.DoEvents()
                 Next
             End If
