@@ -134,7 +134,7 @@ Public Class frmMoveTripGroup
         Try
             Select Case e.ColumnIndex
                 Case 6
-                    dgFilter.Rows.Remove(dgFilter.CurrentRow)
+                    If e.RowIndex >= 0 Then dgFilter.Rows.Remove(dgFilter.CurrentRow)
             End Select
 
         Catch ex As Exception
@@ -222,6 +222,7 @@ Public Class frmMoveTripGroup
             Dim xProvCode As String = ""
             Dim xAmphurCode As String = ""
             Dim xTumbol As String = ""
+            Dim allUpdated As Boolean = True
 
             ' Each grid row results in one update call with that row's province, district and
             ' sub-district.
@@ -244,15 +245,22 @@ Public Class frmMoveTripGroup
                 End If
 
                 result = CustObj.Update_TripGroup(_groupcode, xProvCode, xAmphurCode, xTumbol)
+                ' A row without a province moves no one by design; only a failed update counts.
+                If Not result AndAlso xProvCode <> "" Then allUpdated = False
                 ' Lets the form repaint between updates.
                 Application.DoEvents()
             Next
 
-            ' Reached only if every row was processed without an exception.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            ' Reached only if every row was processed without an exception; OK is returned only if
+            ' every update succeeded.
+            If allUpdated Then
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+            Else
+                MessageBox.Show(Get_Language("Some customers could not be updated."), "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
