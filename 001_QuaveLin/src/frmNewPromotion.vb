@@ -108,8 +108,8 @@ Public Class frmNewPromotion
                 H.PromType = CType(dr!PromType, String)
                 H.PromNo = iDestPromNo
                 H.PromDesc = CType(dr!PromDesc, String)
-                H.StartDate = CType(dr!StartDate, String)
-                H.EndDate = CType(dr!EndDate, String)
+                H.StartDate = CV.String(dr!StartDate)
+                H.EndDate = CV.String(dr!EndDate)
                 ' The row holds a Boolean, but the header field takes 1 or 0.
                 H.Alway = CType(IIf(dr!Alway = True, 1, 0), Short)
                 H.Ordering = 99
@@ -173,6 +173,7 @@ Public Class frmNewPromotion
         Catch ex As Exception
             result = False
             PromObj.ROLLBACK_TRANS()
+            MessageBox.Show(ex.Message, "CopyPromotion", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
         Return result
@@ -198,11 +199,11 @@ Public Class frmNewPromotion
             End If
 
             _blank = True
-            _promno = txtPromNo.Text
 
-            New_Promotion()
-
-            Me.DialogResult = DialogResult.OK
+            If New_Promotion() = True Then
+                _promno = txtPromNo.Text
+                Me.DialogResult = DialogResult.OK
+            End If
         Else
 
             _blank = False
@@ -211,7 +212,7 @@ Public Class frmNewPromotion
             If PromGrid.Row <> PromGrid.Rows.Count - 1 Then
                 Dim iPromNo As String = PromGrid.Item(PromGrid.Row, "colPromNo")
 
-                If txtPromNo.Text = "" Then
+                If txtPromNo.Text.Trim = "" Then
                     mSource = "Invalid data."
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language(mSource), "Warning", vbOKOnly, vbExclamation + vbOKOnly, vbDefaultButton1)
                     txtPromNo.Focus()
