@@ -225,7 +225,7 @@ Public Class frmOB_View
                             .Item(lrow, "ColFreeGroupDiscLevel1") = CV.Double(drDetail("FreeGroupDiscLevel1"))
                             .Item(lrow, "ColFreeGroupDiscLevel2") = CV.Double(drDetail("FreeGroupDiscLevel2"))
                             .Item(lrow, "ColFreeGroupDiscLevel3") = CV.Double(drDetail("FreeGroupDiscLevel3"))
-                            .Item(lrow, "ColFreeGroupDiscPerAmt") = CV.Double(drDetail("FreeGroupDiscPerAmt"))
+                            .Item(lrow, "ColFreeGroupDiscPerAmt") = CV.Double(drDetail("FreeGroupDiscPerAmt")) / iOrderQty * iQty
                             .Item(lrow, "ColFreeGroupDiscBaht") = CV.Double(drDetail("FreeGroupDiscBaht")) / iOrderQty * iQty
 
                             .Item(lrow, "ColFreeBy") = CV.String(drDetail("FreeBy"))
