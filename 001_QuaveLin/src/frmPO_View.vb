@@ -41,7 +41,7 @@ Public Class frmPO_View
 
     ''' <summary>
     ''' Fills the header labels and the line grid for one order. Any exception past the header check
-    ''' is caught and ignored, leaving whatever was filled so far.
+    ''' is caught and shown in an error message, leaving whatever was filled so far.
     ''' </summary>
     Private Function DisplayDataPO(ByVal PONo As String) As Boolean
         Dim PoDs As New DataSet
@@ -145,6 +145,7 @@ Public Class frmPO_View
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "DisplayDataPO", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Function
