@@ -46,14 +46,15 @@ Public Class frmPersonMasterEntry
         Show_Position()
         Clear_Screen()
         _newrow = True
+        Set_Permission()
         Cursor.Current = Cursors.Default
     End Sub
 #End Region
 
 #Region "Private Function"
     ''' <summary>
-    ''' Save ends up enabled only when Modified = 1, whatever Created says, because the second check
-    ''' overwrites the first. New follows Created alone.
+    ''' Save is enabled when Created or Modified is 1, because Save both adds new persons and
+    ''' updates existing ones. New follows Created alone.
     ''' </summary>
     Private Sub Set_Permission()
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
@@ -66,7 +67,7 @@ Public Class frmPersonMasterEntry
                 btnSave.Enabled = False
             End If
 
-            If rGroupPermission.Modified = 1 Then
+            If rGroupPermission.Modified = 1 OrElse rGroupPermission.Created = 1 Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -134,17 +135,17 @@ Public Class frmPersonMasterEntry
         End Try
     End Sub
     ''' <summary>
-    ''' Setting the position last raises cboPosition_SelectedIndexChanged when the index changes.
-    ''' For any position other than salesman, that handler clears the salesman and van boxes filled
-    ''' just above.
+    ''' Setting the position raises cboPosition_SelectedIndexChanged when the index changes.
+    ''' For any position other than salesman, that handler clears the salesman and van boxes, so
+    ''' the position is set before they are filled.
     ''' </summary>
     Private Sub Show_Person_Data_Info(ByVal xRow As DataGridViewRow)
         Try
             txtCode.Text = xRow.Cells("ColVCode").Value
             txtName.Text = xRow.Cells("ColName").Value
+            cboPosition.SelectedValue = xRow.Cells("ColPosition").Value.ToString
             txtSalesNo.Text = xRow.Cells("ColSalesNo").Value
             txtVanNo.Text = xRow.Cells("ColVanNo").Value
-            cboPosition.SelectedValue = xRow.Cells("ColPosition").Value.ToString
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Person_Data_Info", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -184,6 +185,8 @@ Public Class frmPersonMasterEntry
 
 #Region "Control Events"
     Private Sub cboBranch_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBranch.SelectedIndexChanged
+        _newrow = True
+        txtCode.Enabled = _newrow
         Show_Person_Data(cboBranch.SelectedValue.ToString)
     End Sub
     ''' <summary>
