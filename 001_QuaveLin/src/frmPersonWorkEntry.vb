@@ -118,12 +118,12 @@ Public Class frmPersonWorkEntry
 
             Try
                 ' Going through -1 makes sure SelectedIndexChanged fires and loads the first day.
-                ' With an empty list, setting 0 throws and is ignored, so the grid keeps its old
-                ' rows.
+                ' With an empty list, setting 0 throws, and the grid is emptied so no old rows
+                ' remain.
                 cboWorkDay.SelectedIndex = -1
                 cboWorkDay.SelectedIndex = 0
             Catch ex As Exception
-
+                dgvDetail.DataSource = Nothing
             End Try
         Catch ex As Exception
             Call MessageBox.Show(ex.Message, "Show_Day", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -144,7 +144,7 @@ Public Class frmPersonWorkEntry
 
             Dim mPeriod As String = CV.Date_toStringEN(dtWorkDate.Value, "yyyy-MM")
             PersonObj.Exist_Period(cboBranch.SelectedValue.ToString, mPeriod)
-            Result = False
+            Result = True
             rWork = Nothing
 
             With rWork
@@ -183,15 +183,15 @@ Public Class frmPersonWorkEntry
                     If chbWorkDay.Checked Then
                         ' The day is the last two characters of the item text built in Show_Day as
                         ' period & "-" & column name.
-                        Result = PersonObj.Save_Person_Work(rWork, Strings.Right(cboWorkDay.Text, 2))
+                        Result = PersonObj.Save_Person_Work(rWork, Strings.Right(cboWorkDay.Text, 2)) And Result
                     Else
-                        Result = PersonObj.Save_Person_Work(rWork, dtWorkDate.Value.ToString("dd"))
+                        Result = PersonObj.Save_Person_Work(rWork, dtWorkDate.Value.ToString("dd")) And Result
                     End If
                     Application.DoEvents()
                 Next
             End With
 
-            ' Result is overwritten on every row, so this reports only the last row's save.
+            ' Result stays True only when every row's save succeeded.
             If Result Then
                 Call MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Update", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Else
@@ -262,11 +262,14 @@ Public Class frmPersonWorkEntry
     End Sub
 
     Private Sub dtWorkDate_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtWorkDate.CloseUp
-        ' Reloads only when the drop-down closes. Typing a date does not reload the grid.
+        ' Reloads when the drop-down closes. A typed date is reloaded in ValueChanged.
         Call Show_Person_Work_Data(cboBranch.SelectedValue.ToString, CV.Date_toStringEN(dtWorkDate.Value, "yyyy-MM"), dtWorkDate.Value.ToString("dd"))
     End Sub
 
     Private Sub dtWorkDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtWorkDate.ValueChanged
+        If dtWorkDate.Focused Then
+            Call Show_Person_Work_Data(cboBranch.SelectedValue.ToString, CV.Date_toStringEN(dtWorkDate.Value, "yyyy-MM"), dtWorkDate.Value.ToString("dd"))
+        End If
     End Sub
 
     Private Sub chbWorkDay_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbWorkDay.CheckedChanged
