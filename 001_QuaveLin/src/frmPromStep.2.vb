@@ -264,7 +264,7 @@ Partial Public Class frmPromStep
             ' Two rows means only the header row and the trailing row are left, so there are no
             ' steps to compare.
             If .Rows.Count = 2 Then Return False 'Empty
-            EndPos = .Rows.Count - 1
+            EndPos = .Rows.Count - 2
             While StartPos <= EndPos
                 MiddlePos = (StartPos + EndPos) \ 2
                 If lbBreakBy.Tag.StartsWith("Q") Then
