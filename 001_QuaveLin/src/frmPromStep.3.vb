@@ -81,9 +81,9 @@ Partial Public Class frmPromStep
             Else
                 .Item(RowIndex, "colBreakQty") = 0
                 .Item(RowIndex, "colBreakFactor") = 0
-                ' In amount mode the quantity and factor are 0 and the amount is held as text with
-                ' four decimals, for example 1500 becomes "1500.0000".
-                .Item(RowIndex, "colBreakAmt") = Format(CV.Double(txtBreakAmt.Text), "###0.0000")
+                ' In amount mode the quantity and factor are 0 and the amount is held as a number
+                ' rounded to four decimals, so the sort below orders steps by value.
+                .Item(RowIndex, "colBreakAmt") = Math.Round(CV.Double(txtBreakAmt.Text), 4)
             End If
             .Item(RowIndex, "colDiscPerLevel1") = CV.Double(txtDiscPerLevel1.Text)
             .Item(RowIndex, "colDiscPerLevel2") = CV.Double(txtDiscPerLevel2.Text)
@@ -237,7 +237,7 @@ Partial Public Class frmPromStep
 
             ' Points are written only for these four types. Other types leave colPoint empty.
             If _promtype = "POI" Or _promtype = "POG" Or _promtype = "DSI" Or _promtype = "DSG" Then
-                .Item(RowIndex, "colPoint") = CDbl(txtPoint.Text)
+                .Item(RowIndex, "colPoint") = CV.Double(txtPoint.Text)
             End If
 
             'Sort By Break Qty
