@@ -89,12 +89,12 @@ Public Class frmPromotionOrdering
             End If
             _selected_index = 0
             Dim lord As Integer = 1
-            ' The stored Ordering of the preselected promotion is captured before the column is
-            ' overwritten with 1..n. For example, with stored values 1,2,3 and a match on 2,
+            ' The 1-based row position of the preselected promotion is captured while the column
+            ' is overwritten with 1..n. For example, with stored values 1,2,3 and a match on 2,
             ' _selected_index becomes 2 and later row 1.
             For Each drow As DataRow In dsData.Tables("PromHeader").Rows
                 If _promno.Trim = CV.String(drow("PromNo")) Then
-                    _selected_index = CInt(drow("Ordering"))
+                    _selected_index = lord
                 End If
                 drow("Ordering") = lord
                 lord = lord + 1
@@ -107,8 +107,7 @@ Public Class frmPromotionOrdering
 
             dgOrdering.DataSource = dsData.Tables("PromHeader").DefaultView
             If dgOrdering.RowCount > 0 Then
-                ' Converts the captured 1-based Ordering into a 0-based row index. This assumes
-                ' the stored values already matched row positions.
+                ' Converts the captured 1-based row position into a 0-based row index.
                 If _selected_index <> 0 Then
                     If _promno.Trim <> "" Then
                         _selected_index -= 1
@@ -137,7 +136,7 @@ Public Class frmPromotionOrdering
             Dim lord As Integer = 1
             For Each drow As DataRow In dsData.Tables("PromHeader").Rows
                 If _promno.Trim = CV.String(drow("PromNo")) Then
-                    _selected_index = CInt(drow("Ordering"))
+                    _selected_index = lord
                 End If
                 drow("Ordering") = lord
                 lord = lord + 1
@@ -178,7 +177,7 @@ Public Class frmPromotionOrdering
             Dim lord As Integer = 1
             For Each drow As DataRow In dsData.Tables("PromHeader").Rows
                 If _promno.Trim = CV.String(drow("PromNo")) Then
-                    _selected_index = CInt(drow("Ordering"))
+                    _selected_index = lord
                 End If
                 drow("Ordering") = lord
                 lord = lord + 1
@@ -199,14 +198,7 @@ Public Class frmPromotionOrdering
                     _selected_index = 0
 
                 End If
-                ' A stored Ordering larger than the row count cannot be a row index, so a message
-                ' is shown instead of selecting a row.
-                If _selected_index >= dgOrdering.RowCount Then
-                    Dim msg As String = "Ordering sequence is not valid."
-                    MessageAlert.Show_NoHeader(Get_Language_ExactData(msg), "Invalid", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                Else
-                    dgOrdering.Rows(_selected_index).Selected = True
-                End If
+                dgOrdering.Rows(_selected_index).Selected = True
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_PromotionView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -289,8 +281,8 @@ Public Class frmPromotionOrdering
         End Try
     End Sub
     ''' <summary>
-    ''' Writes every row's PromType, PromNo and position, not just the rows that moved. The result
-    ''' shown to the user is the value returned by the last update call. With no rows, ret stays
+    ''' Writes every row's PromType, PromNo and position, not just the rows that moved. Writing
+    ''' stops at the first update call that fails, and that failure is shown. With no rows, ret stays
     ''' False and the failure message appears.
     ''' </summary>
     Private Function Save_Promotion_Ordering() As Boolean
@@ -310,7 +302,7 @@ Public Class frmPromotionOrdering
                 Else
                     ret = PromObj.Update_PromHeader_Ordering(PromType, PromNo, xOrdering)
                 End If
-
+                If Not ret Then Exit For
             Next
             ' The form closes only when this returns True, so after a failure the user can retry
             ' with the same order.
@@ -425,6 +417,8 @@ Public Class frmPromotionOrdering
             Else
                 Show_Promotion_Ordering()
             End If
+            btnMoveUp.Enabled = True
+            btnMoveDown.Enabled = True
         Catch ex As Exception
         End Try
     End Sub
