@@ -509,10 +509,9 @@ Public Class CV
 
     ''' <summary>
     ''' Spells an amount in Thai baht and satang by walking the text of Format(Money, "##0.00") one
-    ''' character at a time. Money is a Single, so only about seven significant digits are kept
-    ''' before formatting.
+    ''' character at a time.
     ''' </summary>
-    Public Shared Function StringMoney_(ByVal Money As Single) As String
+    Public Shared Function StringMoney_(ByVal Money As Double) As String
         Dim k As Integer
         Dim i As Integer
         Dim Kum As Boolean

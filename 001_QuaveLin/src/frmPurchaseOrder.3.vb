@@ -420,7 +420,7 @@ Partial Public Class frmPurchaseOrder
 
             ' The net total is parsed back from its "#,##0.00" label text to produce the amount in
             ' words.
-            strThaiMoney = CV.StringMoney_(CSng(lblNetTotal.Text))
+            strThaiMoney = CV.StringMoney_(CDbl(lblNetTotal.Text))
 
             ' The previous report is closed before loading, so reopening the preview does not keep
             ' the last document's report.
