@@ -23,7 +23,7 @@ Partial Public Class frmPurchaseOrder
     ''' become NaN or infinity.
     ''' </summary>
     Private Sub Calculate_AvgDiscPer(ByVal xTotalAmount As Double, ByVal xDiscPerAmt As Double)
-        ' Any exception is swallowed, so rows processed before the failure keep their new values
+        ' Any exception is reported; rows processed before the failure keep their new values
         ' and later rows keep their old ones.
         Try
             Dim DiscAmtApplyVat As Double
@@ -88,14 +88,21 @@ Partial Public Class frmPurchaseOrder
                     Application.DoEvents()
                 Next
 
-                ' This cell gets a raw Double rather than the text from CV.StringMoney that the
-                ' loop writes.
-                dgvPO.Rows(xRow).Cells("ColAvgDiscPer").Value = xMaxDiscAmt + PlusDisc
+                ' This cell gets the adjusted share as text from CV.StringMoney, as the loop
+                ' writes, and its VAT is recalculated on the net after that share.
+                Dim xDr As DataGridViewRow = dgvPO.Rows(xRow)
+                xMaxDiscAmt = Math.Round(xMaxDiscAmt + PlusDisc, 2)
+                xDr.Cells("ColAvgDiscPer").Value = CV.StringMoney(xMaxDiscAmt, 2)
+                NetAmount = CV.Double(xDr.Cells("colNetAmount").Value)
+                ProdVatStatus = ProdObj.Get_VatStatus(CV.String(xDr.Cells("colItemCode").Value))
+                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - xMaxDiscAmt)
+                xDr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
+                xDr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
 
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Calculate_AvgDiscPer")
         End Try
 
     End Sub
@@ -165,7 +172,7 @@ Partial Public Class frmPurchaseOrder
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Calculate_AvgDiscBaht")
         End Try
 
     End Sub
@@ -193,7 +200,7 @@ Partial Public Class frmPurchaseOrder
         Select Case Asc(e.KeyChar)
             ' Digits, backspace (8) and period (46) pass through unchanged. Enter recalculates and
             ' moves along the chain Per1, Per2, Per3, cash discount, Add Item.
-            Case 48 To 57, 8, 46, Keys.OemPeriod
+            Case 48 To 57, 8, 46
             Case 13
                 CalDiscPercent()
                 txtPer2.Focus()
@@ -308,9 +315,9 @@ Partial Public Class frmPurchaseOrder
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(xMsg), "Approved Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 btnApproved.Enabled = False
                 btnApproved.Visible = False
+                ' This runs only when Approved_Document returned True.
+                lblDocStatus.Text = "Approved"
             End If
-            ' This runs whether or not Approved_Document returned True.
-            lblDocStatus.Text = "Approved"
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnApproved", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -435,7 +442,7 @@ Partial Public Class frmPurchaseOrder
             Call LookUp_Document()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "btnCopyForm", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             IsCopyForm = False
             btnApproved.Visible = False
@@ -462,13 +469,13 @@ Partial Public Class frmPurchaseOrder
             If xStatus Then
                 xMsg = "The data have been finished."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(xMsg), "Finished Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            End If
-            ' This runs whether or not Update_FinishDocumentStatus returned True.
-            lblDocStatus.Text = "Finished"
+                ' This runs only when Update_FinishDocumentStatus returned True.
+                lblDocStatus.Text = "Finished"
 
-            btnFinish.Visible = False
-            btnBackToPending.Visible = True
-            btnBackToPending.Visible = True
+                btnFinish.Visible = False
+                btnBackToPending.Visible = True
+                btnBackToPending.Visible = True
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnFinished", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -494,13 +501,13 @@ Partial Public Class frmPurchaseOrder
             If xStatus Then
                 xMsg = "The data have been pending."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(xMsg), "Pending Result", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            End If
-            ' This runs whether or not Update_PendingDocumentStatus returned True.
-            lblDocStatus.Text = "Pending"
+                ' This runs only when Update_PendingDocumentStatus returned True.
+                lblDocStatus.Text = "Pending"
 
-            btnBackToPending.Visible = False
-            btnFinish.Visible = True
-            btnBackToPending.Visible = False
+                btnBackToPending.Visible = False
+                btnFinish.Visible = True
+                btnBackToPending.Visible = False
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnBackToPending", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -551,7 +558,7 @@ Partial Public Class frmPurchaseOrder
                     End If
             End Select
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "txtItemCode", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -595,7 +602,7 @@ Partial Public Class frmPurchaseOrder
             txtPrice.Enabled = Not chbIsFree.Checked
             gbDiscountDetail.Enabled = Not chbIsFree.Checked
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "chbIsFree", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
