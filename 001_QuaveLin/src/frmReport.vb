@@ -620,6 +620,7 @@ Public Class frmReport
         Dim _ShopTypeName As String = ""
 
 
+        Dim fs As FileStream = Nothing
         Try
 
             Dim doc As New Document
@@ -628,11 +629,11 @@ Public Class frmReport
             ' it.
             Dim bfTahoma As BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(strFont, "Identity-H", True)
             Dim fTahoma08 As New iTextSharp.text.Font(bfTahoma, 8, 0, iTextSharp.text.BaseColor.BLACK)
-            Dim fTahoma08B = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, iTextSharp.text.Font.NORMAL)
+            Dim fTahoma08B As New iTextSharp.text.Font(bfTahoma, 8, iTextSharp.text.Font.NORMAL, iTextSharp.text.BaseColor.BLACK)
             Dim fTahoma09 As New iTextSharp.text.Font(bfTahoma, 9, 0, iTextSharp.text.BaseColor.BLACK)
-            Dim fTahoma09B = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 9, iTextSharp.text.Font.NORMAL)
-            Dim fTahoma10B = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 10, iTextSharp.text.Font.BOLD)
-            Dim fTahoma12B = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 12, iTextSharp.text.Font.BOLD)
+            Dim fTahoma09B As New iTextSharp.text.Font(bfTahoma, 9, iTextSharp.text.Font.NORMAL, iTextSharp.text.BaseColor.BLACK)
+            Dim fTahoma10B As New iTextSharp.text.Font(bfTahoma, 10, iTextSharp.text.Font.BOLD, iTextSharp.text.BaseColor.BLACK)
+            Dim fTahoma12B As New iTextSharp.text.Font(bfTahoma, 12, iTextSharp.text.Font.BOLD, iTextSharp.text.BaseColor.BLACK)
             Dim fTahoma08_2 As New iTextSharp.text.Font(bfTahoma, 8, 0, iTextSharp.text.BaseColor.BLACK)
             Dim fTahoma08B_2 As New iTextSharp.text.Font(bfTahoma, 8, 1, iTextSharp.text.BaseColor.BLACK)
 
@@ -644,7 +645,8 @@ Public Class frmReport
 
             ' FileMode.Create overwrites the previous file, and the writer must be attached before
             ' doc.Open.
-            PdfWriter.GetInstance(doc, New FileStream(Application.StartupPath + "\REPORT_PDF\SalesByShopType.PDF", FileMode.Create))
+            fs = New FileStream(Application.StartupPath + "\REPORT_PDF\SalesByShopType.PDF", FileMode.Create)
+            PdfWriter.GetInstance(doc, fs)
             doc.Open()
             doc.ResetPageCount()
 
@@ -664,7 +666,7 @@ Public Class frmReport
                 doc.Add(New Paragraph(xpcReportName.Text & "  [Excluding Credit Note] ", fTahoma12B))
                 doc.Add(New Paragraph("Date : " & CV.StringDDMMMYYYY(_FromDate, " ") & " to " & CV.StringDDMMMYYYY(_ToDate, " "), fTahoma09))
                 doc.Add(New Paragraph("Branch : " & _StringBranchCode.Replace("'", ""), fTahoma09))
-                doc.Add(New Paragraph("Salesman : " & _SalesCode, fTahoma09))
+                doc.Add(New Paragraph("Salesman : " & _StringSalesNo.Replace("'", ""), fTahoma09))
                 doc.Add(New Paragraph(" ", fTahoma09))
                 doc.Add(New Paragraph(" ", fTahoma09))
 
@@ -767,6 +769,8 @@ Public Class frmReport
             ChooseRpt_PDF = False
             MessageBox.Show(ex.Message, "Generate_Excel_ShopType", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Function
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
 
     End Function
