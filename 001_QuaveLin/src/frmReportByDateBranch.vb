@@ -25,6 +25,7 @@ Public Class frmReportByDateBranch
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        Select_BranchCode()
         Print_Report(True)
     End Sub
 
