@@ -769,6 +769,8 @@ Partial Public Class frmReportByMonthBranch
                 Application.DoEvents()
             Next
 
+            result = True
+
         Catch ex As Exception
             ' Any error is shown in a message box and not rethrown. The sheet may be left
             ' half-built in excelFile.
