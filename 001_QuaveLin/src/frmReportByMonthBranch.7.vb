@@ -195,9 +195,11 @@ Partial Public Class frmReportByMonthBranch
                 worksheet.Cells(2, 0).Style = xValue1
                 worksheet.Cells(4, 0).Style = xTitle
 
-                worksheet.Cells.GetSubrangeAbsolute(xR, xValue, xR, xValue + 1).Merged = True
-                worksheet.Cells.GetSubrangeAbsolute(xR, xValueBill, xR, xValueBill + 1).Merged = True
-                worksheet.Cells.GetSubrangeAbsolute(xR, xValuePack, xR, xValuePack + 1).Merged = True
+                If xValueBill - xValue > 1 Then
+                    worksheet.Cells.GetSubrangeAbsolute(xR, xValue, xR, xValueBill - 1).Merged = True
+                    worksheet.Cells.GetSubrangeAbsolute(xR, xValueBill, xR, xValuePack - 1).Merged = True
+                    worksheet.Cells.GetSubrangeAbsolute(xR, xValuePack, xR, xC - 1).Merged = True
+                End If
 
                 ' Header styling covers both header rows, out to the last total column.
                 worksheet.Cells.GetSubrangeAbsolute(xR, 0, xR + 1, xC + 2).Style = xFontBoldAlignRight
@@ -244,8 +246,8 @@ Partial Public Class frmReportByMonthBranch
                     Next
 
                     'total salesman
-                    worksheet.Cells(xR, xC).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(xR, xValue, xR, xValue).ToString & "+" & worksheet.Cells.GetSubrangeAbsolute(xR, xValue + 1, xR, xValue + 1).ToString
-                    worksheet.Cells(xR, xC + 1).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(xR, xValueBill, xR, xValueBill).ToString & "+" & worksheet.Cells.GetSubrangeAbsolute(xR, xValueBill + 1, xR, xValueBill + 1).ToString
+                    worksheet.Cells(xR, xC).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(xR, xValue, xR, xValueBill - 1).ToString & ")"
+                    worksheet.Cells(xR, xC + 1).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(xR, xValueBill, xR, xValuePack - 1).ToString & ")"
                     ' Sales per bill for this salesman is total sales divided by total bills. A
                     ' salesman with zero bills shows a division error in this cell.
                     worksheet.Cells(xR, xC + 2).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(xR, xC, xR, xC).ToString & "/" & worksheet.Cells.GetSubrangeAbsolute(xR, xC + 1, xR, xC + 1).ToString
@@ -309,7 +311,7 @@ Partial Public Class frmReportByMonthBranch
 
                 worksheet.Cells(xR, xC).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(xR - 1, xC, xR - 1, xC).ToString & "/" & xCountSales.ToString & ")"
                 worksheet.Cells(xR, xC + 1).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(xR - 1, xC + 1, xR - 1, xC + 1).ToString & "/" & xCountSales.ToString & ")"
-                worksheet.Cells(xR, xC + 2).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(xR - 1, xC + 2, xR - 1, xC + 2).ToString & "/" & xCountSales.ToString & ")"
+                worksheet.Cells(xR, xC + 2).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(xR, xC, xR, xC).ToString & "/" & worksheet.Cells.GetSubrangeAbsolute(xR, xC + 1, xR, xC + 1).ToString
 
                 ' Every data row gets number formats. Only the TOTAL and AVG/VAN rows, the last
                 ' two, are also made bold.
