@@ -164,9 +164,11 @@ Partial Public Class frmReportByMonthBranch
             worksheet.Cells(2, 0).Style = style18
             worksheet.Cells(4, 0).Style = style2
 
-            worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Col, i_Row, k_Col + 1).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Invoice, i_Row, k_Invoice + 1).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Quantity, i_Row, k_Quantity + 1).Merged = True
+            If k_Invoice - k_Col > 1 Then
+                worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Col, i_Row, k_Invoice - 1).Merged = True
+                worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Invoice, i_Row, k_Quantity - 1).Merged = True
+                worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Quantity, i_Row, i_Col - 1).Merged = True
+            End If
 
             ' Both header rows, from column 0 through the last combined column (i_Col + 2), get
             ' the centred blue header style.
@@ -218,8 +220,8 @@ Partial Public Class frmReportByMonthBranch
                     Application.DoEvents()
                 Next
 
-                worksheet.Cells(i_Row, i_Col).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Col, i_Row, k_Col).ToString & "+" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Col + 1, i_Row, k_Col + 1).ToString
-                worksheet.Cells(i_Row, i_Col + 1).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Invoice, i_Row, k_Invoice).ToString & "+" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Invoice + 1, i_Row, k_Invoice + 1).ToString
+                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Col, i_Row, k_Invoice - 1).ToString & ")"
+                worksheet.Cells(i_Row, i_Col + 1).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i_Row, k_Invoice, i_Row, k_Quantity - 1).ToString & ")"
                 ' Sales per invoice is the combined sales cell divided by the combined invoice
                 ' cell of the same row, e.g. 15,000 / 60 = 250.
                 worksheet.Cells(i_Row, i_Col + 2).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(i_Row, i_Col, i_Row, i_Col).ToString & "/" & worksheet.Cells.GetSubrangeAbsolute(i_Row, i_Col + 1, i_Row, i_Col + 1).ToString
@@ -281,7 +283,7 @@ Partial Public Class frmReportByMonthBranch
             Next
             worksheet.Cells(i_Row, i_Col).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(i_Row - 1, i_Col, i_Row - 1, i_Col).ToString & "/" & nCount.ToString & ")"
             worksheet.Cells(i_Row, i_Col + 1).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(i_Row - 1, i_Col + 1, i_Row - 1, i_Col + 1).ToString & "/" & nCount.ToString & ")"
-            worksheet.Cells(i_Row, i_Col + 2).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(i_Row - 1, i_Col + 2, i_Row - 1, i_Col + 2).ToString & "/" & nCount.ToString & ")"
+            worksheet.Cells(i_Row, i_Col + 2).Formula = "=" & worksheet.Cells.GetSubrangeAbsolute(i_Row, i_Col, i_Row, i_Col).ToString & "/" & worksheet.Cells.GetSubrangeAbsolute(i_Row, i_Col + 1, i_Row, i_Col + 1).ToString
 
             ' The loop covers every salesperson row plus the TOTAL and AVG/VAN rows. Only the last
             ' two rows (i3 >= i_Row - 1) also get bold styles.
@@ -390,6 +392,7 @@ Partial Public Class frmReportByMonthBranch
             worksheet.Columns(i_Col).Width = 3840
             worksheet.Columns(i_Col + 1).Width = 3840
             worksheet.Columns(i_Col + 2).Width = 3840
+            result = True
 
 
         Catch ex As Exception
