@@ -356,7 +356,7 @@ Public Class frmReportDistributionCoverage
                     ' holding the van number. It sits above the salesperson names in row 5. Column
                     ' 4 is where the first salesperson block starts, so this start column has to
                     ' move if the branch total block before it is widened.
-                    WorkSheet.Cells.GetSubrangeAbsolute(_Row, 4, _Row, _Col - 1).Merged = True
+                    If _Col > 4 Then WorkSheet.Cells.GetSubrangeAbsolute(_Row, 4, _Row, _Col - 1).Merged = True
 
                     ' Styling is applied after all header values and merges are in place. It
                     ' covers the header block from column 0 to the last salesperson column.
