@@ -460,26 +460,31 @@ Public Class frmReportExchange
 
         If dt.Rows.Count > 0 Then
             SalesTmp = SalesTmp.Substring(0, SalesTmp.Length - 1)
-            ' This compares the untrimmed label, unlike the other levels. _SalesCode is only
-            ' assigned when the supervisor query returns rows; otherwise it keeps its earlier
-            ' value.
+            ' This compares the untrimmed label, unlike the other levels. When the supervisor
+            ' query returns no rows, ALL gives an empty list.
             If lblSalesNo.Text = "ALL" OrElse lblSalesNo.Text = "ทั้งหมด" Then
                 _SalesCode = SalesTmp
             Else
                 _SalesCode = lblSalesNo.Text.Trim
             End If
+        ElseIf lblSalesNo.Text = "ALL" OrElse lblSalesNo.Text = "ทั้งหมด" Then
+            _SalesCode = ""
+        Else
+            _SalesCode = lblSalesNo.Text.Trim
         End If
 
         ' gbClass and gbCategory are hidden on load, so both labels stay at sALL and this lookup
-        ' path always runs. It needs at least one class row, and the same holds for categories
-        ' below.
+        ' path always runs. An empty class lookup leaves TotalClass unset, and so does an empty
+        ' category lookup below.
         If lblClassCode.Text.Trim = "ALL" OrElse lblClassCode.Text.Trim = "ทั้งหมด" Then
             dt = ClassObj.Select_ClassLookup
             For i As Integer = 0 To dt.Rows.Count - 1
                 Dim ClassCode As String = dt.Rows(i)("ClassCode").ToString
                 TotalClass += ClassCode & ","
             Next
-            TotalClass = TotalClass.Substring(0, TotalClass.Length - 1)
+            If dt.Rows.Count > 0 Then
+                TotalClass = TotalClass.Substring(0, TotalClass.Length - 1)
+            End If
             _ClassCode = TotalClass
         Else
             Lp_ClassCode = Lp_ClassCode.Substring(0, Lp_ClassCode.Length)
@@ -492,7 +497,9 @@ Public Class frmReportExchange
                 Dim CategoryCode As String = dt.Rows(i)("CategoryCode").ToString
                 TotalCategory += CategoryCode & ","
             Next
-            TotalCategory = TotalCategory.Substring(0, TotalCategory.Length - 1)
+            If dt.Rows.Count > 0 Then
+                TotalCategory = TotalCategory.Substring(0, TotalCategory.Length - 1)
+            End If
             _CatCode = TotalCategory
         Else
             Lp_CatCode = Lp_CatCode.Substring(0, Lp_CatCode.Length)
