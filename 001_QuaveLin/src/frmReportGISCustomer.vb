@@ -41,6 +41,8 @@ Public Class frmReportGISCustomer
         Next dr
     End Sub
     Private Function Create_File_KML() As Boolean
+        Dim fs As System.IO.FileStream = Nothing
+        Dim sw As StreamWriter = Nothing
         Try
             Dim Shop_Area As String, DateFrom As String, DateTo As String
             Dim file As String = "CustomerLocationBaseOnSalesVolumn.kml"
@@ -98,8 +100,8 @@ Public Class frmReportGISCustomer
 
             Dim SourcePath As String = file
             ' FileMode.Create replaces any existing file at the chosen path.
-            Dim fs As System.IO.FileStream = New FileStream(SourcePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
-            Dim sw As StreamWriter = New StreamWriter(fs, System.Text.Encoding.UTF8)
+            fs = New FileStream(SourcePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
+            sw = New StreamWriter(fs, System.Text.Encoding.UTF8)
 
             Dim strKML As String = ""
             strKML = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbNewLine
@@ -223,9 +225,13 @@ Public Class frmReportGISCustomer
             fs.Close()
             ' This opens the saved file with whatever program Windows has registered for .kml.
             Process.Start(SourcePath)
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If sw IsNot Nothing Then sw.Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
         End Try
     End Function
     Private Function Report_Preview() As Boolean
