@@ -15,6 +15,8 @@ Public Class frmReportGISGoogleMApsCustomerShopType
     Dim ActiveItemChecked2 As Boolean = False
     Dim ActiveAll2 As Boolean = False
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        OK_Button.Enabled = False
+        Cancel_Button.Enabled = False
         Try
 
             ' Create_File_GoogleMaps also fills strscript, which must be set before it is handed
@@ -32,6 +34,9 @@ Public Class frmReportGISGoogleMApsCustomerShopType
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "OK_Button")
+        Finally
+            OK_Button.Enabled = True
+            Cancel_Button.Enabled = True
         End Try
     End Sub
 
