@@ -230,7 +230,7 @@ Public Class frmReportGISGoogleMapsSales
 
             strscript &= "marker = new google.maps.Marker({" & vbCrLf
             strscript &= "position: new google.maps.LatLng(locations[i][1], locations[i][2])," & vbCrLf
-            strscript &= "map: map,title:locations[i][0],zindex:locations[i][3],icon:'http://maps.google.com/mapfiles/kml/pal4/icon62.png',details:locations[i][1]" & vbCrLf
+            strscript &= "map: map,title:locations[i][0],zIndex:locations[i][3],icon:'http://maps.google.com/mapfiles/kml/pal4/icon62.png',details:locations[i][1]" & vbCrLf
             strscript &= "});" & vbCrLf
             ' Markers start hidden. They appear only when the matching day checkbox is ticked
             ' (boxclick, then show).
@@ -327,13 +327,15 @@ Public Class frmReportGISGoogleMapsSales
 
                 ' Fixed file name. FileMode.Create overwrites the previous run's page.
                 FileName = Application.StartupPath & "\GIS\" & "salesmandailytracking.html"
-                Dim fs As New IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Write)
-                Dim sw As New IO.StreamWriter(fs, System.Text.Encoding.UTF8)
-                sw.WriteLine(strscript)
-                sw.Dispose()
-                sw.Close()
-                fs.Dispose()
-                fs.Close()
+                Using fs As New IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Write)
+                    Using sw As New IO.StreamWriter(fs, System.Text.Encoding.UTF8)
+                        sw.WriteLine(strscript)
+                        sw.Dispose()
+                        sw.Close()
+                    End Using
+                    fs.Dispose()
+                    fs.Close()
+                End Using
             Catch ex As Exception
             End Try
             result = True
