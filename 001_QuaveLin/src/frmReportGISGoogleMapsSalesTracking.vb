@@ -32,7 +32,6 @@ Public Class frmReportGISGoogleMapsSalesTracking
             Dim SalesNo As String = txtSalesNo.Text
             Dim TrackDate As String = DataModule.ConvertDateFormat(DTPFromDate.Value)
             TrackDate = TrackDate.Replace("/", "-")
-            URL = URL.ToLower
             ' The base address is joined with no separator, so the configured value must end with
             ' "/". Escaping stops codes with "&" or spaces from breaking the query.
             System.Diagnostics.Process.Start(URL & "gps.php?salesno=" & Uri.EscapeDataString(SalesNo) & "&trackdate=" & Uri.EscapeDataString(TrackDate))
