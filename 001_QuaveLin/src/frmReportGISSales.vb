@@ -76,6 +76,8 @@ Public Class frmReportGISSales
     ''' </summary>
     Private Function Create_File_KML() As Boolean
         Cursor.Current = Cursors.WaitCursor
+        Dim fs As FileStream = Nothing
+        Dim sw As StreamWriter = Nothing
         Try
             Dim FrmDateEN As String
             Dim ToDateEN As String
@@ -99,8 +101,6 @@ Public Class frmReportGISSales
 
             Dim ds As New DataSet
             Dim filePath As String = fileName
-            Dim fs As FileStream = Nothing
-            Dim sw As StreamWriter = Nothing
 
             ' FileMode.Create overwrites an existing file of the same name.
             fs = New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
@@ -216,11 +216,14 @@ Public Class frmReportGISSales
             If System.IO.File.Exists(filePath) Then
                 ' Opens the file with whatever program is associated with .kml.
                 System.Diagnostics.Process.Start(filePath)
+                Create_File_KML = True
             Else
                 MessageAlert.Show_NoHeader(Get_Language("Invalid data."), "File.Exists", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
             End If
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
             MessageBox.Show(ex.Message, "Create_File_KML", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Cursor.Current = Cursors.Default
