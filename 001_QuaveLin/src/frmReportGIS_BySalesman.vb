@@ -161,8 +161,8 @@ Public Class frmReportGIS_BySalesman
                     System.Windows.Forms.Application.DoEvents()
                 Next
             End With
-            ' With no customer rows the array is empty, and initMap fails at locations[0] before
-            ' the route is drawn.
+            ' With no customer rows the array is empty, and initMap shows a message in place of
+            ' the map.
             SCriptLocation += "];"
 
             Dim str As New Text.StringBuilder("")
@@ -185,6 +185,7 @@ Public Class frmReportGIS_BySalesman
                 .AppendLine("<script> ")
                 .Append(SCriptLocation & " ")
                 .AppendLine("function initMap() { ")
+                .AppendLine("if (locations.length === 0) { document.getElementById('map').innerHTML = 'No customer visits on this date.'; return; } ")
                 .AppendLine("var startPoint = new google.maps.LatLng(locations[0][1], locations[0][2]); ")
                 .AppendLine("var endPoint = new google.maps.LatLng(locations[locations.length - 1][1], locations[locations.length - 1][2]); ")
                 .AppendLine("var wayPoint = []; ")
