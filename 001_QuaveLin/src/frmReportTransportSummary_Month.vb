@@ -657,7 +657,10 @@ Public Class frmReportTransportSummary_Month
                 End If
             End Try
         Catch ex As Exception
+            result = False
+            MessageBox.Show(ex.Message, "generate_7O3_Excel_Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        Return result
     End Function
 
     ''' <summary>
