@@ -102,7 +102,7 @@ Partial Public Class frmReturnFromVan
                 ' survive.
                 Show_SalesInfo(txtSalesNo.Text, True)
 
-                txtNote.Text = rowH("Note")
+                txtNote.Text = CV.String(rowH("Note"))
 
                 ' Date1 carries the ReturnAll marker. This runs after the status block, so it
                 ' overrides the item buttons enabled there.
