@@ -112,6 +112,7 @@ Partial Public Class frmReturnFromVan
             vReasonDesc = "Invalid data."
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language(vReasonDesc), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             ComboUnit.Focus()
+            Exit Function
         End If
         Try
             Dim vFactor As Integer
