@@ -83,10 +83,17 @@ Partial Public Class frmReturnFromVan
                     If lblUpdateStk.Text = "Yes" Then
                         For Each dr As DataRow In dsStatus.Tables("TransacDetail").Rows
                             chkItemCode = CV.String(dr("ItemCode"))
-                            ' The warehouse on-hand quantity must cover the row's Qty before
-                            ' anything is reversed. If it does not, the transaction is rolled back
-                            ' here and control jumps past the commit and rollback below.
-                            If SOV.GetOnhandQty(txtWarehouse.Text, dr("ItemCode")) < CV.Integer(dr("Qty")) Then
+                            ' The warehouse quantity of the returned stock type must cover the
+                            ' row's Qty before anything is reversed. If it does not, the
+                            ' transaction is rolled back here and control jumps past the commit
+                            ' and rollback below.
+                            Dim StockUnit As Integer = 0
+                            If DocMode = 1 Then
+                                StockUnit = SOV.GetOnhandQty(txtWarehouse.Text, dr("ItemCode"))
+                            Else
+                                StockUnit = SOV.Get_DamageQty(txtWarehouse.Text, dr("ItemCode"))
+                            End If
+                            If StockUnit < CV.Integer(dr("Qty")) Then
                                 msgstr = "The document cannot be canceled because the stock is not enough to be returned."
                                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msgstr) & CV.String(dr("ItemCode")) & " ", "Over Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 TransacObj.ROLLBACK_TRANS()
