@@ -151,6 +151,7 @@ Partial Public Class frmReturnFromVan
                     MessageBox.Show("Can not update stock!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
                     IsLoading = False
+                    btnUpdateStk.Enabled = (lblUpdateStk.Text <> "Yes")
                     Cursor.Current = Cursors.Default
                 End Try
             End If
@@ -244,7 +245,7 @@ Partial Public Class frmReturnFromVan
             For Each row As DataRow In ds.Tables("TransacDetail").Rows
                 Dim Qty As Integer = CV.Integer(row("Qty"))
 
-                If rdoReturnDamage.Checked = True Then
+                If Not rdoReturnNormal.Checked Then
                     ' Damaged returns are checked against the van's damaged quantity, and normal
                     ' returns against on-hand.
                     OnHandQty = stockObj.Get_DamageQty(CV.String(row("FromVanNo")), CV.String(row("ItemCode")))
@@ -340,6 +341,8 @@ Partial Public Class frmReturnFromVan
                 End If
             End If
         Catch ex As Exception
+            lbItemDesc.Text = ""
+            MessageBox.Show(ex.Message, "txtItemCode", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
