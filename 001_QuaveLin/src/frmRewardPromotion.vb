@@ -112,12 +112,12 @@ Public Class frmRewardPromotion
                 End If
 
                 ' This block runs after the Created check, so the btnAdd setting made here is the
-                ' one that stays.
+                ' one that stays. Add stays enabled when either Created or Modified is granted.
                 If .Modified = 1 Then
                     btnAdd.Enabled = True
                     btnEdit.Enabled = True
                 Else
-                    btnAdd.Enabled = False
+                    btnAdd.Enabled = (.Created = 1)
                     btnEdit.Enabled = False
                 End If
 
@@ -138,6 +138,7 @@ Public Class frmRewardPromotion
         Call Show_RewardDetail("")
 
         PromBO.NewDoc = True
+        _New_Document = True
 
         ' The number can be typed only for a new promotion. A lookup disables it again so a loaded
         ' key cannot be changed.
@@ -171,12 +172,12 @@ Public Class frmRewardPromotion
                 txtNote.Text = .Note
 
                 ' Approve is offered only for a promotion that has a number and is not yet
-                ' approved.
+                ' approved, and only to a group with approve rights.
                 If .Approved = 1 Then
                     btnApproved.Enabled = False
                     btnApproved.Visible = False
                 Else
-                    If .RewardNo <> "" Then
+                    If .RewardNo <> "" AndAlso rGroupPermission.Approved = 1 Then
                         btnApproved.Enabled = True
                         btnApproved.Visible = True
                     Else
