@@ -142,7 +142,7 @@ Public Class frmRptBranch
 
             ' The same branch list goes to the R_BranchCode parameter and the BranchCode formula.
             ReportObj.Report.SetParameterValue("R_BranchCode", _BrancCode)
-            ReportObj.Report.SetParameterValue("R_BranchName", cmbBranch.DisplayMember)
+            ReportObj.Report.SetParameterValue("R_BranchName", cmbBranch.Text)
             ReportObj.Report.SetParameterValue("Sys_Print_CompanyAddress", Use_Print_CompanyAddress)
 
             ReportObj.Report.DataDefinition.FormulaFields("GetTitle").Text = mFunction.CSQ(XpCaption1.Text)
