@@ -263,7 +263,7 @@ Public Class frmRptByDateBySalesByCategoryByItem_New
 
         ' When the branch label shows the ALL text, _BrancCode becomes every branch code from the
         ' lookup, comma-separated and unquoted.
-        If _LP_Branch_Chk = True And lbBranchCode.Text.Trim = "ALL" Or lbBranchCode.Text.Trim = "ทั้งหมด" Then
+        If _LP_Branch_Chk = True And (lbBranchCode.Text.Trim = "ALL" Or lbBranchCode.Text.Trim = "ทั้งหมด") Then
             Dim d As Integer
             dt = BranchObj.Select_BranchLookup()
             For d = 0 To dt.Rows.Count - 1
@@ -271,11 +271,13 @@ Public Class frmRptByDateBySalesByCategoryByItem_New
                 sBrnCode = sBrnCode & ","
                 sBrnCode_T = sBrnCode_T & sBrnCode
             Next
+            If dt.Rows.Count > 0 Then
             sBrnCode_T = sBrnCode_T.Substring(0, sBrnCode_T.Length - 1)
             _BrancCode = sBrnCode_T
+            End If
 
 
-        ElseIf _LP_Branch_Chk = False And lbBranchCode.Text.Trim = "ALL" Or lbBranchCode.Text.Trim = "ทั้งหมด" Then
+        ElseIf _LP_Branch_Chk = False And (lbBranchCode.Text.Trim = "ALL" Or lbBranchCode.Text.Trim = "ทั้งหมด") Then
             Dim d As Integer
             dt = BranchObj.Select_BranchLookup()
             For d = 0 To dt.Rows.Count - 1
