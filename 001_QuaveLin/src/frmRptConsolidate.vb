@@ -207,16 +207,16 @@ Public Class frmRptConsolidate
             ReportUTLObj.Report.DataDefinition.FormulaFields.Item("GetDisplaySalesValues").Text = CSQ(GetSalesValue)
             ReportUTLObj.Report.DataDefinition.FormulaFields.Item("GetDisplayType").Text = CSQ(GetItemType)
 
-            ' FromItemCode is only set when a code is entered; otherwise the value stored in the
-            ' .rpt file is kept, and the display shows [ALL].
-            If txtFromItemCode.Text <> "" Then
+            ' FromItemCode is only set when a code is entered and all items is not ticked; otherwise
+            ' the value stored in the .rpt file is kept, and the display shows [ALL].
+            If txtFromItemCode.Text <> "" AndAlso Not ChkAll2.Checked Then
                 ReportUTLObj.Report.DataDefinition.FormulaFields.Item("GetFromItemCode_Display").Text = CSQ(txtFromItemCode.Text)
                 ReportUTLObj.Report.DataDefinition.FormulaFields.Item("FromItemCode").Text = CSQ(txtFromItemCode.Text)
             Else
                 ReportUTLObj.Report.DataDefinition.FormulaFields.Item("GetFromItemCode_Display").Text = CSQ("[ALL]")
             End If
 
-            If txtToItemCode.Text <> "" Then
+            If txtToItemCode.Text <> "" AndAlso Not ChkAll2.Checked Then
                 ReportUTLObj.Report.DataDefinition.FormulaFields.Item("GetToItemCode_Display").Text = CSQ(txtToItemCode.Text)
                 ReportUTLObj.Report.DataDefinition.FormulaFields.Item("ToItemCode").Text = CSQ(txtToItemCode.Text)
             Else
