@@ -119,6 +119,9 @@ Public Class frmRptGISCustShopType
         Dim xShopTypeCode As String = ""
         Dim xRegion As String = ""
         Dim xRegionCode As String = ""
+        Dim xRegionList As New List(Of String)
+        Dim fs As System.IO.FileStream = Nothing
+        Dim wr As System.IO.StreamWriter = Nothing
         Try
 
             Dim xsaveFile As String = "GISCustomerLocation.kml"
@@ -139,6 +142,7 @@ Public Class frmRptGISCustShopType
                     xcount = xcount + 1
                     xRegionCode = dgvRegion.Rows(index).Cells("ColRegionCode").Value.ToString
                     xRegion &= (mFunction.CSQ(xRegionCode) & ",")
+                    xRegionList.Add(xRegionCode)
                 End If
             Next
             'KML ShopType
@@ -166,8 +170,8 @@ Public Class frmRptGISCustShopType
             End If
             ' FileMode.Create truncates an existing file. An exception from here until the write
             ' below leaves that file empty.
-            Dim fs As New System.IO.FileStream(xsaveFile, System.IO.FileMode.Create, System.IO.FileAccess.ReadWrite, System.IO.FileShare.Write)
-            Dim wr As New System.IO.StreamWriter(fs, System.Text.Encoding.UTF8)
+            fs = New System.IO.FileStream(xsaveFile, System.IO.FileMode.Create, System.IO.FileAccess.ReadWrite, System.IO.FileShare.Write)
+            wr = New System.IO.StreamWriter(fs, System.Text.Encoding.UTF8)
             Dim xRecord As String = ""
             xRecord = ""
             xRecord = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbNewLine
@@ -302,8 +306,9 @@ Public Class frmRptGISCustShopType
             'BuildRegionNode
             For Each row As DataRow In dsRegion.Tables("RegionDesc").Rows
                 Dim RegionCode As String = CV.String(row("RegionCode"))
+                If Not xRegionList.Contains(RegionCode) Then Continue For
                 xRecord &= "<Folder> " & vbNewLine
-                xRecord &= "<name>" & CV.String(row("RegionDesc")) & "</name>" & vbNewLine
+                xRecord &= "<name>" & System.Security.SecurityElement.Escape(CV.String(row("RegionDesc"))) & "</name>" & vbNewLine
                 xRecord &= "<open>0</open>" & vbNewLine
                 'BuildShopTypeNode
                 Dim dsShopType As New DataSet
@@ -314,7 +319,7 @@ Public Class frmRptGISCustShopType
                 For Each row1 As DataRow In dsShopType.Tables("ShopTypeName").Rows
                     Dim ShopTypeCode As String = CV.String(row1("ShopTypeCode"))
                     xRecord &= "<Folder> " & vbNewLine
-                    xRecord &= "<name>" & CV.String(row1("ShopTypeName")) & "</name>" & vbNewLine
+                    xRecord &= "<name>" & System.Security.SecurityElement.Escape(CV.String(row1("ShopTypeName"))) & "</name>" & vbNewLine
                     xRecord &= "<open>0</open>" & vbNewLine
                     'CREATE VIEW CustomerType บริษัท 1,2,3,4
                     tblRegion = ""
@@ -336,7 +341,7 @@ Public Class frmRptGISCustShopType
                         If CV.String(row2("Longtitude")) <> "" AndAlso CV.String(row2("Latitude")) <> "" Then
                             ' A bare & is not valid in XML text, so it is replaced before it goes
                             ' into the description.
-                            xCustName = CV.String(row2("CustName")).Replace("&", " AND ")
+                            xCustName = System.Security.SecurityElement.Escape(CV.String(row2("CustName")).Replace("&", " AND "))
                             xRecord &= "<Placemark>" & vbNewLine
                             xRecord &= "<visibility>1</visibility>" & vbNewLine
                             xRecord &= "<styleUrl>#IconStyle" & xIndex & "</styleUrl> " & vbNewLine
@@ -368,6 +373,9 @@ Public Class frmRptGISCustShopType
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If wr IsNot Nothing Then wr.Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
         End Try
 
     End Function
