@@ -107,6 +107,8 @@ Public Class frmRptGISCustomer
         Dim vMinVol As Double
         Dim vMaxLimit As Double
         Dim vMinLimit As Double
+        Dim fs As FileStream = Nothing
+        Dim sr As StreamWriter = Nothing
 
         Try
             j = 0
@@ -215,8 +217,8 @@ Public Class frmRptGISCustomer
 
             Dim filePath As String = FileName
             ' FileMode.Create replaces any existing file at this path.
-            Dim fs As New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
-            Dim sr As StreamWriter = New StreamWriter(fs, System.Text.Encoding.UTF8)
+            fs = New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
+            sr = New StreamWriter(fs, System.Text.Encoding.UTF8)
 
             Dim sText As String
             sText = ""
@@ -321,9 +323,9 @@ Public Class frmRptGISCustomer
                         If CV.String(dr.Item("Latitude")) <> "" Then
                             ' A bare & is not allowed in XML text, so it is replaced in the
                             ' customer name.
-                            sName = CV.String(dr.Item("CustName")).Replace("&", " AND ")
+                            sName = System.Security.SecurityElement.Escape(CV.String(dr.Item("CustName")).Replace("&", " AND "))
                             sText = sText & "<Placemark>" & vbCrLf
-                            sText = sText & "<name>" & CV.String(dr.Item("CustNo")) & "</name>" & vbCrLf
+                            sText = sText & "<name>" & System.Security.SecurityElement.Escape(CV.String(dr.Item("CustNo"))) & "</name>" & vbCrLf
                             ' Band j uses IconStyle j, so the eight styles above must stay
                             ' numbered 0 to 7, matching the loop bounds.
                             sText = sText & "<styleUrl>#IconStyle" & j & "</styleUrl>" & vbCrLf
@@ -360,6 +362,8 @@ Public Class frmRptGISCustomer
             Create_File_KML = True
 
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Dispose()
+            If fs IsNot Nothing Then fs.Dispose()
             MessageBox.Show(ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
 
