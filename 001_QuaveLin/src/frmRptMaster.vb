@@ -193,7 +193,7 @@ Partial Public Class frmRptMaster
                 End If
                 ' The district filter is applied whenever a district past the first entry is
                 ' selected.
-                If cboAmphur.SelectedIndex <> 0 Then
+                If cboAmphur.SelectedIndex > 0 Then
                     ReportObj.Report.DataDefinition.FormulaFields("fmlAmphur").Text = CSQ(cboAmphur.SelectedValue)
                 End If
                 If txtFromCustNo.Text <> "" Then
