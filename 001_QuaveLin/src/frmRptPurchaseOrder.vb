@@ -57,7 +57,7 @@ Public Class frmRptPurchaseOrder
 
     End Sub
 
-    Private Sub dtpFromDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFromDate.ValueChanged
+    Private Sub dtpFromDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFromDate.ValueChanged, dtpToDate.ValueChanged
         ShowAllDocument()
     End Sub
 
