@@ -383,7 +383,7 @@ Public Class frmRptSaleOrderByItem_New
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "btnPreview", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             btnPreview.Enabled = True
             System.Windows.Forms.Cursor.Current = Cursors.Default
