@@ -98,6 +98,23 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub CustomerGPSUpdate_ClearsTheShownCustomerWhenTheNextNumberIsNotFound()
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmCustomerGPSUpdate, "Update Customer GPS")
+            frm.txtCustNo.Text = "C1"
+            Raise(frm.txtCustNo, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            Assert.Equal("Shop 1", frm.lblCustName.Text)
+            Dim shown As Integer = boxes.Texts.Count
+            frm.txtCustNo.Text = "C9"
+            Raise(frm.txtCustNo, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            ' The update refuses an empty name, so C1's name must not stay beside C9.
+            Assert.Equal("", frm.lblCustName.Text)
+            Assert.Equal(shown, boxes.Texts.Count)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GPSApproved_ApprovesTheChosenVisitsOfTheDay()
         Exec("INSERT INTO CustomerGPS (SalesNo, CustNo, Seq, `Date`, `Time`, Latitude, Longtitude, Remind, Approved) VALUES" &
              " ('S1', 'C1', 1, '" & Day & "', '10:00', '13.5', '100.5', '0', 0)")
