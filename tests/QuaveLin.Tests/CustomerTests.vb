@@ -173,6 +173,18 @@ Public Class CustomerTests
     End Sub
 
     <Fact>
+    Public Sub Region_code_typed_and_entered_shows_the_regions_description()
+        _Db.Clear("Region")
+        _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R1','North')")
+        Using boxes As New MessageBoxes
+            Dim frm = NewCustomer("C009")
+            frm.txtRegionCode.Text = "R1"
+            Raise(frm.txtRegionCode, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            Assert.Equal("North", frm.lblRegionDesc.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Customer_number_already_used_is_refused()
         _Db.Run("INSERT INTO Customer(CustNo,CustName) VALUES('C004','Taken')")
         Using boxes As New MessageBoxes
