@@ -201,6 +201,23 @@ Public Class StockReportTests
     End Sub
 
     <Fact>
+    Public Sub Shop_type_kml_leaves_out_the_regions_not_ticked()
+        Seed_Visits()
+        _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R2','Region two')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,ShopTypeCode,AreaCode,RegionCode,BranchCode,Latitude,Longtitude) VALUES('C03','Shop three','ST1','A1','R2','B01','13.80','100.60')")
+        Dim kml As String = Path.Combine(OutDir, "shoptype_r1.kml")
+        File.Delete(kml) ' the save dialog would ask before replacing it
+        Using boxes As New MessageBoxes, dialogs As New SaveDialogs(kml)
+            Dim frm As New frmRptGISCustShopType
+            frm.Show()
+            For Each r As DataGridViewRow In frm.dgvRegion.Rows : r.Cells("ColRegionSeq").Value = (CStr(r.Cells("ColRegionCode").Value) = "R1") : Next
+            Click(frm.btnOK)
+            frm.Close()
+        End Using
+        Assert.Equal({"C01", "C02"}, Placemarks(kml).Select(Function(m) Child(m, "name")).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Sales_volume_kml_is_refused_without_an_area()
         Seed_Visits()
         Using boxes As New MessageBoxes, dialogs As New SaveDialogs(Path.Combine(OutDir, "none.kml"))
