@@ -406,7 +406,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
             strscript &= "if(categorys[j][3]==locations[i][6]) {  " & vbNewLine
             strscript &= "marker = new google.maps.Marker({" & vbNewLine
             strscript &= "position: new google.maps.LatLng(locations[i][1], locations[i][2])," & vbNewLine
-            strscript &= "map: map,title:locations[i][0],zindex:locations[i][3],icon:'http://chart.apis.google.com/chart?chst=d_map_pin_letter&chld=C|'+testcolor+'|000000',details:locations[i][1]" & vbNewLine
+            strscript &= "map: map,title:locations[i][0],zIndex:locations[i][3],icon:'http://chart.apis.google.com/chart?chst=d_map_pin_letter&chld=C|'+testcolor+'|000000',details:locations[i][1]" & vbNewLine
             strscript &= "});" & vbNewLine
             ' Every marker starts hidden. Nothing is plotted until a shop type box is ticked.
             strscript &= "marker.setVisible(false);" & vbNewLine

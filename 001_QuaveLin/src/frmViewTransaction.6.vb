@@ -123,7 +123,7 @@ Partial Public Class frmViewTransaction
 
             JsonText &= "marker = new google.maps.Marker({" & vbCrLf
             JsonText &= "position: new google.maps.LatLng(locations[i][1], locations[i][2])," & vbCrLf
-            JsonText &= "map: map,title:locations[i][0],zindex:locations[i][3],icon:'http://chart.apis.google.com/chart?chst=d_map_pin_letter&chld=C|'+testcolor+'|000000',details:locations[i][1]" & vbCrLf
+            JsonText &= "map: map,title:locations[i][0],zIndex:locations[i][3],icon:'http://chart.apis.google.com/chart?chst=d_map_pin_letter&chld=C|'+testcolor+'|000000',details:locations[i][1]" & vbCrLf
             JsonText &= "});" & vbCrLf
 
             ' Markers start hidden and only appear when their category checkbox is ticked, through
