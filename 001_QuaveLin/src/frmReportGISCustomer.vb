@@ -194,11 +194,11 @@ Public Class frmReportGISCustomer
                     ' Rows missing either coordinate are left out of the map but still belong to
                     ' their band's query.
                     If CV.String(dr.Item("Longtitude")) <> "" AndAlso CV.String(dr.Item("Latitude")) <> "" AndAlso (i = 7 OrElse CV.Double(dr.Item("NetTotal")) < a(i + 1)) Then
-                        ' A bare ampersand would make the XML invalid, so it is replaced before
-                        ' the name goes into the description.
-                        CustName = CV.String(dr.Item("CustName")).Replace("&", " AND ")
+                        ' A bare ampersand would make the XML invalid, so it is replaced and the
+                        ' other markup characters escaped before the name goes into the description.
+                        CustName = System.Security.SecurityElement.Escape(CV.String(dr.Item("CustName")).Replace("&", " AND "))
                         strKML &= "<Placemark>" & vbNewLine
-                        strKML &= "<name>" & CV.String(dr.Item("CustNo")) & "</name>" & vbNewLine
+                        strKML &= "<name>" & System.Security.SecurityElement.Escape(CV.String(dr.Item("CustNo"))) & "</name>" & vbNewLine
                         ' The style index is the band index, so IconStyle0 to IconStyle7 above
                         ' must stay in band order and number exactly eight.
                         strKML &= "<styleUrl>#IconStyle" & i & "</styleUrl>" & vbNewLine
