@@ -463,6 +463,8 @@ Public Class frmReportGISGoogleMapsSales
     ''' from the caption.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        OK_Button.Enabled = False
+        Cancel_Button.Enabled = False
         Try
             If Create_File_GoogleMaps() = True Then
                 Dim frm As New frmGoogleMaps
@@ -476,6 +478,9 @@ Public Class frmReportGISGoogleMapsSales
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "OK_Button")
+        Finally
+            OK_Button.Enabled = True
+            Cancel_Button.Enabled = True
         End Try
     End Sub
 
