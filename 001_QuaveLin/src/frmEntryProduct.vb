@@ -1343,6 +1343,7 @@ Public Class frmEntryProduct
             ' New pictures are resized to 200×200, the size of the picture box. The file name in
             ' Tag marks the picture for upload.
             Dim Pic As System.Drawing.Image = CV.ResizeImage(CType(btm, System.Drawing.Image), New Size(200, 200), True)
+            btm.Dispose()
             picProduct1.Image = Pic
             picProduct1.Tag = objReader.FileName
         Catch ex As Exception
@@ -1358,6 +1359,7 @@ Public Class frmEntryProduct
             Dim btm As New Bitmap(objReader.FileName)
             If Not IsNothing(picProduct2.Image) Then picProduct2.Image.Dispose()
             Dim Pic As System.Drawing.Image = CV.ResizeImage(CType(btm, System.Drawing.Image), New Size(200, 200), True)
+            btm.Dispose()
             picProduct2.Image = Pic
             picProduct2.Tag = objReader.FileName
         Catch ex As Exception
