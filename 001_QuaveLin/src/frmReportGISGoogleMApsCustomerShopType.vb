@@ -505,13 +505,15 @@ Public Class frmReportGISGoogleMApsCustomerShopType
                 ' FileMode.Create overwrites the previous page. The GIS folder under the startup
                 ' path must already exist.
                 filePath = Application.StartupPath & "\GIS\customerlocation.html"
-                Dim myFile As New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
-                Dim myWriter As New StreamWriter(myFile, System.Text.Encoding.UTF8)
-                myWriter.WriteLine(strscript)
-                myWriter.Dispose()
-                myWriter.Close()
-                myFile.Dispose()
-                myFile.Close()
+                Using myFile As New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
+                    Using myWriter As New StreamWriter(myFile, System.Text.Encoding.UTF8)
+                        myWriter.WriteLine(strscript)
+                        myWriter.Dispose()
+                        myWriter.Close()
+                    End Using
+                    myFile.Dispose()
+                    myFile.Close()
+                End Using
 
 
             Catch ex As Exception

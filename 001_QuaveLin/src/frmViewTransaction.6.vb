@@ -223,14 +223,16 @@ Partial Public Class frmViewTransaction
                 ' FileMode.Create replaces the page on every call. A missing GIS folder or a
                 ' locked file only reaches the inner Catch, so no message is shown.
                 Dim FileTarget As String = Application.StartupPath & "\GIS\customerlocation.html"
-                Dim fs As New System.IO.FileStream(FileTarget, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
-                ' UTF-8 matches the charset declared in the page head.
-                Dim strwrite As New StreamWriter(fs, System.Text.Encoding.UTF8)
-                strwrite.WriteLine(JsonText)
-                strwrite.Dispose()
-                strwrite.Close()
-                fs.Dispose()
-                fs.Close()
+                Using fs As New System.IO.FileStream(FileTarget, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
+                    ' UTF-8 matches the charset declared in the page head.
+                    Using strwrite As New StreamWriter(fs, System.Text.Encoding.UTF8)
+                        strwrite.WriteLine(JsonText)
+                        strwrite.Dispose()
+                        strwrite.Close()
+                    End Using
+                    fs.Dispose()
+                    fs.Close()
+                End Using
             Catch ex As Exception
             End Try
 
