@@ -305,13 +305,17 @@ Partial Public Class frmLookup_Customer
         '####################
 
         ' >> 11/04/2011: Fix Bug DropdrownList Not auto select
-        ListBox1.SelectedIndex = ListBox1.FindString(LookupFor)
+        ' The code is tried with its tab first, so "C01" selects "C01<Tab>..." over a "C010"
+        ' item listed before it; FindString is a case-insensitive prefix match.
+        Dim intFound As Integer = ListBox1.FindString(LookupFor & vbTab)
+        If intFound = -1 Then
+            intFound = ListBox1.FindString(LookupFor)
+        End If
+        ListBox1.SelectedIndex = intFound
 
         ' The following Code is to set list box's selected index
         ' to first item if custom value is not in list.
         If ListBox1.SelectedIndex = -1 And ListBox1.Items.Count > 0 Then
-            ' FindString matches a case-insensitive prefix, so "C01" can select a "C010" item that
-            ' is listed before "C01".
             ListBox1.SelectedIndex = 0
         End If
         ' << 11/04/2011
