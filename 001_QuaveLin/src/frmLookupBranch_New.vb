@@ -26,6 +26,7 @@ Public Class frmLookupBranch_New
 
     End Sub
     Private Sub frmLookupBranch_New_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.KeyPreview = True
 
         LanguageRM.Set_Language(Me)
         ShowBranchData()

@@ -54,6 +54,7 @@ Public Class frmLookupCustomer_New
     End Sub
 
     Private Sub frmLookupCustomer_New_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         ShowCustomerData()
     End Sub

@@ -33,6 +33,7 @@ Public Class frmLookupVan_New
     End Sub
 
     Private Sub frmLookupVan_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         ShowVanData()
     End Sub

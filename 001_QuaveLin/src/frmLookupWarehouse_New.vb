@@ -53,6 +53,7 @@ Public Class frmLookupWarehouse_New
 
 
     Private Sub frmLookupWarehouse_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Set_Language(Me)
         ShowVanData()
     End Sub
