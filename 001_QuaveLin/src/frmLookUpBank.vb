@@ -39,6 +39,7 @@ Public Class frmLookUpBank
         End If
     End Sub
     Private Sub frmLookUpBank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Set_Language(Me)
         ShowBankData()
     End Sub

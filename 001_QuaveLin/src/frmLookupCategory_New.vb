@@ -34,6 +34,7 @@ Public Class frmLookupCategory_New
     End Sub
 
     Private Sub frmLookupCategory_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Call Set_Language(Me)
         Call ShowCategoryData()
     End Sub

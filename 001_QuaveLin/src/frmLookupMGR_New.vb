@@ -31,6 +31,7 @@ Public Class frmLookupMGR_New
 #End Region
 #Region "Event Handing"
     Private Sub frmLookupMGR_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         ShowEmpData()
     End Sub

@@ -63,6 +63,7 @@ Public Class frmLookupOrderNo_New
   End Sub
 
   Private Sub frmLookupOrderNo_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Me.KeyPreview = True
     Call LanguageRM.Set_Language(Me)
     Call ShowSalesOrder()
   End Sub

@@ -25,6 +25,7 @@ Public Class frmLookupSales_New
     End Sub
 
     Private Sub frmLookupSales_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Call LanguageRM.Set_Language(Me)
 
         Call ShowEmpData()

@@ -43,6 +43,7 @@ Public Class frmLookupShopType_New
 
 
     Private Sub frmLookupShopType_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         LanguageRM.Set_Language(Me)
         ShowEmpData()
     End Sub

@@ -26,6 +26,7 @@ Public Class frmLookupSup_New
     End Sub
 
     Private Sub frmLookupSup_New_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Call LanguageRM.Set_Language(Me)
         Call ShowEmpData()
 

@@ -38,6 +38,7 @@ Public Class frmLookupTripGroup_New
     End Sub
 
     Private Sub frmLookupTripGroup_New_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.KeyPreview = True
         Call LanguageRM.Set_Language(Me)
         ShowData()
     End Sub
