@@ -88,4 +88,95 @@ Public Class LookupTests
             Assert.Empty(boxes.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Outstanding_lookup_unticking_one_invoice_keeps_the_others()
+        _Db.Run("DELETE FROM Outstanding WHERE CustNo = 'LK1'")
+        _Db.Run("INSERT INTO Outstanding(CustNo,invdate,invnumber,Balance,PayTotal,Completely,IsTemporary) VALUES" &
+                "('LK1','2026/12/01','INV1',100,0,0,0),('LK1','2026/12/02','INV2',200,0,0,0),('LK1','2026/12/03','INV3',300,0,0,0)")
+        Using boxes As New MessageBoxes, frm As New frmLookupOutstanding With {.CustNo = "LK1"}
+            frm.Show()
+            Click(frm.chbSelectAll)
+            Raise(Grid(frm, "dgvLookup"), "OnCellClick", New DataGridViewCellEventArgs(1, 1))
+            Click(frm.btnSelect)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("'INV1','INV3'", frm.Selected_DocNo)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Branch_lookup_ticked_again_after_the_empty_warning_hands_back_all()
+        _Db.Run("DELETE FROM Branch")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','North'),('B02','South')")
+        Using boxes As New MessageBoxes, frm As New frmLookupBranch_New
+            frm.Show()
+            Click(frm.chkbAll)
+            Click(frm.btnSelect)
+            Assert.Single(boxes.Texts)
+            Click(frm.chkbAll)
+            Click(frm.btnSelect)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal(If(LANRERO.Use_Language = "TH", "ทั้งหมด", "ALL"), frm.BranchCode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Target_lookup_with_no_targets_stays_open_on_OK()
+        _Db.Run("DELETE FROM Target")
+        Using boxes As New MessageBoxes, frm As New frmLookupTarget With {.CallBy = "Target"}
+            frm.Show()
+            Click(frm.btnOK)
+            Assert.Equal(DialogResult.None, frm.DialogResult)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Product_lookup_select_all_under_a_keyword_hands_back_only_the_shown_items()
+        _Db.Run("DELETE FROM Item")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc) VALUES('W1','Water'),('W2','Water [Big]'),('S1','Soda')")
+        Using boxes As New MessageBoxes, frm As New frmLookupProduct2
+            frm.Show()
+            frm.txtKeyword.Text = "["
+            Assert.Equal(1, Grid(frm, "ProductGrid").RowCount)
+            frm.txtKeyword.Text = "water"
+            Assert.Equal(2, Grid(frm, "ProductGrid").RowCount)
+            Click(frm.chbSelectAll)
+            Click(frm.btnOK)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("W1,W2", frm.NewItemCode)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Purchase_order_lookup_lists_the_orders_up_to_a_later_to_date()
+        _Db.Run("DELETE FROM POHeader")
+        _Db.Run("INSERT INTO POHeader(PONo,PODate,SuppCode,VanNo,DocStatus) VALUES('PO9','" & CV.StringDateEN(Today.AddDays(3)) & "','SP1','W1','N')")
+        Using boxes As New MessageBoxes, frm As New frmLookUp_PODocument With {.Tag = "Purchase Order"}
+            frm.Show()
+            Assert.Equal(0, Grid(frm, "dgDocument").RowCount)
+            frm.DTPToDate.Value = Today.AddDays(5)
+            Assert.Equal(1, Grid(frm, "dgDocument").RowCount)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Checked_product_lookup_lists_every_class_once_both_all_boxes_are_ticked()
+        _Db.Run("DELETE FROM Item")
+        _Db.Run("DELETE FROM Class")
+        _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C1','Drinks'),('C2','Snacks')")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,ClassCode) VALUES('W1','Water','C1'),('S1','Chips','C2')")
+        Using boxes As New MessageBoxes, frm As New frmLookupProductChecked
+            frm.Show()
+            frm.cboClass.SelectedValue = "C1"
+            frm.chbAllCategory.Checked = True
+            Assert.Equal(1, Grid(frm, "ProductGrid").RowCount)
+            frm.chbAllClass.Checked = True
+            Assert.Equal(2, Grid(frm, "ProductGrid").RowCount)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
 End Class
