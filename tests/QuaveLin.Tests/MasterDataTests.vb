@@ -179,4 +179,16 @@ Public Class MasterDataTests
         Assert.Equal(1, ds.Tables("MixItem").Rows.Count)
         Assert.Equal(3, CV.Integer(ds.Tables("MixItem").Rows(0)("QtyCS")))
     End Sub
+    <Fact>
+    Public Sub Employee_of_position_OTHER_shows_the_rest_of_its_data()
+        ' Position code OTHER, as the user property screen (frmUserProperty) saves its employee.
+        _Db.Run("DELETE FROM Employee WHERE EmpCode = 'U-OT1'")
+        _Db.Run("INSERT INTO Employee(EmpCode,EmpName,EmpStatus,PositionCode,ManagerNo,CompanyID,BranchCode,PersonelID,Address1,Address2,Tumbol,AmphurCode,ProvCode,Postcode,Phone,Email,Contact1,Contact2,BirthDay)" &
+                " VALUES('U-OT1','Office user','N','OTHER','','','','','1 Main Road','','','','','','021234567','','','','')")
+        Using boxes As New MessageBoxes, frm As New frmEntryEmployee With {.NewRow = False, .EmployeeCode = "U-OT1"}
+            frm.Show()
+            Assert.Equal("1 Main Road", frm.txtAddress1.Text)
+            Assert.Equal("021234567", frm.txtTelephone.Text)
+        End Using
+    End Sub
 End Class
