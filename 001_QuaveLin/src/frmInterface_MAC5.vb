@@ -28,8 +28,8 @@ Public Class frmInterface_MAC5
     End Property
 
     ''' <summary>
-    ''' Read_InterfaceINI runs before the permission check, so the permission check decides the
-    ''' final Enabled state of both buttons, even when a folder path is missing.
+    ''' Read_InterfaceINI runs before the permission check, which keeps both buttons off when a
+    ''' folder path is missing, since the paths are handed over only when both are present.
     ''' </summary>
     Private Sub frmInterface_MAC5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
@@ -43,7 +43,7 @@ Public Class frmInterface_MAC5
         With rGroupPermission
             ' A value of 1 in either Created or Modified grants both import and export. There is
             ' no separate right for each.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI_Export.Trim <> "" Then
                 btnImport.Enabled = True
                 btnExport.Enabled = True
             Else
@@ -192,10 +192,11 @@ Public Class frmInterface_MAC5
 
     ''' <summary>
     ''' Imports every file in the import folder that matches the prefix for each ticked type.
-    ''' Returns the result of the last import call made, after any backup.
+    ''' Returns False if any import call failed, else the result of the last one, after any backup.
     ''' </summary>
     Private Function Import_MAC5(ByVal use_backup_before_export As Boolean) As Boolean
         Dim rAffectRows As New ImportData.AffectRow
+        Dim failed As Boolean = False
         Cursor.Current = Cursors.WaitCursor
 
         Try
@@ -210,6 +211,7 @@ Public Class frmInterface_MAC5
                         lblWork.Text = "<Product Data>"
                         pgbProduct.Visible = True
                         rAffectRows = InterfaceMAC5_MPN.Import_Product(pgbProduct, lblWork, objFile)
+                        If rAffectRows.Result = False Then failed = True
                     Next
                 End If
             End If
@@ -221,6 +223,7 @@ Public Class frmInterface_MAC5
                         lblWork.Text = "<Area Data>"
                         pgbArea.Visible = True
                         rAffectRows = InterfaceMAC5_MPN.Import_Area(pgbArea, lblWork, objFile)
+                        If rAffectRows.Result = False Then failed = True
                     Next
                 End If
             End If
@@ -232,6 +235,7 @@ Public Class frmInterface_MAC5
                         lblWork.Text = "<Van Data>"
                         pgbVan.Visible = True
                         rAffectRows = InterfaceMAC5_MPN.Import_Van(pgbVan, lblWork, objFile)
+                        If rAffectRows.Result = False Then failed = True
                     Next
                 End If
             End If
@@ -243,6 +247,7 @@ Public Class frmInterface_MAC5
                         lblWork.Text = "<Sales Data>"
                         pgbSales.Visible = True
                         rAffectRows = InterfaceMAC5_MPN.Import_Sales(pgbSales, lblWork, objFile)
+                        If rAffectRows.Result = False Then failed = True
                     Next
                 End If
             End If
@@ -253,13 +258,13 @@ Public Class frmInterface_MAC5
                     For Each objFile As String In _objFiles
                         lblWork.Text = "<Goods Received Data>"
                         rAffectRows = InterfaceMAC5_MPN.Import_GoodsReceived(pgbGoodsReceived, lblWork, objFile)
+                        If rAffectRows.Result = False Then failed = True
                     Next
                 End If
             End If
 
-            ' Only the result of the last import call reaches this test, because each call
-            ' overwrites rAffectRows.
-            If rAffectRows.Result Then
+            ' Any failed import call keeps every file in place and fails the run.
+            If rAffectRows.Result AndAlso Not failed Then
                 ' The backup runs only after the import reports success, and it covers every file
                 ' ("*.*").
                 rAffectRows = InterfaceMAC5_MPN.Backup_File_Import("*.*")
@@ -271,7 +276,7 @@ Public Class frmInterface_MAC5
                 End If
             End If
 
-            Return rAffectRows.Result
+            Return rAffectRows.Result AndAlso Not failed
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Import_MAC5", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -287,10 +292,11 @@ Public Class frmInterface_MAC5
 
     ''' <summary>
     ''' Exports the ticked transaction types for the chosen date range. Returns True unless an
-    ''' exception escapes.
+    ''' export call fails or an exception escapes.
     ''' </summary>
     Private Function Export_MAC5(ByVal use_backup_before_export As Boolean) As Boolean
         Dim rAffectRows As New ExportData.AffectRow
+        Dim allSucceeded As Boolean = True
         Cursor.Current = Cursors.WaitCursor
 
         Try
@@ -333,6 +339,7 @@ Public Class frmInterface_MAC5
             If chbCustomerOneTime.Checked Then
                 pgbCustOneTime.Visible = True
                 rAffectRows = InterfaceMAC5_MPN.Customer_OneTime(pgbCustOneTime, lblWork, _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
             End If
 
             If chbSalesCA.Checked Then
@@ -340,12 +347,15 @@ Public Class frmInterface_MAC5
                 ' Sales are exported twice, once with each document code, into the same progress
                 ' bar. The second result replaces the first.
                 rAffectRows = InterfaceMAC5_MIRODEX.Sales_Transaction(pgbSales, lblWork, "CASH-IV", _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
                 rAffectRows = InterfaceMAC5_MIRODEX.Sales_Transaction(pgbSales, lblWork, "CREDIT-IR-IFO", _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
             End If
 
             If chbCreditNote.Checked Then
                 pgbReturn.Visible = True
                 rAffectRows = InterfaceMAC5_MPN.Return_Transaction(pgbReturn, lblWork, _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
             End If
 
             If chbTransfer.Checked Then
@@ -353,14 +363,16 @@ Public Class frmInterface_MAC5
                 ' Transfers are exported once for each of the codes "1", "2" and "B". Only the
                 ' last result is kept in rAffectRows.
                 rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "1", _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
                 rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "2", _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
                 rAffectRows = InterfaceMAC5_MPN.Transfer_Transaction(pgbTransfer, lblWork, "B", _dateFrom, _dateTo)
+                If rAffectRows.Result = False Then allSucceeded = False
 
             End If
 
-            ' The individual export results are not checked, so any run that throws no exception
-            ' returns True.
-            Return True
+            ' Any failed export call makes the run return False.
+            Return allSucceeded
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Export_MAC5", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
