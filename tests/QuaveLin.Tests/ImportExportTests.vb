@@ -95,6 +95,43 @@ Public Class ImportExportTests
         End Try
     End Sub
 
+    ''' <summary>85 on a workbook whose Item sheet lacks its other columns, then a good Van sheet:
+    ''' the failed Item sheet fails the import.</summary>
+    <Fact>
+    Public Sub Menu_85_reports_a_failed_sheet_though_a_later_sheet_imports()
+        _Db.Run("DELETE FROM Van")
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "import_85_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook()
+            Dim items = wb.Worksheets.Add("Item")
+            items.Cell(1, 1).Value = "ItemCode" : items.Cell(1, 2).Value = "ItemDesc"
+            items.Cell(2, 1).Value = "X9" : items.Cell(2, 2).Value = "Item X9"
+            Dim vans = wb.Worksheets.Add("Van")
+            vans.Cell(1, 1).Value = "VanNo" : vans.Cell(1, 2).Value = "WHCode"
+            vans.Cell(2, 1).Value = "V87" : vans.Cell(2, 2).Value = "WH1"
+            wb.SaveAs(path)
+        End Using
+        Try
+            Using boxes As New MessageBoxes
+                Dim main = LoggedInMainWindow()
+                Try
+                    main.Show()
+                    main.menuImportExcel.PerformClick()
+                    Dim frm = main.MdiChildren.OfType(Of frmImport_Excel)().Single()
+                    frm.txtImportPath.Text = path
+                    boxes.Texts.Clear()
+                    Click(frm.btnImport)
+                    Assert.Equal("Cannot import the master data.", boxes.Texts.Last())
+                    frm.Close()
+                Finally
+                    main.Dispose()
+                End Try
+            End Using
+            Assert.True(New Van().Exist_Van("V87"))
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub A_workbook_without_the_sheet_imports_nothing()
         _Db.Run("DELETE FROM Van")
