@@ -270,8 +270,8 @@ Partial Public Class frmReturnFromVan
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg) & vbCrLf & ItemCode, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-            ' An error reports False, the same result as no over-stock.
-            IsExist = False
+            ' An error reports True, so the stock update is not run on an unchecked document.
+            IsExist = True
             MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
