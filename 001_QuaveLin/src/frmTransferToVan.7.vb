@@ -407,7 +407,7 @@ Partial Public Class frmTransferToVan
                 End If
             End With
         Catch ex As Exception
-            Check_Over_Stock = False
+            Check_Over_Stock = True
             MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
