@@ -1063,7 +1063,7 @@ Public Class frmAdjustStock
             End If
 
         Catch ex As Exception
-            result = False
+            result = True
             Windows.Forms.MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return result
