@@ -217,7 +217,7 @@ Partial Public Class frmPurchaseOrder
 
     Private Sub txtPer2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPer2.KeyPress
         Select Case Asc(e.KeyChar)
-            Case 48 To 57, 8, 46, Keys.OemPeriod
+            Case 48 To 57, 8, 46
             Case 13
                 CalDiscPercent()
                 txtPer3.Focus()
@@ -232,7 +232,7 @@ Partial Public Class frmPurchaseOrder
 
     Private Sub txtPer3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPer3.KeyPress
         Select Case Asc(e.KeyChar)
-            Case 48 To 57, 8, 46, Keys.OemPeriod
+            Case 48 To 57, 8, 46
             Case 13
                 CalDiscPercent()
                 txtDiscBaht.Focus()
@@ -267,7 +267,7 @@ Partial Public Class frmPurchaseOrder
 
     Private Sub txtDiscBaht_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDiscBaht.KeyPress
         Select Case Asc(e.KeyChar)
-            Case 48 To 57, 8, 46, Keys.OemPeriod
+            Case 48 To 57, 8, 46
             Case 13
                 CalDiscPercent()
                 btnAddItem.Focus()
@@ -416,7 +416,7 @@ Partial Public Class frmPurchaseOrder
 
     Private Sub txtPrice_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPrice.KeyPress
         Select Case Asc(e.KeyChar)
-            Case 48 To 57, 8, 46, Keys.OemPeriod '8 ลบ 46 จุดทศนิยม
+            Case 48 To 57, 8, 46 '8 ลบ 46 จุดทศนิยม
             Case 13
             Case Else
                 e.Handled = True
