@@ -168,7 +168,16 @@ Partial Public Class frmPurchaseOrder
                     Application.DoEvents()
                 Next
 
-                dgvPO.Rows(xRow).Cells("ColAvgDiscBaht").Value = xMaxDiscAmt + PlusDisc
+                ' As in Calculate_AvgDiscPer, the adjusted share is written as text and that row's
+                ' VAT is recalculated on the net after both of its shares.
+                Dim xDr As DataGridViewRow = dgvPO.Rows(xRow)
+                xMaxDiscAmt = Math.Round(xMaxDiscAmt + PlusDisc, 2)
+                xDr.Cells("ColAvgDiscBaht").Value = CV.StringMoney(xMaxDiscAmt, 2)
+                NetAmount = CV.Double(xDr.Cells("colNetAmount").Value) - CV.Double(xDr.Cells("ColAvgDiscPer").Value)
+                ProdVatStatus = ProdObj.Get_VatStatus(CV.String(xDr.Cells("colItemCode").Value))
+                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - xMaxDiscAmt)
+                xDr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
+                xDr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
             End If
 
         Catch ex As Exception
