@@ -336,6 +336,7 @@ Public Class frmPromotionOrdering
                 PromNo = CV.String(drow("PromNo"))
                 xOrdering = CV.Integer(drow("Ordering"))
                 ret = ComboSetObj.Update_ComboSetHeader_Ordering(PromNo, xOrdering)
+                If Not ret Then Exit For
                 ' Keeps the window responsive while each row is written one call at a time.
                 Application.DoEvents()
             Next
