@@ -324,9 +324,8 @@ Partial Public Class frmSetupProm
                             btnAddItem.Enabled = False
                             btnPromStep.Enabled = False
                         End If
-                        ' This runs after the Created check, so Save and Step end up set by
-                        ' Modified alone. For example, Created 1 with Modified 0 leaves Save
-                        ' disabled.
+                        ' This runs after the Created check, so Save and Step stay enabled when
+                        ' either the create or the modify right is granted.
                         If rGroupPermission.Modified = 1 Then
                             btnEdit.Enabled = True
                             btnSave.Enabled = True
@@ -334,9 +333,9 @@ Partial Public Class frmSetupProm
                             btnPromStep.Enabled = True
                         Else
                             btnEdit.Enabled = False
-                            btnSave.Enabled = False
+                            btnSave.Enabled = (rGroupPermission.Created = 1)
                             btnEditGroup.Enabled = False
-                            btnPromStep.Enabled = False
+                            btnPromStep.Enabled = (rGroupPermission.Created = 1)
                         End If
                         If rGroupPermission.Deleted = 1 Then
                             btnDelete.Enabled = True
