@@ -71,6 +71,12 @@ Public Class frmGenerateData_New
                 sDocDate = Nothing
 
                 For Each drDate1 In drDate
+                    ' NumOrder caps distinct invoice dates, not rows. With NumOrder = 4, every row of
+                    ' the fourth date is still processed, and the loop stops at a fifth new date.
+                    If NoOfSales = NumOrder AndAlso sDocDate <> drDate1("InvDate") Then
+                        Exit For
+                    End If
+
                     If drDate1("SumNetTotal") > 0 Then
 
                         dvItem.RowFilter = " SalesNo = " & CSQ(drDate1("SalesNo")) & " And CustNo = " & CSQ(drMas("CustNo")) & " And DocDate = " & CSQ(drDate1("InvDate"))
@@ -98,16 +104,9 @@ Public Class frmGenerateData_New
                     End If
 
                     TotalPrice = TotalPrice + drDate1("SumNetTotal")
-                    ' NumOrder caps distinct invoice dates, not rows. With NumOrder = 4, rows on a
-                    ' repeated date are still processed, and the loop stops right after the fourth
-                    ' new date.
                     If sDocDate <> drDate1("InvDate") Then
                         NoOfSales = NoOfSales + 1
                         sDocDate = drDate1("InvDate")
-                    End If
-
-                    If NoOfSales = NumOrder Then
-                        Exit For
                     End If
 
                 Next
