@@ -255,6 +255,12 @@ Public Class frmSmartGenerate
                 CountInvoice = 0
                 SumMat = 0
                 For Each rowInvoice In ViewDate
+                    ' Consecutive invoices with the same InvDate count as one order. The loop
+                    ' stops at the first new date once NumOrder distinct dates have been seen, in
+                    ' the order the date view returns them, so every row of the last date counts.
+                    If OrderNo = NumOrder AndAlso Back_InvoiceMain <> rowInvoice("InvDate") Then
+                        Exit For
+                    End If
                     If rowInvoice("SumNetTotal") > 0 Then 'has mat
                         ViewItem.RowFilter = " SalesNo = " & CSQ(rowInvoice("SalesNo")) & " And CustNo = " & CSQ(rowCust("CustNo")) & " And DocDate = " & CSQ(rowInvoice("InvDate"))
 
@@ -275,19 +281,15 @@ Public Class frmSmartGenerate
                         End If
                     Next
 
-                    If ViewItem.Count > 0 Then
+                    ' ViewItem is filtered only for a date with a positive total, so only such a
+                    ' date counts as an invoice.
+                    If rowInvoice("SumNetTotal") > 0 AndAlso ViewItem.Count > 0 Then
                         CountInvoice += 1
                     End If
                     SumMat += rowInvoice("SumNetTotal")
-                    ' Consecutive invoices with the same InvDate count as one order. The loop
-                    ' stops once NumOrder distinct dates have been seen, in the order the date
-                    ' view returns them.
                     If Back_InvoiceMain <> rowInvoice("InvDate") Then
                         OrderNo += 1
                         Back_InvoiceMain = rowInvoice("InvDate")
-                    End If
-                    If OrderNo = NumOrder Then
-                        Exit For
                     End If
                 Next
                 ' A customer with no counted invoices gets zero averages instead of a division by
