@@ -14,7 +14,7 @@ Public Class PdaTests
              " DELETE FROM Sales WHERE SalesNo = 'S1'; DELETE FROM Item WHERE ItemCode = 'A'; DELETE FROM Unit WHERE UnitCode = 'U';" &
              " DELETE FROM Message; DELETE FROM MessageTo; DELETE FROM CustomerGPS; DELETE FROM CountStkHeader; DELETE FROM CountStkDetail; DELETE FROM StockOnVan;" &
              " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales;" &
-             " DELETE FROM MonthlyStkBal; DELETE FROM OrderHistory; DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'")
+             " DELETE FROM MonthlyStkBal; DELETE FROM OrderHistory; DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'; DELETE FROM CustStockHeader")
         Exec("INSERT INTO Sales (SalesNo, SalesName, VanNo) VALUES ('S1', 'Salesman 1', 'V1');" &
              " INSERT INTO Customer (CustNo, CustName, Latitude, Longtitude) VALUES ('C1', 'Shop 1', 13.1, 100.1);" &
              " INSERT INTO Item (ItemCode, ItemDesc) VALUES ('A', 'Item A'); INSERT INTO Unit (UnitCode, UnitName) VALUES ('U', 'Piece')")
@@ -179,6 +179,23 @@ Public Class PdaTests
         Assert.Equal("1 250.0000", Scalar("SELECT CONCAT(AvgItem, ' ', AvgSale) FROM Customer WHERE CustNo = 'C1'"))
         ' End Daily: the day's posted invoices are closed.
         Assert.Equal("1", Scalar("SELECT EndDaily FROM Transac_Header WHERE DocNo = 'I1'"))
+    End Sub
+
+    <Fact>
+    Public Sub DayEnd_CallCardDoesNotCountAStockCountDayAsAVisit()
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Exec("INSERT INTO CustStockHeader (CountNo, CountDate, SalesNo, CustNo) VALUES ('K1', '2020/11/04', 'S1', 'C1')")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmGenerateData With {.GroupID = "ADMIN", .TaskID = "61"}, "61.Day-end Data Processing")
+            frm.chbEndStock.Checked = False
+            frm.chkCalledCard.Checked = True
+            frm.chkAccumulatePurchase.Checked = False
+            frm.chkSpecialFreeItem.Checked = False
+            Click(frm.Button_Ok)
+            frm.Close()
+            Assert.Equal({"Finished"}, boxes.Texts)
+        End Using
+        Assert.Equal("1 250.0000", Scalar("SELECT CONCAT(AvgItem, ' ', AvgSale) FROM Customer WHERE CustNo = 'C1'"))
     End Sub
 
     <Fact>
