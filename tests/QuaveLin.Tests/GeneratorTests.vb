@@ -53,6 +53,19 @@ Public Class GeneratorTests
     End Sub
 
     <Fact>
+    Public Sub CallCard_DoesNotCountAStockCountDayAsAnOrder()
+        AddInvoice("I1", "C1", "2020/11/05", 100, "A", 1, 100)
+        Exec("INSERT INTO CustStockHeader (CountNo, CountDate, SalesNo, CustNo) VALUES ('K1', '2020/11/04', 'S1', 'C1'); INSERT INTO Customer (CustNo) VALUES ('C1')")
+
+        Using boxes As New MessageBoxes
+            Run("CallCard", "", CShort(4), New ProgressBar)
+            Assert.Empty(boxes.Texts)
+        End Using
+
+        Assert.Equal("1 100.0000", Scalar("SELECT CONCAT(AvgItem, ' ', AvgSale) FROM Customer WHERE CustNo = 'C1'"))
+    End Sub
+
+    <Fact>
     Public Sub EndPeriod_CarriesBalanceForwardAndReplaysOpenDocuments()
         Exec("INSERT INTO SystemConf (PropertyName, Value1) VALUES ('LastEndPeriod', '2020/11/01');" &
              " INSERT INTO RefundType (RTypeCode, IsIncrement) VALUES ('R1', 1);" &
