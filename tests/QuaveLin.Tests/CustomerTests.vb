@@ -121,6 +121,17 @@ Public Class CustomerTests
     End Sub
 
     <Fact>
+    Public Sub Trip_group_customer_without_an_address_moves_down_the_visit_order()
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,GroupCode) VALUES('C001','Shop one','T1'),('C002','Shop two','T1')")
+        Using boxes As New MessageBoxes, frm As New frmMaintainTripGroup With {.NewRow = False, .GroupCode = "T1"}
+            frm.Show()
+            Click(frm.btnMoveDown)
+            Assert.Empty(boxes.Texts)
+            Assert.Equal("C002", CStr(frm.dgCustomer.Rows(0).Cells("ColCustNo").Value))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Customer_entered_before_the_list_is_loaded_is_saved_with_no_error()
         Using boxes As New MessageBoxes, dlg As New Dialogs
             gListViewName = "Customer"
