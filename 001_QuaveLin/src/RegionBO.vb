@@ -38,7 +38,7 @@ Public Class RegionBO
         dsRef.Tables("Region").DefaultView.RowFilter = "RegionCode" & " Like " & "'" & EscapeLikeValue(Keyword) & "*'"
         ' The name is searched, anywhere in the text, only when no code matches.
         If dsRef.Tables("Region").DefaultView.Count = 0 Then
-            dsRef.Tables("Region").DefaultView.RowFilter = "RegionName" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
+            dsRef.Tables("Region").DefaultView.RowFilter = "RegionDesc" & " Like " & "'*" & EscapeLikeValue(Keyword) & "*'"
         End If
     End Sub
 
