@@ -137,6 +137,28 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Region_list_search_finds_a_region_by_its_name()
+        _Db.Clear("Region")
+        _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R1','North'),('R2','South')")
+        Using boxes As New MessageBoxes, answer As New Timer With {.Interval = 50}
+            AddHandler answer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                                            If f.Modal AndAlso f.Visible AndAlso box IsNot Nothing Then box.Text = "Sou" : f.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            answer.Start()
+            gListViewName = "Region"
+            Dim lv As New frmListView With {.Text = "1A2. Region", .Tag = "Region", .GroupID = "ADMIN", .TaskID = "1A2"}
+            lv.Show()
+            lv.SearchFilterListView(True)
+            Assert.Equal(2, lv.ViewGrid.Rows.Count)
+            Assert.Equal("R2", Cell(lv, 0))
+            lv.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Group_of_sales_product_with_no_products_deleted_from_the_list_is_gone()
         _Db.Run("DELETE FROM ProductGroup WHERE GroupCode = 'G176'")
         _Db.Run("INSERT INTO ProductGroup(GroupCode,GroupDesc) VALUES('G176','Empty group')")
