@@ -132,10 +132,16 @@ Partial Public Class frmCustomSalesReportVisitting
                             Dim CS_PC As Double = SalesObj.RPT_GetFreeItem_byItemCode(Branch_Str.Replace("'", ""), Format(j, "00"), _Year, FreeProduct_ItemCode)
                             ' VB integer division on Doubles rounds both operands to whole numbers
                             ' first, then splits the smallest-unit quantity into large and small
-                            ' units: 27 with a factor of 12 gives 2 / 3. A zero factor raises an
-                            ' exception, and the Catch block then abandons the whole workbook.
-                            Dim CS As Double = CS_PC \ UnitFactor
-                            Dim PC As Double = CS_PC Mod UnitFactor
+                            ' units: 27 with a factor of 12 gives 2 / 3. A factor that rounds to 0
+                            ' cannot divide, so that product is shown in pieces only.
+                            Dim CS, PC As Double
+                            If CLng(UnitFactor) = 0 Then
+                                CS = 0
+                                PC = CS_PC
+                            Else
+                                CS = CS_PC \ UnitFactor
+                                PC = CS_PC Mod UnitFactor
+                            End If
                             ' Empty months stay blank on the sheet, but they still pass through
                             ' the totals below, adding zero.
                             If CS = 0 And PC = 0 Then
@@ -328,8 +334,13 @@ Partial Public Class frmCustomSalesReportVisitting
 
                         ' A negative net figure keeps its sign in both parts: -27 with a factor of
                         ' 12 gives -2 / -3.
-                        CS = CS_PC \ UnitFactor
-                        PC = CS_PC Mod UnitFactor
+                        If CLng(UnitFactor) = 0 Then
+                            CS = 0
+                            PC = CS_PC
+                        Else
+                            CS = CS_PC \ UnitFactor
+                            PC = CS_PC Mod UnitFactor
+                        End If
                         If CS = 0 And PC = 0 Then
 
                         Else
@@ -441,8 +452,13 @@ Partial Public Class frmCustomSalesReportVisitting
                                 CS_PC -= SalesObj.RPT_GetFreeItem_bySalesNo_byItemCode(SalesmanName_ForDistributor, "4", Format(j, "00"), _Year, ItemCode)
                             End If
 
-                            CS = CS_PC \ UnitFactor
-                            PC = CS_PC Mod UnitFactor
+                            If CLng(UnitFactor) = 0 Then
+                                CS = 0
+                                PC = CS_PC
+                            Else
+                                CS = CS_PC \ UnitFactor
+                                PC = CS_PC Mod UnitFactor
+                            End If
                             If CS = 0 And PC = 0 Then
 
                             Else
