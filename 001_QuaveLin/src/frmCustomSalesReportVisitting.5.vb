@@ -349,15 +349,22 @@ Partial Public Class frmCustomSalesReportVisitting
 
                                     ' Both `\` and `Mod` split a quantity into whole default units
                                     ' and leftover smallest units. `\` turns FactorLevel into a
-                                    ' Long, so a factor of 0 raises DivideByZeroException and the
-                                    ' whole report drops to the Catch. Example: 27 with factor 12
-                                    ' gives 2 and 3. The remainder takes the sign of the quantity,
-                                    ' so -27 gives -2 and -3.
-                                    Sold_LevelBox = (Current_QTY) \ FactorLevel
-                                    Sold_Smallest_PerBox = (Current_QTY) Mod FactorLevel
+                                    ' Long, so a factor that rounds to 0 cannot divide and that
+                                    ' product is shown in smallest units only. Example: 27 with
+                                    ' factor 12 gives 2 and 3. The remainder takes the sign of the
+                                    ' quantity, so -27 gives -2 and -3.
+                                    If CLng(FactorLevel) = 0 Then
+                                        Sold_LevelBox = 0
+                                        Sold_Smallest_PerBox = Current_QTY
+                                        Free_LevelBox = 0
+                                        Free_Smallest_PerBox = TotalFree
+                                    Else
+                                        Sold_LevelBox = (Current_QTY) \ FactorLevel
+                                        Sold_Smallest_PerBox = (Current_QTY) Mod FactorLevel
 
-                                    Free_LevelBox = (TotalFree \ FactorLevel)
-                                    Free_Smallest_PerBox = (TotalFree) Mod FactorLevel
+                                        Free_LevelBox = (TotalFree \ FactorLevel)
+                                        Free_Smallest_PerBox = (TotalFree) Mod FactorLevel
+                                    End If
 
                                     ws.Cells(CurrentRow, 3).Value = CV.String(Rows("ItemCode")) & ":" & CV.String(Rows("ItemDesc"))
                                     ws.Cells(CurrentRow, 4).Value = Sold_LevelBox
