@@ -156,6 +156,31 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Free_items_workbooks_show_an_item_without_a_default_unit_in_pieces()
+        ' S01 also gives C01 5 ice free; ice has no unit of status 2, so its factor reads 0.
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,Approved) VALUES('W3','Ice',1)")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES('IV1','3',3,'W3',5,1,0,0,0,1)")
+        Dim f6 As New frmCustomSalesReportVisitting With {.OptionSelected = 6}
+        Assert.Contains(Run(f6, Sub() f6.cmbYear.SelectedItem = Y), Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", f6.xpcReportName.Text & ".xlsx"))
+            ' December (N): no case, 5 pieces.
+            Dim s1 = wb.Worksheet("S01")
+            Assert.Equal({"W3:Ice", "0 / 5"}, {s1.Cell(8, 2).GetString(), s1.Cell(8, 14).GetString()})
+        End Using
+        Dim f5 As New frmCustomSalesReportVisitting With {.OptionSelected = 5}
+        Assert.Contains(Run(f5, Sub()
+                                    f5.xpcReportName.Text = "72H.Customer Got Free Item In Each Month Report By Salesman"
+                                    f5.cmbYear.SelectedItem = Y
+                                End Sub), Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72H.*.xlsx"))
+            ' Sold and free in cases / pieces, then the free pieces.
+            Dim s1 = wb.Worksheet("S01")
+            Dim r As Integer = s1.Column(4).CellsUsed(Function(c) c.GetString() = "W3:Ice").Single().Address.RowNumber
+            Assert.Equal({0, 0, 0, 5, 5}, Enumerable.Range(5, 5).Select(Function(c) s1.Cell(r, c).GetValue(Of Integer)()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Customers_free_items_workbook_lists_each_salesmans_month_by_customer()
         ' S02 also gives C01 12 water free with the 12 sold.
         _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,UnitFactor,Price,Amount,NetAmount,IsFree) VALUES('IV3','3',2,'W1',12,12,0,0,0,1)")
@@ -310,6 +335,39 @@ Public Class SalesReportTests
             Dim cell = wb.Worksheet("Branch B01").Cell(9, 14).GetString()
             Assert.Equal({"-1", "-6"}, cell.Split(" "c).Where(Function(p) p.StartsWith("-")).ToArray())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Summary_by_branch_format_2_totals_each_salesmans_sales_over_the_category_columns()
+        Dim frm As New frmReportByMonthBranch With {.RptName = "72M"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.cboBranch.SelectedIndex = 1
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.dtToDate.Value = Day(2)
+                                 frm.rdoFormat2.Checked = True
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("Generate report success."))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "72M_F2.xlsx"))
+            ' One category: sales in C, bills in D, packs in E; S01's total sales in F, his bills not added in.
+            Assert.Equal(150.0, wb.Worksheet("Branch B01").Cell(8, 6).GetValue(Of Double)())
+            Assert.Equal(100.0, wb.Worksheet(Y & "-12-01").Cell(8, 6).GetValue(Of Double)())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sales_by_shop_type_pdf_is_written_again_in_the_same_session()
+        Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "SalesByShopType.PDF")
+        If File.Exists(pdf) Then File.Delete(pdf)
+        For i As Integer = 1 To 2
+            Dim frm As New frmReport With {.RptName = "Sales By ShopType"}
+            Dim boxes = Run(frm, Sub()
+                                     frm.dtFromDate.Value = Day(1)
+                                     frm.dtToDate.Value = Day(2)
+                                     frm.chkExcelRpt.Checked = False
+                                     frm.chkPDFRpt.Checked = True
+                                 End Sub)
+            Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Next
     End Sub
 
     <Fact>
