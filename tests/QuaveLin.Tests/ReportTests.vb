@@ -115,6 +115,27 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Exchange_by_salesman_previews_without_any_product_class()
+        _Db.Clear("Class", "Category")
+        Dim previews As Integer = 0
+        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                       previews += 1
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Dim frm As New frmReportExchange With {.ReportName = "EXCHANGE_BY_SALES"}
+            frm.Show()
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+        Assert.Equal(1, previews)
+    End Sub
+
+    <Fact>
     Public Sub Full_sales_tax_report_refuses_dates_of_two_months()
         Using boxes As New MessageBoxes
             Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
