@@ -209,18 +209,18 @@ Public Class frmReportCoupon_New
         ' Closes any report loaded by an earlier preview before the document is loaded again.
         ReportObj.Report.Close()
 
-        ' And binds tighter than OrElse, so the Thai label enters this block whatever
-        ' _LP_Branch_Chk holds.
-        If _LP_Branch_Chk And lbBranchCode.Text.Trim = "ALL" OrElse lbBranchCode.Text.Trim = "ทั้งหมด" Then
+        If _LP_Branch_Chk And (lbBranchCode.Text.Trim = "ALL" OrElse lbBranchCode.Text.Trim = "ทั้งหมด") Then
             dt = BranchObj.Select_BranchLookup()
             Dim strBranch As String
             For i = 0 To dt.Rows.Count - 1
                 _id = dt.Rows(i)("BranchCode").ToString
                 strBranch = strBranch & _id & ","
             Next
-            strBranch = strBranch.Substring(0, strBranch.Length - 1)
-            mDeclaration._BrancCode = strBranch
-        ElseIf Not _LP_Branch_Chk And lbBranchCode.Text.Trim = "ALL" OrElse lbBranchCode.Text.Trim = "ทั้งหมด" Then
+            If dt.Rows.Count > 0 Then
+                strBranch = strBranch.Substring(0, strBranch.Length - 1)
+                mDeclaration._BrancCode = strBranch
+            End If
+        ElseIf Not _LP_Branch_Chk And (lbBranchCode.Text.Trim = "ALL" OrElse lbBranchCode.Text.Trim = "ทั้งหมด") Then
             dt = BranchObj.Select_BranchLookup()
             Dim strBranch As String
             For i = 0 To dt.Rows.Count - 1
