@@ -420,18 +420,18 @@ Public Class frmReportExchange
 
         TotalBranch = ""
 
-        ' And binds tighter than OrElse here, so the Thai label alone takes this branch whatever
-        ' _LP_Branch_Chk holds. This path needs at least one branch row, because an empty lookup
-        ' leaves nothing to trim. Branch codes are joined bare, without CSQ.
-        If _LP_Branch_Chk = True And lblBranchCode.Text.Trim = "ALL" OrElse lblBranchCode.Text.Trim = "ทั้งหมด" Then
+        ' Branch codes are joined bare, without CSQ.
+        If _LP_Branch_Chk = True And (lblBranchCode.Text.Trim = "ALL" OrElse lblBranchCode.Text.Trim = "ทั้งหมด") Then
             dt = BranchObj.Select_BranchLookup
             For i As Integer = 0 To dt.Rows.Count - 1
                 Dim BranchCode As String = dt.Rows(i)("BranchCode").ToString
                 TotalBranch += BranchCode & ","
             Next
-            TotalBranch = TotalBranch.Substring(0, TotalBranch.Length - 1)
-            _BrancCode = TotalBranch
-        ElseIf _LP_Branch_Chk = False And lblBranchCode.Text.Trim = "ALL" OrElse lblBranchCode.Text.Trim = "ทั้งหมด" Then
+            If dt.Rows.Count > 0 Then
+                TotalBranch = TotalBranch.Substring(0, TotalBranch.Length - 1)
+                _BrancCode = TotalBranch
+            End If
+        ElseIf _LP_Branch_Chk = False And (lblBranchCode.Text.Trim = "ALL" OrElse lblBranchCode.Text.Trim = "ทั้งหมด") Then
             dt = BranchObj.Select_BranchLookup
             For i As Integer = 0 To dt.Rows.Count - 1
                 Dim BranchCode As String = dt.Rows(i)("BranchCode").ToString
