@@ -135,13 +135,7 @@ Partial Public Class frmCustomSalesReportVisitting
                             ' units: 27 with a factor of 12 gives 2 / 3. A factor that rounds to 0
                             ' cannot divide, so that product is shown in pieces only.
                             Dim CS, PC As Double
-                            If CLng(UnitFactor) = 0 Then
-                                CS = 0
-                                PC = CS_PC
-                            Else
-                                CS = CS_PC \ UnitFactor
-                                PC = CS_PC Mod UnitFactor
-                            End If
+                            Split_ByFactor(CS_PC, UnitFactor, CS, PC)
                             ' Empty months stay blank on the sheet, but they still pass through
                             ' the totals below, adding zero.
                             If CS = 0 And PC = 0 Then
@@ -334,13 +328,7 @@ Partial Public Class frmCustomSalesReportVisitting
 
                         ' A negative net figure keeps its sign in both parts: -27 with a factor of
                         ' 12 gives -2 / -3.
-                        If CLng(UnitFactor) = 0 Then
-                            CS = 0
-                            PC = CS_PC
-                        Else
-                            CS = CS_PC \ UnitFactor
-                            PC = CS_PC Mod UnitFactor
-                        End If
+                        Split_ByFactor(CS_PC, UnitFactor, CS, PC)
                         If CS = 0 And PC = 0 Then
 
                         Else
@@ -452,13 +440,7 @@ Partial Public Class frmCustomSalesReportVisitting
                                 CS_PC -= SalesObj.RPT_GetFreeItem_bySalesNo_byItemCode(SalesmanName_ForDistributor, "4", Format(j, "00"), _Year, ItemCode)
                             End If
 
-                            If CLng(UnitFactor) = 0 Then
-                                CS = 0
-                                PC = CS_PC
-                            Else
-                                CS = CS_PC \ UnitFactor
-                                PC = CS_PC Mod UnitFactor
-                            End If
+                            Split_ByFactor(CS_PC, UnitFactor, CS, PC)
                             If CS = 0 And PC = 0 Then
 
                             Else

@@ -353,18 +353,8 @@ Partial Public Class frmCustomSalesReportVisitting
                                     ' product is shown in smallest units only. Example: 27 with
                                     ' factor 12 gives 2 and 3. The remainder takes the sign of the
                                     ' quantity, so -27 gives -2 and -3.
-                                    If CLng(FactorLevel) = 0 Then
-                                        Sold_LevelBox = 0
-                                        Sold_Smallest_PerBox = Current_QTY
-                                        Free_LevelBox = 0
-                                        Free_Smallest_PerBox = TotalFree
-                                    Else
-                                        Sold_LevelBox = (Current_QTY) \ FactorLevel
-                                        Sold_Smallest_PerBox = (Current_QTY) Mod FactorLevel
-
-                                        Free_LevelBox = (TotalFree \ FactorLevel)
-                                        Free_Smallest_PerBox = (TotalFree) Mod FactorLevel
-                                    End If
+                                    Split_ByFactor(Current_QTY, FactorLevel, Sold_LevelBox, Sold_Smallest_PerBox)
+                                    Split_ByFactor(TotalFree, FactorLevel, Free_LevelBox, Free_Smallest_PerBox)
 
                                     ws.Cells(CurrentRow, 3).Value = CV.String(Rows("ItemCode")) & ":" & CV.String(Rows("ItemDesc"))
                                     ws.Cells(CurrentRow, 4).Value = Sold_LevelBox

@@ -187,16 +187,10 @@ Partial Public Class frmCustomSalesReportVisitting
                             ' even, before dividing. A factor that rounds to 0 cannot divide, so
                             ' that product is shown in pieces only. Example: 27 pieces with factor
                             ' 12 give 2 cases.
-                            If CLng(_Factor) = 0 Then
-                                _Qty_CS = 0
-                                _Qty_PC = _Qty1
-                            Else
-                            _Qty_CS = _Qty1 \ _Factor
                             ' The remainder keeps the sign of _Qty1. If the subtracted amount is
                             ' larger than the sale, e.g. -5 with factor 12, the cell reads "0 /
                             ' -5".
-                            _Qty_PC = _Qty1 Mod _Factor
-                            End If
+                            Split_ByFactor(_Qty1, _Factor, _Qty_CS, _Qty_PC)
 
                             ' Months with nothing stay blank on the product row but still add zero
                             ' below, so the total rows always fill all twelve months.
@@ -437,13 +431,7 @@ Partial Public Class frmCustomSalesReportVisitting
                                 _Qty1 = _Qty1 - SalesObj.RPT_GetFreeItem_bySalesNo_byItemCode(_SalesNo, "4", Format(i, "00"), _Year, _ItemCode)
                             End If
 
-                            If CLng(_Factor) = 0 Then
-                                _Qty_CS = 0
-                                _Qty_PC = _Qty1
-                            Else
-                                _Qty_CS = _Qty1 \ _Factor
-                                _Qty_PC = _Qty1 Mod _Factor
-                            End If
+                            Split_ByFactor(_Qty1, _Factor, _Qty_CS, _Qty_PC)
 
                             If _Qty_CS = 0 And _Qty_PC = 0 Then
 
@@ -683,5 +671,19 @@ Partial Public Class frmCustomSalesReportVisitting
     End Function
 #End Region
 
+    ''' <summary>
+    ''' Splits a quantity in smallest units into whole default units and the rest, e.g. 27 with a
+    ''' factor of 12 gives 2 and 3. `\` turns both operands into Long first, so a factor that rounds
+    ''' to 0 cannot divide: the whole quantity then stays in smallest units.
+    ''' </summary>
+    Private Shared Sub Split_ByFactor(ByVal xQty As Double, ByVal xFactor As Double, ByRef xBig As Double, ByRef xSmall As Double)
+        If CLng(xFactor) = 0 Then
+            xBig = 0
+            xSmall = xQty
+        Else
+            xBig = xQty \ xFactor
+            xSmall = xQty Mod xFactor
+        End If
+    End Sub
 
 End Class
