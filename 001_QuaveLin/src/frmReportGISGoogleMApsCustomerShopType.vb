@@ -508,11 +508,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
                 Using myFile As New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
                     Using myWriter As New StreamWriter(myFile, System.Text.Encoding.UTF8)
                         myWriter.WriteLine(strscript)
-                        myWriter.Dispose()
-                        myWriter.Close()
                     End Using
-                    myFile.Dispose()
-                    myFile.Close()
                 End Using
 
 

@@ -227,11 +227,7 @@ Partial Public Class frmViewTransaction
                     ' UTF-8 matches the charset declared in the page head.
                     Using strwrite As New StreamWriter(fs, System.Text.Encoding.UTF8)
                         strwrite.WriteLine(JsonText)
-                        strwrite.Dispose()
-                        strwrite.Close()
                     End Using
-                    fs.Dispose()
-                    fs.Close()
                 End Using
             Catch ex As Exception
             End Try
