@@ -271,6 +271,7 @@ Public Class frmRptSale_New
     End Sub
     Private Sub LoadCategoryShow()
         Dim sCatCode As String
+        Lp_CatCode = ""
         dt = CategoryObj.Select_LookUpCategory
         For i As Integer = 0 To dt.Rows.Count - 1
             sCatCode = dt.Rows(i).Item("CategoryCode")
@@ -350,9 +351,9 @@ Public Class frmRptSale_New
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         Select Case RptName.ToUpper
             Case "SALES_TAX_FULL"
-                ' Only the month numbers are compared: 1 March to 31 March passes, while 31 March
+                ' Month and year are compared: 1 March to 31 March passes, while 31 March
                 ' to 1 April is refused.
-                If Me.DTPFromDate.Value.Month <> Me.DTPToDate.Value.Month Then
+                If Me.DTPFromDate.Value.Month <> Me.DTPToDate.Value.Month OrElse Me.DTPFromDate.Value.Year <> Me.DTPToDate.Value.Year Then
                     MessageBox.Show("Invalid date range.!!!" & vbCrLf & _
                     "Please select date.", "Date", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -542,7 +543,7 @@ Public Class frmRptSale_New
                     ' When the branch label shows sALL, R_BranchCode gets the comma-joined list
                     ' built above, not a single code.
                     ReportObj.Report.SetParameterValue("R_BranchCode", _BrancCode)
-                    ReportObj.Report.SetParameterValue("R_BranchName", cmbBranch.DisplayMember)
+                    ReportObj.Report.SetParameterValue("R_BranchName", cmbBranch.Text)
                     ReportObj.Report.SetParameterValue("Sys_Print_CompanyAddress", Use_Print_CompanyAddress)
                     ReportObj.Report.DataDefinition.FormulaFields.Item("GetTitle").Text = CSQ(XpCaption1.Text)
                     ReportObj.Report.SetParameterValue("Chk_CN", xStatus_Sales)
