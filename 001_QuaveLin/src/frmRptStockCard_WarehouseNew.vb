@@ -147,7 +147,7 @@ Public Class frmRptStockCard_WarehouseNew
                 _BranchCode = dt.Rows(iLoop)("BranchCode").ToString()
                 sBranchCode = sBranchCode & _BranchCode & ","
             Next
-            sBranchCode = sBranchCode.Substring(0, sBranchCode.Length - 1)
+            If sBranchCode <> "" Then sBranchCode = sBranchCode.Substring(0, sBranchCode.Length - 1)
             _BrancCode = sBranchCode
         Else
             Lp_BranchCode = Lp_BranchCode.Substring(0, Lp_BranchCode.Length)
@@ -164,7 +164,7 @@ Public Class frmRptStockCard_WarehouseNew
                 _BranchCode = ds.Tables(0).Rows(iLoop)("VanNo").ToString()
                 _VanNo = _VanNo & _BranchCode & ","
             Next
-            _VanNo = _VanNo.Substring(0, _VanNo.Length - 1)
+            If _VanNo <> "" Then _VanNo = _VanNo.Substring(0, _VanNo.Length - 1)
         Else
             Lp_VanNo = Lp_VanNo.Substring(0, Lp_VanNo.Length)
             _VanNo = Lp_VanNo
