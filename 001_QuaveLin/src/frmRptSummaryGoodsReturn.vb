@@ -224,7 +224,9 @@ Public Class frmRptSummaryGoodsReturn
         Next
 
         If isAll = True Then
+            RemoveHandler chkbAll.CheckedChanged, AddressOf chkbAll_CheckedChanged
             chkbAll.Checked = False
+            AddHandler chkbAll.CheckedChanged, AddressOf chkbAll_CheckedChanged
         Else
             chkbAll.Checked = True
         End If
@@ -253,8 +255,10 @@ Public Class frmRptSummaryGoodsReturn
 
             Next
 
-            ' With no class rows, str_class is empty, Length - 1 is -1, and Substring throws.
-            str_class = str_class.Substring(0, str_class.Length - 1)
+            ' With no class rows, str_class is empty and there is no trailing comma to drop.
+            If str_class <> "" Then
+                str_class = str_class.Substring(0, str_class.Length - 1)
+            End If
             _ClassCode = str_class
         Else
             Lp_ClassCode = Lp_ClassCode.Substring(0, Lp_ClassCode.Length)
@@ -274,7 +278,9 @@ Public Class frmRptSummaryGoodsReturn
                 str_cat = str_cat & str_categorycode & ","
 
             Next
-            str_cat = str_cat.Substring(0, str_cat.Length - 1)
+            If str_cat <> "" Then
+                str_cat = str_cat.Substring(0, str_cat.Length - 1)
+            End If
             _CatCode = str_cat
 
         Else
