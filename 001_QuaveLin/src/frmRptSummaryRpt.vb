@@ -296,7 +296,7 @@ Public Class frmRptSummaryRpt
 
             ' When ALL is ticked, the label text replaces the list of company names.
             If chkbAll.Checked = True Then
-                xCompanyToPrint = "ALL"
+                xCompanyToPrint = "ALL,"
             End If
 
             ' Every ticked company leaves a trailing " UNION " of 7 characters, which is cut off
