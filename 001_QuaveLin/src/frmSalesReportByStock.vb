@@ -1025,9 +1025,9 @@ Public Class frmSalesReportByStock
                 For Each drStock As DataRow In dtStock.Tables("Item").Rows ' select from product stock
 
                     ws.Cells(StartRow, StartColumn2).Value = CV.String(drStock!ItemDesc)
-                    ' The price goes through CV.Integer and then ToString, so the cell holds text,
+                    ' The price goes through CV.Double and then ToString, so the cell holds text,
                     ' not a number.
-                    ws.Cells(StartRow + 1, StartColumn2).Value = CV.Integer(drStock!UnitPrice).ToString("#,##0.00")
+                    ws.Cells(StartRow + 1, StartColumn2).Value = CV.Double(drStock!UnitPrice).ToString("#,##0.00")
                     ws.Cells(StartRow + 2, StartColumn2).Value = ProductObj.Get_StockOnhandQty(VanNo, CV.String(drStock!ItemCode))
 
                     ' Each of the three header cells of an item spans that item's two columns
@@ -1197,9 +1197,9 @@ Public Class frmSalesReportByStock
                         ws.Cells(StartRow, StartColumn2).Formula = "=SUM(" & ws.Cells.GetSubrangeRelative(StartColumn1, StartColumn2, 1, StartRow - StartColumn1).ToString() & ")"
                         ws.Cells(StartRow, StartColumn2 + 1).Formula = "=SUM(" & ws.Cells.GetSubrangeRelative(StartColumn1, StartColumn2 + 1, 1, StartRow - StartColumn1).ToString & ")"
 
-                        ' Leftover is sold total plus exchange total minus stock on van. For
-                        ' example, stock 50, sold 30 and exchange 5 gives 30 + 5 - 50 = -15.
-                        ws.Cells(StartRow + 1, StartColumn2).Formula = "=" & ws.Cells.GetSubrangeRelative(StartRow, StartColumn2, 1, 1).ToString & "+" & ws.Cells.GetSubrangeRelative(StartRow, StartColumn2 + 1, 1, 1).ToString & "-" & ws.Cells.GetSubrangeRelative(StartColumn1 - 1, StartColumn2, 1, 1).ToString
+                        ' Leftover is stock on van minus sold total minus exchange total. For
+                        ' example, stock 50, sold 30 and exchange 5 gives 50 - 30 - 5 = 15.
+                        ws.Cells(StartRow + 1, StartColumn2).Formula = "=" & ws.Cells.GetSubrangeRelative(StartColumn1 - 1, StartColumn2, 1, 1).ToString & "-" & ws.Cells.GetSubrangeRelative(StartRow, StartColumn2, 1, 1).ToString & "-" & ws.Cells.GetSubrangeRelative(StartRow, StartColumn2 + 1, 1, 1).ToString
 
                         ' These two zeros are placeholders for the physically counted quantities.
                         ' The difference formula below reads them.
