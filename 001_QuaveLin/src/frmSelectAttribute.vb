@@ -975,7 +975,7 @@ Public Class frmSelectAttribute
             Save_Promotion_Property = True
         Catch ex As Exception
             Cursor.Current = Cursors.Default
-            CustObj.ROLLBACK_TRANS()
+            PromObj.ROLLBACK_TRANS()
             Save_Promotion_Property = False
             MessageBox.Show(ex.Message, "Save_Promotion_Property", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -1045,23 +1045,21 @@ Public Class frmSelectAttribute
             Save_Promotion_Exclude = True
         Catch ex As Exception
             Cursor.Current = Cursors.Default
-            CustObj.ROLLBACK_TRANS()
+            PromObj.ROLLBACK_TRANS()
             Save_Promotion_Exclude = False
             MessageBox.Show(ex.Message, "Save_Promotion_Exclude", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
     End Function
     ''' <summary>
-    ''' The property step runs first, and the exclusion and customer steps run only if it returns
-    ''' True. Their own results are not checked before the success message. Each step commits in its
+    ''' The property step runs first, then the exclusion step, then the customer step. Each runs
+    ''' only if the one before returned True, and the success message needs all three. Each step commits in its
     ''' own transaction, so a failure in a later step does not undo an earlier one.
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Cursor.Current = Cursors.WaitCursor
         Try
-            If Save_Promotion_Property() = True Then
-                Call Save_Promotion_Exclude()
-                Call Save_Customer_Promotion()
+            If Save_Promotion_Property() = True AndAlso Save_Promotion_Exclude() = True AndAlso Save_Customer_Promotion() = True Then
 
                 Dim msg As String = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg), "Save", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
