@@ -99,18 +99,20 @@ Partial Public Class frmSetupProm
                 Else
                     prom.PerPC = 0
                 End If
-                PromObj.AddPromItem(prom)
+                ' AddPromItem shows its own error and returns the rows added, -1 on failure.
+                If PromObj.AddPromItem(prom) <= 0 Then Exit Sub
                 PromObj.COMMIT_TRANS()
             Catch ex As Exception
                 PromObj.ROLLBACK_TRANS()
                 MessageBox.Show(ex.Message, "Add_Item_To_Promotion", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             Finally
                 If PromObj.Exist_Transaction Then
                     PromObj.ROLLBACK_TRANS()
                 End If
             End Try
-            ' This step runs even when the insert above failed and was rolled back, because the
-            ' inner Catch only shows a message and does not leave the method.
+            ' This step runs only when the insert above succeeded: a failed insert or the inner
+            ' Catch leaves the method, and Finally rolls the transaction back.
             If SetPromStep() = Windows.Forms.DialogResult.OK Then
                 With ItemGrid
                     Dim r As Integer = .Rows.Count - 1
