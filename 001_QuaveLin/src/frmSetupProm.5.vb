@@ -474,11 +474,11 @@ Partial Public Class frmSetupProm
             PromObj.BEGIN_TRANS()
 
             ' IsSuccess starts as the result of Approved_Promotion. When customer links exist for
-            ' this promotion, the result of Update_CustPromotion_Modified replaces it.
+            ' this promotion, it stays True only if Update_CustPromotion_Modified also succeeds.
             Dim IsSuccess As Boolean = PromObj.Approved_Promotion(_promtype, txtPromNo.Text)
 
             If CustObj.Exist_CustPromotion_By_Promotion(_promtype, txtPromNo.Text) = True Then
-                IsSuccess = CustObj.Update_CustPromotion_Modified(_promtype, txtPromNo.Text)
+                IsSuccess = IsSuccess AndAlso CustObj.Update_CustPromotion_Modified(_promtype, txtPromNo.Text)
             End If
 
             ' The commit happens only when IsSuccess is True. Otherwise the approval is rolled
