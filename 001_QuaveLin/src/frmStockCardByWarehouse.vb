@@ -220,6 +220,7 @@ Public Class frmStockCardByWarehouse
             Print_Report = False
             MessageBox.Show(ex.Message, "Print_Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            pnlWork.Visible = False
             btnPreview.Enabled = True
         End Try
     End Function
