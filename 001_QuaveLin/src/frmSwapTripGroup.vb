@@ -228,9 +228,10 @@ Public Class frmSwapTripGroup
                 _result = CustObj.Update_TripGroup_byCustNo(_groupcode, strCustNo)
 
                 Dim SeqNo As Integer = 1
-                ' Every grid row, ticked or not, is numbered in the current display order; three
+                ' Every ticked grid row is numbered in the current display order; three ticked
                 ' rows get SeqNo 1, 2, 3.
                 For Each rowData As DataGridViewRow In dgCustomer.Rows
+                    If Not CBool(rowData.Cells("ColChecked").Value) Then Continue For
                     Dim ObjData As New TripGroupMember.TripGroupMemberType
                     ObjData.GroupCode = _groupcode
                     ObjData.CustNo = CStr(rowData.Cells("ColCustNo").Value)
@@ -250,6 +251,7 @@ Public Class frmSwapTripGroup
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
