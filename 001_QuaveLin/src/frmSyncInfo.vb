@@ -226,11 +226,12 @@ Public Class frmSyncInfo
     End Sub
 
     Private Sub btnLookupSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookupSales.Click
-        Dim frm As New frmLookupSales
-        If frm.ShowDialog = DialogResult.OK Then
-            txtSalesNo.Text = frm.SalesNo
-            GetSalesInfo(txtSalesNo.Text)
-        End If
+        Using frm As New frmLookupSales
+            If frm.ShowDialog = DialogResult.OK Then
+                txtSalesNo.Text = frm.SalesNo
+                GetSalesInfo(txtSalesNo.Text)
+            End If
+        End Using
     End Sub
 
     Private Sub txtSalesNo_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSalesNo.KeyDown
