@@ -156,6 +156,7 @@ Partial Public Class frmSysConfig
             IsHeadOffice = 1
         End If
 
+        Try
         With rSysConf
             .VATTYPE = vattype
             .TargetType = TargetType
@@ -186,7 +187,6 @@ Partial Public Class frmSysConfig
             .IsHeadOffice = IsHeadOffice
         End With
 
-        Try
             Call SysConfObj.BEGIN_TRANS()
             ' A change of VAT type replaces the whole row through delete plus add instead of
             ' editing it. The comparison ignores case.
@@ -203,13 +203,23 @@ Partial Public Class frmSysConfig
             End If
             ' The helpers below catch their own errors and report them as False. They run inside
             ' the same transaction as the main row.
-            Call Save_SystemConf_Online_Tracking()
-            Call Save_SystemConf_Password()
-            Call Save_SystemConf_Message()
-            Call Save_Use_MultipleVatRate()
-            Call Save_SystemConf_Use_Salesman_Schedule()
-            Call Save_SystemConf_Use_Printer_INCH()
+            If Not Save_SystemConf_Online_Tracking() Then Throw New Exception("Save_SystemConf_Online_Tracking")
+            If Not Save_SystemConf_Password() Then Throw New Exception("Save_SystemConf_Password")
+            If Not Save_SystemConf_Message() Then Throw New Exception("Save_SystemConf_Message")
+            If Not Save_Use_MultipleVatRate() Then Throw New Exception("Save_Use_MultipleVatRate")
+            If Not Save_SystemConf_Use_Salesman_Schedule() Then Throw New Exception("Save_SystemConf_Use_Salesman_Schedule")
+            If Not Save_SystemConf_Use_Printer_INCH() Then Throw New Exception("Save_SystemConf_Use_Printer_INCH")
             Call SysConfObj.COMMIT_TRANS()
+            ' The rows this save inserted now exist, so the next save edits them.
+            _newrow = False
+            rSystemConf_Online_Tracking.IsRecord = True
+            rSystemConf_FirstTripPWD.IsRecord = True
+            rSystemConf_ExitPWD.IsRecord = True
+            rSystemConf_CountStockPWD.IsRecord = True
+            rSystemConf_MessageSalesToSales.IsRecord = True
+            rSystemConf_Use_MultipleVatRate.IsRecord = True
+            rSystemConf_Use_Salesman_Schedule.IsRecord = True
+            rSystemConf_Use_Printer_INCH.IsRecord = True
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("The configuration has been successfully updated."), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             ' Cleared only here, so FormClosing treats any failed save as still modified.
             Me.IsModified = False
@@ -251,7 +261,7 @@ Partial Public Class frmSysConfig
 
     ''' <summary>
     ''' Saves the first-trip, exit and count-stock passwords as three separate records. bResult
-    ''' keeps only the last save's result.
+    ''' is False if any of the three saves fails.
     ''' </summary>
     Private Function Save_SystemConf_Password() As Boolean
         Dim bResult As Boolean = False
@@ -286,7 +296,7 @@ Partial Public Class frmSysConfig
                     .Value2 = ""
                     .Value3 = ""
                 End If
-                bResult = SysConfObj.Save_SystemConf(rSystemConf_ExitPWD)
+                bResult = SysConfObj.Save_SystemConf(rSystemConf_ExitPWD) AndAlso bResult
             End With
             'add new Password Stock'
             With rSystemConf_CountStockPWD
@@ -301,7 +311,7 @@ Partial Public Class frmSysConfig
                     .Value2 = ""
                     .Value3 = ""
                 End If
-                bResult = SysConfObj.Save_SystemConf(rSystemConf_CountStockPWD)
+                bResult = SysConfObj.Save_SystemConf(rSystemConf_CountStockPWD) AndAlso bResult
             End With
 
         Catch ex As Exception
