@@ -323,9 +323,9 @@ Public Class frmTarget
     End Sub
 
     Private Sub btnCodeLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCodeLookup.Click
-        Dim CodeLookup As New frmLookup
+        Dim CodeLookup As frmLookup = Nothing
 
-        Dim ProductLookup As New frmLookupProduct
+        Dim ProductLookup As frmLookupProduct = Nothing
 
         If Me.RadioClass.Checked = True Then
             CodeLookup = New frmLookup
@@ -368,8 +368,8 @@ Public Class frmTarget
             End If
         End If
 
-        CodeLookup.Dispose()
-        ProductLookup.Dispose()
+        If CodeLookup IsNot Nothing Then CodeLookup.Dispose()
+        If ProductLookup IsNot Nothing Then ProductLookup.Dispose()
     End Sub
 
     ''' <summary>
@@ -500,11 +500,12 @@ Public Class frmTarget
 
                 If _TargetType = "Q" Then
                     ' In quantity mode the running total adds the entered quantity. Otherwise it
-                    ' adds TargetAmt and is shown with two decimals.
+                    ' adds the entered amount or points (the other is 0) and is shown with two
+                    ' decimals.
                     TargetTotal = CInt(Me.lbTotal.Text) + TargetQty
                     Me.lbTotal.Text = CStr(TargetTotal)
                 Else
-                    TargetTotal = Val(Me.lbTotal.Text) + TargetAmt
+                    TargetTotal = Val(Me.lbTotal.Text) + TargetAmt + TargetPoint
                     Me.lbTotal.Text = Format(TargetTotal, "0.00")
                 End If
 
@@ -879,15 +880,21 @@ Public Class frmTarget
     End Function
 
     ''' <summary>
-    ''' Removes the selected data row (never the trailing row) and subtracts its TargetQty from the
-    ''' total.
+    ''' Removes the selected data row (never the trailing row) and subtracts its quantity, amount
+    ''' or points, as the configured target type counts them, from the total.
     ''' </summary>
     Private Sub btnDelTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelTarget.Click
         Dim SelectedRow As Int16 = TargetGrid.Row
         If TargetGrid.Rows.Count <> 2 AndAlso SelectedRow <> TargetGrid.Rows.Count - 1 Then
 
-            Dim total As Integer = CInt(Me.lbTotal.Text) - TargetGrid.Item(SelectedRow, "TargetQty")
-            Me.lbTotal.Text = CStr(total)
+            If _TargetType = "Q" Then
+                Dim total As Integer = CInt(Me.lbTotal.Text) - TargetGrid.Item(SelectedRow, "TargetQty")
+                Me.lbTotal.Text = CStr(total)
+            ElseIf _TargetType = "A" Then
+                Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(SelectedRow, "TargetAmt")), "0.00")
+            Else
+                Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(SelectedRow, "TargetPoint")), "0.00")
+            End If
             Me.TargetGrid.RemoveItem(SelectedRow)
 
             If RadioSales.Checked = True Then
@@ -1129,9 +1136,9 @@ Public Class frmTarget
                     .Item(nRow, "TargetPoint") = dr.Item("TargetPoint")
                     'Calculate total
                     If _TargetType = "Q" Then
-                        ' The total adds the stored figure that matches the configured target
-                        ' type.
-                        TargetTotal = TargetTotal + dr.Item("TargetQty")
+                        ' The total adds the figure that matches the configured target type,
+                        ' with quantities taken as shown in the grid.
+                        TargetTotal = TargetTotal + CDbl(.Item(nRow, "TargetQty"))
                     ElseIf _TargetType = "A" Then
                         TargetTotal = TargetTotal + dr.Item("TargetAmt")
                     Else
@@ -1429,10 +1436,16 @@ Public Class frmTarget
                             Me.txtTarget.Text = .Item(SelectedRow, "TargetAmt")
                         End If
 
-                        ' The removed row's quantity leaves the total now; adding the row again
+                        ' The removed row's figure leaves the total now; adding the row again
                         ' puts it back.
-                        Dim total As Integer = CInt(Me.lbTotal.Text) - .Item(SelectedRow, "TargetQty")
-                        Me.lbTotal.Text = CStr(total)
+                        If _TargetType = "Q" Then
+                            Dim total As Integer = CInt(Me.lbTotal.Text) - .Item(SelectedRow, "TargetQty")
+                            Me.lbTotal.Text = CStr(total)
+                        ElseIf _TargetType = "A" Then
+                            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(.Item(SelectedRow, "TargetAmt")), "0.00")
+                        Else
+                            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(.Item(SelectedRow, "TargetPoint")), "0.00")
+                        End If
                         .RemoveItem(SelectedRow)
                         If SelectedTargetType = "00" AndAlso TargetGrid.Rows.Count = 2 Then
                             Me.txtTargetCode.Text = Me.txtSalesNo.Text
@@ -1523,7 +1536,9 @@ Public Class frmTarget
 
                     ' Points are whole biggest units times the item's "Factor5" value. Example: 5
                     ' units at 2 give 10.
-                    .Item(RowIndex, "ActualPoint") = (dr.Item("SumQty") \ drUnit.Item("UnitFactor")) * ProdObj.GetProductFactor(dr.Item("ItemCode"), "Factor5")
+                    If dt.Rows.Count > 0 Then
+                        .Item(RowIndex, "ActualPoint") = (dr.Item("SumQty") \ drUnit.Item("UnitFactor")) * ProdObj.GetProductFactor(dr.Item("ItemCode"), "Factor5")
+                    End If
 
                 End If
             Next
