@@ -294,8 +294,13 @@ Partial Public Class frmTaskProgram
         ' raise exit early.
         UseCheckedNode = True
         Dim B As Boolean = False
+        Dim tView As TreeView = CurrentNode.TreeView
+        ' Disabling the tree moves the focus off it, so it is given back afterwards.
+        Dim tFocused As Boolean = tView IsNot Nothing AndAlso tView.Focused
         Try
             _CurrentNode = CurrentNode
+            ' The tree takes no new ticks while this cascade pumps messages.
+            If tView IsNot Nothing Then tView.Enabled = False
             If CurrentNode.GetNodeCount(True) > 0 Then
                 For Each tNode In CurrentNode.Nodes
                     tNode.Checked = CurrentNode.Checked
@@ -329,6 +334,8 @@ Partial Public Class frmTaskProgram
             ' Clearing the flag here, after the whole cascade, also covers TreeNodeChecked_Child,
             ' which sets it but never clears it.
             UseCheckedNode = False
+            If tView IsNot Nothing Then tView.Enabled = True
+            If tFocused Then tView.Focus()
         End Try
     End Sub
     ''' <summary>
