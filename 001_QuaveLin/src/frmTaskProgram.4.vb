@@ -28,6 +28,9 @@ Partial Public Class frmTaskProgram
         End Try
     End Sub
 
+    ' Designer text of each approved box, kept so the task 36 label can be undone.
+    Private _ApprovedText As New System.Collections.Generic.Dictionary(Of CheckBox, String)
+
     ''' <summary>
     ''' Shows the stored flags of one tree node in the given box set. Visibility depends on the task
     ''' ID, and enabling depends on whether the node has children.
@@ -84,6 +87,8 @@ Partial Public Class frmTaskProgram
             ' This Select runs after the first one and decides the final Visible of the approved
             ' box. A task such as "11" therefore ends with approved hidden unless it is listed
             ' here. Swapping the two Selects would change what is shown.
+            If Not _ApprovedText.ContainsKey(checkbox_approved) Then _ApprovedText(checkbox_approved) = checkbox_approved.Text
+            checkbox_approved.Text = _ApprovedText(checkbox_approved)
             Select Case _TaskID
                 Case "174"
                     checkbox_approved.Visible = True : checkbox_approved.Enabled = True
