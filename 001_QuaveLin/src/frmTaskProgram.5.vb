@@ -574,9 +574,9 @@ Partial Public Class frmTaskProgram
                 Next
             End If
         Catch ex As Exception
-            ' The error is not rethrown, so the caller's transaction continues and can still
-            ' commit.
+            ' The error is rethrown, so the caller's transaction rolls back.
             MessageBox.Show(ex.Message, "Save_GroupPermission_SubMenu", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Function
 
@@ -632,10 +632,10 @@ Partial Public Class frmTaskProgram
                     ' PerformClick runs btnSave_Click before returning, and on success that
                     ' handler already closes the form.
                     btnSave.PerformClick()
+                    Exit Sub
                 End If
             End If
-            ' Runs after the prompt whatever the answer or the save result, so a failed save still
-            ' closes the form.
+            ' Runs when no prompt was shown or the user chose not to save.
             Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "btnCancel")
