@@ -240,9 +240,9 @@ Partial Public Class frmTransferBetweenVan
                             Call Show_OnVan_Volume(Me.lblVanNo.Text)
                             Call SumVolume()
                         End If
-                        ' Choosing a reference document clears the modified flag, whereas the
-                        ' salesperson lookups set it.
-                        IsModified = False
+                        ' Choosing a reference document sets the modified flag, as the
+                        ' salesperson lookups do.
+                        IsModified = True
                     End If
                 End With
             End If
