@@ -206,6 +206,23 @@ Partial Public Class frmTransferBetweenVan
                 Exit Sub
             End If
 
+            Dim rType As String = TransacObj.Get_Detail_ReturnType(DocumentNo, TransactionType)
+
+            ' "G" is a normal transfer and "B" a damage transfer; any other value clears both
+            ' options and warns.
+            Select Case rType.ToUpper
+                Case "G"
+                    rdoTransferNormal.Checked = True
+                Case "B"
+                    rdoTransferDamage.Checked = True
+                Case Else
+                    rdoTransferNormal.Checked = False
+                    rdoTransferDamage.Checked = False
+
+                    ErrMsg = "Invalid Transfer Types Data.!!!"
+                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(ErrMsg), "TransferType", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            End Select
+
             ClearDetailGrid()
 
             ' detail
@@ -262,7 +279,7 @@ Partial Public Class frmTransferBetweenVan
             If lblUpdateStk.Text = "No" Then
                 If mDeclaration.SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
                     If rdoVan.Checked Then
-                        Show_OnVan_Volume(lblFromVanDesc.Text)
+                        Show_OnVan_Volume(lblFromVanNo.Text)
                     ElseIf rdoWH.Checked Then
                         Show_OnVan_Volume(txtFromWarehouse.Text)
                     End If
@@ -275,22 +292,6 @@ Partial Public Class frmTransferBetweenVan
 
 
 
-            Dim rType As String = TransacObj.Get_Detail_ReturnType(DocumentNo, TransactionType)
-
-            ' "G" is a normal transfer and "B" a damage transfer; any other value clears both
-            ' options and warns.
-            Select Case rType.ToUpper
-                Case "G"
-                    rdoTransferNormal.Checked = True
-                Case "B"
-                    rdoTransferDamage.Checked = True
-                Case Else
-                    rdoTransferNormal.Checked = False
-                    rdoTransferDamage.Checked = False
-
-                    ErrMsg = "Invalid Transfer Types Data.!!!"
-                    MessageAlert.Show_NoHeader(LanguageRM.Get_Language(ErrMsg), "TransferType", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            End Select
             ' The transfer type cannot be changed on an opened document.
             pnlTransfer.Enabled = False
 
