@@ -356,6 +356,9 @@ Partial Public Class frmTransferBetweenVan
         Catch Ex As Exception
             Success = False
 
+            ' rollback
+            TransacObj.ROLLBACK_TRANS()
+
             MessageBox.Show(Ex.Message, "Update_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
