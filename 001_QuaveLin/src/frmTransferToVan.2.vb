@@ -274,7 +274,7 @@ Partial Public Class frmTransferToVan
         If IsLoading = True Then Exit Sub
         IsLoading = True
 
-        Dim _frmLookupDoc As frmLookupDoc
+        Dim _frmLookupDoc As frmLookupDoc = Nothing
 
         Try
             _frmLookupDoc = New frmLookupDoc
@@ -320,6 +320,7 @@ Partial Public Class frmTransferToVan
             _frmLookupDoc.Close()
         Catch Ex As Exception
             MessageBox.Show(Ex.Message, "btnReqNoLookup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If _frmLookupDoc IsNot Nothing Then _frmLookupDoc.Dispose()
         End Try
 
         ' Sits outside the Try, so the guard is released even after an error has been reported.
