@@ -417,7 +417,7 @@ Partial Public Class frmTransferToVan
             'Mark 1.0.1
             If lblUpdateStk.Text = "No" Then
                 If SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
-                    Show_OnVan_Volume(lblWarehouse.Text)
+                    Show_OnVan_Volume(lblVanNo.Text)
                     SumVolume()
                 End If
             Else
