@@ -89,7 +89,7 @@ Partial Public Class frmTransferToVan
                     ' Reset per row so the value read for volume and weight below belongs to this
                     ' item.
                     Stock = 0
-                    .Item(CurrentRow, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblWarehouse.Text, drDetail.Item("ItemCode"), Stock)
+                    .Item(CurrentRow, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblVanNo.Text, drDetail.Item("ItemCode"), Stock)
                     ' Stored as text. The + below and the sums in SumVolume convert it back by
                     ' late binding, so it must parse as a number in the current culture. For
                     ' example, Factor4 0.002 times Stock 50 gives "0.1".
