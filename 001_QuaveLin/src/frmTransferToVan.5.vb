@@ -197,6 +197,7 @@ Partial Public Class frmTransferToVan
         If ComboUnit.SelectedIndex = -1 Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             ComboUnit.Focus()
+            Return False
         End If
 
         Try
