@@ -89,6 +89,7 @@ Partial Public Class frmTransferToVan
 
         'Begin Transaction
         TransacObj.BEGIN_TRANS()
+        Dim InTrans As Boolean = True
         Try
             If NewDocument = True Then 'New Document
                 ' Only a new document marks its reference request with status "T". Cancelling
@@ -153,6 +154,7 @@ Partial Public Class frmTransferToVan
             ' number again.
             If Success = False Then
                 TransacObj.ROLLBACK_TRANS()
+                InTrans = False
                 If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Try to save again. Please press 'Yes' button."), "Rollback", MessageBoxButtons.YesNo, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Yes Then
                     Success = Update_Transaction()
                     Return Success
@@ -211,9 +213,6 @@ Partial Public Class frmTransferToVan
                     SubNet += TransacDetail.Amount
 
                     TransacObj.AddTransacDetail(TransacDetail)
-                    ' Lets the form process pending messages between rows while the
-                    ' transaction is open.
-                    System.Windows.Forms.Application.DoEvents()
                 Next
             End With
 
@@ -252,6 +251,7 @@ Partial Public Class frmTransferToVan
                 DocObj.UpdateDocNo(TransacHeader.BranchCode, lblDocNo.Text, DocNumber.TransactionType.ToVanType)
             End If
             TransacObj.COMMIT_TRANS()
+            InTrans = False
 
             lblLastModified.Text = TransacObj.GetTransac_Modified(lblDocNo.Text, "1")
             IsModified = False
@@ -299,6 +299,7 @@ Partial Public Class frmTransferToVan
             Success = True
         Catch ex As Exception
             Success = False
+            If InTrans Then TransacObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "Update_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -375,7 +376,12 @@ Partial Public Class frmTransferToVan
                             ' The same Qty is applied to the warehouse and to the van, with
                             ' the fourth argument differing between the two calls.
                             Success = StockOnVanObj.Update_OnhandQty(txtWarehouse.Text, ItemCode, Qty, True, True)
-                            Success = StockOnVanObj.Update_OnhandQty(lblVanNo.Text, ItemCode, Qty, False, True)
+                            Success = Success AndAlso StockOnVanObj.Update_OnhandQty(lblVanNo.Text, ItemCode, Qty, False, True)
+                            If Not Success Then
+                                TransacObj.ROLLBACK_TRANS()
+                                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Cannot cancel the document."), "Roll back", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                Return False
+                            End If
                         Next
                     End If
 
