@@ -56,9 +56,8 @@ Partial Public Class frmTransferToVan
                     Call Show_Warehouse(txtWarehouse.Text)
                     'Show On Van Volume
                     If SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
-                        ' On this path the warehouse text itself is passed where the van number
-                        ' goes.
-                        Call Show_OnVan_Volume(txtWarehouse.Text)
+                        ' On this path the van number is passed, as on the salesperson path.
+                        Call Show_OnVan_Volume(lblVanNo.Text)
                         Call SumVolume()
                     End If
                     Me.IsModified = True
@@ -66,7 +65,7 @@ Partial Public Class frmTransferToVan
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "txtWarehouse", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -102,7 +101,7 @@ Partial Public Class frmTransferToVan
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "txtSalesNo", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
