@@ -190,7 +190,7 @@ Public Class frmTransportList
         Try
             With New frmTransportView
                 .GroupID = _GroupID
-                .TaskID = "36"
+                .TaskID = _TaskID
                 .New_Document = False
                 .DocumentNo = Selected_DocNo
                 .ShowDialog()
