@@ -407,7 +407,7 @@ Partial Public Class frmTransportView
 
         Try
             ' Clearing fails on the first call because the table does not exist yet. Any other
-            ' error in this method is also ignored without a message.
+            ' error in this method is shown in a message.
             Try
                 dsData.Tables("TransportDetail").Clear()
             Catch ex As Exception
@@ -425,6 +425,7 @@ Partial Public Class frmTransportView
             dgvDetailSummary.DataSource = dsData.Tables("TransportDetail").DefaultView
 
         Catch ex As Exception
+            MessageBox.Show("ERROR : " & ex.Message, "Show_TransportDetail")
 
         Finally
             Cursor.Current = Cursors.Default
