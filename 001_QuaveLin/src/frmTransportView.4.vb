@@ -266,6 +266,7 @@ Partial Public Class frmTransportView
                 Show_TransportHeader()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Save_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub Show_InvoiceDetail_Summary(ByVal xSelected_DocNo As String)
@@ -352,6 +353,7 @@ Partial Public Class frmTransportView
             TransportObj.Update_Header_Status(DocumentNo, "F")
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Finish_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
