@@ -138,7 +138,7 @@ Partial Public Class frmTransportView
                     .Note = CV.String(row.Cells("ColNote").Value)
                 End With
 
-                status = TransportObj.Save_Detail(rDetail)
+                status = status AndAlso TransportObj.Save_Detail(rDetail)
 
                 ' The first failed detail row stops the loop, and nothing from this save is
                 ' committed.
