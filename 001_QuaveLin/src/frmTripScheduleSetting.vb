@@ -65,10 +65,13 @@ Public Class frmTripScheduleSetting
                 ' scanning column by column.
                 If hti.HitArea = MonthCalendar.HitArea.Date AndAlso Not al.Contains(hti.Time) Then
                     al.Add(hti.Time)
-                    xGraph.DrawRectangle(New Pen(Brushes.Blue, 2), column, row, 24, 15)
+                    Using xPen As New Pen(Brushes.Blue, 2)
+                        xGraph.DrawRectangle(xPen, column, row, 24, 15)
+                    End Using
                 End If
             Next
         Next
+        xGraph.Dispose()
 
     End Sub
 
@@ -79,11 +82,13 @@ Public Class frmTripScheduleSetting
     Private Sub MonthCalendar1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim xGraph As Graphics = MonthCalendar1.CreateGraphics()
         Dim hti As MonthCalendar.HitTestInfo = MonthCalendar1.HitTest(e.Location)
+        xGraph.Dispose()
 
         If hti.HitArea = MonthCalendar.HitArea.Date Then
             ' Clicking a date toggles its bold mark.
             If MonthCalendar1.BoldedDates.Contains(hti.Time) Then
                 MonthCalendar1.RemoveBoldedDate(hti.Time)
+                MonthCalendar1.UpdateBoldedDates()
             Else
                 MonthCalendar1.AddBoldedDate(hti.Time)
                 MonthCalendar1.UpdateBoldedDates()
@@ -157,7 +162,7 @@ Public Class frmTripScheduleSetting
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("ERROR : " & ex.Message(), "Show_VisitDate", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
