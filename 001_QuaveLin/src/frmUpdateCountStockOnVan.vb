@@ -287,13 +287,14 @@ Public Class frmUpdateCountStockOnVan
         lcMessage = "Do you want to adjust stock based on the counted quantity ?" & ControlChars.NewLine & CSQ(lcCountNo)
         If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(lcMessage), "Confirm", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = _
         Windows.Forms.DialogResult.Yes Then
-            Update_CountStockOnVan_by_DocNo(lcCountNo)
-            lcMessage = "The stock count data have been successfully updated."
-            MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(lcMessage), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            ' The reload uses the van code from lbVanNo, because the by-van query takes a van, not
-            ' a salesman.
-            ShowCountStock_Header(chkAllSales.Checked, lbVanNo.Text)
-            IsModified = False
+            If Update_CountStockOnVan_by_DocNo(lcCountNo) = True Then
+                lcMessage = "The stock count data have been successfully updated."
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(lcMessage), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                ' The reload uses the van code from lbVanNo, because the by-van query takes a van, not
+                ' a salesman.
+                ShowCountStock_Header(chkAllSales.Checked, lbVanNo.Text)
+                IsModified = False
+            End If
         End If
     End Sub
 
@@ -469,12 +470,12 @@ Public Class frmUpdateCountStockOnVan
             For Each dtrCountStkHead In dtsTransacMain.Tables(0).Rows
                 lnGen = 0
                 lcBranchCode = ""
-                ' Takes the branch from the typed salesman when there is one, otherwise from the
-                ' van shown in lbVanNo.
-                If txtSalesNo.Text.Trim <> "" Then
-                    lcBranchCode = rTransac.Get_BranchCode(txtSalesNo.Text)
+                ' Takes the branch from the count's salesman when there is one, otherwise from the
+                ' count's van.
+                If CV.String(dtrCountStkHead("SalesNo")).Trim <> "" Then
+                    lcBranchCode = rTransac.Get_BranchCode(CV.String(dtrCountStkHead("SalesNo")))
                 Else
-                    lcBranchCode = objVan.Get_BranchCode(lbVanNo.Text)
+                    lcBranchCode = objVan.Get_BranchCode(CV.String(dtrCountStkHead("VanNo")))
                 End If
                 ' Generates candidate numbers with a growing counter until one is not already used
                 ' for transaction type "8" (matching varTransacType). The loop only ends when
@@ -490,6 +491,7 @@ Public Class frmUpdateCountStockOnVan
                     ' The adjustment is dated today. The count's own number and date are kept as
                     ' RefNo/RefDate to link the document back to the count.
                     rTransacHeader.DocDate = CurrentDate
+                    rTransacHeader.BranchCode = lcBranchCode
                     rTransacHeader.SalesNo = CStr(dtrCountStkHead("SalesNo"))
                     rTransacHeader.VanNo = CStr(dtrCountStkHead("VanNo"))
                     rTransacHeader.DocStatus = "N"
@@ -564,9 +566,10 @@ Public Class frmUpdateCountStockOnVan
 
             If Update_CountStockOnVan_by_DocNo = True Then
                 rTransac.COMMIT_TRANS()
+                Update_CountStockOnVan_by_DocNo = True
+            Else
+                rTransac.ROLLBACK_TRANS()
             End If
-
-            Update_CountStockOnVan_by_DocNo = True
 
         Catch Ex As Exception
             Update_CountStockOnVan_by_DocNo = False
