@@ -12,6 +12,8 @@ Public Class frmUpdateOrderHist
     Dim TripGroupObj As New TripGroup
     Dim OrderHistoryObj As New OrderHistory
     Dim dsData As New DataSet
+    Dim _CustLoadID As Integer
+    Dim _ItemLoadID As Integer
 
     Friend WriteOnly Property GroupID() As String
         Set(ByVal Value As String)
@@ -47,7 +49,10 @@ Public Class frmUpdateOrderHist
 
     Private Function Show_OH_Customer() As Boolean
         Dim RootNode As TreeNode
+        Dim iLoadID As Integer
         Try
+            _CustLoadID += 1
+            iLoadID = _CustLoadID
             TreeView1.Nodes.Clear()
             ListItemHistClearData()
             ListItemHistFormat()
@@ -67,6 +72,8 @@ Public Class frmUpdateOrderHist
                 ' DoEvents lets other events, such as a tree selection, run during the loop. Those
                 ' handlers refill the same dsData.
                 Application.DoEvents()
+                ' A newer load has already rebuilt the tree, so this one stops here.
+                If iLoadID <> _CustLoadID Then Exit For
             Next
         Catch ex As Exception
             Show_OH_Customer = False
@@ -83,8 +90,11 @@ Public Class frmUpdateOrderHist
         Dim iRemainstk As Integer
         Dim iTitleUnit As Integer
         Dim iTotalUnitName As String
+        Dim iLoadID As Integer
 
         Try
+            _ItemLoadID += 1
+            iLoadID = _ItemLoadID
             ListItemHistClearData()
             ListItemHistFormat()
 
@@ -130,6 +140,8 @@ Public Class frmUpdateOrderHist
                     LVwRow.SubItems.Add(iTotalUnitName)
 
                     Application.DoEvents()
+                    ' A newer load has already rebuilt the list, so this one stops here.
+                    If iLoadID <> _ItemLoadID Then Exit For
                 End With
             Next
         Catch ex As Exception
