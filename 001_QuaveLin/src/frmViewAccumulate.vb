@@ -196,6 +196,7 @@ Public Class frmViewAccumulate
                     Me.btnLookupCust.PerformClick()
             End Select
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "txtCustNo_KeyDown", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
