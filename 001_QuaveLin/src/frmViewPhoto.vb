@@ -28,6 +28,7 @@ Public Class frmViewPhoto
     ''' </summary>
     Dim PhotoPath_BackOffice_value3 As String = ""
     Dim _selected_photo_name As String = ""
+    Dim _selected_photo_url As String = ""
 
     Dim SelectedLatitude As String = ""
     Dim SelectedLongitude As String = ""
@@ -113,7 +114,7 @@ Public Class frmViewPhoto
     End Function
     ''' <summary>
     ''' Builds the path as base &amp; name, with no salesman folder. It also records the name that
-    ''' btnSavePhoto_Click downloads.
+    ''' btnSavePhoto_Click saves under, but not the address that it downloads.
     ''' </summary>
     Private Sub ShowDisplayPhoto_Old(ByVal iPhotoName As String)
         Try
@@ -153,6 +154,8 @@ Public Class frmViewPhoto
 
         Dim mBitmap As Bitmap = Nothing
         Try
+            _selected_photo_name = iPhotoName
+            _selected_photo_url = ""
 
             ' The setting is treated as a web address when it starts with "http" or "www".
             ' Anything else is taken as a file path.
@@ -166,6 +169,7 @@ Public Class frmViewPhoto
                         ' The MemoryStream is left open on purpose, because a Bitmap made from a
                         ' stream needs that stream for as long as the image is used.
                         mBitmap = CType(Bitmap.FromStream(New MemoryStream(webClient.DownloadData(URL))), Bitmap)
+                        _selected_photo_url = URL
                     Catch ex As Exception
                         mBitmap = Nothing
                     End Try
@@ -179,6 +183,7 @@ Public Class frmViewPhoto
                             Dim webClient As New WebClient()
 
                             mBitmap = CType(Bitmap.FromStream(New MemoryStream(webClient.DownloadData(URL))), Bitmap)
+                            _selected_photo_url = URL
                         Catch ex As Exception
                             mBitmap = Nothing
                         End Try
@@ -186,21 +191,26 @@ Public Class frmViewPhoto
                 End Try
 
 
-                PictureBox1.Image = mBitmap
+                SetPhotoImage(mBitmap)
             Else
 
                 ' Image.FromFile keeps the file open until the image is disposed.
                 Dim mPhotoPath As String = PhotoPath_BackOffice & "/sales/" & xSalesNo & "/" & iPhotoName
-                PictureBox1.Image = Image.FromFile(mPhotoPath)
+                SetPhotoImage(Image.FromFile(mPhotoPath))
             End If
             btnSavePhoto.Enabled = True
 
         Catch ex As Exception
             btnSavePhoto.Enabled = False
-            PictureBox1.Image = Nothing
+            SetPhotoImage(Nothing)
             MessageBox.Show(ex.Message, "ShowDisplayPhoto", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
+    End Sub
+    Private Sub SetPhotoImage(ByVal newImage As Image)
+        Dim oldImage As Image = PictureBox1.Image
+        PictureBox1.Image = newImage
+        If oldImage IsNot Nothing AndAlso oldImage IsNot newImage Then oldImage.Dispose()
     End Sub
     Private Sub btnSalesLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalesLookup.Click
         Try
@@ -355,11 +365,11 @@ Public Class frmViewPhoto
     ''' CloseUp reloads once when the calendar closes, not on every change to the value.
     ''' </summary>
     Private Sub dtpDateFrom_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDateFrom.CloseUp
-        ShowPhoto()
+        Show_Filter_Photo()
     End Sub
 
     Private Sub dtpDateTo_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDateTo.CloseUp
-        ShowPhoto()
+        Show_Filter_Photo()
     End Sub
 
 
@@ -373,6 +383,7 @@ Public Class frmViewPhoto
     ''' the map.
     ''' </summary>
     Private Sub OBHeaderGrid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles OBHeaderGrid.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         With OBHeaderGrid
             ShowDisplayPhoto(.Item("ColSalesNo", e.RowIndex).Value, .Item("ColPhotoName", e.RowIndex).Value)
 
@@ -468,7 +479,7 @@ Public Class frmViewPhoto
             ' nothing.
             If PhotoPath_BackOffice.StartsWith("http") Or PhotoPath_BackOffice.StartsWith("www") Then
 
-                Dim URL As String = PhotoPath_BackOffice & _selected_photo_name
+                Dim URL As String = _selected_photo_url
                 Dim webClient As New WebClient()
 
 
