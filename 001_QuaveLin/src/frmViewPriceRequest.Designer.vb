@@ -476,8 +476,8 @@ Partial Class frmViewPriceRequest
         '
         'pnlTransacDetail
         '
-        Me.pnlTransacDetail.Controls.Add(Me.Splitter2)
         Me.pnlTransacDetail.Controls.Add(Me.OrderDetailCouponGrid)
+        Me.pnlTransacDetail.Controls.Add(Me.Splitter2)
         Me.pnlTransacDetail.Controls.Add(Me.OrderDetailGrid)
         Me.pnlTransacDetail.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlTransacDetail.Location = New System.Drawing.Point(0, 141)
