@@ -56,9 +56,10 @@ Public Class frmViewPriceRequest
     Private Function ShowSalesHeader(ByVal AllSales As Boolean, ByVal bySalesNo As String) As Short
         Dim ds As New DataSet
         Dim RowCount As Integer = 0
-        ' This empties the item-line grid with a blank DocNo before the headers reload, so no
-        ' lines from an old selection stay on screen. The coupon grid is not touched.
+        ' This empties the item-line and coupon grids with a blank DocNo before the headers reload,
+        ' so no lines from an old selection stay on screen.
         ShowSalesDetail("")
+        ShowSalesDetailCoupon("")
         Dim SalesTransacObj As New SalesTransac
         Dim CustOneTimeObj As New CustOneTime
         Try
@@ -73,9 +74,9 @@ Public Class frmViewPriceRequest
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' CShort throws an OverflowException above 32767 rows, outside the Try. The function
+        ' The count is capped at Short.MaxValue, so CShort cannot overflow. The function
         ' returns 0 when the query fails, because RowCount is then never assigned.
-        Return CShort(RowCount)
+        Return CShort(Math.Min(RowCount, CInt(Short.MaxValue)))
     End Function
 
     ''' <summary>
@@ -114,7 +115,7 @@ Public Class frmViewPriceRequest
             If frm.ShowDialog() = DialogResult.OK Then
                 txtSalesNo.Text = frm.SalesNo
                 ' True only means no exception was raised. An unknown salesman returns True and
-                ' leaves the labels unchanged.
+                ' clears the labels.
                 If GetSalesInfo(txtSalesNo.Text) Then
                     ShowPriceRequest()
                 End If
@@ -140,6 +141,10 @@ Public Class frmViewPriceRequest
                 lbSalesName.Text = CStr(dr("SalesName"))
                 lbVanNo.Text = CStr(dr("VanNo"))
                 lbVanDesc.Text = CStr(dr("VanDesc"))
+            Else
+                lbSalesName.Text = ""
+                lbVanNo.Text = ""
+                lbVanDesc.Text = ""
             End If
         Catch ex As Exception
             result = False
