@@ -13,9 +13,9 @@ Partial Public Class frmViewTransaction
 
     Private Sub SalesPlanTranFormat()
         With SalesPlanGrid
-            ' Only indexes 0 to 11 exist after this line, and each one is styled by position
+            ' Indexes 0 to 11 are sure to exist after this line, and each one is styled by position
             ' below.
-            .Cols.Count = 12
+            If .Cols.Count < 12 Then .Cols.Count = 12
 
             Dim c As C1.Win.C1FlexGrid.Column
 
