@@ -75,6 +75,7 @@ Partial Public Class frmViewTransaction
                 ds = objReq.GetCountStkHeaderBySalesByTime(rdoDocument.Checked, bySalesNo, CV.StringDateEN(dtpDateFrom.Value), CV.StringDateEN(dtpDateTo.Value))
             End If
             GridCountStkHeader.DataSource = ds.Tables(0)
+            tCount = ds.Tables(0).Rows.Count
         Catch ex As Exception
             MessageBox.Show("Could not show count stock header!" & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
