@@ -232,6 +232,7 @@ Partial Public Class frmViewTransaction
 
     Private Sub OneTimeGrid_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles OneTimeGrid.CellClick
         Try
+            SelectedCustomer = CV.String(sender.CurrentRow.Cells("ColOneTimeRefCustomer").Value)
             SelectedLatitude = sender.CurrentRow.Cells("ColCustOneTimeLatitude").Value
             SelectedLongitude = sender.CurrentRow.Cells("ColCustOneTimeLongitude").Value
         Catch ex As Exception
@@ -334,8 +335,8 @@ Partial Public Class frmViewTransaction
             Dim sDocument As String = ""
             Dim trans As New Transac
             ' The invoice check runs first, so a document found as both is treated as "INVOICE".
-            ' Only a found document has its transactions moved, while the one-time record and
-            ' photo are updated in both branches.
+            ' Only a found document has its transactions moved. The one-time record and photo are
+            ' updated in both branches, in the first only once the move has succeeded.
             If trans.Exist_Document_OneTime(xSalesNo, xDocNo, "3") Then
                 bOneTimeCreateFromDocument = True
                 sDocument = "INVOICE"
@@ -359,9 +360,10 @@ Partial Public Class frmViewTransaction
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' Transactions take New_CustNo, while the one-time record and the photo
                         ' take Ref_CustNo from the same dialog.
-                        Call Update_Transaction(sDocument, xSalesNo, xDocNo, .New_CustNo)
-                        Call Update_Customer_OneTime(xSalesNo, xDocNo, .Ref_CustNo)
-                        Call Update_Customer_Photo(xSalesNo, .Ref_CustNo, xDocNo)
+                        If Update_Transaction(sDocument, xSalesNo, xDocNo, .New_CustNo) Then
+                            Call Update_Customer_OneTime(xSalesNo, xDocNo, .Ref_CustNo)
+                            Call Update_Customer_Photo(xSalesNo, .Ref_CustNo, xDocNo)
+                        End If
                         Call ShowCustomerOneTime(chkAllSales.Checked, Me.txtSalesNo.Text.Trim)
                         Call ShowSalesHeader(chkAllSales.Checked, Me.txtSalesNo.Text.Trim)
                         Call ShowOBHeader(chkAllSales.Checked, Me.txtSalesNo.Text.Trim)
@@ -425,6 +427,7 @@ Partial Public Class frmViewTransaction
                     trans.Update_PaymentHeader_CustNo_From_OrderBooking(xDocNo, xnew_custno)
                 End If
             End If
+            ret = True
 
         Catch ex As Exception
             ret = False
@@ -473,8 +476,8 @@ Partial Public Class frmViewTransaction
                                MessageBoxIcon.Error, _
                                MessageBoxDefaultButton.Button1)
             Else
-                ' SelectedCustomer is whatever an earlier grid click set. A click in OneTimeGrid
-                ' changes the coordinates but leaves the customer from the previous selection.
+                ' SelectedCustomer is whatever the last grid click set. A click in OneTimeGrid
+                ' sets it to the row's reference customer.
                 Call CustomerObj.GetCoordinate(SelectedCustomer, SelectedLatitudeCustomer, SelectedLongitudeCustomer)
                 ' Only the customer latitude is tested. When it is empty a single place is shown,
                 ' otherwise directions run from the transaction point to the customer.
