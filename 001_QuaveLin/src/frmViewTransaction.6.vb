@@ -40,7 +40,7 @@ Partial Public Class frmViewTransaction
 
     ''' <summary>
     ''' Writes a self-contained map page to GIS\customerlocation.html under the startup folder.
-    ''' Errors while building the text show a message; errors while writing the file are ignored.
+    ''' Errors while building the text or writing the file show a message.
     ''' </summary>
     Private Function Create_File_GoogleMaps() As Boolean
         Dim JsonText As String = ""
@@ -221,7 +221,7 @@ Partial Public Class frmViewTransaction
 
             Try
                 ' FileMode.Create replaces the page on every call. A missing GIS folder or a
-                ' locked file only reaches the inner Catch, so no message is shown.
+                ' locked file reaches the inner Catch, which shows a message.
                 Dim FileTarget As String = Application.StartupPath & "\GIS\customerlocation.html"
                 Using fs As New System.IO.FileStream(FileTarget, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
                     ' UTF-8 matches the charset declared in the page head.
@@ -230,6 +230,7 @@ Partial Public Class frmViewTransaction
                     End Using
                 End Using
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "Create_File_GoogleMaps", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         Catch ex As Exception
@@ -243,6 +244,7 @@ Partial Public Class frmViewTransaction
         Try
             Print_Invoice()
         Catch ex As Exception
+            MessageBox.Show("ERROR : " & ex.Message, "Print_Invoice", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -260,7 +262,7 @@ Partial Public Class frmViewTransaction
         With OrderHeaderGrid
 
             ' All values come from the current row. With no current row this throws before the Try
-            ' below, and btnPrint_Click ends it without a message.
+            ' below, and btnPrint_Click ends it with a message.
             SalesNo = CV.String(.Item("ColSalesNo", .CurrentRow.Index).Value)
             DocNo = CV.String(.Item("ColDocNo", .CurrentRow.Index).Value)
             InvDate = CV.String(.Item("colDocDate", .CurrentRow.Index).Value)
