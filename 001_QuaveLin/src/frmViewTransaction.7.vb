@@ -80,6 +80,10 @@ Partial Public Class frmViewTransaction
                         Exit Function
                     Else
                         _ref_custno = Checking_Running_CustNo(CustObj, Customer_Auto_Run_CustNo_byKey)
+                        If _ref_custno = "" Then
+                            Result = False
+                            Exit Function
+                        End If
                     End If
                     ' A new customer has no previous group, so Update_TripGroupMember removes no
                     ' old membership.
@@ -147,7 +151,7 @@ Partial Public Class frmViewTransaction
                         ' Name, address and tax details come from the sales document. Contacts,
                         ' credit terms, status and pay type are kept from the existing customer
                         ' record.
-                        TripGroupCode = CV.String(rCust("TripGroupCode"))
+                        TripGroupCode = CV.String(rCustomer("GroupCode"))
                         iCust.CustNo = _ref_custno
                         iCust.CustName = CV.String(rCust("CustName"))
                         iCust.ShopTypeCode = CV.String(rCust("ShopTypeCode"))
@@ -196,6 +200,10 @@ Partial Public Class frmViewTransaction
 
                     End If
 
+                End If
+
+                If Result = False Then
+                    Return False
                 End If
 
                 ' Group membership is updated before the schedule, so the schedule change applies
@@ -421,9 +429,11 @@ Partial Public Class frmViewTransaction
                                             ' The downloaded photo is resized to 400x400 before it
                                             ' is kept. The URL it came from goes into Tag, which
                                             ' marks it for upload.
-                                            Dim ReImage As System.Drawing.Image = CV.ResizeImage(img, New Size(400, 400), True)
-                                            _image1 = ReImage
-                                            _image1.Tag = URL
+                                            If (img IsNot Nothing) Then
+                                                Dim ReImage As System.Drawing.Image = CV.ResizeImage(img, New Size(400, 400), True)
+                                                _image1 = ReImage
+                                                _image1.Tag = URL
+                                            End If
                                         End Try
 
                                     Else
@@ -463,9 +473,11 @@ Partial Public Class frmViewTransaction
                                         Catch ex As Exception
                                             img = Nothing
                                         Finally
-                                            Dim ReImage As System.Drawing.Image = CV.ResizeImage(img, New Size(400, 400), True)
-                                            _image2 = ReImage
-                                            _image2.Tag = URL
+                                            If (img IsNot Nothing) Then
+                                                Dim ReImage As System.Drawing.Image = CV.ResizeImage(img, New Size(400, 400), True)
+                                                _image2 = ReImage
+                                                _image2.Tag = URL
+                                            End If
                                         End Try
 
                                     Else
