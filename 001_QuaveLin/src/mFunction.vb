@@ -198,6 +198,8 @@ Module mFunction
                 p_xlsConnection.Close()
                 p_xlsConnection.Dispose()
             End If
+            p_xlsTrans = False
+            p_xlsTransaction = Nothing
         Catch ex As Exception
             MessageBox.Show("Can not open Excel file !!", "Error Conection", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -401,9 +403,13 @@ Module mFunction
         ' Only an 8-character code has its check digit tested. Lengths 7 and 0 pass without any
         ' check, and every other length fails.
         If Len(iBarcode) = 8 Then
-            If Right(iBarcode, 1) <> CalPariryDigitEAN8(Left(iBarcode, 7)) Then
+            Try
+                If Right(iBarcode, 1) <> CalPariryDigitEAN8(Left(iBarcode, 7)) Then
+                    Return False
+                End If
+            Catch ex As InvalidCastException
                 Return False
-            End If
+            End Try
         ElseIf Not (Len(iBarcode) = 7 OrElse Len(iBarcode) = 0) Then
             Return False
         End If
@@ -430,8 +436,11 @@ Module mFunction
 
     Public Function ValidateUPCA(ByVal iBarcode As String) As Boolean
 
-        If Len(iBarcode) = 6 Then
+        If Len(iBarcode) = 12 Then
             Dim len_iBarcode As Integer = Len(iBarcode)
+            If Right(iBarcode, 1) <> CalPariryDigitEAN13("0" & Left(iBarcode, 11)) Then
+                Return False
+            End If
         Else
             Return False
         End If
