@@ -495,6 +495,8 @@ Public Class CV
             For i = 1 To MoneyLen Step 1
                 NumberFull = Mid(Trim(BackUpNumber), i, 1)
                 Counting = CInt(Number)
+                ' Digits from the millions upward are read as their own group when higher digits exist.
+                If MoneyLen > 7 AndAlso Len(Number) >= 7 Then Counting = Counting \ 1000000
                 If NumberFull <> "0" Then
                     Select Case NumberFull
                         Case 9
@@ -541,6 +543,7 @@ Public Class CV
                             Words = Words & "สิบ"
                     End Select
                 End If
+                If MoneyLen > 7 AndAlso Len(Number) = 7 Then Words = Words & "ล้าน"
                 Number = Microsoft.VisualBasic.Right(BackUpNumber, MoneyLen - i)
                 ' DoEvents lets the form process pending messages once per digit, so other event
                 ' handlers can run during this call.
@@ -564,7 +567,7 @@ Public Class CV
             ' Two decimals with no thousands separators, rounded. The last two characters are the
             ' satang and everything before the point is the baht: 700.25 gives satag "25" and
             ' number "700".
-            number = Format(pAmount, "####.00")
+            number = Format(pAmount, "###0.00")
             satag = Mid(number, Len(number) - 1, 2)
             number = Mid(number, 1, Len(number) - 3)  '700
             bath = NumberToText(CDbl(number))
@@ -582,6 +585,8 @@ Public Class CV
                 Else
                     bath = bath & "บาท" & tmp & "สตางค์"
                 End If
+            ElseIf CDbl(satag) <> 0 Then
+                bath = NumberToText(CDbl(satag)) & "สตางค์"
             End If
         Catch ex As Exception
             ' On failure the amount comes back as grouped digits, 1234.5 giving "1,234.50", after
@@ -634,7 +639,7 @@ Public Class CV
                         ' A zero in the tens of a number longer than two digits turns a units 1
                         ' back into หนึ่ง. Result is cleared to drop the เอ็ด already stored, so
                         ' 101 reads หนึ่งร้อยหนึ่ง.
-                        If str = "0" AndAlso s_No > 2 Then
+                        If str = "0" AndAlso s_No > 2 AndAlso j = 1 Then
                             If CheckZero = "1" Then
                                 Result = ""
                                 R_Str = "หนึ่ง"
