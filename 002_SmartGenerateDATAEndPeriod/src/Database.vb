@@ -88,6 +88,7 @@ Public Class Database
     ''' </summary>
     Protected Friend Function Open_Connection() As Boolean
         Try
+            If _Odbc_Conn IsNot Nothing AndAlso _Odbc_Conn.State = ConnectionState.Open Then _Odbc_Conn.Close()
             _Odbc_Conn = New Odbc.OdbcConnection
             _Odbc_Cmd = New Odbc.OdbcCommand
             With _Odbc_Conn
@@ -329,6 +330,8 @@ Public Class Database
             MessageBox.Show(Odbc_Ex.Message + vbCrLf + cmdText, "ODBC-Execute_NonQuery_Proc")
             _Record = -1
             _ERR_MSG = Odbc_Ex.Message
+        Finally
+            _Odbc_Cmd.CommandType = CommandType.Text
         End Try
 
         Return _Record
@@ -616,6 +619,8 @@ Public Class Database
             MessageBox.Show(Odbc_Ex.Message + vbCrLf + cmdText, "ODBC-Execute_NonQuery_Proc")
             _Record = -1
             _ERR_MSG = Odbc_Ex.Message
+        Finally
+            _Odbc_Cmd.CommandType = CommandType.Text
         End Try
 
         Return _Record
@@ -719,9 +724,8 @@ Public Class Database
             _Odbc_Cmd.Connection = _Odbc_Conn
             If _Exist_Transaction Then _Odbc_Cmd.Transaction = _Odbc_Trans
             _Odbc_Cmd.CommandText = cmdText
-            ' The conversion to Integer happens at Return, outside the Try, so only an ODBC error
-            ' from the query itself is caught here.
-            _Object = _Odbc_Cmd.ExecuteScalar
+            ' Only an ODBC error from the query itself is caught here.
+            _Object = CV.Integer(_Odbc_Cmd.ExecuteScalar)
         Catch Odbc_Ex As Odbc.OdbcException
             _Object = 0
             _ERR_MSG = Odbc_Ex.Message
@@ -743,7 +747,7 @@ Public Class Database
             _Odbc_Cmd.Connection = _Odbc_Conn
             If _Exist_Transaction Then _Odbc_Cmd.Transaction = _Odbc_Trans
             _Odbc_Cmd.CommandText = cmdText
-            _Object = _Odbc_Cmd.ExecuteScalar
+            _Object = CV.Double(_Odbc_Cmd.ExecuteScalar)
         Catch Odbc_Ex As Odbc.OdbcException
             _Object = 0
             _ERR_MSG = Odbc_Ex.Message
