@@ -277,7 +277,7 @@ Public Class FreeSPTarget
                 Exist_Last_Modified = True
             End If
         Catch ex As Exception
-            Exist_Last_Modified = False
+            Exist_Last_Modified = True
             MessageBox.Show(ex.Message, "Exist_Last_Modified", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
