@@ -198,6 +198,7 @@ Public Class GenerateData : Inherits Database
             recordAffect = Execute_NonQuery()
             If recordAffect > 0 Then
                 Call Save_Log(CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
+                Return True
             End If
         Catch
         End Try
