@@ -24,6 +24,7 @@ Public Class TargetBO
         Try
             Dim SalesNo As String
             Dim dt As DataTable
+            Dim AllSaved As Boolean = True
             MyProgress = _progress
 
             'Sales
@@ -36,10 +37,14 @@ Public Class TargetBO
                 ' The Generate* methods write actuals into it and SaveTarget reads them back, so
                 ' this load must come before both.
                 MyDS = TargetObj.GetTargetBySalesNoByYearMonthByType(SalesNo, YearMonth, TargetType)
+                For Each TargetRow As DataRow In MyDS.Tables(0).Rows
+                    TargetRow.Item("ActualQty") = 0
+                    TargetRow.Item("ActualAmt") = 0
+                    TargetRow.Item("ActualPoint") = 0
+                Next
                 Select Case TargetType
                     ' The type is matched by either its two-digit code or its name. SaveTarget
-                    ' rolls up only on the codes "01", "02" and "03", so a type stored as a name
-                    ' is saved without roll-up.
+                    ' rolls up on either form as well.
                     Case "00", "Sales"
                         GenerateSalesOrdHistBySales(SalesNo, YearMonth)
                     Case "01", "Class"
@@ -50,10 +55,10 @@ Public Class TargetBO
                         GenerateSalesOrdHistByItem(SalesNo, YearMonth)
                 End Select
                 ''''''''''''''''''''''''''''''''''''''''
-                SaveTarget(SalesNo)
+                If SaveTarget(SalesNo) <> 0 Then AllSaved = False
             Next
 
-            Return True
+            Return AllSaved
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Generate")
             Return False
@@ -235,8 +240,8 @@ Public Class TargetBO
                 RowA67.Item("ActualQty") = CV.Integer(RowOrd.Item("SumQty"))
 
                 BigestUnitTable = TargetObj.GetBiggestUnit(CType(RowOrd.Item("ItemCode"), String))
-                ' If no biggest unit is found, ActualUnit, ActualUnitFactor and ActualPoint keep
-                ' their loaded values.
+                ' If no biggest unit is found, ActualUnit and ActualUnitFactor keep their loaded
+                ' values and ActualPoint stays 0.
                 If BigestUnitTable.Rows.Count > 0 Then
                     RowReplace = BigestUnitTable.Rows(0)
                     RowA67.Item("ActualUnit") = RowReplace.Item("UnitName")
@@ -262,8 +267,8 @@ Public Class TargetBO
     End Function
 
     ''' <summary>
-    ''' Only quantity and amount are filled for categories. Points and units keep their loaded
-    ''' values.
+    ''' Only quantity and amount are filled for categories. Points stay 0 and units keep their
+    ''' loaded values.
     ''' </summary>
     Private Function GenerateSalesOrdHistByCategory(ByVal iSalesNo As String, ByVal iYearMonth As String) As Boolean
         Dim dt As New DataSet : Dim RowA67 As DataRow : Dim RowTargets() As DataRow : Dim RowOrd As DataRow
@@ -293,7 +298,8 @@ Public Class TargetBO
     End Function
 
     ''' <summary>
-    ''' Only quantity and amount are filled for classes. Points and units keep their loaded values.
+    ''' Only quantity and amount are filled for classes. Points stay 0 and units keep their loaded
+    ''' values.
     ''' </summary>
     Private Function GenerateSalesOrdHistByClass(ByVal iSalesNo As String, ByVal iYearMonth As String) As Boolean
         Dim dt As New DataSet : Dim RowA67 As DataRow : Dim RowTargets() As DataRow : Dim RowOrd As DataRow
@@ -366,8 +372,8 @@ Public Class TargetBO
         TargetObj.BEGIN_TRANS()
         Try
             ' The delete is keyed by salesperson and month only, then every row in MyDS is
-            ' re-added. Actuals that were never matched are saved with the values MyDS was loaded
-            ' with.
+            ' re-added. Actual quantity, amount and points that were never matched are saved as
+            ' zero; the actual unit keeps the value MyDS was loaded with.
             Call TargetObj.DeleteTargetBySalesNoByYearMonth(_SalesNo, YearMonth)
             MyProgress.Maximum = MyDS.Tables(0).Rows.Count
             MyProgress.Value = 0
@@ -394,7 +400,7 @@ Public Class TargetBO
                 ' Each row is also added into every higher level: class goes into sales, category
                 ' into class and sales, item into category, class and sales. Type "00" has no
                 ' higher level.
-                If TargetType = "01" Then
+                If TargetType = "01" OrElse TargetType = "Class" Then
                     ' The sales-level row uses the salesperson number as its own TargetCode. This
                     ' is the same key GenerateSalesOrdHistBySales matches on.
                     ErrorCode = UpdateTargetBySales(_SalesNo, YearMonth, _SalesNo, CType(RowA67.Item("TargetQty"), Integer) _
@@ -403,7 +409,7 @@ Public Class TargetBO
                     If ErrorCode <> 0 Then
                         Exit For
                     End If
-                ElseIf TargetType = "02" Then
+                ElseIf TargetType = "02" OrElse TargetType = "Category" Then
                     ' _ClasssCode is declared outside the loop. If no class is found for a
                     ' category, whatever value the variable already holds is used.
                     GetClass(CType(RowA67.Item("TargetCode"), String), _ClasssCode)
@@ -420,7 +426,7 @@ Public Class TargetBO
                     Else
                         Exit For
                     End If
-                ElseIf TargetType = "03" Then
+                ElseIf TargetType = "03" OrElse TargetType = "SKU" Then
                     ' Both codes come from the item's product record. GetClassCate leaves them
                     ' unchanged when the item is not found, so they keep the previous row's
                     ' values.
@@ -458,6 +464,7 @@ Public Class TargetBO
             End If
 
         Catch ex As Exception
+            ErrorCode = -1
             TargetObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
