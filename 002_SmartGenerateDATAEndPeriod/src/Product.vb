@@ -249,10 +249,10 @@ Public Class Product
             cmdText = "DELETE FROM Item"
             cmdText = cmdText & " WHERE ItemCode = " & CSQ(iItemCode)
             recordAffect = Execute_NonQuery()
-            Return True
+            Return recordAffect >= 0
         Catch ex As Exception
             _ERR = ex.Message
-            Return True
+            Return False
         End Try
 
     End Function
@@ -528,6 +528,7 @@ Public Class Product
         Catch ex As Exception
             MessageBox.Show("Could not read product data!" & vbNewLine & ex.Message, "GetProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Odbc_Dr IsNot Nothing AndAlso Not Odbc_Dr.IsClosed Then Odbc_Dr.Close()
         End Try
         Return record
     End Function
@@ -580,6 +581,7 @@ Public Class Product
         Catch ex As Exception
             MessageBox.Show("Could not read product data!" & vbNewLine & ex.Message, "GetProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Odbc_Dr IsNot Nothing AndAlso Not Odbc_Dr.IsClosed Then Odbc_Dr.Close()
         End Try
         Return record
     End Function
@@ -1525,6 +1527,7 @@ Public Class Product
             ' the whole group is dissolved, parent included.
             cmdText = " UPDATE Item SET SuperSKU = '' WHERE SuperSKU = " & CSQ(xSuperSKU)
             recordAffect = Execute_NonQuery()
+            Clear_Product_SuperSKU = recordAffect >= 0
             If recordAffect > 0 Then
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.cmdText, 0, 0, 1, 0, 0)
             End If
@@ -1540,6 +1543,7 @@ Public Class Product
             cmdText = " UPDATE Item SET SuperSKU = " & CSQ(xSuperSKU) & " WHERE ItemCode = " & CSQ(xItemCode)
             recordAffect = Execute_NonQuery()
             If recordAffect > 0 Then
+                Update_Product_SuperSKU = True
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
@@ -1554,6 +1558,7 @@ Public Class Product
             cmdText = " UPDATE Item SET SuperSKU = " & CSQ(xSuperSKU) & " WHERE ItemCode IN (" & QuoteItemCodeList(xSelected_ItemCode) & ")"
             recordAffect = Execute_NonQuery()
             If recordAffect > 0 Then
+                Update_Product_SuperSKU_Selected = True
                 Call LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.cmdText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
