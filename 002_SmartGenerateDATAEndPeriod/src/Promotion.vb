@@ -75,6 +75,7 @@ Public Class Promotion
             recordAffect = Execute_NonQuery()
 
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to PromHeader!" & VB.vbCrLf & ex.Message, "AddPromHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return CShort(recordAffect)
@@ -1741,7 +1742,7 @@ Public Class Promotion
         Try
             cmdText = " SELECT BudgetCode,BudgetDesc,Active" & _
                     " FROM Budget" & _
-                    " WHERE BudgetCode LIKE " & CSQ(ifiltertext & "*") & _
+                    " WHERE BudgetCode LIKE " & CSQ(ifiltertext & "%") & _
                     " ORDER BY BudgetCode"
             Fill_DataSet(dsData, "Budget")
         Catch ex As Exception
@@ -1766,7 +1767,7 @@ Public Class Promotion
     Friend Function Save_PromProperty(ByVal rPromProperty As PromProperty) As Boolean
         Try
             If rPromProperty.IsRecord Then
-
+                Return False
             Else
                 cmdText = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" & _
                     " VALUES( " & CSQ(rPromProperty.PromType) & _
@@ -2049,12 +2050,12 @@ Public Class Promotion
     Friend Function Get_PromNo_by_Cust(ByVal iCustNo As String, ByVal iPromType As String) As String
         Dim xPromNo As String = ""
         Try
-            cmdText = " SELECT C.CustNo,C.PromType,C.PromNo" & _
+            cmdText = " SELECT C.PromNo,C.CustNo,C.PromType" & _
                     " ,P.Alway,P.StartDate,P.EndDate" & _
                     " FROM CustPromotion C" & _
                     " INNER JOIN PromHeader P" & _
                     " ON C.PromType = P.PromType" & _
-                    " AND C.PromNo = P.PromType" & _
+                    " AND C.PromNo = P.PromNo" & _
                     " WHERE C.CustNo =" & CSQ(iCustNo) & _
                     " AND C.PromType =" & CSQ(iPromType) & _
                     " AND (" & CSQ(CurrentDate) & " BETWEEN P.StartDate AND P.EndDate OR P.Alway = 1)"
@@ -2069,12 +2070,12 @@ Public Class Promotion
     Friend Function Get_Piority(ByVal iCustNo As String, ByVal iPromType As String) As String
         Dim xPiority As String = ""
         Try
-            cmdText = " SELECT C.CustNo,C.PromType,C.PromNo" & _
+            cmdText = " SELECT P.Priority,C.CustNo,C.PromType,C.PromNo" & _
                     " ,P.Alway,P.StartDate,P.EndDate" & _
                     " FROM CustPromotion C" & _
                     " INNER JOIN PromHeader P" & _
                     " ON C.PromType = P.PromType" & _
-                    " AND C.PromNo = P.PromType" & _
+                    " AND C.PromNo = P.PromNo" & _
                     " WHERE C.CustNo =" & CSQ(iCustNo) & _
                     " AND C.PromType =" & CSQ(iPromType) & _
                     " AND (" & CSQ(CurrentDate) & " BETWEEN P.StartDate AND P.EndDate OR P.Alway = 1)"
@@ -2158,7 +2159,7 @@ Public Class Promotion
                 rPromStep.BreakQty = CV.Integer(Odbc_Dr.Item("BreakQty"))
                 rPromStep.BreakUnitCode = CV.String(Odbc_Dr.Item("BreakUnitCode"))
                 rPromStep.BreakUnitFactor = CV.Double(Odbc_Dr.Item("BreakUnitFactor"))
-                rPromStep.BreakAmt = CV.Integer(Odbc_Dr.Item("BreakAmt"))
+                rPromStep.BreakAmt = CV.Double(Odbc_Dr.Item("BreakAmt"))
                 rPromStep.DiscPerLevel1 = CV.Double(Odbc_Dr.Item("DiscPerLevel1"))
                 rPromStep.DiscPerLevel2 = CV.Double(Odbc_Dr.Item("DiscPerLevel2"))
                 rPromStep.DiscPerLevel3 = CV.Double(Odbc_Dr.Item("DiscPerLevel3"))
@@ -2229,7 +2230,7 @@ Public Class Promotion
                 rPromStep.BreakQty = CV.Integer(Odbc_Dr.Item("BreakQty"))
                 rPromStep.BreakUnitCode = CV.String(Odbc_Dr.Item("BreakUnitCode"))
                 rPromStep.BreakUnitFactor = CV.Double(Odbc_Dr.Item("BreakUnitFactor"))
-                rPromStep.BreakAmt = CV.Integer(Odbc_Dr.Item("BreakAmt"))
+                rPromStep.BreakAmt = CV.Double(Odbc_Dr.Item("BreakAmt"))
                 rPromStep.DiscPerLevel1 = CV.Double(Odbc_Dr.Item("DiscPerLevel1"))
                 rPromStep.DiscPerLevel2 = CV.Double(Odbc_Dr.Item("DiscPerLevel2"))
                 rPromStep.DiscPerLevel3 = CV.Double(Odbc_Dr.Item("DiscPerLevel3"))
