@@ -64,7 +64,8 @@ Public Class UserLog
                         & "Deleted = " & rUserLog.Deleted & "," _
                         & "Approved = " & rUserLog.Approved & "," _
                         & "Status = " & CSQ(rUserLog.Status) _
-                        & " WHERE RTRIM(UserID) = " & CSQ(rUserLog.UserID.Trim)
+                        & " WHERE RTRIM(UserID) = " & CSQ(rUserLog.UserID.Trim) _
+                        & " AND Seq = " & rUserLog.Seq
             Else
                 cmdText = " INSERT INTO UserLOG(UserID,LogDate,LogTime,MainMenu,TaskID,ScreenName,ChangeData,CmdText,Viewed,Created,Modified,Deleted,Approved,Status) VALUES( " _
                         & CSQ(rUserLog.UserID.Trim) & "," _
