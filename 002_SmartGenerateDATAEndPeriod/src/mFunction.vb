@@ -394,10 +394,17 @@ Module mFunction
     End Function
 
     Public Function ValidateUPCA(ByVal iBarcode As String) As Boolean
-        If Len(iBarcode) <> 6 Then Return False
-        If Len(iBarcode) = 0 Then
-            'skip
-        End If
+        Select Case Len(iBarcode)
+            Case 12
+                ' UPC-A carries the same check digit as the EAN-13 code formed by a leading 0.
+                If Right(iBarcode, 1) <> CalPariryDigitEAN13("0" & Left(iBarcode, 11)) Then
+                    Return False
+                End If
+            Case 0
+                'skip
+            Case Else
+                Return False
+        End Select
         Return True
     End Function
 #End Region
@@ -409,8 +416,10 @@ Module mFunction
         Dim ShortType As String
         'เช็คปฎิทิน
         rsa = Microsoft.Win32.Registry.CurrentUser
-        ShortType = rsa.OpenSubKey("Control Panel\international", True).GetValue("sShortDate", "")
-        iCalendarType = rsa.OpenSubKey("Control Panel\international", True).GetValue("iCalendarType", "")
+        Using intlKey As Microsoft.Win32.RegistryKey = CType(rsa.OpenSubKey("Control Panel\international", False), Microsoft.Win32.RegistryKey)
+            ShortType = intlKey.GetValue("sShortDate", "")
+            iCalendarType = intlKey.GetValue("iCalendarType", "")
+        End Using
         ' Reads iCalendarType from the current user's regional settings. If the value is missing,
         ' the empty default makes CType throw.
         Return CType(iCalendarType, Int16)
