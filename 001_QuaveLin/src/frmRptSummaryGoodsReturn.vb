@@ -117,6 +117,7 @@ Public Class frmRptSummaryGoodsReturn
 
         Dim idx As Integer
         Dim str_categorycode As String
+        Lp_CatCode = ""
 
         For idx = 0 To dt.Rows.Count - 1
 

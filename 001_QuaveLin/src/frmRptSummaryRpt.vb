@@ -89,7 +89,7 @@ Public Class frmRptSummaryRpt
 
         Show_CompanyData()
 
-        ' LoadClassShow and LoadCategoryShow append to these globals, so they are cleared first.
+        ' LoadClassShow appends to Lp_ClassCode, so these globals are cleared first.
         Lp_ClassCode = ""
         Lp_CatCode = ""
         If Use_Language = "TH" Then
@@ -145,11 +145,12 @@ Public Class frmRptSummaryRpt
         End If
     End Sub
     ''' <summary>
-    ''' Appends to the current Lp_CatCode and does not clear it first. An empty lookup leaves it
-    ''' unchanged.
+    ''' Rebuilds Lp_CatCode from the start, so a second call after a class pick does not append to
+    ''' the first list. An empty lookup leaves it empty.
     ''' </summary>
     Private Sub LoadCategoryShow()
         Dim xCode As String
+        Lp_CatCode = ""
         dt = CategoryObj.Select_LookUpCategory
         For i As Integer = 0 To dt.Rows.Count - 1
             xCode = dt.Rows(i).Item("CategoryCode")
