@@ -427,7 +427,7 @@ Public Class frmRptSale_New
                 sClsCode = dt.Rows(i).Item("ClassCode").ToString
                 TotalclsCode = TotalclsCode & sClsCode & ","
             Next
-            TotalclsCode = TotalclsCode.Substring(0, TotalclsCode.Length - 1)
+            If TotalclsCode <> "" Then TotalclsCode = TotalclsCode.Substring(0, TotalclsCode.Length - 1)
             _ClassCode = TotalclsCode
         Else
             Lp_ClassCode = Lp_ClassCode.Substring(0, Lp_ClassCode.Length)
@@ -440,7 +440,7 @@ Public Class frmRptSale_New
                 sCatCode = dt.Rows(i).Item("CategoryCode").ToString
                 TotalCatCode = TotalCatCode & sCatCode & ","
             Next
-            TotalCatCode = TotalCatCode.Substring(0, TotalCatCode.Length - 1)
+            If TotalCatCode <> "" Then TotalCatCode = TotalCatCode.Substring(0, TotalCatCode.Length - 1)
             _CatCode = TotalCatCode
         Else
             Lp_CatCode = Lp_CatCode.Substring(0, Lp_CatCode.Length)

@@ -239,10 +239,10 @@ Public Class frmRptSummaryRpt
                 xClass = dt.Rows(i).Item("ClassCode").ToString
                 xClassAll = xClassAll & xClass & ","
             Next
-            ' At least one class row is required here. With none, Substring gets length -1 and
-            ' throws. That happens before PrintRpt's own Try, so the error reaches
-            ' btnPreview_Click's handler.
-            xClassAll = xClassAll.Substring(0, xClassAll.Length - 1)
+            ' With no class rows, xClassAll is empty and there is no trailing comma to drop.
+            If xClassAll <> "" Then
+                xClassAll = xClassAll.Substring(0, xClassAll.Length - 1)
+            End If
             _ClassCode = xClassAll
         Else
             Lp_ClassCode = Lp_ClassCode.Substring(0, Lp_ClassCode.Length)
@@ -254,9 +254,10 @@ Public Class frmRptSummaryRpt
                 xCat = dt.Rows(i).Item("CategoryCode").ToString
                 xCatAll = xCatAll & xCat & ","
             Next
-            ' As with classes, at least one category row is required, or Substring throws with
-            ' length -1.
-            xCatAll = xCatAll.Substring(0, xCatAll.Length - 1)
+            ' As with classes, an empty list has no trailing comma to drop.
+            If xCatAll <> "" Then
+                xCatAll = xCatAll.Substring(0, xCatAll.Length - 1)
+            End If
             _CatCode = xCatAll
         Else
             Lp_CatCode = Lp_CatCode.Substring(0, Lp_CatCode.Length)
