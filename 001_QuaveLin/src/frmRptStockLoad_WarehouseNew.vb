@@ -123,7 +123,7 @@ Public Class frmRptStockLoad_WarehouseNew
                 Dim BranchCode As String = dt.Rows(iRow)("BranchCode").ToString
                 AllBranchCode &= BranchCode & ","
             Next
-            AllBranchCode = AllBranchCode.Substring(0, AllBranchCode.Length - 1)
+            If AllBranchCode <> "" Then AllBranchCode = AllBranchCode.Substring(0, AllBranchCode.Length - 1)
             mDeclaration._BrancCode = AllBranchCode
         Else
             mDeclaration.Lp_BranchCode = mDeclaration.Lp_BranchCode.Substring(0, mDeclaration.Lp_BranchCode.Length)
