@@ -149,4 +149,27 @@ Public Class ReportTests
             Assert.Contains("Invalid date range", boxes.Texts(0))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Full_sales_tax_report_refuses_the_same_month_of_two_years()
+        Dim previews As Integer = 0
+        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+                                       previews += 1
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
+            frm.Show()
+            boxes.Texts.Clear()
+            frm.DTPFromDate.Value = New Date(2025, 12, 1)
+            frm.DTPToDate.Value = New Date(2026, 12, 31)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("Invalid date range", boxes.Texts.Single())
+        End Using
+        Assert.Equal(0, previews)
+    End Sub
 End Class

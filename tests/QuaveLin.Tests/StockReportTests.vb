@@ -525,6 +525,20 @@ Public Class StockReportTests
     End Sub
 
     <Fact>
+    Public Sub Warehouse_stock_card_previews_before_any_warehouse_is_set_up()
+        _Db.Clear("Branch", "Van")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B01','Main')")
+        Using boxes As New MessageBoxes, main = LoggedInMainWindow()
+            main.Show()
+            boxes.Texts.Clear()
+            Dim frm = CType(FromMenu(main, main.menuStockCardWarehouseReport_Warehouse), frmRptStockCard_WarehouseNew)
+            Dim shown = Viewed(Sub() Click(frm.btnPreview))
+            Assert.Empty(boxes.Texts)
+            Assert.Equal({"StkCardByWarehouseItem_New", "''"}, {shown("report"), shown("VanNo")})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Van_stock_balance_reports_take_a_year_or_the_current_period()
         Seed_Tax()
         Using boxes As New MessageBoxes, main = LoggedInMainWindow()
