@@ -150,7 +150,7 @@ Public Class frmTripSchedule
             Exit Function
         End If
 
-        If ScheduleGrid.Rows.Count = 0 Then
+        If dtSchedule.Select().Length = 0 Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("At least one trip group is required."), "Trip Group", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             txtGroupCode.Focus()
             Exit Function
@@ -175,7 +175,7 @@ Public Class frmTripSchedule
                     ScheduleType.SalesNo = CStr(dr("SalesNo"))
                     ScheduleType.GroupCode = CStr(dr("GroupCode"))
                     ScheduleType.VisitDate = CStr(dr("VisitDate"))
-                    bSaved = ScheduleObj.AddTripSchedule(ScheduleType)
+                    bSaved = bSaved AndAlso ScheduleObj.AddTripSchedule(ScheduleType)
                     If bSaved Then
                         bSaved = ScheduleObj.Update_TripGroupMember_last_modified(ScheduleType.GroupCode)
                         bSaved = ScheduleObj.Update_TripGroup_last_modified(ScheduleType.GroupCode)
@@ -221,6 +221,7 @@ Public Class frmTripSchedule
         If txtSalesNo.Text <> "" Then
             If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Do you want to delete the data?") & vbCrLf & CSQ(txtSalesNo.Text), "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 If ScheduleObj.DeleteTripSchedule(txtSalesNo.Text) > 0 Then
+                    IsModified = False
                     Call NewSchedule()
                     MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully deleted."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
@@ -334,11 +335,11 @@ Public Class frmTripSchedule
                         Dim nCustomerCount As Integer = TripMemberObj.Get_Count_Customer(sGroup)
                         If nTripGroupMemberCount <> nCustomerCount Then
                             Call TripMemberObj.DeleteTripGroupMember(sGroup)
-                            Call Create_Customer_Trip(sGroup)
+                            If Not Create_Customer_Trip(sGroup) Then Exit Function
                         End If
                     Else
                         Call TripMemberObj.DeleteTripGroupMember(sGroup)
-                        Call Create_Customer_Trip(sGroup)
+                        If Not Create_Customer_Trip(sGroup) Then Exit Function
                     End If
                 End If
             Next
@@ -515,10 +516,10 @@ Public Class frmTripSchedule
             Exit Sub
         End If
 
-        ' The visit date comes from the selected row in VisitDateGrid, which is the date the
-        ' trip-group filter was set to.
-        Dim visitdate As String = CStr(VisitDateGrid.SelectedRows(0).Cells("ColVisitDateGroup").Value)
         Try
+            ' The visit date comes from the selected row in VisitDateGrid, which is the date the
+            ' trip-group filter was set to.
+            Dim visitdate As String = CStr(VisitDateGrid.SelectedRows(0).Cells("ColVisitDateGroup").Value)
             ' Select searches the whole table and ignores RowFilter, so a group that is already on
             ' this date is caught even when it is not shown.
             If dtSchedule.Select("SalesNo = " & CSQ(txtSalesNo.Text) & " AND GroupCode = " & CSQ(txtGroupCode.Text) & " AND VisitDate = " & CSQ(visitdate)).Length = 0 Then
@@ -592,11 +593,12 @@ Public Class frmTripSchedule
         If dtVisit.Rows.Count > 0 Then
             Try
                 Dim index As Integer = VisitDateGrid.SelectedRows(0).Index
+                _selected_visitdate = CStr(VisitDateGrid.SelectedRows(0).Cells("ColVisitDateGroup").Value)
                 VisitDateGrid.Rows.Remove(VisitDateGrid.SelectedRows(0))
 
                 Try
-                    ' The groups removed are those of _selected_visitdate, the date last picked by
-                    ' a click in VisitDateGrid. They are taken out of the table outright, so the
+                    ' The groups removed are those of _selected_visitdate, the date of the row just
+                    ' removed from VisitDateGrid. They are taken out of the table outright, so the
                     ' next save drops them.
                     Dim cnt As Integer = dtSchedule.Select(" VisitDate = " & CSQ(_selected_visitdate)).Count
                     For Each dr As DataRow In dtSchedule.Select(" VisitDate = " & CSQ(_selected_visitdate))
@@ -749,12 +751,13 @@ Public Class frmTripSchedule
             End If
 
             Dim _retVal As Boolean          'return value
+            Dim _allSaved As Boolean = True
             Dim _type As New TripGroupMember.TripGroupMemberType
 
             'loop TripGroupMemberType
             Dim dr As DataRow
             ' Each member is edited first and added only when the edit reports no record. The
-            ' closing message reflects the result of the last row.
+            ' closing message reports success only when every row was stored.
             For Each dr In dsCustomer.Tables("Customer").Rows
                 _type = New TripGroupMember.TripGroupMemberType
                 _type.GroupCode = CV.String(dr("GroupCode"))
@@ -766,9 +769,10 @@ Public Class frmTripSchedule
                 If Not _retVal Then
                     _retVal = TripMemberObj.AddTripGroupMember(_type) > 0
                 End If
+                If Not _retVal Then _allSaved = False
             Next
             'message & reset flag button
-            If _retVal Then
+            If _allSaved Then
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully saved."), "Update Seq", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Else
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Cannot save the data."), "Update Seq", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -805,7 +809,9 @@ Public Class frmTripSchedule
 
                 nSeq = nSeq + 1
             Next
+            Create_Customer_Trip = True
         Catch ex As Exception
+            Create_Customer_Trip = False
             MessageBox.Show(ex.Message, "Create_Customer_Trip", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
