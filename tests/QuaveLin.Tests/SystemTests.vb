@@ -90,6 +90,38 @@ Public Class SystemTests
         End Using
     End Sub
 
+    ''' <summary>A new install's configuration saved twice without reopening: one row, both saves done.</summary>
+    <Fact>
+    Public Sub Configuration_saved_twice_keeps_one_row()
+        Exec("DELETE FROM SysConf") : Exec("DELETE FROM SystemConf")
+        Using boxes As New MessageBoxes
+            Dim frm As New frmSysConfig With {.GroupID = "ADMIN", .TaskID = "91", .Text = "91.System Configuration"}
+            frm.Show()
+            frm.radioIV.Checked = True
+            frm.txtTaxRate.Text = "7"
+            frm.txtSaftyFactor.Text = "1"
+            Click(frm.btnSave)
+            Click(frm.btnSave)
+            frm.Dispose()
+            Assert.Equal(2, boxes.Texts.Where(Function(t) t.Contains("The configuration has been successfully updated.")).Count)
+        End Using
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM SysConf"))
+    End Sub
+
+    ''' <summary>A cleared tax rate is answered with a message, not an unhandled exception.</summary>
+    <Fact>
+    Public Sub Configuration_with_a_cleared_tax_rate_is_not_saved()
+        Using boxes As New MessageBoxes
+            Dim frm As New frmSysConfig With {.GroupID = "ADMIN", .TaskID = "91", .Text = "91.System Configuration"}
+            frm.Show()
+            frm.txtTaxRate.Text = ""
+            Click(frm.btnSave)
+            frm.Dispose()
+            Assert.NotEmpty(boxes.Texts)
+            Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("successfully updated"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Document_format_gives_the_next_number()
         Dim docNo As New DocNumber
