@@ -276,9 +276,9 @@ Partial Public Class frmTransferBetweenVan
                     Call Show_SalesInfo_From(txtFromSales.Text, True)
 
                     If SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
-                        ' The from-side recheck reads lblFromVanDesc, while the to-side and
+                        ' The from-side recheck reads lblFromVanNo, while the to-side and
                         ' reference lookups read lblVanNo.
-                        Call Show_OnVan_Volume(Me.lblFromVanDesc.Text)
+                        Call Show_OnVan_Volume(Me.lblFromVanNo.Text)
                         Call SumVolume()
                     End If
                     IsModified = True
