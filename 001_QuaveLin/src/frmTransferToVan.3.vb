@@ -20,7 +20,7 @@ Partial Public Class frmTransferToVan
                         ' Volume checking is on only when the setting is exactly "1". Any other
                         ' value, including empty, skips it.
                         If SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
-                            Show_OnVan_Volume(txtWarehouse.Text)
+                            Show_OnVan_Volume(lblVanNo.Text)
                             SumVolume()
                         End If
                         IsModified = True
