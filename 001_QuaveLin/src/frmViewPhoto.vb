@@ -230,8 +230,8 @@ Public Class frmViewPhoto
 
     End Sub
     ''' <summary>
-    ''' Returns True even when no row matches, and the labels then keep their earlier values. It
-    ''' returns False only when the lookup throws, for example when a column holds DBNull.
+    ''' Returns True even when no row matches, and the labels are then cleared. It returns False
+    ''' only when the lookup throws, for example when a column holds DBNull.
     ''' </summary>
     Private Function GetSalesInfo(ByVal iSalesNo As String) As Boolean
         Dim strRep As Boolean = True
@@ -246,6 +246,10 @@ Public Class frmViewPhoto
                     lbVanNo.Text = .Item("VanNo")
                     lbVanDesc.Text = .Item("VanDesc")
                 End With
+            Else
+                lbSalesName.Text = ""
+                lbVanNo.Text = ""
+                lbVanDesc.Text = ""
             End If
 
         Catch ex As Exception
