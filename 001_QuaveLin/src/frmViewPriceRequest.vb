@@ -85,8 +85,10 @@ Public Class frmViewPriceRequest
     Private Function ShowOBHeader(ByVal AllSales As Boolean, ByVal bySalesNo As String) As Short
         Dim dt As New DataTable
         Dim RowCount As Integer = 0
-        ' This empties the order line grid with a blank OrderNo before the headers reload.
+        ' This empties the order line and coupon grids with a blank OrderNo before the headers
+        ' reload.
         ShowOBDetail("")
+        ShowOBDetailCoupon("")
         Dim SalesOrderObj As New SalesOrder
         Try
             If AllSales Then
