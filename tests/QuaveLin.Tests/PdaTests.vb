@@ -157,6 +157,25 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub UpdateCountStockOnVan_NumbersTheAdjustmentInTheBranchOfTheCountsSalesman()
+        Exec("UPDATE Sales SET BranchCode = 'B01' WHERE SalesNo = 'S1';" &
+             " DELETE FROM RunningNumber; INSERT INTO RunningNumber (TransacNo, AdjTakeFormat, AdjTakeNo) VALUES ('B01', 'AT0000', '');" &
+             " INSERT INTO CountStkHeader (CountNo, CountDate, VanNo, SalesNo, CountStatus) VALUES ('K1', '" & Day & "', 'V1', 'S1', 'N');" &
+             " INSERT INTO CountStkDetail (CountNo, ItemCode, PackSize, OnhandQty, CountQty, DiffQty) VALUES ('K1', 'A', 1, 10, 8, -2);" &
+             " INSERT INTO StockOnVan (VanNo, ItemCode, OnhandQty) VALUES ('V1', 'A', 10)")
+        Using boxes As New MessageBoxes(DialogResult.Yes)
+            Dim frm = Open(New frmUpdateCountStockOnVan With {.GroupID = "ADMIN", .TaskID = "55"}, "55.Update Count Stock On Van")
+            ' All salesmen: no salesman typed and no van shown.
+            Click(frm.chkAllSales)
+            frm.GridCountStkHeader.Rows(0).Selected = True
+            Click(frm.btnUpdate)
+            frm.Close()
+        End Using
+        Assert.Equal("AT0001 B01", Scalar("SELECT CONCAT(DocNo, ' ', BranchCode) FROM Transac_Header WHERE TransacType = '8' AND RefNo = 'K1'"))
+        Assert.Equal("AT0001", Scalar("SELECT AdjTakeNo FROM RunningNumber WHERE TransacNo = 'B01'"))
+    End Sub
+
+    <Fact>
     Public Sub DayEnd_ClosesThePeriodBuildsTheCallCardAndEndsTheDay()
         Exec("INSERT INTO SystemConf (PropertyName, Value1) VALUES ('LastEndPeriod', '2020/11/01');" &
              " INSERT INTO MonthlyStkBal (VanNo, ItemCode, Period, BalanceQty) VALUES ('V1', 'A', '2020/10', 100)")
@@ -382,6 +401,35 @@ Public Class PdaTests
             Assert.Equal(1, frm.OBHeaderGrid.Rows.Count)
             Run(frm, "OBHeaderGrid_CellClick", frm.OBHeaderGrid, New DataGridViewCellEventArgs(0, 0))
             Assert.Equal(4, frm.PictureBox1.Image.Width)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ViewPhoto_KeepsTheCustomerFilterWhenADateIsPicked()
+        Exec("DELETE FROM CustomerPhoto;" &
+             " INSERT INTO CustomerPhoto (SalesNo, CustNo, PhotoDate, PhotoTime, PhotoName) VALUES ('S1', 'C1', '" & Day & "', '10:00', 'p1.png')")
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewPhoto With {.GroupID = "ADMIN", .TaskID = "57"}, "57.View Photo")
+            frm.rdoByCustomer.Checked = True
+            frm.txtCustNo.Text = "C1"
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            ' The calendar of the last date closed, as a pick does.
+            Raise(frm.dtpDateTo, "OnCloseUp", EventArgs.Empty)
+            Assert.Equal(1, frm.OBHeaderGrid.Rows.Count)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ViewPhoto_IgnoresAClickOnTheColumnHeaders()
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewPhoto With {.GroupID = "ADMIN", .TaskID = "57"}, "57.View Photo")
+            ' A click on a column header comes with row index -1.
+            Run(frm, "OBHeaderGrid_CellClick", frm.OBHeaderGrid, New DataGridViewCellEventArgs(0, -1))
             frm.Close()
             Assert.Empty(boxes.Texts)
         End Using
