@@ -50,6 +50,27 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub ViewTransaction_SaveAllMovesAnExistingCustomerOutOfItsOldTripGroup()
+        ' C1 is in trip group G1; the one-time record of invoice I1 names C1 and trip group G2.
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Exec("DELETE FROM CustOneTime; DELETE FROM TripGroupMember; UPDATE Customer SET GroupCode = 'G1' WHERE CustNo = 'C1';" &
+             " INSERT INTO TripGroupMember (GroupCode, CustNo, SeqNo) VALUES ('G1', 'C1', 1);" &
+             " INSERT INTO CustOneTime (SalesNo, DocNo, CustName, RefCustNo, TripGroupCode, ToCustomer) VALUES ('S1', 'I1', 'Shop 1', 'C1', 'G2', 0)")
+        Using boxes As New MessageBoxes(DialogResult.Yes)
+            Dim frm = Open(New frmViewTransaction With {.GroupID = "ADMIN", .TaskID = "51"}, "51.View PDA Transaction")
+            frm.chkAllSales.Checked = True
+            frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+            frm.dtpDateTo.Value = New Date(2020, 11, 5)
+            Click(frm.btnLoadData)
+            Assert.Equal(1, frm.OneTimeGrid.Rows.Count)
+            Click(frm.btnSaveAlltoCustomer)
+            frm.Close()
+        End Using
+        Assert.Equal("G2", Scalar("SELECT GROUP_CONCAT(GroupCode) FROM TripGroupMember WHERE CustNo = 'C1'"))
+        Assert.Equal("1", Scalar("SELECT ToCustomer FROM CustOneTime WHERE DocNo = 'I1'"))
+    End Sub
+
+    <Fact>
     Public Sub ViewTransaction_ShowsANonAdminTheExchangesOfOneSalesmanOnlyInTheirBranchAndTeam()
         ' E1 works in branch B01 and manages S1; S2 sells in branch B02 under another manager.
         Exec("DELETE FROM Employee WHERE EmpCode IN ('S1', 'S2'); DELETE FROM EmpOfBranch WHERE EmpCode = 'E1';" &
