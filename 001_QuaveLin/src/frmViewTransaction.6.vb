@@ -462,12 +462,13 @@ Partial Public Class frmViewTransaction
                     ' Save_All_Customer fills OtcNo and every later update uses it, so nothing is
                     ' updated when the save returns False. Transactions are only updated when a
                     ' matching document was found; the one-time record and photos are updated
-                    ' either way.
+                    ' either way, in that case only once the transactions have moved.
                     If Save_All_Customer(SaleNo, DocNo, OtcNo) Then
                         If CheckDoc = True Then
-                            Update_Transaction(DocumentType, SaleNo, DocNo, OtcNo)
-                            Update_Customer_OneTime(SaleNo, DocNo, OtcNo)
-                            Update_Customer_Photo(SaleNo, OtcNo, DocNo)
+                            If Update_Transaction(DocumentType, SaleNo, DocNo, OtcNo) Then
+                                Update_Customer_OneTime(SaleNo, DocNo, OtcNo)
+                                Update_Customer_Photo(SaleNo, OtcNo, DocNo)
+                            End If
                         Else
                             Update_Customer_OneTime(SaleNo, DocNo, OtcNo)
                             Update_Customer_Photo(SaleNo, OtcNo, DocNo)
