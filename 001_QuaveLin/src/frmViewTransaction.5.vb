@@ -288,6 +288,7 @@ Partial Public Class frmViewTransaction
 
         With CCHeaderGrid
             Call ShowCCDetail(CV.String(.Item("dgcolCountNo", e.RowIndex).Value))
+            SelectedCustomer = CV.String(.Item("DataGridViewTextBoxColumn231", e.RowIndex).Value)
             SelectedLatitude = sender.CurrentRow.Cells("ColCallCardLatitude").Value
             SelectedLongitude = sender.CurrentRow.Cells("ColCallCardLongitude").Value
         End With
