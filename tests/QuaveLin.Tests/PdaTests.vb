@@ -71,6 +71,31 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub ViewTransaction_SaveAllAddsNoCustomerWhenNoNumberCanBeIssued()
+        ' Branch B01 numbers its customers from 7, and no customer number starts with 7 yet.
+        AddInvoice("I1", "C1", 250, "A", 5, 250)
+        Exec("DELETE FROM CustOneTime; DELETE FROM TripGroupMember; DELETE FROM RunningNumber WHERE TransacNo = 'B01';" &
+             " INSERT INTO RunningNumber (TransacNo, Customer_Auto_Running) VALUES ('B01', '7');" &
+             " INSERT INTO CustOneTime (SalesNo, DocNo, CustName, BranchCode, TripGroupCode, ToCustomer) VALUES ('S1', 'I1', 'New shop', 'B01', 'G2', 0)")
+        Try
+            Using boxes As New MessageBoxes(DialogResult.Yes)
+                Dim frm = Open(New frmViewTransaction With {.GroupID = "ADMIN", .TaskID = "51"}, "51.View PDA Transaction")
+                frm.chkAllSales.Checked = True
+                frm.dtpDateFrom.Value = New Date(2020, 11, 5)
+                frm.dtpDateTo.Value = New Date(2020, 11, 5)
+                Click(frm.btnLoadData)
+                Click(frm.btnSaveAlltoCustomer)
+                frm.Close()
+                Assert.Contains("Error with 'CustNo Running' last number.", boxes.Texts)
+            End Using
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM Customer WHERE CustNo = ''"))
+            Assert.Equal("0", Scalar("SELECT ToCustomer FROM CustOneTime WHERE DocNo = 'I1'"))
+        Finally
+            Exec("DELETE FROM RunningNumber WHERE TransacNo = 'B01'; DELETE FROM Customer WHERE CustNo = ''")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ViewTransaction_ShowsANonAdminTheExchangesOfOneSalesmanOnlyInTheirBranchAndTeam()
         ' E1 works in branch B01 and manages S1; S2 sells in branch B02 under another manager.
         Exec("DELETE FROM Employee WHERE EmpCode IN ('S1', 'S2'); DELETE FROM EmpOfBranch WHERE EmpCode = 'E1';" &
