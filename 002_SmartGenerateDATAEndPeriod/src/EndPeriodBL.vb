@@ -314,6 +314,7 @@ Public Class EndPeriodBL
                     ' The document is marked only after all its lines are posted, within the same
                     ' transaction.
                     Result = EndPeriodObj.EndPeriod_Document(Doc_No, Transac_Type)
+                    If Not Result Then Exit Try
 
                     System.Windows.Forms.Application.DoEvents()
                 Next
