@@ -177,6 +177,9 @@ Public Class frmSmartGenerate
             End If
 
         Catch ex As Exception
+            ' A step that throws ends the run, as a finished one does, instead of leaving it idle.
+            Timer1.Stop()
+            Application.Exit()
         End Try
     End Sub
     Private Function EndPeriod_Ixlemex() As Boolean
