@@ -674,6 +674,8 @@ a1:
                 ' t1 is the number formed by the current digit and those after it, so for 25 the 2
                 ' reads ยี่ and takes สิบ.
                 t1 = C
+                ' Digits from the millions upward are read as their own group when higher digits exist.
+                If x > 7 AndAlso Len(C) >= 7 Then t1 = t1 \ 1000000
                 If A <> "0" Then
                     Select Case A
                         Case 9
@@ -722,6 +724,7 @@ a1:
                             StringQty = StringQty & "สิบ"
                     End Select
                 End If
+                If x > 7 AndAlso Len(C) = 7 Then StringQty = StringQty & "ล้าน"
                 C = Right(Sel1, x - k)
                 ' DoEvents lets queued window messages run between digits, so other UI code can
                 ' execute before this returns.
@@ -843,7 +846,7 @@ a1:
                         ' With a zero tens digit above a trailing 1, the เอ็ด already built is
                         ' dropped and replaced by หนึ่ง, so 101 becomes หนึ่งร้อยหนึ่ง rather than
                         ' หนึ่งร้อยเอ็ด.
-                        If strCount = "0" AndAlso intLen > 2 AndAlso lastDigit = "1" Then
+                        If strCount = "0" AndAlso intLen > 2 AndAlso lastDigit = "1" AndAlso I = 1 Then
                             strText = ""
                             strDigit = "หนึ่ง"
                         End If
