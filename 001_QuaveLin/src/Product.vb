@@ -460,6 +460,8 @@ Public Class Product : Inherits Database
             End Select
         Catch ex As Exception
             MessageBox.Show("Could not read product data!" & vbCrLf & ex.Message, "GetProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Odbc_Dr IsNot Nothing AndAlso Not Odbc_Dr.IsClosed Then Odbc_Dr.Close()
         End Try
         Return rProduct
     End Function
@@ -516,6 +518,8 @@ Public Class Product : Inherits Database
             End Select
         Catch ex As Exception
             MessageBox.Show("Could not read product data!" & vbCrLf & ex.Message, "GetProduct", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Odbc_Dr IsNot Nothing AndAlso Not Odbc_Dr.IsClosed Then Odbc_Dr.Close()
         End Try
         Return rProduct
     End Function
