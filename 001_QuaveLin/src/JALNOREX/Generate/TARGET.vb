@@ -38,6 +38,11 @@ Public Class TargetBO
                 ' Loaded before SaveTarget deletes the stored rows; this DataSet is the only copy
                 ' of the targets that gets written back.
                 MyDS = TargetObj.GetTargetBySalesNoByYearMonthByType(SalesNo, YearMonth, TargetType)
+                For Each TargetRow As DataRow In MyDS.Tables(0).Rows
+                    TargetRow("ActualQty") = 0
+                    TargetRow("ActualAmt") = 0
+                    TargetRow("ActualPoint") = 0
+                Next
 
                 ' Both the code and the name of each level are accepted here.
                 Select Case TargetType
@@ -201,15 +206,15 @@ Public Class TargetBO
         MyProgress.Value = 0
         For Each MyRow In OrderDs.Tables(0).Rows
             ' Only targets that already exist get actuals; order totals for codes with no target
-            ' row are ignored. Targets with no matching order keep the actuals they were loaded
-            ' with. Only the first matching row is updated.
+            ' row are ignored. Targets with no matching order keep the zero actuals Generate
+            ' gave them. Only the first matching row is updated.
             MyS = MyDS.Tables(0).Select(" targetcode = " & mFunction.CSQ(MyRow("ItemCode")))
             If MyS.Length > 0 Then
                 TargetRow = MyS(0)
                 TargetRow("ActualQty") = CV.Integer(MyRow("SumQty"))
                 MySubTb = UnitObj.GetBiggestUnit(MyRow("ItemCode"))
-                ' Unit and points are set only when the item has a biggest unit; otherwise they
-                ' keep their loaded values.
+                ' Unit and points are set only when the item has a biggest unit; otherwise the
+                ' unit keeps its loaded value and points stay 0.
                 If MySubTb.Rows.Count > 0 Then
                     MySubRow = MySubTb.Rows(0)
                     TargetRow("ActualUnit") = MySubRow("UnitName")
