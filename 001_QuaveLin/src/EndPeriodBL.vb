@@ -343,6 +343,7 @@ Public Class EndPeriodBL
                     ' happens inside the same transaction, the flag commits or rolls back together
                     ' with its balances.
                     Result = Obj.EndPeriod_Document(DocNo, TransacType)
+                    If Result = False Then Exit Function
 
                     Application.DoEvents()
 
@@ -660,6 +661,7 @@ Public Class EndPeriodBL
                     Next
 
                     Result = Obj.EndPeriod_Document(DocNo, TransacType)
+                    If Result = False Then Exit Function
 
                     Application.DoEvents()
 
