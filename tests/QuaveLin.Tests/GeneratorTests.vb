@@ -15,7 +15,7 @@ Public Class GeneratorTests
         Exec("DELETE FROM Transac_Header; DELETE FROM Transac_Detail; DELETE FROM MonthlyStkBal; DELETE FROM OrderHistory;" &
              " DELETE FROM CustStockHeader; DELETE FROM Customer WHERE CustNo IN ('C1', 'C2'); DELETE FROM RefundType;" &
              " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales;" &
-             " DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'")
+             " DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'; DELETE FROM Target WHERE SalesNo = 'S1'; DELETE FROM Sales WHERE SalesNo = 'S1'")
         ' As Read_DBConnection leaves them after decrypting DBConnect.ini.
         Gen.LANRERO.ConnectionString = DatabaseFixture.ConnectionString
         Gen.LANRERO.DB_DRIVER = "MySQL ODBC"
@@ -112,6 +112,23 @@ Public Class GeneratorTests
             Assert.Equal("60.0000 6", Scalar("SELECT CONCAT(ActualAmt, ' ', ActualQty) FROM " & t & " WHERE TargetCode = 'T1'"))
         Next
         Assert.Equal("1", Scalar("SELECT EndDaily FROM Transac_Header WHERE DocNo = 'I1'"))
+    End Sub
+
+    <Fact>
+    Public Sub Target_ZeroesLastRunsActualsOfATargetThatHasNoOrdersNow()
+        ' Class CL1's target, stored under the level's name, still holds the actuals of an earlier
+        ' run whose orders have since been cancelled: the month has no orders for it now.
+        Exec("INSERT INTO Sales (SalesNo) VALUES ('S1');" &
+             " INSERT INTO Target (SalesNo, YearMonth, TargetType, TargetCode, TargetQty, ActualQty, ActualAmt, ActualPoint) VALUES ('S1', '2020/11', 'Class', 'CL1', 10, 2, 100, 3)")
+
+        Using boxes As New MessageBoxes
+            Assert.True(New Gen.JALNOREX.Generate.TargetBO("2020/11").Generate(New ProgressBar))
+            Assert.Empty(boxes.Texts)
+        End Using
+
+        Assert.Equal("0 0 0", Scalar("SELECT CONCAT_WS(' ', ActualQty, ActualAmt, ActualPoint) FROM Target WHERE TargetCode = 'CL1'"))
+        ' The salesman's own row is rebuilt from the class row.
+        Assert.Equal("10 0 0", Scalar("SELECT CONCAT_WS(' ', TargetQty, ActualQty, ActualAmt) FROM Target WHERE TargetType = '00' AND TargetCode = 'S1'"))
     End Sub
 
     Private Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
