@@ -55,14 +55,14 @@ Partial Public Class Transac : Inherits Database
         Try
             cmdText = "SELECT c.GroupCode, th.DocDate, th.SalesNo"
             cmdText += " FROM Transac_Header th"
-            cmdText += " INNER JOIN Customer c ON th.CustNo = s.SalesNo"
+            cmdText += " INNER JOIN Customer c ON th.CustNo = c.CustNo"
             cmdText += " WHERE (th.DocDate Between " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & ")"
             cmdText += " AND th.TransacType = '3'"
             cmdText += " AND th.DocStatus In (" & CSQ(iDocStatus) & ")"
             cmdText += " AND c.PayType = 'CA'"
             If iModifiedOnly Then cmdText += " AND (th.Export = 0 Or th.Export IS NULL)"
-            cmdText += " GROUP BY s.GroupCode, th.DocDate, th.SalesNo"
-            cmdText += " ORDER BY s.GroupCode"
+            cmdText += " GROUP BY c.GroupCode, th.DocDate, th.SalesNo"
+            cmdText += " ORDER BY c.GroupCode"
 
             tDataSet = New DataSet
             Fill_DataSet(tDataSet, "SalesHeaderCash")
@@ -334,7 +334,7 @@ Partial Public Class Transac : Inherits Database
 
     Public Function GetRequisitionQty(ByVal iSalesNo As String, ByVal iLastLoadDate As String) As Integer
         Try
-            cmdText = "SELECT d.Qty FROM Transac_Header h INNER JOIN Transac_Detail d ON (h.DocNo = d.DocNo AND h.TransacType = d.TransacType)" _
+            cmdText = "SELECT Sum(d.Qty) FROM Transac_Header h INNER JOIN Transac_Detail d ON (h.DocNo = d.DocNo AND h.TransacType = d.TransacType)" _
             & " WHERE h.TransacType = '1' AND h.SalesNo = " & CSQ(iSalesNo) & " AND h.Date1 = " & CSQ(iLastLoadDate) & " AND h.UpdateStk = 1"
             GetRequisitionQty = Execute_Scalar_Integer()
         Catch ex As Exception
