@@ -92,7 +92,7 @@ Partial Public Class Transac
     Friend Function Select_RefundDetail(ByRef dsDetail As DataSet, ByVal iRefundNo As String) As DataSet
 
         Try
-            cmdText = " SELECT RefundNo, Seq, ItemCode, RTypeCode, PackSize, RefundQty, Price, Amount, VatAmount, NetAmount FROM RefundDetail WHERE RefundNo = " & CSQ(iRefundNo) & " ORDER BY RefundNo"
+            cmdText = " SELECT RefundNo, Seq, ItemCode, RTypeCode, PackSize, RefundQty, Price, Amount, VatAmount, NetAmount FROM RefundDetail WHERE RefundNo = " & CSQ(iRefundNo) & " ORDER BY Seq"
 
             Fill_DataSet(dsDetail, "RefundDetail")
             Return dsDetail
