@@ -265,7 +265,7 @@ Partial Public Class Promotion
         Try
             d = " SELECT BudgetCode,BudgetDesc,Active" _
               & " FROM Budget" _
-              & " WHERE BudgetCode LIKE " & CSQ(ifiltertext & "*") _
+              & " WHERE BudgetCode LIKE " & CSQ(ifiltertext & "%") _
               & " ORDER BY BudgetCode"
             Fill_DataSet(dsData, "Budget")
         Catch ex As Exception
