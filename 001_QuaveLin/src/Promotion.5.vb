@@ -281,7 +281,7 @@ Partial Public Class Promotion
                         rPromStep.BreakQty = CV.Integer(Odbc_Dr("BreakQty"))
                         rPromStep.BreakUnitCode = CV.String(Odbc_Dr("BreakUnitCode"))
                         rPromStep.BreakUnitFactor = CV.Double(Odbc_Dr("BreakUnitFactor"))
-                        rPromStep.BreakAmt = CV.Integer(Odbc_Dr("BreakAmt"))
+                        rPromStep.BreakAmt = CV.Double(Odbc_Dr("BreakAmt"))
                         rPromStep.DiscPerLevel1 = CV.Double(Odbc_Dr("DiscPerLevel1"))
                         rPromStep.DiscPerLevel2 = CV.Double(Odbc_Dr("DiscPerLevel2"))
                         rPromStep.DiscPerLevel3 = CV.Double(Odbc_Dr("DiscPerLevel3"))
