@@ -54,7 +54,7 @@ Partial Public Class Transac
     Friend Function Select_RefundDetail(ByRef dsDetail As DataSet, ByVal iRefundNo As String) As DataSet
         Try
             cmdtext = " SELECT RefundNo, Seq, ItemCode, RTypeCode, PackSize, RefundQty, Price, Amount, VatAmount, NetAmount FROM RefundDetail WHERE RefundNo = " & _
-                        mFunction.CSQ(iRefundNo) & " ORDER BY RefundNo"
+                        mFunction.CSQ(iRefundNo) & " ORDER BY Seq"
             Fill_DataSet(dsDetail, "RefundDetail")
             Select_RefundDetail = dsDetail
         Catch ex As Exception
