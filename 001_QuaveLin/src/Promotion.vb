@@ -41,6 +41,7 @@ Partial Public Class Promotion
             ' Unlike the edit and delete paths, a successful header add writes no log entry.
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
+            recordAffect = 0
             MessageBox.Show("Could not add new record to PromHeader!" & vbCrLf & ex.Message, "AddPromHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return recordAffect
