@@ -165,7 +165,7 @@ Partial Public Class frmReturnFromVan
 
                 If SysConfObj.Get_SystemConfig_Value1("Use_Volumn_Check_Stock") = "1" Then
 
-                    Show_OnVan_Volume(lblWarehouse.Text)
+                    Show_OnVan_Volume(lblVanNo.Text)
                     ' This must follow Show_OnVan_Volume, because SumVolume adds the current load
                     ' read back from lbTotalCurrentVolume and lbTotalCurrentWeight.
                     Call SumVolume()
