@@ -271,6 +271,9 @@ Public Class frmSmartGenerate
                             GenerateDataObj.AddOrderHistory(rowDetail)
                             CountDetail += 1
                         Next
+                        If ViewItem.Count > 0 Then
+                            CountInvoice += 1
+                        End If
                     End If
                     'Dieu chinh: free item duoc nhap truc tiep trong campaign
                     ViewStock.RowFilter = "CustNo = " & CSQ(rowCust("CustNo")) & " And CountDate = " & CSQ(rowInvoice("InvDate"))
@@ -284,11 +287,6 @@ Public Class frmSmartGenerate
                         End If
                     Next
 
-                    ' ViewItem is filtered only for a date with a positive total, so only such a
-                    ' date counts as an invoice.
-                    If rowInvoice("SumNetTotal") > 0 AndAlso ViewItem.Count > 0 Then
-                        CountInvoice += 1
-                    End If
                     SumMat += rowInvoice("SumNetTotal")
                     If Back_InvoiceMain <> rowInvoice("InvDate") Then
                         OrderNo += 1
