@@ -880,21 +880,29 @@ Public Class frmTarget
     End Function
 
     ''' <summary>
-    ''' Removes the selected data row (never the trailing row) and subtracts its quantity, amount
-    ''' or points, as the configured target type counts them, from the total.
+    ''' Takes one grid row's quantity, amount or points, as the configured target type counts them,
+    ''' off the total.
+    ''' </summary>
+    Private Sub Subtract_Row_From_Total(ByVal iRow As Integer)
+        If _TargetType = "Q" Then
+            Dim total As Integer = CInt(Me.lbTotal.Text) - TargetGrid.Item(iRow, "TargetQty")
+            Me.lbTotal.Text = CStr(total)
+        ElseIf _TargetType = "A" Then
+            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(iRow, "TargetAmt")), "0.00")
+        Else
+            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(iRow, "TargetPoint")), "0.00")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected data row (never the trailing row) and subtracts its row's figure from
+    ''' the total.
     ''' </summary>
     Private Sub btnDelTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelTarget.Click
         Dim SelectedRow As Int16 = TargetGrid.Row
         If TargetGrid.Rows.Count <> 2 AndAlso SelectedRow <> TargetGrid.Rows.Count - 1 Then
 
-            If _TargetType = "Q" Then
-                Dim total As Integer = CInt(Me.lbTotal.Text) - TargetGrid.Item(SelectedRow, "TargetQty")
-                Me.lbTotal.Text = CStr(total)
-            ElseIf _TargetType = "A" Then
-                Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(SelectedRow, "TargetAmt")), "0.00")
-            Else
-                Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(TargetGrid.Item(SelectedRow, "TargetPoint")), "0.00")
-            End If
+            Subtract_Row_From_Total(SelectedRow)
             Me.TargetGrid.RemoveItem(SelectedRow)
 
             If RadioSales.Checked = True Then
@@ -1438,14 +1446,7 @@ Public Class frmTarget
 
                         ' The removed row's figure leaves the total now; adding the row again
                         ' puts it back.
-                        If _TargetType = "Q" Then
-                            Dim total As Integer = CInt(Me.lbTotal.Text) - .Item(SelectedRow, "TargetQty")
-                            Me.lbTotal.Text = CStr(total)
-                        ElseIf _TargetType = "A" Then
-                            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(.Item(SelectedRow, "TargetAmt")), "0.00")
-                        Else
-                            Me.lbTotal.Text = Format(Val(Me.lbTotal.Text) - CDbl(.Item(SelectedRow, "TargetPoint")), "0.00")
-                        End If
+                        Subtract_Row_From_Total(SelectedRow)
                         .RemoveItem(SelectedRow)
                         If SelectedTargetType = "00" AndAlso TargetGrid.Rows.Count = 2 Then
                             Me.txtTargetCode.Text = Me.txtSalesNo.Text
