@@ -347,10 +347,8 @@ Public Class frmAttributeEntry
             Exit Sub
         End If
 
-        Dim TransOpen As Boolean = False
         Try
             AttrObj.BEGIN_TRANS()
-            TransOpen = True
 
             With TableRecord
                 If txtTableCode.Text.Trim = "" Then
@@ -404,7 +402,6 @@ Public Class frmAttributeEntry
             End If
 
             AttrObj.COMMIT_TRANS()
-            TransOpen = False
 
             ' The group code is kept so the form now refers to the saved group.
             _attribute_table_code = txtTableCode.Text.Trim
@@ -413,7 +410,7 @@ Public Class frmAttributeEntry
             IsModified = False
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            If TransOpen Then AttrObj.ROLLBACK_TRANS()
+            AttrObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "btnSave", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             btnAdd.Enabled = True

@@ -247,7 +247,6 @@ Public Class frmEntrySuperSKU
     ''' </summary>
     Private Function Save_Product_SuperSKU() As Boolean
         Dim Success As Boolean = False
-        Dim transStarted As Boolean = False
 
         Try
             Dim strProduct As String
@@ -265,7 +264,6 @@ Public Class frmEntrySuperSKU
             ' Clearing and reassigning run in one transaction, which is committed only when
             ' Success is True.
             ProductObj.BEGIN_TRANS()
-            transStarted = True
 
             ProductObj.Clear_Product_SuperSKU(_supersku)
 
@@ -280,19 +278,14 @@ Public Class frmEntrySuperSKU
 
             If Success = True Then
                 ProductObj.COMMIT_TRANS()
-                transStarted = False
                 Call MessageAlert.Show_NoHeader(LanguageRM.Get_Language("The data have been successfully saved."), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Else
-                transStarted = False
                 ProductObj.ROLLBACK_TRANS()
             End If
 
         Catch ex As Exception
             Success = False
-            If transStarted = True Then
-                transStarted = False
-                ProductObj.ROLLBACK_TRANS()
-            End If
+            ProductObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "Save_Product_SuperSKU", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

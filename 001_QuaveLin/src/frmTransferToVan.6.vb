@@ -89,7 +89,6 @@ Partial Public Class frmTransferToVan
 
         'Begin Transaction
         TransacObj.BEGIN_TRANS()
-        Dim InTrans As Boolean = True
         Try
             If NewDocument = True Then 'New Document
                 ' Only a new document marks its reference request with status "T". Cancelling
@@ -154,7 +153,6 @@ Partial Public Class frmTransferToVan
             ' number again.
             If Success = False Then
                 TransacObj.ROLLBACK_TRANS()
-                InTrans = False
                 If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Try to save again. Please press 'Yes' button."), "Rollback", MessageBoxButtons.YesNo, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Yes Then
                     Success = Update_Transaction()
                     Return Success
@@ -251,7 +249,6 @@ Partial Public Class frmTransferToVan
                 DocObj.UpdateDocNo(TransacHeader.BranchCode, lblDocNo.Text, DocNumber.TransactionType.ToVanType)
             End If
             TransacObj.COMMIT_TRANS()
-            InTrans = False
 
             lblLastModified.Text = TransacObj.GetTransac_Modified(lblDocNo.Text, "1")
             IsModified = False
@@ -299,7 +296,7 @@ Partial Public Class frmTransferToVan
             Success = True
         Catch ex As Exception
             Success = False
-            If InTrans Then TransacObj.ROLLBACK_TRANS()
+            TransacObj.ROLLBACK_TRANS()
             MessageBox.Show(ex.Message, "Update_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
