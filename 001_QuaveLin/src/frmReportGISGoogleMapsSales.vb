@@ -330,11 +330,7 @@ Public Class frmReportGISGoogleMapsSales
                 Using fs As New IO.FileStream(FileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Write)
                     Using sw As New IO.StreamWriter(fs, System.Text.Encoding.UTF8)
                         sw.WriteLine(strscript)
-                        sw.Dispose()
-                        sw.Close()
                     End Using
-                    fs.Dispose()
-                    fs.Close()
                 End Using
             Catch ex As Exception
             End Try
