@@ -9,8 +9,6 @@ Public Class frmMaintainRange
 
     Private RangeObj As New Range
     Private dsRange As New DataSet
-    Private dsLower As New DataSet
-    Private dsHigh As New DataSet
 
     ''' <summary>
     ''' Every load, save and delete on this screen works on this one range code only.
