@@ -29,22 +29,14 @@ Partial Public Class frmPurchaseOrder
             Dim DiscAmtApplyVat As Double
             Dim DiscAmt As Double
 
-            Dim ProdCode As String
-            Dim ProdVatStatus As String
             Dim NetAmount As Double
-            Dim VatAmount As Double
 
             DiscAmtApplyVat = 0.0
             DiscAmt = 0.0
 
-            ProdCode = ""
-
             NetAmount = 0.0
-            VatAmount = 0.0
             ' Get Sum
             For Each Dr As DataGridViewRow In dgvPO.Rows
-                ProdCode = CV.String(Dr.Cells("colItemCode").Value)
-
                 NetAmount = CV.Double(Dr.Cells("colNetAmount").Value)
 
                 ' Each line gets a share of the percentage discount in proportion to its net
@@ -56,10 +48,7 @@ Partial Public Class frmPurchaseOrder
                 Dr.Cells("ColAvgDiscPer").Value = CV.StringMoney(DiscAmt, 2)
                 DiscAmtApplyVat = DiscAmtApplyVat + DiscAmt
 
-                ProdVatStatus = ProdObj.Get_VatStatus(ProdCode)
-                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - DiscAmt)
-                Dr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
-                Dr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
+                Set_Line_Vat(Dr, NetAmount - DiscAmt)
 
                 ' Lets the form process pending messages mid-loop, so other event handlers can run
                 ' before all rows are updated.
@@ -93,11 +82,7 @@ Partial Public Class frmPurchaseOrder
                 Dim xDr As DataGridViewRow = dgvPO.Rows(xRow)
                 xMaxDiscAmt = Math.Round(xMaxDiscAmt + PlusDisc, 2)
                 xDr.Cells("ColAvgDiscPer").Value = CV.StringMoney(xMaxDiscAmt, 2)
-                NetAmount = CV.Double(xDr.Cells("colNetAmount").Value)
-                ProdVatStatus = ProdObj.Get_VatStatus(CV.String(xDr.Cells("colItemCode").Value))
-                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - xMaxDiscAmt)
-                xDr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
-                xDr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
+                Set_Line_Vat(xDr, CV.Double(xDr.Cells("colNetAmount").Value) - xMaxDiscAmt)
 
             End If
 
@@ -107,27 +92,28 @@ Partial Public Class frmPurchaseOrder
 
     End Sub
 
+    ''' <summary>
+    ''' Writes one line's VAT, by its item's VAT status, on the given amount after discounts.
+    ''' </summary>
+    Private Sub Set_Line_Vat(ByVal xDr As DataGridViewRow, ByVal xTaxable As Double)
+        Dim VatAmount As Double = mFunction.Calculate_Vat(vatType, vatRate, ProdObj.Get_VatStatus(CV.String(xDr.Cells("colItemCode").Value)), xTaxable)
+        xDr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
+        xDr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
+    End Sub
+
     Private Sub Calculate_AvgDiscBaht(ByVal xTotalAmount As Double, ByVal xDiscBaht As Double)
         Try
             Dim DiscAmtApplyVat As Double
             Dim DiscAmt As Double
 
-            Dim ProdCode As String
-            Dim ProdVatStatus As String
             Dim NetAmount As Double
-            Dim VatAmount As Double
 
             DiscAmtApplyVat = 0.0
             DiscAmt = 0.0
 
-            ProdCode = ""
-
             NetAmount = 0.0
-            VatAmount = 0.0
             ' Get Sum
             For Each Dr As DataGridViewRow In dgvPO.Rows
-                ProdCode = CV.String(Dr.Cells("colItemCode").Value)
-
                 NetAmount = CV.Double(Dr.Cells("colNetAmount").Value)
                 ' The cash discount is spread over what is left after this line's percentage
                 ' share, so Calculate_AvgDiscPer must run first. Otherwise stale ColAvgDiscPer
@@ -140,10 +126,7 @@ Partial Public Class frmPurchaseOrder
                 Dr.Cells("ColAvgDiscBaht").Value = CV.StringMoney(DiscAmt, 2)
                 DiscAmtApplyVat = DiscAmtApplyVat + DiscAmt
 
-                ProdVatStatus = ProdObj.Get_VatStatus(ProdCode)
-                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - DiscAmt)
-                Dr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
-                Dr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
+                Set_Line_Vat(Dr, NetAmount - DiscAmt)
 
                 Application.DoEvents()
             Next
@@ -173,11 +156,7 @@ Partial Public Class frmPurchaseOrder
                 Dim xDr As DataGridViewRow = dgvPO.Rows(xRow)
                 xMaxDiscAmt = Math.Round(xMaxDiscAmt + PlusDisc, 2)
                 xDr.Cells("ColAvgDiscBaht").Value = CV.StringMoney(xMaxDiscAmt, 2)
-                NetAmount = CV.Double(xDr.Cells("colNetAmount").Value) - CV.Double(xDr.Cells("ColAvgDiscPer").Value)
-                ProdVatStatus = ProdObj.Get_VatStatus(CV.String(xDr.Cells("colItemCode").Value))
-                VatAmount = mFunction.Calculate_Vat(vatType, vatRate, ProdVatStatus, NetAmount - xMaxDiscAmt)
-                xDr.Cells("colVatAmount").Value = CV.StringMoney(VatAmount, 5)
-                xDr.Cells("colVatAmount").Tag = LANRERO.CRound(VatAmount, 5)
+                Set_Line_Vat(xDr, CV.Double(xDr.Cells("colNetAmount").Value) - CV.Double(xDr.Cells("ColAvgDiscPer").Value) - xMaxDiscAmt)
             End If
 
         Catch ex As Exception
