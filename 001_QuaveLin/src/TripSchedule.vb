@@ -37,13 +37,8 @@ Public Class TripSchedule
     ''' </summary>
     Public Function AddTripSchedule(ByVal record As TripScheduleType) As Boolean
         Try
-            d = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate)
-            Select Case LANRERO.DB_DRIVER
-                Case "MySQL ODBC"
-                    d &= ", Now() )"
-                Case Else
-                    d &= ", GETDATE() )"
-            End Select
+            ' Execute_NonQuery turns GETDATE() into NOW() for MySQL.
+            d = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ", GETDATE() )"
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
