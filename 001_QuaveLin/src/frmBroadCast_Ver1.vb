@@ -55,6 +55,13 @@ Public Class frmBroadCast_Ver1
         End If
 
 
+        Reset_Broadcast_Form()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the form for a new message: today's date, an empty text and the full sales list.
+    ''' </summary>
+    Private Sub Reset_Broadcast_Form()
         ClearDataInForm(Me, "lb*")
         dtpBroadDate.Enabled = True
         dtpBroadDate.Value = Now
@@ -212,14 +219,9 @@ Public Class frmBroadCast_Ver1
             If status = True Then
                 BroadCastObj.COMMIT_TRANS()
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("The data have been successfully deleted."), "Confirm Delete", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                ' The form is cleared here directly, so it does not depend on create rights.
-                ClearDataInForm(Me, "lb*")
-                dtpBroadDate.Enabled = True
-                dtpBroadDate.Value = Now
-                txtMessage.Text = ""
-                txtMessage.Focus()
-                Show_SalesList()
-                IsModified = False
+                ' The form is cleared without CreateNewBroad's checks, so it does not depend on
+                ' create rights.
+                Reset_Broadcast_Form()
             Else
                 BroadCastObj.ROLLBACK_TRANS()
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Cannot delete the data."), "Delete", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
