@@ -136,10 +136,10 @@ Public Class frmEntryActivity
 
             End If
 
-            ' Runs only when bStatus is True. The early exits, a failed save and the Catch leave
-            ' IsModified set, and the closing prompt relies on that.
-            If bStatus Then IsModified = False
             If bStatus Then
+                ' Cleared only here. The early exits, a failed save and the Catch leave IsModified
+                ' set, and the closing prompt relies on that.
+                IsModified = False
                 ' Lets the caller read the saved code through ActCode.
                 _actcode = txtActCode.Text
                 gUpdateStatus = UpdateRecord.COMPLETE
