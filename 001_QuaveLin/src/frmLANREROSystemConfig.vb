@@ -36,19 +36,13 @@ Public Class frmLANREROSystemConfig
             For Each DR As DataRow In dsSystemConfig.Tables("SystemConfig").Rows
                 ' Value1 and Value2 are decrypted in place, so the table holds plain text while
                 ' the form is open. The save step encrypts them again from these plain values.
-                Select Case CV.String(DR("PropertyName"))
-                    Case "Use_FirstTrip_PWD", "Use_Exit_PWD", "Use_CountStock_PWD", "LastEndPeriod", "Use_Online_Tracking"
-
-                    Case Else
-                        If CV.String(DR("Value2")) <> "NoEncrypt" Then
-                            If Not CV.String(DR("Value1")).StartsWith("http") AndAlso CV.String(DR("Value1")).Trim() <> "" Then
-                                DR("Value1") = S3DES.DecryptData(CV.String(DR("Value1")))
-                            End If
-                            If Not CV.String(DR("Value2")).StartsWith("http") AndAlso CV.String(DR("Value2")).Trim() <> "" Then
-                                DR("Value2") = S3DES.DecryptData(CV.String(DR("Value2")))
-                            End If
-                        End If
-                End Select
+                Dim xValue2 As String = CV.String(DR("Value2"))
+                If Is_Encrypted_Value(CV.String(DR("PropertyName")), xValue2, CV.String(DR("Value1"))) Then
+                    DR("Value1") = S3DES.DecryptData(CV.String(DR("Value1")))
+                End If
+                If Is_Encrypted_Value(CV.String(DR("PropertyName")), xValue2, xValue2) Then
+                    DR("Value2") = S3DES.DecryptData(xValue2)
+                End If
                 Application.DoEvents()
             Next
 
@@ -57,6 +51,23 @@ Public Class frmLANREROSystemConfig
             MessageBox.Show(ex.Message, "Show_SystemConfig_Property", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+    ''' <summary>
+    ''' Whether one value of a property is stored encrypted: the save step encrypts it and the load
+    ''' decrypts it. xValue2 is the row's Value2 as held in the table.
+    ''' </summary>
+    Private Shared Function Is_Encrypted_Value(ByVal xPropertyName As String, ByVal xValue2 As String, ByVal xValue As String) As Boolean
+        Select Case xPropertyName
+            ' These properties are written exactly as held in the table, so none of their values
+            ' are encrypted.
+            Case "Use_FirstTrip_PWD", "Use_Exit_PWD", "Use_CountStock_PWD", "LastEndPeriod", "Use_Online_Tracking"
+                Return False
+        End Select
+        ' The text "NoEncrypt" in Value2 marks a row whose Value1 and Value2 are both stored as
+        ' plain text, and the marker itself is saved as Value2. Web addresses and blanks are
+        ' never encrypted.
+        Return xValue2 <> "NoEncrypt" AndAlso Not xValue.StartsWith("http") AndAlso xValue.Trim() <> ""
+    End Function
+
     Private Function Save_SystemConfig_Property() As Boolean
         Save_SystemConfig_Property = False
         Try
@@ -72,28 +83,12 @@ Public Class frmLANREROSystemConfig
                 SystemConf.Value3 = CV.String(DR("Value3"))
 
                 ' encrypt data
-                Select Case SystemConf.PropertyName
-                    ' These properties are written exactly as held in the table, so none of their
-                    ' values are encrypted on save.
-                    Case "Use_FirstTrip_PWD", "Use_Exit_PWD", "Use_CountStock_PWD", "LastEndPeriod", "Use_Online_Tracking"
-
-                    Case Else
-                        ' The text "NoEncrypt" in Value2 marks a row whose Value1 and Value2 are
-                        ' both stored as plain text, and the marker itself is saved as Value2.
-                        If SystemConf.Value2 <> "NoEncrypt" Then
-                            ' Value1
-                            If Not SystemConf.Value1.StartsWith("http") Then
-                                If SystemConf.Value1.Trim() <> "" Then
-                                    SystemConf.Value1 = S3DES.EncryptData(SystemConf.Value1)
-                                End If
-                            End If
-                            If Not SystemConf.Value2.StartsWith("http") Then
-                                If SystemConf.Value2.Trim() <> "" Then
-                                    SystemConf.Value2 = S3DES.EncryptData(SystemConf.Value2)
-                                End If
-                            End If
-                        End If
-                End Select
+                If Is_Encrypted_Value(SystemConf.PropertyName, SystemConf.Value2, SystemConf.Value1) Then
+                    SystemConf.Value1 = S3DES.EncryptData(SystemConf.Value1)
+                End If
+                If Is_Encrypted_Value(SystemConf.PropertyName, SystemConf.Value2, SystemConf.Value2) Then
+                    SystemConf.Value2 = S3DES.EncryptData(SystemConf.Value2)
+                End If
                 ' Rows are saved one at a time. The first failure rolls back the rows already
                 ' written in this loop and returns False.
                 Save_SystemConfig_Property = SysConfObj.Save_SystemConf(SystemConf)
