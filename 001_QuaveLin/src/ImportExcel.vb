@@ -1170,9 +1170,9 @@ Public Class ImportExcel
 
                     TDInfo.KeyInQty = TDInfo.Qty
                     TDInfo.NetAmount = TDInfo.Amount
-                    DocNetTotal += TDInfo.Amount
 
                     If Transac.AddTransacDetail_Import(TDInfo) = 1 Then
+                        DocNetTotal += TDInfo.Amount
                         Seq_new += 1
 
                         Dim SOV As New StockOnVan.StockOnVanType
@@ -1191,7 +1191,6 @@ Public Class ImportExcel
                             Continue For
                         End If
                     Else
-                        DocNetTotal -= TDInfo.Amount
                         RowReturn.ERR = Transac.ERR
                         SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & WHCode_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
                         Continue For
@@ -1359,9 +1358,9 @@ Public Class ImportExcel
 
                     TDInfo.KeyInQty = TDInfo.Qty
                     TDInfo.NetAmount = TDInfo.Amount
-                    DocNetTotal += TDInfo.Amount
 
                     If Transac.AddTransacDetail_Import(TDInfo) = 1 Then
+                        DocNetTotal += TDInfo.Amount
                         Seq_new += 1
 
                         Dim SOV As New StockOnVan.StockOnVanType
@@ -1377,7 +1376,6 @@ Public Class ImportExcel
                             Continue For
                         End If
                     Else
-                        DocNetTotal -= TDInfo.Amount
                         RowReturn.ERR = Transac.ERR
                         SaveErrorFile("", FileError, intLineError, RowReturn.ERR, "WH=" & VanNo_New & ", TransacType=" & THInfo.TransacType & ", ItemCode=" & TDInfo.ItemCode)
                         Continue For
