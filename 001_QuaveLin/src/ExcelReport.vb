@@ -1208,7 +1208,6 @@ Module ExcelReport
                         mWks.Cells(mLineCount, 0).Value = "Summary of Item (ยอดรวมสุทธิ = บิลขาย-รับคืน)"
                         mWks.Cells(mLineCount, 0).Style = mStyleSalesName
                         Dim mTotQty_Net As Integer = 0 : Dim mTotFreeQty_Net As Integer = 0
-                        mTotFreeAmount = 0
 
 
                         '------------detail
@@ -1237,9 +1236,10 @@ Module ExcelReport
                             mTotQty_Net = mTotQty_Net + CV.Integer(ITM("Qty"))
 
                             mTotFreeQty_Net = mTotFreeQty_Net + CV.Integer(ITM("FreeQty"))
-                            mTotFreeAmount = mTotFreeAmount + CV.Integer(ITM("FreeQty"))
                             Application.DoEvents()
                         Next
+                        ' With credit notes, the closing free total is the net one.
+                        mTotFreeAmount = mTotFreeQty_Net
 
                         mLineCount = mLineCount + 1
                         'header
