@@ -62,10 +62,9 @@ Public Class CouponBO
                     NewRow("EndDate") = dr("EndDate")
                     dsRef.Tables("Coupon").Rows.Add(NewRow)
                 Else
-                    Dim pk(1) As String
-                    pk(0) = iCompanyID
-                    pk(1) = iCouponCode
-                    NewRow = dsRef.Tables("Coupon").Rows.Find(pk(1))
+                    Dim pk(0) As String
+                    pk(0) = iCouponCode
+                    NewRow = dsRef.Tables("Coupon").Rows.Find(pk)
                     NewRow("CompanyID") = dr("CompanyID")
                     NewRow("CouponCode") = dr("CouponCode")
                     NewRow("CouponDesc") = dr("CouponDesc")
