@@ -278,7 +278,6 @@ Partial Public Class Promotion
     Friend Function Save_PromProperty(ByVal rPromProperty As PromProperty) As Boolean
         Try
             ' Properties are only ever inserted here; there is no UPDATE branch.
-            If rPromProperty.IsRecord Then Return False
             If Not rPromProperty.IsRecord Then
                 d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
@@ -287,6 +286,8 @@ Partial Public Class Promotion
                   & "," & CSQ(rPromProperty.DataCode) _
                   & "," & CSQ(rPromProperty.CreatedDate) _
                   & "," & rPromProperty.Priority & ")"
+            Else
+                Return False
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
@@ -364,7 +365,6 @@ Partial Public Class Promotion
     ''' </summary>
     Friend Function Save_PromProperty_Import(ByVal rPromProperty As PromProperty) As Boolean
         Try
-            If rPromProperty.IsRecord Then Return False
             If Not rPromProperty.IsRecord Then
                 d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
@@ -373,6 +373,8 @@ Partial Public Class Promotion
                   & "," & CSQ(rPromProperty.DataCode) _
                   & "," & CSQ(rPromProperty.CreatedDate) _
                   & "," & rPromProperty.Priority & ")"
+            Else
+                Return False
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
@@ -487,13 +489,14 @@ Partial Public Class Promotion
         Try
             ' Exclusions are insert-only; Delete_PromExclude removes all exclusions of a promotion
             ' together.
-            If rPromExclude.IsRecord Then Return False
             If Not rPromExclude.IsRecord Then
                 d = " INSERT INTO PromExclude(PromType,PromNo,CustNo,CreatedDate)" _
                   & " VALUES( " & CSQ(rPromExclude.PromType) _
                   & "," & CSQ(rPromExclude.PromNo) _
                   & "," & CSQ(rPromExclude.CustNo) _
                   & "," & CSQ(rPromExclude.CreatedDate) & ")"
+            Else
+                Return False
             End If
 
             recordAffect = Execute_NonQuery(False)
