@@ -116,18 +116,23 @@ Public Class MasterDataTests
         Assert.Equal(0, CV.Integer(_Db.Value("SELECT COUNT(*) FROM Class WHERE ClassCode = 'C30'")))
     End Sub
 
+    ''' <summary>Types the keyword into the search's InputBox and presses OK.</summary>
+    Private Shared Function Searching(ByVal keyword As String) As Timer
+        Dim answer As New Timer With {.Interval = 50}
+        AddHandler answer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                                        If f.Modal AndAlso f.Visible AndAlso box IsNot Nothing Then box.Text = keyword : f.DialogResult = DialogResult.OK
+                                    Next
+                                End Sub
+        answer.Start()
+        Return answer
+    End Function
+
     <Fact>
     Public Sub Class_list_search_with_a_star_in_the_keyword_finds_the_name()
         _Db.Run("INSERT INTO Class(ClassCode,ClassName) VALUES('C40','Cans 6*330ml'),('C41','Bottles')")
-        Using boxes As New MessageBoxes, answer As New Timer With {.Interval = 50}
-            ' Types the keyword into the search's InputBox and presses OK.
-            AddHandler answer.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                            Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
-                                            If f.Modal AndAlso f.Visible AndAlso box IsNot Nothing Then box.Text = "6*330" : f.DialogResult = DialogResult.OK
-                                        Next
-                                    End Sub
-            answer.Start()
+        Using boxes As New MessageBoxes, answer As Timer = Searching("6*330")
             Dim lv = ClassList()
             lv.SearchFilterListView(True)
             Assert.Equal(2, lv.ViewGrid.Rows.Count)
@@ -140,14 +145,7 @@ Public Class MasterDataTests
     Public Sub Region_list_search_finds_a_region_by_its_name()
         _Db.Clear("Region")
         _Db.Run("INSERT INTO Region(RegionCode,RegionDesc) VALUES('R1','North'),('R2','South')")
-        Using boxes As New MessageBoxes, answer As New Timer With {.Interval = 50}
-            AddHandler answer.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                            Dim box = f.Controls.OfType(Of TextBox).FirstOrDefault()
-                                            If f.Modal AndAlso f.Visible AndAlso box IsNot Nothing Then box.Text = "Sou" : f.DialogResult = DialogResult.OK
-                                        Next
-                                    End Sub
-            answer.Start()
+        Using boxes As New MessageBoxes, answer As Timer = Searching("Sou")
             gListViewName = "Region"
             Dim lv As New frmListView With {.Text = "1A2. Region", .Tag = "Region", .GroupID = "ADMIN", .TaskID = "1A2"}
             lv.Show()

@@ -117,22 +117,14 @@ Public Class ReportTests
     <Fact>
     Public Sub Exchange_by_salesman_previews_without_any_product_class()
         _Db.Clear("Class", "Category")
-        Dim previews As Integer = 0
-        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
-                                       previews += 1
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
+        Using boxes As New MessageBoxes, previews As New Previews
             Dim frm As New frmReportExchange With {.ReportName = "EXCHANGE_BY_SALES"}
             frm.Show()
             Click(frm.btnPreview)
             frm.Close()
             Assert.Empty(boxes.Texts)
+            Assert.Equal(1, previews.Reports.Count)
         End Using
-        Assert.Equal(1, previews)
     End Sub
 
     <Fact>
@@ -152,15 +144,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub Full_sales_tax_report_refuses_the_same_month_of_two_years()
-        Dim previews As Integer = 0
-        Using boxes As New MessageBoxes, t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
-                                       previews += 1
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
+        Using boxes As New MessageBoxes, previews As New Previews
             Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
             frm.Show()
             boxes.Texts.Clear()
@@ -169,7 +153,7 @@ Public Class ReportTests
             Click(frm.btnPreview)
             frm.Close()
             Assert.Contains("Invalid date range", boxes.Texts.Single())
+            Assert.Empty(previews.Reports)
         End Using
-        Assert.Equal(0, previews)
     End Sub
 End Class

@@ -102,50 +102,34 @@ Public Class SalesReportTests
         _Db.Clear("Class", "Category")
         _Db.Run("DELETE FROM SP_DBName")
         _Db.Run("INSERT INTO SP_DBName(DBNo,DBName) VALUES(1,'" & DatabaseFixture.DBName & "')")
-        Dim previews As Integer = 0
         Try
-            Using t As New Timer With {.Interval = 50}
-                AddHandler t.Tick, Sub()
-                                       For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
-                                           previews += 1
-                                           f.Close()
-                                       Next
-                                   End Sub
-                t.Start()
+            Using previews As New Previews
                 Dim s As New frmRptSale_New With {.RptName = "SUMSALES_CLASS_CATE"}
                 Assert.Empty(Run(s, Sub() s.DTPFromDate.Value = Day(1)))
                 Dim g As New frmRptSummaryGoodsReturn With {.RptName = "734"}
                 Assert.Empty(Run(g, Sub() g.DTPFromDate.Value = Day(1)))
                 Dim c As New frmRptSummaryRpt With {.RptName = "SUMMARYSALES_CLASS_CATEGORY"}
                 Assert.Empty(Run(c, Sub() c.DTPFromDate.Value = Day(1)))
+                Assert.Equal(3, previews.Reports.Count)
             End Using
         Finally
             _Db.Run("DELETE FROM SP_DBName")
         End Try
-        Assert.Equal(3, previews)
     End Sub
 
     <Fact>
     Public Sub Consolidated_summary_of_all_companies_is_headed_ALL()
         _Db.Run("DELETE FROM SP_DBName")
         _Db.Run("INSERT INTO SP_DBName(DBNo,DBName) VALUES(1,'" & DatabaseFixture.DBName & "')")
-        Dim heading As String = Nothing
         Try
-            Using t As New Timer With {.Interval = 50}
-                AddHandler t.Tick, Sub()
-                                       For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
-                                           heading = CType(f.CRViewer1.ReportSource, ReportDocument).DataDefinition.FormulaFields("GetCompany_Display").Text
-                                           f.Close()
-                                       Next
-                                   End Sub
-                t.Start()
+            Using previews As New Previews
                 Dim c As New frmRptSummaryRpt With {.RptName = "SUMMARYSALES_CLASS_CATEGORY"}
                 Assert.Empty(Run(c, Sub() c.DTPFromDate.Value = Day(1)))
+                Assert.Equal("'ALL'", previews.Reports.Last().DataDefinition.FormulaFields("GetCompany_Display").Text)
             End Using
         Finally
             _Db.Run("DELETE FROM SP_DBName")
         End Try
-        Assert.Equal("'ALL'", heading)
     End Sub
 
     <Fact>

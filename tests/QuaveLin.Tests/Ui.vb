@@ -7,6 +7,23 @@ Imports System.Reflection
 ''' reports write.
 ''' </summary>
 Public Module Ui
+    ''' <summary>Fills the dialog of type T once its Load has run (the tick after it shows), and closes it if it stays open.</summary>
+    Public Function Driver(Of T As Form)(ByVal fill As Action(Of T)) As Timer
+        Dim seen As Boolean = False, done As Boolean = False
+        Dim drive As New Timer With {.Interval = 100}
+        AddHandler drive.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f Is T AndAlso f.Visible AndAlso done Then
+                                           f.Close() ' a dialog that refused to close on its own
+                                       ElseIf TypeOf f Is T AndAlso f.Visible Then
+                                           If seen Then done = True : fill(CType(f, T)) Else seen = True
+                                       End If
+                                   Next
+                               End Sub
+        drive.Start()
+        Return drive
+    End Function
+
     ''' <summary>Raises a control's event through its On... method, as the user's key or press does.</summary>
     Public Sub Raise(ByVal ctl As Control, ByVal onEvent As String, ByVal args As EventArgs)
         ctl.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {args})
@@ -131,3 +148,28 @@ Public Module Ui
         End Try
     End Function
 End Module
+
+''' <summary>Closes the report previews that ReportUtility.PreviewReport shows, keeping their reports.</summary>
+Public Class Previews
+    Implements IDisposable
+    Public ReadOnly Reports As New List(Of CrystalDecisions.CrystalReports.Engine.ReportDocument)
+    Private WithEvents _Timer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        _Timer.Start()
+    End Sub
+
+    Private Sub _Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _Timer.Tick
+        For Each f As frmPreviewRpt In Application.OpenForms.OfType(Of frmPreviewRpt).ToList()
+            If f.Modal Then
+                Reports.Add(CType(f.CRViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument))
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Timer.Stop()
+        _Timer.Dispose()
+    End Sub
+End Class
