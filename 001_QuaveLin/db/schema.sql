@@ -1,11 +1,10 @@
 -- Schema of the back office's database (MariaDB), read by both programs.
 -- .ci/run loads it into the database `quavelin`; the tests load it into `quavelin_test_<pid>`, one for each run.
--- Each part adds its tables in its own block at the end, headed `-- <branch>`:
+-- The tables come in blocks, each headed by a comment naming the code that uses them:
 -- CREATE TABLE IF NOT EXISTS, columns and types as the code's SQL and DataRow reads use them.
 -- The seed holds only what a first login needs (one user group with its permissions, one user)
 -- and one company for the branches (after the Company table).
 
--- start-main
 -- Login (frmLogin / frmLogin_ReConnection, UserAccount, SimpleHash), the main window's menu
 -- permissions (GroupPermission.Select_GroupPermission over Menu, TaskProgram), the user log
 -- (UserLog, LANRERO.Save_Log_Login), the system settings (SysConf, SystemConf) and the branch
@@ -410,7 +409,6 @@ INSERT IGNORE INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Mo
   SELECT 'ADMIN', MenuID, MenuID, 1, 1, 1, 1, 1, 1 FROM Menu
   WHERE NOT EXISTS (SELECT 1 FROM GroupPermission G WHERE G.GroupID = 'ADMIN' AND G.MenuID = Menu.MenuID);
 
--- gen002
 -- Tables the day-end generator (002_SmartGenerateDATAEndPeriod) reads and writes: end of period
 -- (Transac_Header/Detail, MonthlyStkBal, SystemConf, RefundType), call card (OrderHistory,
 -- OrderHistory_del, Customer averages, CustStockHeader/Detail, Item), special free item targets
@@ -820,7 +818,6 @@ CREATE TABLE IF NOT EXISTS `PromTargetSales` (
   PRIMARY KEY (TargetCode, SalesNo, ItemCode)
 );
 
--- data-io
 -- Tables that the import, export, interface and report classes read or write (Report,
 -- ReportGenerateData, GBReportGenerateData, Mac5, MAC5_MPN, MAC5_MIRODEX, Cooperate,
 -- DailySalesReport). A table that another block already makes has these classes' columns in
@@ -1719,7 +1716,6 @@ CREATE TABLE IF NOT EXISTS `workingtime` (
   `last_modified` DATETIME NULL
 );
 
--- data-core
 -- Tables that the data and business classes of 001 (Database and its subclasses, the *BO
 -- classes, Transac, Customer, Promotion, DocNumber/RunningNo, Stock, EndDaily, EndPeriod...) read
 -- and write, with the columns their SQL and DataRow reads name. The code spells one table in
@@ -3161,9 +3157,8 @@ CREATE TABLE IF NOT EXISTS `YearMonthBySales` (
   `SalesNo` VARCHAR(100) NULL
 );
 
--- sales
 -- The two menu 3 items the main window shows beside 31..36 (37 collection, 39 IR), allowed to
--- the first login's group ADMIN as the start-main seed allows the others.
+-- the first login's group ADMIN as the login seed above allows the others.
 INSERT IGNORE INTO Menu (MenuID, MenuName, MainMenu, SubMenu, Visible) VALUES
   ('37', '37.Maintain Collection', '03', '', 1),
   ('39', '39.Maintain Create IR', '03', '', 1);
@@ -3172,7 +3167,6 @@ INSERT INTO GroupPermission (GroupID, MenuID, TaskID, Viewed, Created, Modified,
   WHERE MenuID IN ('37', '39')
   AND NOT EXISTS (SELECT 1 FROM GroupPermission G WHERE G.GroupID = 'ADMIN' AND G.MenuID = Menu.MenuID);
 
--- master-data
 -- The components of a mix product (frmEntryMixProduct, Product.Select/Save/Delete_MixProduct; the
 -- reserve order expands a mix into them).
 CREATE TABLE IF NOT EXISTS `MixItem` (
