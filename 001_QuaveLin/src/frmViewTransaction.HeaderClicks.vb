@@ -68,11 +68,11 @@ Partial Public Class frmViewTransaction
         ShowCountStk_Detail("") ' Clear
 
         Try
-            Dim objReq As New CountStockOnVan
+            Dim objCount As New CountStockOnVan
             If AllSales Then
-                ds = objReq.GetCountStkHeaderByTime(rdoDocument.Checked, CV.StringDateEN(dtpDateFrom.Value), CV.StringDateEN(dtpDateTo.Value))
+                ds = objCount.GetCountStkHeaderByTime(rdoDocument.Checked, CV.StringDateEN(dtpDateFrom.Value), CV.StringDateEN(dtpDateTo.Value))
             Else
-                ds = objReq.GetCountStkHeaderBySalesByTime(rdoDocument.Checked, bySalesNo, CV.StringDateEN(dtpDateFrom.Value), CV.StringDateEN(dtpDateTo.Value))
+                ds = objCount.GetCountStkHeaderBySalesByTime(rdoDocument.Checked, bySalesNo, CV.StringDateEN(dtpDateFrom.Value), CV.StringDateEN(dtpDateTo.Value))
             End If
             GridCountStkHeader.DataSource = ds.Tables(0)
             tCount = ds.Tables(0).Rows.Count
@@ -132,8 +132,8 @@ Partial Public Class frmViewTransaction
 
         ' These settings are read once when the form loads, so changes made while it is open take
         ' effect only after it is reopened.
-        Pnt01 = SysConfObj.Get_SystemConfig_Value1("Use_Print_Amphur_Province")
-        Pnt02 = SysConfObj.Get_SystemConfig_Value1("Use_PrintPrefixAddress")
+        Use_Print_Amphur_Province = SysConfObj.Get_SystemConfig_Value1("Use_Print_Amphur_Province")
+        Use_PrintPrefixAddress = SysConfObj.Get_SystemConfig_Value1("Use_PrintPrefixAddress")
         Bill_Header_Original = SysConfObj.Get_SystemConfig_Value1_Encypt_Check("Bill_PCInvoice_Original")
         Bill_Header_Copy = SysConfObj.Get_SystemConfig_Value1_Encypt_Check("Bill_PCInvoice_Copy")
         Use_35Invoice_Print_Format = SysConfObj.Get_SystemConfig_Value1_Encypt_Check("Use_35Invoice_Print_Format")
@@ -149,9 +149,9 @@ Partial Public Class frmViewTransaction
 
         Dim objCus As New Customer
 
-        Dim aaP As String = objCus.Get_Customer_Auto_Running(EmpBranchCode)
+        Dim CustAutoRunning As String = objCus.Get_Customer_Auto_Running(EmpBranchCode)
         ' The button is shown only when the branch's auto-running value is neither "0" nor empty.
-        If Not (aaP = "0" Or aaP = "") Then
+        If Not (CustAutoRunning = "0" Or CustAutoRunning = "") Then
             btnSaveAlltoCustomer.Enabled = True
             btnSaveAlltoCustomer.Visible = True
         Else

@@ -8,8 +8,8 @@ Partial Public Class frmViewTransaction
     Inherits System.Windows.Forms.Form
 
 #Region "Region 01: Shared Variables"
-    Dim Pnt01 As String
-    Dim Pnt02 As String
+    Dim Use_Print_Amphur_Province As String
+    Dim Use_PrintPrefixAddress As String
 
 #End Region
 
@@ -249,7 +249,7 @@ Partial Public Class frmViewTransaction
     End Sub
 
     Private Function Print_Invoice() As Boolean
-        Dim rptname As New ReportUtility
+        Dim rpt As New ReportUtility
         Dim BillCopy As String = ""
         Dim SalesNo As String = ""
         Dim DocNo As String = ""
@@ -302,55 +302,55 @@ Partial Public Class frmViewTransaction
         End If
 
         Try
-            rptname.Report.Close()
+            rpt.Report.Close()
 
             ' "yh" chooses between the print-form and normal layouts, and "golden" and "2" have
             ' their own files. Any other value, including "", loads Document_BackOffice.rpt.
             If Use_35Invoice_Print_Format.Equals("yh") Then
                 If chkPrintForm Then
-                    rptname.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_yh_printform.rpt")
+                    rpt.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_yh_printform.rpt")
                 Else
-                    rptname.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_yh.rpt")
+                    rpt.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_yh.rpt")
                 End If
             ElseIf Use_35Invoice_Print_Format.Equals("golden") Then
-                rptname.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_golden.rpt")
+                rpt.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_golden.rpt")
             ElseIf Use_35Invoice_Print_Format.Equals("2") Then
-                rptname.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_2.rpt")
+                rpt.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice_2.rpt")
             Else
-                rptname.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice.rpt")
+                rpt.Report.Load(Application.StartupPath & "\Report_New\SummarySalesReport\" & "Document_BackOffice.rpt")
             End If
 
-            rptname.Report.SetParameterValue("Sys_Print_CompanyAddress", Use_Print_CompanyAddress)
-            rptname.Report.DataDefinition.FormulaFields.Item("UserID").Text = CSQ(FormMDIMain.UserID)
-            rptname.Report.SetParameterValue("Pnt_Mid", Pnt01)
-            rptname.Report.SetParameterValue("Pnt_Full", Pnt02)
+            rpt.Report.SetParameterValue("Sys_Print_CompanyAddress", Use_Print_CompanyAddress)
+            rpt.Report.DataDefinition.FormulaFields.Item("UserID").Text = CSQ(FormMDIMain.UserID)
+            rpt.Report.SetParameterValue("Pnt_Mid", Use_Print_Amphur_Province)
+            rpt.Report.SetParameterValue("Pnt_Full", Use_PrintPrefixAddress)
 
-            rptname.Report.DataDefinition.FormulaFields("CustomerType").Text = mFunction.CSQ("CA,CQ,CR")
+            rpt.Report.DataDefinition.FormulaFields("CustomerType").Text = mFunction.CSQ("CA,CQ,CR")
             ' Formula text is Crystal formula syntax, so string values are written in single
             ' quotes, as the literals 'C' and 'P' show.
-            rptname.Report.DataDefinition.FormulaFields("StatusC").Text = "'C'"
-            rptname.Report.DataDefinition.FormulaFields("StatusP").Text = "'P'"
-            rptname.Report.SetParameterValue("Chk_CN", "N")
+            rpt.Report.DataDefinition.FormulaFields("StatusC").Text = "'C'"
+            rpt.Report.DataDefinition.FormulaFields("StatusP").Text = "'P'"
+            rpt.Report.SetParameterValue("Chk_CN", "N")
 
-            rptname.Report.DataDefinition.FormulaFields("GetTitle").Text = CSQ(XpCaption1.Text)
-            rptname.Report.DataDefinition.FormulaFields("SalesNo").Text = CSQ(SalesNo)
+            rpt.Report.DataDefinition.FormulaFields("GetTitle").Text = CSQ(XpCaption1.Text)
+            rpt.Report.DataDefinition.FormulaFields("SalesNo").Text = CSQ(SalesNo)
             ' From and To receive the same date and document number, so the report covers only
             ' this one document.
-            rptname.Report.DataDefinition.FormulaFields("FromDate").Text = CSQ(InvDate)
-            rptname.Report.DataDefinition.FormulaFields("ToDate").Text = CSQ(InvDate)
-            rptname.Report.DataDefinition.FormulaFields("FromDocNo").Text = CSQ(DocNo)
-            rptname.Report.DataDefinition.FormulaFields("ToDocNo").Text = CSQ(DocNo)
-            rptname.Report.DataDefinition.FormulaFields("StringMoney").Text = CSQ("(" & DataModule.ThaiBaht(NetTotal) & ")")
+            rpt.Report.DataDefinition.FormulaFields("FromDate").Text = CSQ(InvDate)
+            rpt.Report.DataDefinition.FormulaFields("ToDate").Text = CSQ(InvDate)
+            rpt.Report.DataDefinition.FormulaFields("FromDocNo").Text = CSQ(DocNo)
+            rpt.Report.DataDefinition.FormulaFields("ToDocNo").Text = CSQ(DocNo)
+            rpt.Report.DataDefinition.FormulaFields("StringMoney").Text = CSQ("(" & DataModule.ThaiBaht(NetTotal) & ")")
 
             ' A document with status "C" gets the cancel mark after the original/copy title, so
             ' both appear.
             If DocStatus.Equals("C") Then
                 BillCopy &= " ( ยกเลิก )"
             End If
-            rptname.Report.DataDefinition.FormulaFields("Bill_Header_Title").Text = CSQ(BillCopy)
+            rpt.Report.DataDefinition.FormulaFields("Bill_Header_Title").Text = CSQ(BillCopy)
 
-            rptname.SetConnection(LANRERO.Use_ReportServerName, LANRERO.Use_ReportDatabaseName, LANRERO.DB_UID, LANRERO.DB_PWD)
-            rptname.PreviewReport()
+            rpt.SetConnection(LANRERO.Use_ReportServerName, LANRERO.Use_ReportDatabaseName, LANRERO.DB_UID, LANRERO.DB_PWD)
+            rpt.PreviewReport()
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "View_Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -423,7 +423,7 @@ Partial Public Class frmViewTransaction
     Private Sub btnSaveAlltoCustomer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveAlltoCustomer.Click
         If System.Windows.Forms.MessageBox.Show("ต้องการเพิ่ม/ปรับปรุงข้อมูลลูกค้าใหม่ที่หน้าจอทั้งหมดเข้าเป็นลูกค้าปกติหรือไม่?", "Confirm", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then Exit Sub
         Dim SaleNo, DocNo As String
-        Dim chk As Boolean
+        Dim ToCustomer As Boolean
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -435,10 +435,10 @@ Partial Public Class frmViewTransaction
                 SaleNo = CStr(r.Cells("ColSalesNo_OneTime").Value)
                 DocNo = CStr(r.Cells("ColInvNo_OneTime").Value)
 
-                Try : chk = CV.Boolean(r.Cells("ColOneTimeToCustomer").Value) : Catch ex As Exception : chk = False : End Try
+                Try : ToCustomer = CV.Boolean(r.Cells("ColOneTimeToCustomer").Value) : Catch ex As Exception : ToCustomer = False : End Try
                 ' A ticked ColOneTimeToCustomer cell skips the row. An unreadable value counts as
                 ' unticked, so that row is processed.
-                If chk = False Then
+                If ToCustomer = False Then
 
                     Dim CheckDoc As Boolean = False
                     Dim DocumentType As String = ""

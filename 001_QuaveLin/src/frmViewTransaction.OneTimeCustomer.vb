@@ -184,21 +184,21 @@ Partial Public Class frmViewTransaction
     Private Sub btnCancel_OrderBooking_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel_OrderBooking.Click
         If OBHeaderGrid.SelectedRows.Count > 0 Then
             Dim intSelectedRowsIndex As Integer = OBHeaderGrid.SelectedRows(0).Index
-            Dim masg As String
+            Dim msg As String
             ' check document is already cancel?
             If OBHeaderGrid.Rows(intSelectedRowsIndex).Cells("ColOrderStatus").Value = "C" Then
                 btnCancel_OrderBooking.Enabled = False
-                masg = "This document has been successfully canceled."
-                MessageAlert.Show_NoHeader(LanguageRM.Get_Language(masg), _
+                msg = "This document has been successfully canceled."
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), _
                                 "Cancel", _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information, _
                                 MessageBoxDefaultButton.Button1)
             Else
                 '   Do you want to cancel the document ?
-                masg = "Do you want to cancel the document ?"
+                msg = "Do you want to cancel the document ?"
                 ' No is the default button, so pressing Enter does not cancel the document.
-                If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(masg) & vbCrLf & _
+                If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(msg) & vbCrLf & _
                                               CSQ(OBHeaderGrid.SelectedRows(0).Cells(2).Value), _
                                 "Cancel OB", _
                                 MessageBoxButtons.YesNo, _
@@ -206,8 +206,8 @@ Partial Public Class frmViewTransaction
                                 MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     '---------------------------------------
                     If New SalesOrder().Cancel_OB(CV.String(OBHeaderGrid.SelectedRows(0).Cells(1).Value), CV.String(OBHeaderGrid.SelectedRows(0).Cells(2).Value)) = True Then
-                        masg = "This document has been successfully canceled.."
-                        MessageAlert.Show_NoHeader(LanguageRM.Get_Language(masg), _
+                        msg = "This document has been successfully canceled.."
+                        MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), _
                                         "Cancel", _
                                         MessageBoxButtons.OK, _
                                         MessageBoxIcon.Information, _
