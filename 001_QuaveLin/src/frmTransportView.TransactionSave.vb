@@ -42,8 +42,7 @@ Partial Public Class frmTransportView
                     System.Windows.Forms.Cursor.Current = Cursors.Default
 
                     If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Try to save again. Please press 'Yes' button."), "Rollback", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                        status = Update_Transaction()
-                        Return status
+                        Return Update_Transaction()
                     Else
                         Return False
                     End If
@@ -114,8 +113,7 @@ Partial Public Class frmTransportView
                 ' Saying Yes calls this method again from the start. It opens its own transaction,
                 ' and there is no limit on how many times it can repeat.
                 If MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Try to save again. Please press 'Yes' button."), "Rollback", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                    status = Update_Transaction()
-                    Return status
+                    Return Update_Transaction()
                 Else
                     Return False
                 End If
