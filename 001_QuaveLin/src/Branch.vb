@@ -640,8 +640,6 @@ Public Class Branch
         End Try
     End Function
 
-    ' Written from the calls of frmReport_YH; values go to the database as parameters.
-
     ''' <summary>
     ''' Branch combobox of every branch except the head office '00', headed by the ' #0Select' row
     ''' when xSelectRow is True.
