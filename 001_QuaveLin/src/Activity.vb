@@ -29,8 +29,7 @@ Public Class Activity
         Try
             Sql_i = "select count(*) from Activity where ActCode =" & CSQ(id)
 
-            Dim tmp As Int16 = Execute_Scalar_Integer(False)
-            Return tmp
+            Return Execute_Scalar_Integer(False)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try

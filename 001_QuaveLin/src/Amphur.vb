@@ -176,8 +176,7 @@ Public Class Amphur
         Try
             Sql_i = "select count(*) from Amphur where AmphurCode =" & CSQ(id)
 
-            Dim tmp As Int16 = Execute_Scalar_Integer(False)
-            Return tmp
+            Return Execute_Scalar_Integer(False)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
