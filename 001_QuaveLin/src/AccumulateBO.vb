@@ -1030,7 +1030,7 @@ Public Class AccumulateBO
         Dim LastFreeGroup As Short
         Dim rAccFree As New Accumulate.AccumulateFreeItem
 
-        Dim FG, PairFree As Boolean
+        Dim BreakReached, PairFree As Boolean
         Dim xQty As Integer
         Dim xAmount As Double
 
@@ -1038,7 +1038,7 @@ Public Class AccumulateBO
         Try
             Dim PromotionObj As New Promotion     'Promotion.vb
             LastFreeGroup = 0
-            FG = False
+            BreakReached = False
             PairFree = False
             xQty = Qty
             xAmount = Amount
@@ -1064,17 +1064,17 @@ Public Class AccumulateBO
                         If xQty >= BreakQty Then
                             BreakCount = xQty \ BreakQty
                             xQty = xQty - (BreakCount * BreakQty)
-                            FG = True
+                            BreakReached = True
                         Else
-                            FG = False
+                            BreakReached = False
                         End If
                     Case "A"   'Amount
                         If xAmount >= BreakAmt Then
                             BreakCount = xAmount \ BreakAmt
                             xAmount = xAmount - (BreakCount * BreakAmt)
-                            FG = True
+                            BreakReached = True
                         Else
-                            FG = False
+                            BreakReached = False
                         End If
                 End Select
 
@@ -1083,14 +1083,14 @@ Public Class AccumulateBO
                 ' Promotion_StepFreeGroup, and slots 2 to 4 of that step are not used.
                 If LastFreeGroup = 1 Then
                     If u.ItemCode <> "" Then
-                        If FG Then
+                        If BreakReached Then
                             xFreeQty = u.Qty * BreakCount
                             Promotion_StepFreeGroup(AccumulateObj, rPromHeader, rPromItem, xCustNo, u.ItemCode, xFreeQty, u.UnitCode, u.UnitFactor, u.GLAccount)
                         End If
                     End If
                 Else
                     If u.ItemCode <> "" Then
-                        If FG Then
+                        If BreakReached Then
                             xFreeQty = u.Qty * BreakCount
                             If xFreeQty > 0 Then
                                 AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, u.ItemCode)
@@ -1118,7 +1118,7 @@ Public Class AccumulateBO
                     End If
                     If Not PairFree AndAlso v.ItemCode <> "" Then
                         'Save to AccumulateFreeItem
-                        If FG Then
+                        If BreakReached Then
                             xFreeQty = v.Qty * BreakCount
                             If xFreeQty > 0 Then
                                 AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, v.ItemCode)
@@ -1143,7 +1143,7 @@ Public Class AccumulateBO
                         End If
                     End If
                     If Not PairFree AndAlso w.ItemCode <> "" Then
-                        If FG Then
+                        If BreakReached Then
                             xFreeQty = w.Qty * BreakCount
                             If xFreeQty > 0 Then
                                 AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, w.ItemCode)
@@ -1168,7 +1168,7 @@ Public Class AccumulateBO
                         End If
                     End If
                     If Not PairFree AndAlso x.ItemCode <> "" Then
-                        If FG Then
+                        If BreakReached Then
                             xFreeQty = x.Qty * BreakCount
                             If xFreeQty > 0 Then
                                 AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, x.ItemCode)
