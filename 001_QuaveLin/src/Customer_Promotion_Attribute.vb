@@ -22,60 +22,60 @@ Public Class Customer_Promotion_Attribute : Inherits Database
         Dim PromNo As String
         Dim PromType As String
         Try
-            Dim CMD As New DataTable
-            Dim Customer_PromotionXX As New Customer_PromotionX
+            Dim dtHeader As New DataTable
+            Dim CustPromotion As New Customer_PromotionX
 
             ' Types are checked in this fixed order, which is also the order of the entries in the
             ' returned collection. Each type adds at most one entry.
             PromType = "DCI"
-            CMD = Select_Promotion_Header(PromType)
+            dtHeader = Select_Promotion_Header(PromType)
             ' Rows arrive sorted by Ordering. Exit For keeps only the first promotion of this type
             ' that the customer qualifies for.
-            For Each DR As DataRow In CMD.Rows
+            For Each DR As DataRow In dtHeader.Rows
                 PromNo = CV.String(DR("PromNo"))
                 If Exist_Customer(PromType, PromNo, CustNo) Then
-                    Customer_PromotionXX = New Customer_PromotionX
-                    Customer_PromotionXX.PromNo = PromNo
-                    Customer_PromotionXX.PromType = PromType
+                    CustPromotion = New Customer_PromotionX
+                    CustPromotion.PromNo = PromNo
+                    CustPromotion.PromType = PromType
                     ' Entries are appended to the public field rather than to a fresh list, so
                     ' each call adds to whatever earlier calls on this instance found.
-                    Customer_Promotion.Add(Customer_PromotionXX)
+                    Customer_Promotion.Add(CustPromotion)
                     Exit For
                 End If
             Next
             PromType = "DCG"
-            CMD = Select_Promotion_Header(PromType)
-            For Each DR As DataRow In CMD.Rows
+            dtHeader = Select_Promotion_Header(PromType)
+            For Each DR As DataRow In dtHeader.Rows
                 PromNo = CV.String(DR("PromNo"))
                 If Exist_Customer(PromType, PromNo, CustNo) Then
-                    Customer_PromotionXX = New Customer_PromotionX
-                    Customer_PromotionXX.PromNo = PromNo
-                    Customer_PromotionXX.PromType = PromType
-                    Customer_Promotion.Add(Customer_PromotionXX)
+                    CustPromotion = New Customer_PromotionX
+                    CustPromotion.PromNo = PromNo
+                    CustPromotion.PromType = PromType
+                    Customer_Promotion.Add(CustPromotion)
                     Exit For
                 End If
             Next
             PromType = "FRI"
-            CMD = Select_Promotion_Header(PromType)
-            For Each DR As DataRow In CMD.Rows
+            dtHeader = Select_Promotion_Header(PromType)
+            For Each DR As DataRow In dtHeader.Rows
                 PromNo = CV.String(DR("PromNo"))
                 If Exist_Customer(PromType, PromNo, CustNo) Then
-                    Customer_PromotionXX = New Customer_PromotionX
-                    Customer_PromotionXX.PromNo = PromNo
-                    Customer_PromotionXX.PromType = PromType
-                    Customer_Promotion.Add(Customer_PromotionXX)
+                    CustPromotion = New Customer_PromotionX
+                    CustPromotion.PromNo = PromNo
+                    CustPromotion.PromType = PromType
+                    Customer_Promotion.Add(CustPromotion)
                     Exit For
                 End If
             Next
             PromType = "FRG"
-            CMD = Select_Promotion_Header(PromType)
-            For Each DR As DataRow In CMD.Rows
+            dtHeader = Select_Promotion_Header(PromType)
+            For Each DR As DataRow In dtHeader.Rows
                 PromNo = CV.String(DR("PromNo"))
                 If Exist_Customer(PromType, PromNo, CustNo) Then
-                    Customer_PromotionXX = New Customer_PromotionX
-                    Customer_PromotionXX.PromNo = PromNo
-                    Customer_PromotionXX.PromType = PromType
-                    Customer_Promotion.Add(Customer_PromotionXX)
+                    CustPromotion = New Customer_PromotionX
+                    CustPromotion.PromNo = PromNo
+                    CustPromotion.PromType = PromType
+                    Customer_Promotion.Add(CustPromotion)
                     Exit For
                 End If
             Next
