@@ -385,10 +385,10 @@ Public Class CV
     Public Shared Function StringDDMMYYYY(ByVal valueYYYYMMDD As String, ByVal Split As String) As String
         Try
             If Not (valueYYYYMMDD.Trim = "") Then
-                Dim YY As String = valueYYYYMMDD.Substring(8, 2)
+                Dim DD As String = valueYYYYMMDD.Substring(8, 2)
                 Dim MM As String = valueYYYYMMDD.Substring(5, 2)
-                Dim DD As String = valueYYYYMMDD.Substring(0, 4)
-                Return YY & Split & MM & Split & DD
+                Dim YY As String = valueYYYYMMDD.Substring(0, 4)
+                Return DD & Split & MM & Split & YY
             Else
                 Return valueYYYYMMDD
             End If
@@ -476,10 +476,10 @@ Public Class CV
     ''' </summary>
     Public Shared Function StringYYYYMMDD(ByVal valueYYYYMMDD As String, ByVal Split As String) As String
         Try
-            Dim DD As String = valueYYYYMMDD.Substring(0, 4)
+            Dim YY As String = valueYYYYMMDD.Substring(0, 4)
             Dim MM As String = valueYYYYMMDD.Substring(4, 2)
-            Dim YY As String = valueYYYYMMDD.Substring(6, 2)
-            Return DD & Split & MM & Split & YY
+            Dim DD As String = valueYYYYMMDD.Substring(6, 2)
+            Return YY & Split & MM & Split & DD
         Catch ex As Exception
             Return valueYYYYMMDD
         End Try
