@@ -945,8 +945,7 @@ a1:
             Dim imageBytes As Byte() = ms.ToArray()
 
             ' Convert byte[] to Base64 String
-            Dim base64String As String = Convert.ToBase64String(imageBytes)
-            Return base64String
+            Return Convert.ToBase64String(imageBytes)
         End Using
     End Function
 
@@ -961,8 +960,7 @@ a1:
 
         ' Convert byte[] to Image
         ms.Write(imageBytes, 0, imageBytes.Length)
-        Dim image As Image = Image.FromStream(ms, True)
-        Return image
+        Return Image.FromStream(ms, True)
     End Function
 
     Public Shared Function ResizeImage(ByVal image As Image, ByVal size As Size,
