@@ -133,25 +133,25 @@ Public Class CustStock
     ''' callers must check for Nothing before using the DataSet.
     ''' </summary>
     Public Function GetCustStock() As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
         Try
             sqlCmd = "SELECT CustNo, StockDate, ItemCode, OnhandQty, RetailPrice, RetailPrice2, ExpireDate, NumFacing"
             sqlCmd += " FROM CustomerStock"
             sqlCmd += " ORDER BY CustNo, StockDate, ItemCode"
 
-            ud = New DataSet
-            Fill_DataSet(ud, "CustomerStock")
+            ds = New DataSet
+            Fill_DataSet(ds, "CustomerStock")
 
         Catch ex As Exception
             MessageBox.Show("Could not read CustomerStock data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ud = Nothing
+            ds = Nothing
         End Try
 
-        GetCustStock = ud
+        GetCustStock = ds
     End Function
 
     Public Function GetCustStock(ByVal iCustNo As String) As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
         Try
             sqlCmd = "SELECT CustNo, StockDate, ItemCode, OnhandQty, RetailPrice, RetailPrice2, ExpireDate, NumFacing"
             sqlCmd += " FROM CustomerStock"
@@ -159,19 +159,19 @@ Public Class CustStock
             sqlCmd += " WHERE CustNo = " & CSQ(iCustNo)
             sqlCmd += " ORDER BY StockDate, ItemCode"
 
-            ud = New DataSet
-            Fill_DataSet(ud, "CustomerStock")
+            ds = New DataSet
+            Fill_DataSet(ds, "CustomerStock")
 
         Catch ex As Exception
             MessageBox.Show("Could not read CustomerStock data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ud = Nothing
+            ds = Nothing
         End Try
 
-        GetCustStock = ud
+        GetCustStock = ds
     End Function
 
     Public Function GetCustStock(ByVal iCustNo As String, ByVal iStockDate As String) As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
         Try
             sqlCmd = "SELECT CustNo, StockDate, ItemCode, OnhandQty, RetailPrice, RetailPrice2, ExpireDate, NumFacing"
             sqlCmd += " FROM CustomerStock"
@@ -179,19 +179,19 @@ Public Class CustStock
             sqlCmd += " AND StockDate = " & CSQ(iStockDate)
             sqlCmd += " ORDER BY ItemCode"
 
-            ud = New DataSet
-            Fill_DataSet(ud, "CustomerStock")
+            ds = New DataSet
+            Fill_DataSet(ds, "CustomerStock")
 
         Catch ex As Exception
             MessageBox.Show("Could not read CustomerStock data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ud = Nothing
+            ds = Nothing
         End Try
 
-        GetCustStock = ud
+        GetCustStock = ds
     End Function
 
     Public Function GetCustStock(ByVal iCustNo As String, ByVal iStockDate As String, ByVal iItemCode As String) As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
         Try
             sqlCmd = "SELECT CustNo, StockDate, ItemCode, OnhandQty, RetailPrice, RetailPrice2, ExpireDate, NumFacing"
             sqlCmd += " FROM CustomerStock"
@@ -201,27 +201,27 @@ Public Class CustStock
             ' needed.
             sqlCmd += " AND ItemCode = " & CSQ(iItemCode)
 
-            ud = New DataSet
-            Fill_DataSet(ud, "CustomerStock")
+            ds = New DataSet
+            Fill_DataSet(ds, "CustomerStock")
 
         Catch ex As Exception
             MessageBox.Show("Could not read CustomerStock data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ud = Nothing
+            ds = Nothing
         End Try
 
-        GetCustStock = ud
+        GetCustStock = ds
     End Function
 
     Public Function GetCustStockByPeriod_(ByVal iYearMonth As String) As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
 
-        Return ud
+        Return ds
     End Function
 
     Public Function GetCustStockByRouteByPeriod_(ByVal iRouteNo As String, ByVal iYearMonth As String) As DataSet
-        Dim ud As DataSet
+        Dim ds As DataSet
 
-        Return ud
+        Return ds
     End Function
 
 
@@ -298,7 +298,7 @@ Public Class CustStock
     End Function
 
     Public Function GetLastStockDateByCust(ByVal iCustNo As String, ByVal iFromDate As String, ByVal iToDate As String) As String
-        Dim ds As String
+        Dim LastStockDate As String
 
         Try
             sqlCmd = " SELECT StockDate "
@@ -311,14 +311,14 @@ Public Class CustStock
             ' inclusive range. On error this returns "" after showing a message.
             sqlCmd += " ORDER BY StockDate DESC"
 
-            ds = Execute_Scalar_String()
+            LastStockDate = Execute_Scalar_String()
 
         Catch ex As Exception
             MessageBox.Show("Could not read CustomerStock data!" & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ds = ""
+            LastStockDate = ""
         End Try
 
-        Return ds
+        Return LastStockDate
     End Function
 
     Public Function GetCustStockToReport(ByVal iCustNo As String, ByVal iFromDate As String, ByVal iToDate As String) As DataSet
