@@ -76,9 +76,9 @@ Public Class AreaBO
                     NewRow("AreaDesc") = RowSource("AreaDesc")
                     dsRef.Tables("Area").Rows.Add(NewRow)
                 Else
-                    Dim KeysAMP(0) As String
-                    KeysAMP(0) = iAreaCode
-                    NewRow = dsRef.Tables("Area").Rows.Find(KeysAMP)
+                    Dim AreaKey(0) As String
+                    AreaKey(0) = iAreaCode
+                    NewRow = dsRef.Tables("Area").Rows.Find(AreaKey)
                     NewRow("AreaCode") = RowSource("AreaCode")
                     NewRow("AreaDesc") = RowSource("AreaDesc")
                 End If
