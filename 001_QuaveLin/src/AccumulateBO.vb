@@ -1023,7 +1023,7 @@ Public Class AccumulateBO
         Dim MyDs As New DataSet
         Dim BreakQty As Integer
         Dim BreakAmt As Double
-        Dim u, v, w, x As New Promotion.FreeItem
+        Dim FreeItem1, FreeItem2, FreeItem3, FreeItem4 As New Promotion.FreeItem
         Dim DR As DataRow
         Dim NumStep As Integer
         Dim BreakCount As Integer
@@ -1049,13 +1049,13 @@ Public Class AccumulateBO
                 BreakAmt = CV.Double(DR("BreakAmt"))
                 'Free Item
                 LastFreeGroup = CV.Bit(DR("FreeGroup"))
-                u.ItemCode = CV.String(DR("FreeItemCode1")) : u.Qty = CV.Integer(DR("FreeQty1")) : u.UnitCode = CV.String(DR("FreeUnitCode1")) : u.UnitFactor = CV.Double(DR("FreeUnitFactor1")) : u.GLAccount = CV.String(DR("GLAccount1"))
-                'v
-                v.ItemCode = CV.String(DR("FreeItemCode2")) : v.Qty = CV.Integer(DR("FreeQty2")) : v.UnitCode = CV.String(DR("FreeUnitCode2")) : v.UnitFactor = CV.Double(DR("FreeUnitFactor2")) : v.GLAccount = CV.String(DR("GLAccount2"))
-                'w
-                w.ItemCode = CV.String(DR("FreeItemCode3")) : w.Qty = CV.Integer(DR("FreeQty3")) : w.UnitCode = CV.String(DR("FreeUnitCode3")) : w.UnitFactor = CV.Double(DR("FreeUnitFactor3")) : w.GLAccount = CV.String(DR("GLAccount3"))
-                'X
-                x.ItemCode = CV.String(DR("FreeItemCode4")) : x.Qty = CV.Integer(DR("FreeQty4")) : x.UnitCode = CV.String(DR("FreeUnitCode4")) : x.UnitFactor = CV.Double(DR("FreeUnitFactor4")) : x.GLAccount = CV.String(DR("GLAccount4"))
+                FreeItem1.ItemCode = CV.String(DR("FreeItemCode1")) : FreeItem1.Qty = CV.Integer(DR("FreeQty1")) : FreeItem1.UnitCode = CV.String(DR("FreeUnitCode1")) : FreeItem1.UnitFactor = CV.Double(DR("FreeUnitFactor1")) : FreeItem1.GLAccount = CV.String(DR("GLAccount1"))
+                'FreeItem2
+                FreeItem2.ItemCode = CV.String(DR("FreeItemCode2")) : FreeItem2.Qty = CV.Integer(DR("FreeQty2")) : FreeItem2.UnitCode = CV.String(DR("FreeUnitCode2")) : FreeItem2.UnitFactor = CV.Double(DR("FreeUnitFactor2")) : FreeItem2.GLAccount = CV.String(DR("GLAccount2"))
+                'FreeItem3
+                FreeItem3.ItemCode = CV.String(DR("FreeItemCode3")) : FreeItem3.Qty = CV.Integer(DR("FreeQty3")) : FreeItem3.UnitCode = CV.String(DR("FreeUnitCode3")) : FreeItem3.UnitFactor = CV.Double(DR("FreeUnitFactor3")) : FreeItem3.GLAccount = CV.String(DR("GLAccount3"))
+                'FreeItem4
+                FreeItem4.ItemCode = CV.String(DR("FreeItemCode4")) : FreeItem4.Qty = CV.Integer(DR("FreeQty4")) : FreeItem4.UnitCode = CV.String(DR("FreeUnitCode4")) : FreeItem4.UnitFactor = CV.Double(DR("FreeUnitFactor4")) : FreeItem4.GLAccount = CV.String(DR("GLAccount4"))
 
                 Select Case rPromItem.BreakBy.ToUpper
                     Case "Q"    'Qty
@@ -1082,28 +1082,28 @@ Public Class AccumulateBO
                 ' FreeGroup = 1 makes the first slot a group code handled by
                 ' Promotion_StepFreeGroup, and slots 2 to 4 of that step are not used.
                 If LastFreeGroup = 1 Then
-                    If u.ItemCode <> "" Then
+                    If FreeItem1.ItemCode <> "" Then
                         If BreakReached Then
-                            xFreeQty = u.Qty * BreakCount
-                            Promotion_StepFreeGroup(AccumulateObj, rPromHeader, rPromItem, xCustNo, u.ItemCode, xFreeQty, u.UnitCode, u.UnitFactor, u.GLAccount)
+                            xFreeQty = FreeItem1.Qty * BreakCount
+                            Promotion_StepFreeGroup(AccumulateObj, rPromHeader, rPromItem, xCustNo, FreeItem1.ItemCode, xFreeQty, FreeItem1.UnitCode, FreeItem1.UnitFactor, FreeItem1.GLAccount)
                         End If
                     End If
                 Else
-                    If u.ItemCode <> "" Then
+                    If FreeItem1.ItemCode <> "" Then
                         If BreakReached Then
-                            xFreeQty = u.Qty * BreakCount
+                            xFreeQty = FreeItem1.Qty * BreakCount
                             If xFreeQty > 0 Then
-                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, u.ItemCode)
+                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, FreeItem1.ItemCode)
                                 rAccFree.PromType = rPromItem.PromType
                                 rAccFree.PromNo = rPromItem.PromNo
                                 rAccFree.CustNo = xCustNo
-                                rAccFree.ItemCode = u.ItemCode
+                                rAccFree.ItemCode = FreeItem1.ItemCode
                                 rAccFree.Qty = xFreeQty
                                 ' Qty is replaced, not added to, and the balance keeps the
                                 ' used quantity from the stored row: 6 given with 2 used
                                 ' leaves 4.
                                 rAccFree.BalanceQty = rAccFree.Qty - rAccFree.UseQty
-                                rAccFree.GLAccount = u.GLAccount
+                                rAccFree.GLAccount = FreeItem1.GLAccount
                                 rAccFree.Alway = rPromHeader.UseAlway
                                 rAccFree.StartDate = rPromHeader.UseStartDate
                                 rAccFree.EndDate = rPromHeader.UseEndDate
@@ -1116,20 +1116,20 @@ Public Class AccumulateBO
                             End If
                         End If
                     End If
-                    If Not PairFree AndAlso v.ItemCode <> "" Then
+                    If Not PairFree AndAlso FreeItem2.ItemCode <> "" Then
                         'Save to AccumulateFreeItem
                         If BreakReached Then
-                            xFreeQty = v.Qty * BreakCount
+                            xFreeQty = FreeItem2.Qty * BreakCount
                             If xFreeQty > 0 Then
-                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, v.ItemCode)
+                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, FreeItem2.ItemCode)
                                 rAccFree.IsRecord = False
                                 rAccFree.CustNo = xCustNo
                                 rAccFree.PromType = rPromItem.PromType
                                 rAccFree.PromNo = rPromItem.PromNo
-                                rAccFree.ItemCode = v.ItemCode
+                                rAccFree.ItemCode = FreeItem2.ItemCode
                                 rAccFree.Qty = xFreeQty
                                 rAccFree.BalanceQty = rAccFree.Qty - rAccFree.UseQty
-                                rAccFree.GLAccount = v.GLAccount
+                                rAccFree.GLAccount = FreeItem2.GLAccount
                                 rAccFree.Alway = rPromHeader.UseAlway
                                 rAccFree.StartDate = rPromHeader.UseStartDate
                                 rAccFree.EndDate = rPromHeader.UseEndDate
@@ -1142,19 +1142,19 @@ Public Class AccumulateBO
                             End If
                         End If
                     End If
-                    If Not PairFree AndAlso w.ItemCode <> "" Then
+                    If Not PairFree AndAlso FreeItem3.ItemCode <> "" Then
                         If BreakReached Then
-                            xFreeQty = w.Qty * BreakCount
+                            xFreeQty = FreeItem3.Qty * BreakCount
                             If xFreeQty > 0 Then
-                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, w.ItemCode)
+                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, FreeItem3.ItemCode)
                                 rAccFree.IsRecord = False
                                 rAccFree.CustNo = xCustNo
                                 rAccFree.PromType = rPromItem.PromType
                                 rAccFree.PromNo = rPromItem.PromNo
-                                rAccFree.ItemCode = w.ItemCode
+                                rAccFree.ItemCode = FreeItem3.ItemCode
                                 rAccFree.Qty = xFreeQty
                                 rAccFree.BalanceQty = rAccFree.Qty - rAccFree.UseQty
-                                rAccFree.GLAccount = w.GLAccount
+                                rAccFree.GLAccount = FreeItem3.GLAccount
                                 rAccFree.Alway = rPromHeader.UseAlway
                                 rAccFree.StartDate = rPromHeader.UseStartDate
                                 rAccFree.EndDate = rPromHeader.UseEndDate
@@ -1167,19 +1167,19 @@ Public Class AccumulateBO
                             End If
                         End If
                     End If
-                    If Not PairFree AndAlso x.ItemCode <> "" Then
+                    If Not PairFree AndAlso FreeItem4.ItemCode <> "" Then
                         If BreakReached Then
-                            xFreeQty = x.Qty * BreakCount
+                            xFreeQty = FreeItem4.Qty * BreakCount
                             If xFreeQty > 0 Then
-                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, x.ItemCode)
+                                AccumulateObj.Get_AccumulateFreeItem(rAccFree, rPromItem.PromType, rPromItem.PromNo, xCustNo, FreeItem4.ItemCode)
                                 rAccFree.IsRecord = False
                                 rAccFree.CustNo = xCustNo
                                 rAccFree.PromType = rPromItem.PromType
                                 rAccFree.PromNo = rPromItem.PromNo
-                                rAccFree.ItemCode = x.ItemCode
+                                rAccFree.ItemCode = FreeItem4.ItemCode
                                 rAccFree.Qty = xFreeQty
                                 rAccFree.BalanceQty = rAccFree.Qty - rAccFree.UseQty
-                                rAccFree.GLAccount = x.GLAccount
+                                rAccFree.GLAccount = FreeItem4.GLAccount
                                 rAccFree.Alway = rPromHeader.UseAlway
                                 rAccFree.StartDate = rPromHeader.UseStartDate
                                 rAccFree.EndDate = rPromHeader.UseEndDate
