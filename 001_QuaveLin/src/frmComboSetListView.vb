@@ -1,8 +1,8 @@
 ''' <summary>
 ''' The combo set promotions (menu 25A): lists ComboSetHeader (ComboSet.Select_ComboSetHeader_ListView),
 ''' New opens the wizard, Edit (or a double-click) opens frmComboSet on the chosen number, Delete
-''' removes the set with its groups, steps and customer links. Written from its opener in
-''' frmMDIMain (New frmComboSetListView, no properties set) and the screens it opens.
+''' removes the set with its groups, steps and customer links. frmMDIMain opens it with no
+''' properties set.
 ''' </summary>
 Public Class frmComboSetListView
 

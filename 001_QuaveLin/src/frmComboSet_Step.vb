@@ -1,8 +1,7 @@
 ''' <summary>
 ''' The step of a combo set (frmComboSet's "Step" button): a discount in baht per set, or free
-''' goods by group or by up to four items, saved as the set's ComboSetDetail row. Written from its
-''' caller (lblCSetNo, lblCSetDesc, GroupPermission, ShowDialog = OK once saved), ComboSet.Detail
-''' and the free-goods panel of frmComboSet_Wizard beside it.
+''' goods by group or by up to four items, saved as the set's ComboSetDetail row. frmComboSet
+''' fills lblCSetNo, lblCSetDesc and GroupPermission; ShowDialog returns OK once saved.
 ''' </summary>
 Public Class frmComboSet_Step
 

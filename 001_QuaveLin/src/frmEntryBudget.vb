@@ -1,6 +1,6 @@
 ''' <summary>
-''' Budget entry (251). Written from its callers (BudgetBO.Budget_Entry, frmSetupProm and
-''' frmFreeSPTarget: NewRow, BudgetCode, ShowDialog = OK after a save) and frmEntryReward beside it.
+''' Budget entry (251), opened by BudgetBO.Budget_Entry, frmSetupProm and frmFreeSPTarget with
+''' NewRow and BudgetCode set. ShowDialog returns OK after a save.
 ''' </summary>
 Public Class frmEntryBudget
     Private PromObj As New Promotion
