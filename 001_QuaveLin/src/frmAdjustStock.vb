@@ -409,7 +409,7 @@ Public Class frmAdjustStock
                     ' dividing by UnitFactor gives back the entered units before pricing. For
                     ' example, 24 base units at factor 12 and price 50 give 2 × 50 = 100. KeyInQty
                     ' and Qty both receive the base-unit figure.
-                    .Amount = CDbl(.KeyInQty / .UnitFactor * .Price)
+                    .Amount = .KeyInQty / .UnitFactor * .Price
                     .CurrentStock = CV.String(dr("CurrentStock"))
                     .RefInvNo = ""
                     .RefInvDate = ""
@@ -418,7 +418,7 @@ Public Class frmAdjustStock
                     .RefUnitCode = ""
                     .RefUnitFactor = 1
 
-                    total_BeforeDisc = CDbl(total_BeforeDisc + .Amount)
+                    total_BeforeDisc = total_BeforeDisc + .Amount
 
                 End With
 
@@ -433,8 +433,8 @@ Public Class frmAdjustStock
             Next
             If loadingRes Then
                 With TransacHeaderRecord
-                    .TotalBeforeDisc = CDbl(total_BeforeDisc)
-                    .TotalAfterDisc = CDbl(total_BeforeDisc)
+                    .TotalBeforeDisc = total_BeforeDisc
+                    .TotalAfterDisc = total_BeforeDisc
                     .VatTotal = 0
                     .NetTotal = 0
 
@@ -444,14 +444,14 @@ Public Class frmAdjustStock
                     ' back out of it. For a total of 107 at a rate of 7, VatTotal = 107 × 7 / 107
                     ' = 7, NetTotal stays 107 and TotalAfterDisc drops to 100.
                     If varVatType.ToUpper = "IV" Then
-                        .VatTotal = CDbl(total_BeforeDisc * (varVatRate / (100 + varVatRate)))
-                        .VatTotal = CDbl(LANRERO.CRound(.VatTotal, 2))
-                        .NetTotal = CDbl(.TotalAfterDisc)
+                        .VatTotal = total_BeforeDisc * (varVatRate / (100 + varVatRate))
+                        .VatTotal = LANRERO.CRound(.VatTotal, 2)
+                        .NetTotal = .TotalAfterDisc
                         .TotalAfterDisc -= .VatTotal
                     Else
-                        .VatTotal = CDbl(total_BeforeDisc * (varVatRate / 100))
-                        .VatTotal = CDbl(LANRERO.CRound(.VatTotal, 2))
-                        .NetTotal = CDbl(.TotalAfterDisc + .VatTotal)
+                        .VatTotal = total_BeforeDisc * (varVatRate / 100)
+                        .VatTotal = LANRERO.CRound(.VatTotal, 2)
+                        .NetTotal = .TotalAfterDisc + .VatTotal
                     End If
 
                     loadingRes = TransacObj.Update_Summary(TransacHeaderRecord)
@@ -1811,7 +1811,7 @@ Public Class frmAdjustStock
 
                 dsDetail.Tables("TransacDetail").Rows.Add(dr1)
                 dsDetail.Tables("TransacDetail").AcceptChanges()
-                varSeq = CInt(varSeq + 1)
+                varSeq = varSeq + 1
 
             Next
             dgDetail.DataSource = dsDetail.Tables("TransacDetail").DefaultView
