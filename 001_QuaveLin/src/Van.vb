@@ -359,8 +359,8 @@ Public Class Van
                      CSQ(rVan.BranchCode) & "," & _
                      CSQ(rVan.PrefixCode) & "," & _
                      CSQ(rVan.WHCode) & "," & _
-                     CStr(CType(rVan.IsWarehouse, Int16)) & "," & _
-                     CStr(CType(rVan.IsUpdateStock, Int16)) & ")"
+                     CStr(rVan.IsWarehouse) & "," & _
+                     CStr(rVan.IsUpdateStock) & ")"
             recordAffect = Me.Execute_NonQuery(False)
             If recordAffect > 0 Then
                 IsComplete = True
@@ -387,8 +387,8 @@ Public Class Van
                    ",BranchCode = " & CSQ(rVan.BranchCode) & _
                    ",PrefixCode = " & CSQ(rVan.PrefixCode) & _
                    ",WHCode = " & CSQ(rVan.WHCode) & _
-                   ",IsWarehouse = " & CStr(CType(rVan.IsWarehouse, Int16)) & _
-                   ",IsUpdateStock = " & CStr(CType(rVan.IsUpdateStock, Int16)) & _
+                   ",IsWarehouse = " & CStr(rVan.IsWarehouse) & _
+                   ",IsUpdateStock = " & CStr(rVan.IsUpdateStock) & _
                    " WHERE VanNo = " & mFunction.CSQ(rVan.VanNo)
             recordAffect = Me.Execute_NonQuery(False)
             If recordAffect > 0 Then
@@ -607,8 +607,8 @@ Public Class Van
                      CStr(rVan.Volume) & "," & _
                      CSQ(rVan.BranchCode) & "," & _
                      CSQ(rVan.PrefixCode) & "," & _
-                     CStr(CType(rVan.IsWarehouse, Int16)) & "," & _
-                     CStr(CType(rVan.IsUpdateStock, Int16)) & "," & _
+                     CStr(rVan.IsWarehouse) & "," & _
+                     CStr(rVan.IsUpdateStock) & "," & _
                      CSQ(rVan.WHCode) & "," & _
                      CSQ(rVan.Latitude) & "," & _
                      CSQ(rVan.Longitude) & "," & _
@@ -654,8 +654,8 @@ Public Class Van
                    ",Volume = " & CStr(rVan.Volume) & _
                    ",BranchCode = " & CSQ(rVan.BranchCode) & _
                    ",PrefixCode = " & CSQ(rVan.PrefixCode) & _
-                   ",IsWarehouse = " & CStr(CType(rVan.IsWarehouse, Int16)) & _
-                   ",IsUpdateStock = " & CStr(CType(rVan.IsUpdateStock, Int16)) & _
+                   ",IsWarehouse = " & CStr(rVan.IsWarehouse) & _
+                   ",IsUpdateStock = " & CStr(rVan.IsUpdateStock) & _
                    ",WHCode = " & CSQ(rVan.WHCode) & _
                    ",Latitude = " & CSQ(rVan.Latitude) & _
                    ",Longitude = " & CSQ(rVan.Longitude) & _
