@@ -717,7 +717,7 @@ Public Class frmBillDiscountMaintain
         End If
 
         If ShortQtyPC >= PackSize Then
-            ShortQtyCS = ShortQtyCS + CShort((ShortQtyPC \ PackSize))
+            ShortQtyCS = ShortQtyCS + (ShortQtyPC \ PackSize)
             ShortQtyPC = ShortQtyPC Mod PackSize
         End If
 
@@ -1250,8 +1250,8 @@ Public Class frmBillDiscountMaintain
         Dim str As String() = Strings.Split(lvBillDiscNo.SelectedItems(0).ToString, " : ", 3)
         txtDiscSeqNo.Tag = lvBillDiscNo.SelectedItems(0)
         If str.Length = 3 Then
-            txtDiscSeqNo.Text = CStr(str(1))
-            txtDescription.Text = CStr(str(2))
+            txtDiscSeqNo.Text = str(1)
+            txtDescription.Text = str(2)
         End If
 
         ' The header is loaded first because Show_DiscountDetail reads rHeader.Approved to decide
