@@ -1342,7 +1342,7 @@ Public Class frmEntryProduct
             If Not IsNothing(picProduct1.Image) Then picProduct1.Image.Dispose()
             ' New pictures are resized to 200×200, the size of the picture box. The file name in
             ' Tag marks the picture for upload.
-            Dim Pic As System.Drawing.Image = CV.ResizeImage(CType(btm, System.Drawing.Image), New Size(200, 200), True)
+            Dim Pic As System.Drawing.Image = CV.ResizeImage(btm, New Size(200, 200), True)
             btm.Dispose()
             picProduct1.Image = Pic
             picProduct1.Tag = objReader.FileName
@@ -1358,7 +1358,7 @@ Public Class frmEntryProduct
             If objReader.ShowDialog = DialogResult.Cancel Then Exit Sub
             Dim btm As New Bitmap(objReader.FileName)
             If Not IsNothing(picProduct2.Image) Then picProduct2.Image.Dispose()
-            Dim Pic As System.Drawing.Image = CV.ResizeImage(CType(btm, System.Drawing.Image), New Size(200, 200), True)
+            Dim Pic As System.Drawing.Image = CV.ResizeImage(btm, New Size(200, 200), True)
             btm.Dispose()
             picProduct2.Image = Pic
             picProduct2.Tag = objReader.FileName
