@@ -196,7 +196,7 @@ Public Class frmAdjustManual_FollowByStockOnVan
                     If ssql = "" Then
                         Me.txtDocNo.Text = "ADJM-" + VanNo.ToUpper + "-1"
                     Else
-                        Dim strs() As String = ssql.Split(New Char() {CStr("-")})
+                        Dim strs() As String = ssql.Split(New Char() {"-"c})
                         If strs.Length = 3 Then
                             Dim col As Integer = CV.Integer(strs(2)) + 1
                             Me.txtDocNo.Text = "ADJM-" + VanNo.ToUpper + "-" + col.ToString

@@ -704,7 +704,7 @@ Public Class frmCallReport_New
                     totalSumVis_Sub += IntVisit
                     totalSumEff_Sub += IntEffec
                     totalSumTran_Sub += IntTrans
-                    totalSumNetTotal_Sub += CDbl(NetTotal)
+                    totalSumNetTotal_Sub += NetTotal
                 Next
 
                 table.AddCell(New Phrase("TOTAL", Font_Thai8_Bold_tahoma))

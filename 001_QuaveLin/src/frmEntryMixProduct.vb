@@ -143,8 +143,8 @@ Public Class frmEntryMixProduct
 
             ' No unit is loaded until an item has been looked up. SelectedValue is then Nothing,
             ' this line throws, and the Catch shows the error without adding a row.
-            Dim UnitCode = CStr(ComboUnit.SelectedValue.ToString)
-            Dim UnitName = CStr(ComboUnit.Text.ToString)
+            Dim UnitCode = ComboUnit.SelectedValue.ToString
+            Dim UnitName = ComboUnit.Text.ToString
 
             Dim UnitFactorRet As Double = Nothing
             Dim UnitInfoRet1 As Double = Nothing
