@@ -184,15 +184,15 @@ Partial Public Class Customer
     ''' Returns Value1 of the SystemConf row named byPntName, or "" when the read fails.
     ''' </summary>
     Private Function GetSettingPrintAddress(ByVal byPntName As String) As String
-        Dim PrintSHA As String = ""
+        Dim PrintSetting As String = ""
         Try
             mSQLCmd = "SELECT  Value1   FROM SystemConf  WHERE PropertyName = " & CSQ(byPntName)
-            PrintSHA = Execute_Scalar_String()
+            PrintSetting = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Read " & byPntName)
         End Try
 
-        Return PrintSHA
+        Return PrintSetting
     End Function
     Public Function GetCustomerBranch_All(ByVal iCustNo As String) As DataTable
         Dim iCustomerAddress As New DataTable

@@ -17,27 +17,27 @@ Partial Public Class Customer
     ''' Returns only the lowest CompanyID, not a list, and is empty on any error.
     ''' </summary>
     Friend Function Get_CompanyID() As String
-        Dim xRefund As String = ""
+        Dim xReturn As String = ""
         Try
             SQL = " SELECT CompanyID FROM Company ORDER BY CompanyID"
-            xRefund = Execute_Scalar_String()
+            xReturn = Execute_Scalar_String()
         Catch ex As Exception
-            xRefund = ""
+            xReturn = ""
         End Try
-        Return xRefund
+        Return xReturn
     End Function
     ''' <summary>
     ''' Returns the lowest BranchCode of the company, and is empty on any error.
     ''' </summary>
     Friend Function Get_BranchCode(ByVal xCompanyID As String) As String
-        Dim xRefund As String = ""
+        Dim xReturn As String = ""
         Try
             SQL = " SELECT BranchCode FROM Branch WHERE CompanyID = " & CSQ(xCompanyID) & " ORDER BY BranchCode"
-            xRefund = Execute_Scalar_String()
+            xReturn = Execute_Scalar_String()
         Catch ex As Exception
-            xRefund = ""
+            xReturn = ""
         End Try
-        Return xRefund
+        Return xReturn
     End Function
 #End Region
     Friend Function GetMaximumCustNo() As Integer
@@ -53,44 +53,44 @@ Partial Public Class Customer
         Return recordEffect
     End Function
     Friend Function Get_SalesNo_byGroupCode(ByVal xGroupCode As String) As String
-        Dim xRefund As String = ""
+        Dim xReturn As String = ""
         Try
             ' All rows share the given GroupCode, so when several sales numbers serve the group
             ' only one comes back.
             SQL = " SELECT DISTINCT SalesNo FROM TripSchedule WHERE GroupCode = " & CSQ(xGroupCode) & " ORDER BY GroupCode"
-            xRefund = Execute_Scalar_String()
+            xReturn = Execute_Scalar_String()
         Catch ex As Exception
-            xRefund = ""
+            xReturn = ""
         End Try
-        Return xRefund
+        Return xReturn
     End Function
     Friend Function Get_SalesNo_Length() As Integer
-        Dim xRefund As Integer = 0
+        Dim xReturn As Integer = 0
         Try
             ' Only the first row is read, so this is the length of the SalesNo under the highest
             ' GroupCode, not a maximum across rows.
             SQL = " SELECT length(SalesNo) FROM TripSchedule ORDER BY GroupCode DESC"
-            xRefund = Execute_Scalar_Integer(False)
+            xReturn = Execute_Scalar_Integer(False)
         Catch ex As Exception
-            xRefund = 0
+            xReturn = 0
         End Try
-        Return xRefund
+        Return xReturn
     End Function
     Friend Function Get_Customer_Auto_Running(ByVal xBranchCode As String) As String
-        Dim xRefund As String = ""
+        Dim xReturn As String = ""
         Try
             ' The running number row is keyed by TransacNo, which is matched against the branch
             ' code.
             SQL = " SELECT Customer_Auto_Running FROM RunningNumber WHERE TransacNo = " & CSQ(xBranchCode)
-            xRefund = Execute_Scalar_String()
+            xReturn = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Get_Customer_Auto_Running")
-            xRefund = ""
+            xReturn = ""
         End Try
-        Return xRefund
+        Return xReturn
     End Function
     Friend Function Get_CustNo_AutoRun(ByVal xKeyValueSearching As String) As String
-        Dim xRefund As String = ""
+        Dim xReturn As String = ""
         Try
             SQL = " SELECT MAX(CustNo) FROM Customer "
             If xKeyValueSearching.Length > 0 Then
@@ -104,12 +104,12 @@ Partial Public Class Customer
                         SQL &= " WHERE CustNo like " & CSQ(xKeyValueSearching & "%")
                 End Select
             End If
-            xRefund = Execute_Scalar_String()
+            xReturn = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Get_CustNo_AutoRun")
-            xRefund = ""
+            xReturn = ""
         End Try
-        Return xRefund
+        Return xReturn
     End Function
     Public Function AddCustomer(ByVal record As CustomerType) As Int16
         Try
