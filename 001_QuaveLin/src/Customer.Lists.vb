@@ -407,21 +407,17 @@ Partial Public Class Customer
         End If
     End Function
     Function GetDiscSeq(ByVal iCustNo As String) As String
-        Dim RetAns As String = ""
         Try
             sSQL = "SELECT DiscSeq FROM CustomerPromotion WHERE CustNo = " & mFunction.CSQ(iCustNo)
-            RetAns = Execute_Scalar_String()
-            Return RetAns
+            Return Execute_Scalar_String()
         Catch ex As Exception
             Return ""
         End Try
     End Function
     Function GetPriceListNo(ByVal iCustNo As String) As String
-        Dim RetAns As String = ""
         Try
             sSQL = "SELECT PriceListNo FROM CustomerPromotion WHERE DiscPromByItem1 ='PRL' and CustNo = " & mFunction.CSQ(iCustNo)
-            RetAns = Execute_Scalar_String()
-            Return RetAns
+            Return Execute_Scalar_String()
         Catch ex As Exception
             Return ""
         End Try

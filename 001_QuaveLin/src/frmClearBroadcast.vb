@@ -112,7 +112,6 @@ Public Class frmClearBroadcast
     ''' Returns False with no message when nothing is checked or the user answers No.
     ''' </summary>
     Private Function Clear_BroadCast() As Boolean
-        Dim flag As Boolean
         Dim OK As Boolean
         Dim dtFrom As String
         Dim dtTo As String
@@ -170,8 +169,7 @@ Public Class frmClearBroadcast
             OK = False
             MessageBox.Show(ex.Message, "Clear_BroadCast", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        flag = OK
-        Return flag
+        Return OK
     End Function
 
 
