@@ -160,7 +160,7 @@ Partial Public Class frmEntryCustomer
             Result = True
             'Passing Document No. and Image
             If Not picCustomer.Tag.ToString.Equals("") Then
-                Using W As New WebClient()
+                Using client As New WebClient()
                     Dim img As String = ""
                     ' A "deleted" Tag sends the word "deleted" in place of image data, which the
                     ' server is expected to treat as removal.
@@ -180,7 +180,7 @@ Partial Public Class frmEntryCustomer
 
                     ' UploadValues sends the collection as a form-encoded POST and blocks until
                     ' the server answers.
-                    Dim response As Byte() = W.UploadValues(PhotoPath_BackOffice & "/uploadimage.php", "POST", postData)
+                    Dim response As Byte() = client.UploadValues(PhotoPath_BackOffice & "/uploadimage.php", "POST", postData)
 
                     ' Only a reply starting with "true" counts as success. Any other reply sets
                     ' Result False without a message.
@@ -199,7 +199,7 @@ Partial Public Class frmEntryCustomer
                 End Using
             End If
             If Not picShop.Tag.ToString.Equals("") Then
-                Using W As New WebClient()
+                Using client As New WebClient()
                     Dim img As String = ""
                     If picShop.Tag.ToString.Equals("deleted") Then
                         img = "deleted"
@@ -213,7 +213,7 @@ Partial Public Class frmEntryCustomer
                     postData.Add("FName", txtCode.Text.Trim & "-1.png")
                     postData.Add("Image", img)
 
-                    Dim response As Byte() = W.UploadValues(PhotoPath_BackOffice & "/uploadimage.php", "POST", postData)
+                    Dim response As Byte() = client.UploadValues(PhotoPath_BackOffice & "/uploadimage.php", "POST", postData)
 
                     If System.Text.Encoding.UTF8.GetString(response).StartsWith("true") Then
                         If picShop.Tag.ToString.Equals("deleted") Then
