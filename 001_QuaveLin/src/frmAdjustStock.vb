@@ -5,7 +5,7 @@ Public Class frmAdjustStock
     Private _GroupID As String
     Private _TaskID As String
     Private GroupPermissionObj As GroupPermission = New GroupPermission
-    Private rGroupPermission As GroupPermission.GroupPermissionRecord = CType(Nothing, GroupPermission.GroupPermissionRecord)
+    Private rGroupPermission As GroupPermission.GroupPermissionRecord = Nothing
 
     'Document
     Private _New_Document As Boolean = True
@@ -932,7 +932,7 @@ Public Class frmAdjustStock
     Private Function Show_SalesInfo(ByVal iSalesNo As String, ByVal iShowMSG As Boolean) As Boolean
         Dim msg As String
         Try
-            Dim rVan As Sales.SalesType = CType(Nothing, Sales.SalesType)
+            Dim rVan As Sales.SalesType = Nothing
             '***********************************************************************
 
             rVan = SalesObj.Get_Sales(iSalesNo)
@@ -962,7 +962,7 @@ Public Class frmAdjustStock
 
     Private Function Show_VanInfo(ByVal iVanNo As String) As Boolean
         Try
-            Dim rVan As Van.VanType = CType(Nothing, Van.VanType)
+            Dim rVan As Van.VanType = Nothing
             '***********************************************************************
             rVan = VanObj.Get_Van(iVanNo)
             If rVan.IsRecord Then
@@ -987,7 +987,7 @@ Public Class frmAdjustStock
     ''' otherwise. Returns False without a message when the item is unknown.
     ''' </summary>
     Private Function GetProductRecord(ByVal iItemCode As String) As Boolean
-        Dim rProd As Product.ProductType = CType(Nothing, Product.ProductType)
+        Dim rProd As Product.ProductType = Nothing
         Dim varVanStock As Integer = 0
 
         Try
