@@ -1,4 +1,3 @@
-' Written from its caller frmSwapTripGroup and from frmLookupProvince and frmLookupTumbol beside it.
 Imports System.Windows.Forms
 Public Class frmLookupAmphur
     Private _amphurcode As String = ""

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Broadcast message lookup, written from its caller frmBroadCast_Ver1 and the lookups beside it:
+''' Broadcast message lookup of frmBroadCast_Ver1:
 ''' lists each message with its date and hands back BroadMessage and BroadDate (yyyy/mm/dd as
 ''' stored, the form CV.DateStringEN reads).
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Combo set lookup, written from its caller frmComboSet and from frmLookupFreeSPTarget beside it:
+''' Combo set lookup of frmComboSet:
 ''' lists the combo set headers and hands the chosen CSetNo back in Selected_Lookup.
 ''' </summary>
 Public Class frmLookupComboSet

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Reference document lookup, written from its callers (transfer to van, transfer between vans,
-''' invoice and invoice from order booking, credit note) on the lookups of Request that nothing
+''' Reference document lookup of transfer to van, transfer between vans, invoice, invoice from
+''' order booking and credit note, on the lookups of Request that nothing
 ''' else calls. The kind given to New chooses the list: none for the vans' open requests
 ''' (Select_Request_Lookup), "OB" for the pending order bookings (Select_OrderBooking_Lookup),
 ''' "ORDERBOOKING_35" for those not yet invoiced (Select_OrderBooking_35_Lookup), "CN" for the

@@ -1,7 +1,6 @@
 ''' <summary>
-''' Document lookup of the stock and sales screens, written from its callers (transfer to van,
-''' return from van, transfer between vans, adjust stock, invoice, credit note) and from
-''' frmLookUp_GoodsReceived beside it. The caller sets TransacType and Tag (the caption); the
+''' Document lookup of the stock and sales screens (transfer to van, return from van, transfer
+''' between vans, adjust stock, invoice, credit note). The caller sets TransacType and Tag (the caption); the
 ''' documents of that type between the two dates are listed, narrowed by branch, and the chosen
 ''' number is handed back in DocumentNo.
 ''' </summary>
