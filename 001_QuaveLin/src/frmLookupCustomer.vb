@@ -187,7 +187,7 @@ Public Class frmLookupCustomer
     Private Sub CustomerGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomerGrid.KeyDown
         ' Stops the grid from moving to the next row on Enter, so the row the user sees is the one
         ' that gets picked.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             e.Handled = True
         End If
     End Sub

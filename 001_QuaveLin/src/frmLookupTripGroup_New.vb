@@ -113,7 +113,7 @@ Public Class frmLookupTripGroup_New
         If e.RowIndex <> -1 Then
             IsAll = False
 
-            If DirectCast(dgvLookUp.Rows(e.RowIndex).Cells(0).Value(), Object) = True Then
+            If dgvLookUp.Rows(e.RowIndex).Cells(0).Value() = True Then
                 dgvLookUp.Rows(i).Cells("ColSeq").Value = False
             Else
                 dgvLookUp.Rows(i).Cells("ColSeq").Value = True
