@@ -234,7 +234,7 @@ Partial Public Class frmReturnFromVan
         End If
     End Sub
     Private Function Check_Over_Stock() As Boolean
-        Dim IsExist As Boolean = False
+        Dim IsOverStock As Boolean = False
         Dim stockObj As New StockOnVan
         Dim OnHandQty As Integer = 0
         Dim ds As New DataSet
@@ -256,7 +256,7 @@ Partial Public Class frmReturnFromVan
                 ' Returning exactly the van's quantity is allowed; only a larger quantity is
                 ' flagged.
                 If Qty > OnHandQty Then
-                    IsExist = True
+                    IsOverStock = True
 
                     ItemCode &= CV.String(row("ItemCode"))
                     ItemCode &= ","
@@ -271,11 +271,11 @@ Partial Public Class frmReturnFromVan
             End If
         Catch ex As Exception
             ' An error reports True, so the stock update is not run on an unchecked document.
-            IsExist = True
+            IsOverStock = True
             MessageBox.Show(ex.Message, "Check_Over_Stock", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return IsExist
+        Return IsOverStock
 
     End Function
     Friend Sub View_Report()

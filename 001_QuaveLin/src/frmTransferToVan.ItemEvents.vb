@@ -377,9 +377,9 @@ Partial Public Class frmTransferToVan
     Private Function Check_Over_Stock() As Boolean
         Check_Over_Stock = False
 
-        Dim KD As New StockOnVan
-        Dim C As Integer = 0
-        Dim NR As Integer = 0
+        Dim stockObj As New StockOnVan
+        Dim OnHandQty As Integer = 0
+        Dim Qty As Integer = 0
         Dim DS As New DataSet
         Dim ItemCode As String = ""
 
@@ -387,12 +387,12 @@ Partial Public Class frmTransferToVan
             TransacObj.Select_Detail_Check_Stock(DS, Me.lblDocNo.Text, "1")
             With DS.Tables("TransacDetail")
                 For Each R As DataRow In .Rows
-                    NR = CV.Integer(R("Qty"))
-                    C = KD.GetOnhandQty(CV.String(R("FromVanNo")), CV.String(R("ItemCode")))
+                    Qty = CV.Integer(R("Qty"))
+                    OnHandQty = stockObj.GetOnhandQty(CV.String(R("FromVanNo")), CV.String(R("ItemCode")))
 
                     ' A line is over stock when its saved quantity exceeds the on-hand quantity at
                     ' its FromVanNo. The function returns True if any line is over.
-                    If NR > C Then
+                    If Qty > OnHandQty Then
                         Check_Over_Stock = True
                         ItemCode += CV.String(R("ItemCode"))
                         ItemCode += ","
