@@ -112,7 +112,7 @@ Partial Public Class frmTransferToVan
     Private Function Coverage_Day(ByVal iMonth As Short, ByVal iVanNo As String, ByVal iItemCode As String, ByVal iUnitCode As String, ByVal iQtyCS As Integer) As String
 
         ' function: นับ coverage โดยให้คิดจาก Stock รวมของรถ
-        Dim NumDay, NumMonth As Integer
+        Dim DailySale, CoverageDays As Integer
         Dim Qty As Long
         Dim StartDate, EndDate As String
         Dim CurDate As Date = Today
@@ -136,26 +136,25 @@ Partial Public Class frmTransferToVan
             ' Get Current Stock 
             Dim stkVan As New StockOnVan
             Qty = stkVan.GetOnhandQty(iVanNo, iItemCode)
-            Dim Cov As New UnitOfItem
-            Dim Factor As Double = Cov.GetUnitFactor(iItemCode, iUnitCode)
-            Dim aux_qty As Integer = iQtyCS
+            Dim UnitOfItemObj As New UnitOfItem
+            Dim Factor As Double = UnitOfItemObj.GetUnitFactor(iItemCode, iUnitCode)
             ' The quantity being entered is converted to base units with the unit factor and added
             ' to van stock. Coverage then includes this transfer. Example: 250 on hand plus 2
             ' units with factor 12 gives 274.
-            Qty = Qty + (aux_qty * Factor)
+            Qty = Qty + (iQtyCS * Factor)
 
-            ' Number of Day
-            NumDay = SaleOut / (working * iMonth)
-            If NumDay > 0 Then
+            ' Average daily sale
+            DailySale = SaleOut / (working * iMonth)
+            If DailySale > 0 Then
                 ' Integer division gives whole days of stock. Example: 274 \ 10 = 27, shown as "27
                 ' Day".
-                NumMonth = Qty \ NumDay
+                CoverageDays = Qty \ DailySale
             Else
-                NumMonth = 0
+                CoverageDays = 0
             End If
 
-            If NumMonth > 0 Then
-                Coverage_Day = NumMonth.ToString("##0") & " Day"
+            If CoverageDays > 0 Then
+                Coverage_Day = CoverageDays.ToString("##0") & " Day"
             Else
                 Coverage_Day = "N/A"
             End If
