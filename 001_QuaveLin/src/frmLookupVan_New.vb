@@ -57,33 +57,33 @@ Public Class frmLookupVan_New
     ''' </summary>
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
 
-        Dim A As Integer
-        Dim B As Integer = 0
-        Dim Sgn As String
+        Dim i As Integer
+        Dim CheckedCount As Integer = 0
+        Dim CheckedVanNo As String
         mDeclaration.Lp_VanNo = ""
         mDeclaration._VanNo = ""
 
-        For A = 0 To dgvLookUp.Rows.Count - 1
-            Sgn = ""
-            If CBool(dgvLookUp.Rows(A).Cells("ColSeq").Value) Then
-                B += 1
-                Sgn = dgvLookUp.Rows(A).Cells("ColVanNo").Value.ToString
-                mDeclaration.Lp_VanNo &= mFunction.CSQ(Sgn) & ","
+        For i = 0 To dgvLookUp.Rows.Count - 1
+            CheckedVanNo = ""
+            If CBool(dgvLookUp.Rows(i).Cells("ColSeq").Value) Then
+                CheckedCount += 1
+                CheckedVanNo = dgvLookUp.Rows(i).Cells("ColVanNo").Value.ToString
+                mDeclaration.Lp_VanNo &= mFunction.CSQ(CheckedVanNo) & ","
             End If
-            Dim Dim_St As String
-            If Not CBool(dgvLookUp.Rows(A).Cells("ColSeq").Value) Then
+            Dim Separator As String
+            If Not CBool(dgvLookUp.Rows(i).Cells("ColSeq").Value) Then
                 IsFlag = True
-                Dim_St = ""
+                Separator = ""
             Else
-                Dim_St = ","
+                Separator = ","
             End If
 
             ' The first checked code gets no leading comma. Unchecked rows add nothing, because
-            ' both Sgn and Dim_St are empty for them.
-            If B = 1 Then
-                mDeclaration._VanNo &= Sgn
+            ' both CheckedVanNo and Separator are empty for them.
+            If CheckedCount = 1 Then
+                mDeclaration._VanNo &= CheckedVanNo
             Else
-                mDeclaration._VanNo &= Dim_St & Sgn
+                mDeclaration._VanNo &= Separator & CheckedVanNo
             End If
         Next
 

@@ -77,9 +77,9 @@ Public Class frmLookupWarehouse_New
     Private Sub btnSelect_Click(sender As System.Object, e As System.EventArgs) Handles btnSelect.Click
         Dim _Row As DataGridViewRow
         Dim i As Integer
-        Dim id As Integer = 0
+        Dim CheckedCount As Integer = 0
         Dim VanNO As String
-        Dim Myvar As String
+        Dim Separator As String
         mDeclaration.Lp_VanNo = ""
         mDeclaration._VanNo = ""
 
@@ -89,7 +89,7 @@ Public Class frmLookupWarehouse_New
             VanNO = ""
             If CBool(_Row.Cells("ColSeq").Value) Then
 
-                id = id + 1
+                CheckedCount = CheckedCount + 1
                 VanNO = _Row.Cells("ColVanNo").Value.ToString
                 ' Each ticked code is passed through CSQ and followed by a comma, for use in query
                 ' lists.
@@ -99,19 +99,19 @@ Public Class frmLookupWarehouse_New
 
             If Not CBool(_Row.Cells("ColSeq").Value) Then
                 IsFlag = True
-                Myvar = ""
+                Separator = ""
             Else
-                Myvar = ","
+                Separator = ","
             End If
 
 
-            ' Unticked rows leave VanNO and Myvar empty and add nothing. From the second ticked
+            ' Unticked rows leave VanNO and Separator empty and add nothing. From the second ticked
             ' code on, a comma goes first, so ticking A and C but not B gives "A,C".
-            If id = 1 Then
+            If CheckedCount = 1 Then
 
                 mDeclaration._VanNo = mDeclaration._VanNo & VanNO
             Else
-                mDeclaration._VanNo = mDeclaration._VanNo & Myvar & VanNO
+                mDeclaration._VanNo = mDeclaration._VanNo & Separator & VanNO
             End If
 
         Next
