@@ -158,53 +158,53 @@ Partial Public Class frmGoodsReturnSupplier
     End Function
 
     Private Function SumQty(ByVal iSeq As Integer, ByVal iItemCode As String) As Integer
-        Dim iors As Integer = 0
+        Dim TotalQty As Integer = 0
         Try
             With DetailGrid
                 For i As Integer = 1 To .Rows.Count - 2
                     ' The match is exact, with no trimming or case folding. Rows are summed as
                     ' ColStockQty, so all units are already in stock units.
                     If (CV.String(.Item(i, "ColItemCode")) = iItemCode) Then
-                        iors = iors + CV.Integer(.Item(i, "ColStockQty"))
+                        TotalQty = TotalQty + CV.Integer(.Item(i, "ColStockQty"))
                     End If
                     ' Keeps the window responsive while the grid is scanned.
                     Application.DoEvents()
                 Next
             End With
         Catch ex As Exception
-            iors = 0
+            TotalQty = 0
         End Try
-        Return iors
+        Return TotalQty
     End Function
 
     Private Function IsEnoughStock(ByVal iVanNo As String, ByVal iItemCode As String, ByVal iQty As Integer) As Boolean
 
         Dim objStockOnVan As New StockOnVan
-        Dim Go As Boolean = True
-        Dim StockOnVan As Integer = 0
+        Dim IsEnough As Boolean = True
+        Dim StockQty As Integer = 0
 
         Try
             ' Normal returns are checked against on-hand stock, damaged returns against the
             ' damaged quantity.
             If rdoReturnNormal.Checked Then
-                StockOnVan = objStockOnVan.GetOnhandQty(iVanNo, iItemCode)
+                StockQty = objStockOnVan.GetOnhandQty(iVanNo, iItemCode)
             Else
-                StockOnVan = objStockOnVan.Get_DamageQty(iVanNo, iItemCode)
+                StockQty = objStockOnVan.Get_DamageQty(iVanNo, iItemCode)
             End If
 
 
-            If iQty <= StockOnVan Then
-                Go = True
+            If iQty <= StockQty Then
+                IsEnough = True
             Else
-                Go = False
+                IsEnough = False
             End If
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Go = False
+            IsEnough = False
         End Try
 
-        Return (Go)
+        Return (IsEnough)
 
     End Function
 
