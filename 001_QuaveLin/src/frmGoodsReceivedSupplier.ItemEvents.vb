@@ -133,7 +133,7 @@ Partial Public Class frmGoodsReceivedSupplier
     Friend Sub View_Report()
         ' Printing requires the document to exist in the database, so unsaved entries cannot be
         ' printed.
-        If Not TransacObj.DocumentExist(lblDocNo.Text, CStr(11)) Then
+        If Not TransacObj.DocumentExist(lblDocNo.Text, RefType.Received_Supplier) Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Please save the data before printing."), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If

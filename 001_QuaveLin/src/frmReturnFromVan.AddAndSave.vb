@@ -349,7 +349,7 @@ Partial Public Class frmReturnFromVan
                 vRetryRunNo = vRetryRunNo + 1
                 'Gen Doc-Transac
                 vNewDocNo = vDocNumber.GenDocNo(vBranchCode, DocNumber.TransactionType.ReturnType, True, vRetryRunNo)
-            Loop While TransacObj.DocumentExist(vNewDocNo, 2)
+            Loop While TransacObj.DocumentExist(vNewDocNo, DocNumber.TransactionType.ReturnType)
             lblDocNo.Text = vNewDocNo
         End If
 

@@ -415,7 +415,7 @@ Partial Public Class frmTransferToVan
 #Region " Report "
     Friend Sub View_Report()
         ' The report reads saved data, so the document must exist in the database first.
-        If Not Me.TransacObj.DocumentExist(Me.lblDocNo.Text, 1) Then
+        If Not Me.TransacObj.DocumentExist(Me.lblDocNo.Text, DocNumber.TransactionType.ToVanType) Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Please save the data before printing."), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If

@@ -79,7 +79,7 @@ Partial Public Class frmTransferToVan
             Do
                 runNo += 1
                 DocNo = DocObj.GenDocNo(BranchCode, DocNumber.TransactionType.ToVanType, True, runNo)
-            Loop While TransacObj.DocumentExist(DocNo, 1)
+            Loop While TransacObj.DocumentExist(DocNo, DocNumber.TransactionType.ToVanType)
 
             lblDocNo.Text = DocNo
         End If
