@@ -195,8 +195,8 @@ Public Class frmExportGB
         ' Each code goes through CSQ and is joined with commas. For example, two rows give
         ' "CSQ(a),CSQ(b)" once the trailing comma is cut.
         For i As Integer = 0 To dt.Rows.Count - 1
-            Dim _s As String = dt.Rows(i).Item("BranchCode")
-            Lp_BranchCode &= CSQ(_s) & ","
+            Dim BranchCode As String = dt.Rows(i).Item("BranchCode")
+            Lp_BranchCode &= CSQ(BranchCode) & ","
         Next
         ' An empty lookup leaves an empty list, since there is no comma to cut.
         If Lp_BranchCode <> "" Then Lp_BranchCode = Lp_BranchCode.Substring(0, Lp_BranchCode.Length - 1)
@@ -207,8 +207,8 @@ Public Class frmExportGB
         Selected_GroupCode = ""
         dt = TripGroupObj.Select_TripGroupLookup(Lp_BranchCode)
         For i As Integer = 0 To dt.Rows.Count - 1
-            Dim _s As String = dt.Rows(i).Item("GroupCode")
-            Selected_GroupCode &= CSQ(_s) & ","
+            Dim GroupCode As String = dt.Rows(i).Item("GroupCode")
+            Selected_GroupCode &= CSQ(GroupCode) & ","
         Next
         If Selected_GroupCode <> "" Then Selected_GroupCode = Selected_GroupCode.Substring(0, Selected_GroupCode.Length - 1)
     End Sub

@@ -56,15 +56,15 @@ Public Class frmLookupGM_New
         Lp_GMCode = ""
 
         For iRow = 0 To dgvLookUp.Rows.Count - 1
-            Dim _Loc As String = ""
+            Dim CheckedGMCode As String = ""
             Dim _Delimeter As String
 
             If CBool(dgvLookUp.Rows(iRow).Cells("ColSeq").Value) Then
                 CountChkBox = CountChkBox + 1
-                _Loc = dgvLookUp.Rows(iRow).Cells("ColGMCode").Value.ToString
+                CheckedGMCode = dgvLookUp.Rows(iRow).Cells("ColGMCode").Value.ToString
                 ' Each ticked code goes through CSQ and gets a comma; the last comma is cut below,
                 ' so ticked A and B give CSQ(A),CSQ(B).
-                Lp_GMCode += CSQ(_Loc) & ","
+                Lp_GMCode += CSQ(CheckedGMCode) & ","
             End If
 
             If Not CBool(dgvLookUp.Rows(iRow).Cells("ColSeq").Value) Then
@@ -74,11 +74,11 @@ Public Class frmLookupGM_New
                 _Delimeter = ","
             End If
 
-            ' Until a second row is ticked, _Loc is added with no leading comma.
+            ' Until a second row is ticked, CheckedGMCode is added with no leading comma.
             If CountChkBox = 1 Then
-                _GMCode += _Loc
+                _GMCode += CheckedGMCode
             Else
-                _GMCode += _Delimeter + _Loc
+                _GMCode += _Delimeter + CheckedGMCode
             End If
 
         Next

@@ -61,7 +61,7 @@ Public Class frmLookupTripGroup_New
 
         Dim Str As String
         Dim i As Integer
-        Dim _c As Integer = 0
+        Dim CheckedCount As Integer = 0
         i = 0
         _ReturnCode = ""
         Code_All = ""
@@ -77,7 +77,7 @@ Public Class frmLookupTripGroup_New
             For i = 0 To dgvLookUp.Rows.Count - 1
                 Str = ""
                 If CBool(dgvLookUp.Rows(i).Cells("ColSeq").Value) Then
-                    _c = _c + 1
+                    CheckedCount = CheckedCount + 1
                     Str = dgvLookUp.Rows(i).Cells("colCode").Value.ToString
                     _ReturnCode += CSQ(Str) + ","
 
