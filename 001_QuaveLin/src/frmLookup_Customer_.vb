@@ -304,7 +304,6 @@ Partial Public Class frmLookup_Customer
         End Select
         '####################
 
-        ' >> 11/04/2011: Fix Bug DropdrownList Not auto select
         ' The code is tried with its tab first, so "C01" selects "C01<Tab>..." over a "C010"
         ' item listed before it; FindString is a case-insensitive prefix match.
         Dim intFound As Integer = ListBox1.FindString(LookupFor & vbTab)
@@ -318,7 +317,6 @@ Partial Public Class frmLookup_Customer
         If ListBox1.SelectedIndex = -1 And ListBox1.Items.Count > 0 Then
             ListBox1.SelectedIndex = 0
         End If
-        ' << 11/04/2011
     End Sub
 
     Private Sub frmLookup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
