@@ -14,7 +14,7 @@ Imports Newtonsoft.Json
 Partial Public Class frmGoodsReceivedSupplier
     Inherits System.Windows.Forms.Form
 
-#Region "Deceleration"
+#Region "Declaration"
 
     'Required by the Windows Form Designer
     Private GroupPermissionObj As New GroupPermission()
