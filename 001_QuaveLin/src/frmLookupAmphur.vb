@@ -131,7 +131,7 @@ Public Class frmLookupAmphur
             ' A header click gives RowIndex -1, so Item throws and the empty Catch ignores it,
             ' leaving no row changed.
             _status = CBool(dgData.Item(0, e.RowIndex).Value)
-            dgData.Item(0, e.RowIndex).Value = CBool(Not _status)
+            dgData.Item(0, e.RowIndex).Value = Not _status
         Catch ex As Exception
 
         End Try

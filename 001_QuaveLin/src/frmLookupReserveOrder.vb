@@ -228,7 +228,7 @@ Public Class frmLookupReserveOrder
         Try
 
             For Each dr As DataGridViewRow In dgDocument.Rows
-                dr.Cells("ColCheck").Value = CBool(chbSelectAll.Checked)
+                dr.Cells("ColCheck").Value = chbSelectAll.Checked
                 Application.DoEvents()
             Next
 
