@@ -79,12 +79,12 @@ Partial Public Class frmTransferToVan
                     .Item(CurrentRow, "ColUnitName") = drDetail.Item("UnitName")
                     .Item(CurrentRow, "ColUnitCode") = drDetail.Item("RequestUnitCode")
                     .Item(CurrentRow, "ColUnitFactor") = drDetail.Item("RequestUnitFactor")
-                    Dim U_unit, U_Cost As Double
-                    Call UnitBO_Obj.GetItemUnitInfo(drDetail.Item("RequestUnitCode"), drDetail.Item("ItemCode"), dblQtyInBaseUnit, U_unit, U_Cost)
+                    Dim U_Price, U_Cost As Double
+                    Call UnitBO_Obj.GetItemUnitInfo(drDetail.Item("RequestUnitCode"), drDetail.Item("ItemCode"), dblQtyInBaseUnit, U_Price, U_Cost)
                     .Item(CurrentRow, "ColCost") = U_Cost
-                    .Item(CurrentRow, "ColPrice") = U_unit
+                    .Item(CurrentRow, "ColPrice") = U_Price
                     ' Price is multiplied by the request-unit quantity, e.g. 2 x 35.50 = 71.00.
-                    Dim rowAmount As Double = .Item(CurrentRow, "ColQty") * U_unit
+                    Dim rowAmount As Double = .Item(CurrentRow, "ColQty") * U_Price
                     .Item(CurrentRow, "ColAmount") = rowAmount
                     ' Reset per row so the value read for volume and weight below belongs to this
                     ' item.
@@ -120,7 +120,7 @@ Partial Public Class frmTransferToVan
     ''' header step fails. Returns True only when a header row is found.
     ''' </summary>
     Private Function DisplayRequestProduct(ByVal iCriteria As String) As Boolean
-        Dim U_unit, U_Cost As Double
+        Dim U_Price, U_Cost As Double
         Dim U_Factor As Single
         Dim rowAmount As Double
         Cursor.Current = Cursors.WaitCursor
@@ -251,10 +251,10 @@ Partial Public Class frmTransferToVan
                         .Item(CurrentRow, "ColRefQty") = drDetail.Item("RequestQty")
                         .Item(CurrentRow, "ColRefUnitCode") = drDetail.Item("RequestUnitCode")
                         .Item(CurrentRow, "ColRefUnitFactor") = drDetail.Item("RequestUnitFactor")
-                        Call UnitBO_Obj.GetItemUnitInfo(drDetail.Item("RequestUnitCode"), drDetail.Item("ItemCode"), U_Factor, U_unit, U_Cost)
+                        Call UnitBO_Obj.GetItemUnitInfo(drDetail.Item("RequestUnitCode"), drDetail.Item("ItemCode"), U_Factor, U_Price, U_Cost)
                         .Item(CurrentRow, "ColCost") = U_Cost
-                        .Item(CurrentRow, "ColPrice") = U_unit
-                        rowAmount = .Item(CurrentRow, "ColQty") * U_unit
+                        .Item(CurrentRow, "ColPrice") = U_Price
+                        rowAmount = .Item(CurrentRow, "ColQty") * U_Price
                         .Item(CurrentRow, "ColAmount") = rowAmount
                         Stock = 0
                         .Item(CurrentRow, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblVanNo.Text, drDetail.Item("ItemCode"), Stock)

@@ -120,8 +120,8 @@ Partial Public Class frmTransferToVan
             Dim drUnit As DataRow
             Dim intR As Short
             Dim OnHand As Integer = 0
-            Dim FOnHand4 As Single = 0
-            Dim FOnHand3 As Double = 0
+            Dim VolumeFactor As Single = 0
+            Dim WeightFactor As Double = 0
 
             If txtSalesNo.Text = "" Then
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid Salesman.!!!"), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -182,12 +182,12 @@ Partial Public Class frmTransferToVan
                     If dtUnit.Rows.Count > 0 Then
                         drUnit = dtUnit.Rows(0)
 
-                        FOnHand4 = ProdObj.GetProductFactor(CStr(dr.Item("ItemCode")), "Factor4")
-                        FOnHand3 = ProdObj.GetProductFactor(CStr(dr.Item("ItemCode")), "Weight")
+                        VolumeFactor = ProdObj.GetProductFactor(CStr(dr.Item("ItemCode")), "Factor4")
+                        WeightFactor = ProdObj.GetProductFactor(CStr(dr.Item("ItemCode")), "Weight")
 
                         .Item(intR, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblVanNo.Text, CStr(dr.Item("ItemCode")), OnHand)
-                        .Item(intR, "ColCurrentStockVolume") = Convert.ToString(FOnHand4 * OnHand)
-                        .Item(intR, "ColCurrentStockWeight") = Convert.ToSingle(FOnHand3 * OnHand)
+                        .Item(intR, "ColCurrentStockVolume") = Convert.ToString(VolumeFactor * OnHand)
+                        .Item(intR, "ColCurrentStockWeight") = Convert.ToSingle(WeightFactor * OnHand)
                         ' SuggestQty is divided by the biggest unit's factor and rounded to two
                         ' places. For example, 25 with factor 12 gives 2.08, so ColStockQty below
                         ' comes back as 24.96, not 25.
@@ -209,10 +209,10 @@ Partial Public Class frmTransferToVan
                         ' The amount is rounded to two places. For example, 2.08 at 15.50 gives
                         ' 32.24.
                         .Item(intR, "ColAmount") = Math.Round(.Item(intR, "ColQty") * drUnit.Item("UnitPrice"), 2)
-                        .Item(intR, "ColRequisVolume") = FOnHand4 * .Item(intR, "ColQty")
+                        .Item(intR, "ColRequisVolume") = VolumeFactor * .Item(intR, "ColQty")
                         ' The totals are what is already on the van plus what this transfer adds.
                         .Item(intR, "ColTotalVolume") = .Item(intR, "ColCurrentStockVolume") + .Item(intR, "ColRequisVolume")
-                        .Item(intR, "ColRequisWeight") = FOnHand3 * .Item(intR, "ColQty")
+                        .Item(intR, "ColRequisWeight") = WeightFactor * .Item(intR, "ColQty")
                         .Item(intR, "ColTotalWeight") = .Item(intR, "ColCurrentStockWeight") + .Item(intR, "ColRequisWeight")
 
                     End If
