@@ -395,7 +395,7 @@ Partial Public Class frmGoodsReceivedSupplier
         Try
             Dim ICode As String
             Dim i As Integer = 0
-            Dim Chk As Integer = 0
+            Dim UpdCount As Integer = 0
             Dim IQty As Integer
             Dim IPack As Double
             With dgvGoodsReceived
@@ -409,13 +409,13 @@ Partial Public Class frmGoodsReceivedSupplier
                         MessageBox.Show("Update stock failed!" & vbCrLf & "ItemCode =" & ICode, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit For
                     Else
-                        Chk = Chk + 1
+                        UpdCount = UpdCount + 1
                     End If
                 Next
             End With
             ' The document is flagged as stock-updated only after all rows succeeded, so a partly
             ' posted receipt is never marked as posted.
-            If UpdateStock And Chk = dgvGoodsReceived.Rows.Count Then UpdateStock = TransacObj.UpdateStock_Document(lblDocNo.Text, "A")
+            If UpdateStock And UpdCount = dgvGoodsReceived.Rows.Count Then UpdateStock = TransacObj.UpdateStock_Document(lblDocNo.Text, "A")
         Catch ex As Exception
             UpdateStock = False
             TransacObj.ROLLBACK_TRANS()
