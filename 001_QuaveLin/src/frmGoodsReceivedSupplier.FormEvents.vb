@@ -82,19 +82,19 @@ Partial Public Class frmGoodsReceivedSupplier
             .ScreenName = Me.Text.Split("[")(0) 'Get main menu only bcos in text have [New] [Open] ...
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
             ' Add and edit share one rule: either the create or the modify right enables both.
-            If .Created = 1 Or .Modified = 1 Then
+            If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Then
                 btnAddItem.Enabled = True
                 btnEditItem.Enabled = True
             Else
                 btnAddItem.Enabled = False
                 btnEditItem.Enabled = False
             End If
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDeleteItem.Enabled = True
             Else
                 btnDeleteItem.Enabled = False
@@ -155,7 +155,7 @@ Partial Public Class frmGoodsReceivedSupplier
     Friend Sub Create_NewDoc()
         ' The create right is checked before anything is cleared, so a refused user keeps the
         ' current screen untouched.
-        If Not rGroupPermission.Created = 1 Then
+        If Not rGroupPermission.Created = RecordPermission.Allow Then
             Call Show_MSG_Permission()
             Exit Sub
         End If
@@ -188,7 +188,7 @@ Partial Public Class frmGoodsReceivedSupplier
         gbProduct.Enabled = True
         btnAddItem.Enabled = True
         btnEditItem.Enabled = True
-        btnDeleteItem.Enabled = (rGroupPermission.Deleted = 1)
+        btnDeleteItem.Enabled = (rGroupPermission.Deleted = RecordPermission.Allow)
         ' Unlike Clear_Screen, this also resets the document date, re-enables the unit combo and
         ' shows grid columns 7 and 10.
         ComboUnit.Enabled = True
@@ -240,8 +240,8 @@ Partial Public Class frmGoodsReceivedSupplier
                     txtItemCode.Enabled = False
                     gbProduct.Enabled = True
                     btnAddAllPending.Enabled = True
-                    btnEditItem.Enabled = (rGroupPermission.Created = 1 Or rGroupPermission.Modified = 1)
-                    btnDeleteItem.Enabled = (rGroupPermission.Deleted = 1)
+                    btnEditItem.Enabled = (rGroupPermission.Created = RecordPermission.Allow Or rGroupPermission.Modified = RecordPermission.Allow)
+                    btnDeleteItem.Enabled = (rGroupPermission.Deleted = RecordPermission.Allow)
                     ComboUnit.Enabled = False
                     btnApproved.Enabled = False
                     btnApproved.Visible = False
@@ -400,7 +400,7 @@ Partial Public Class frmGoodsReceivedSupplier
                     ' approve right. Other groups keep the state left by Clear_Screen, with both
                     ' disabled. An approved receipt offers stock update until stock is updated. An
                     ' unapproved one offers only approval.
-                    If rGroupPermission.Approved = 1 Then
+                    If rGroupPermission.Approved = RecordPermission.Allow Then
                         If TransacObj.Get_Approved(theDocNo) = True Then
                             btnApproved.Enabled = False
                             btnApproved.Visible = False

@@ -17,7 +17,7 @@ Partial Public Class frmGoodsReceivedSupplier
     ''' </summary>
     Friend Function Cancel_Document() As Boolean
         If IsLoading Then Exit Function
-        If Not rGroupPermission.Deleted = 1 Then
+        If Not rGroupPermission.Deleted = RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If

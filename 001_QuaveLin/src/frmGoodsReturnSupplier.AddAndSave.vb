@@ -258,11 +258,11 @@ Partial Public Class frmGoodsReturnSupplier
             If NewDocument Then
                 ' New documents need the Created right and existing ones the Modified right; both
                 ' flags must equal 1.
-                If .Created <> 1 Then
+                If .Created <> RecordPermission.Allow Then
                     Call LANRERO.Show_MSG_Permission() : Exit Function
                 End If
             Else
-                If .Modified <> 1 Then
+                If .Modified <> RecordPermission.Allow Then
                     Call LANRERO.Show_MSG_Permission() : Exit Function
                 End If
             End If
@@ -508,7 +508,7 @@ Partial Public Class frmGoodsReturnSupplier
                 pnlSupplier.Enabled = False
                 pnlWarehouse.Enabled = False
                 txtItemCode.Focus()
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     btnApproved.Enabled = True
                     btnApproved.Visible = True
                 Else

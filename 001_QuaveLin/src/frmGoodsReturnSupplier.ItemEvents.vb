@@ -10,7 +10,7 @@ Partial Public Class frmGoodsReturnSupplier
         ' Returns False without a message while another stock operation holds IsLoading.
         If IsLoading = True Then Exit Function
         ' Cancelling needs the group's Deleted permission set to 1.
-        If Me.rGroupPermission.Deleted <> 1 Then
+        If Me.rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If

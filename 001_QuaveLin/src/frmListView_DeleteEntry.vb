@@ -8,7 +8,7 @@ Partial Public Class frmListView
 
         ' Deletion requires the group permission's Deleted flag to be exactly 1. Any other value
         ' shows the permission message and stops.
-        If Not rGroupPermission.Deleted = 1 Then
+        If Not rGroupPermission.Deleted = RecordPermission.Allow Then
             QuaveLin.LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

@@ -264,14 +264,14 @@ Partial Public Class frmReturnFromVan
         With rGroupPermission
             ' A new document needs Created permission, and an existing one needs Modified.
             If NewDocument Then
-                If .Created = 1 Then
+                If .Created = RecordPermission.Allow Then
 
                 Else
                     LANRERO.Show_MSG_Permission()
                     Exit Function
                 End If
             Else
-                If .Modified = 1 Then
+                If .Modified = RecordPermission.Allow Then
 
                 Else
                     LANRERO.Show_MSG_Permission()
@@ -557,14 +557,14 @@ Partial Public Class frmReturnFromVan
 
                 btnUpdateStk.Enabled = False
                 With rGroupPermission
-                    If .Approved = 1 Then
+                    If .Approved = RecordPermission.Allow Then
                         btnApproved.Enabled = True
                         btnApproved.Visible = True
                     Else
                         btnApproved.Enabled = False
                         btnApproved.Visible = False
                     End If
-                    If .Created = 1 Or .Modified = 1 Then
+                    If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Then
                         btnAddItem.Enabled = True
                         btnEditItem.Enabled = True
                         gbStockStatus.Enabled = True
@@ -573,7 +573,7 @@ Partial Public Class frmReturnFromVan
                         btnEditItem.Enabled = False
                         gbStockStatus.Enabled = True
                     End If
-                    If .Deleted = 1 Then
+                    If .Deleted = RecordPermission.Allow Then
                         btnDeleteItem.Enabled = True
                     Else
                         btnDeleteItem.Enabled = False

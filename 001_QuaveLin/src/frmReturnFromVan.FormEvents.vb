@@ -96,7 +96,7 @@ Partial Public Class frmReturnFromVan
                 .ChangeData = ""
             End With
 
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             ' GroupID must be set before Load runs. Create_NewDoc and LookUp_Document read this
             ' record later.
@@ -104,7 +104,7 @@ Partial Public Class frmReturnFromVan
 
             ' The approve button ends up hidden in both branches. LookUp_Document is the only
             ' place that shows it, for an opened document that is not yet approved.
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                 End Select
@@ -187,7 +187,7 @@ Partial Public Class frmReturnFromVan
     Friend Sub Create_NewDoc()
         ' Unlike Clear_Screen, this needs create permission, forces the return type to Normal and
         ' leaves both dates unchanged.
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Show_MSG_Permission()
         Else
             IsModified = False
@@ -360,7 +360,7 @@ Partial Public Class frmReturnFromVan
                     ' Approval controls change only for groups allowed to approve. An approved
                     ' document enables the stock update. An unapproved one shows the approve
                     ' button and keeps the stock update disabled.
-                    If rGroupPermission.Approved = 1 Then
+                    If rGroupPermission.Approved = RecordPermission.Allow Then
                         If TransacObj.Get_Approved(DocNo) = True Then
                             btnApproved.Enabled = False
                             btnApproved.Visible = False

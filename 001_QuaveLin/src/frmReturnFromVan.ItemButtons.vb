@@ -18,7 +18,7 @@ Partial Public Class frmReturnFromVan
         ' IsLoading blocks a second cancel while one is running. It is set before the transaction
         ' starts and cleared at label 1.
         If IsLoading Then Exit Function
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Call LANRERO.Show_MSG_Permission()
             Exit Function
         End If

@@ -113,10 +113,10 @@ Partial Public Class frmTransferToVan
                 .ChangeData = ""
             End With
 
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
 
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                         btnApproved.Enabled = False
@@ -223,7 +223,7 @@ Partial Public Class frmTransferToVan
         LoadedForm = False
         ' Without create permission it returns before anything is cleared, so the current document
         ' stays on screen.
-        If rGroupPermission.Created <> 1 Then Call Show_MSG_Permission() : Exit Sub
+        If rGroupPermission.Created <> RecordPermission.Allow Then Call Show_MSG_Permission() : Exit Sub
 
         IsModified = False
         ClearDataInForm(Me, "lb*")

@@ -126,7 +126,7 @@ Partial Public Class frmTransferToVan
                 If DocumentNo.Trim <> "" Then
                     ' The approval and stock buttons are only changed for groups with approval
                     ' permission. For other groups they stay as Display_Document leaves them.
-                    If rGroupPermission.Approved = 1 Then
+                    If rGroupPermission.Approved = RecordPermission.Allow Then
                         If TransacObj.Get_Approved(DocumentNo) Then
                             btnApproved.Enabled = False
                             btnApproved.Visible = False

@@ -14,9 +14,9 @@ Partial Public Class frmTransferToVan
 
         With rGroupPermission
             If NewDocument = True Then
-                If Not .Created = 1 Then Call LANRERO.Show_MSG_Permission() : Exit Function
+                If Not .Created = RecordPermission.Allow Then Call LANRERO.Show_MSG_Permission() : Exit Function
             Else
-                If Not .Modified = 1 Then Call LANRERO.Show_MSG_Permission() : Exit Function
+                If Not .Modified = RecordPermission.Allow Then Call LANRERO.Show_MSG_Permission() : Exit Function
             End If
         End With
 
@@ -267,7 +267,7 @@ Partial Public Class frmTransferToVan
 
             With rGroupPermission
                 'approve
-                If .Approved = 1 Then
+                If .Approved = RecordPermission.Allow Then
                     btnApproved.Enabled = True
                     btnApproved.Visible = True
                 Else
@@ -276,7 +276,7 @@ Partial Public Class frmTransferToVan
                 End If
 
                 'add / delete 
-                If .Created = 1 OrElse .Modified = 1 Then
+                If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                     btnAddItem.Enabled = True
                     btnEditItem.Enabled = True
                     gbStockStatus.Enabled = True
@@ -286,7 +286,7 @@ Partial Public Class frmTransferToVan
                     gbStockStatus.Enabled = True
                 End If
 
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
                     btnDeleteItem.Enabled = True
                 Else
                     btnDeleteItem.Enabled = False
@@ -316,7 +316,7 @@ Partial Public Class frmTransferToVan
 
         With rGroupPermission
             ' Cancelling requires the delete right.
-            If Not .Deleted = 1 Then Call LANRERO.Show_MSG_Permission() : Exit Function
+            If Not .Deleted = RecordPermission.Allow Then Call LANRERO.Show_MSG_Permission() : Exit Function
         End With
 
         Dim objDocNo As New DocNumber
