@@ -1,10 +1,10 @@
 ''' <summary>
-''' Staff data access. Every method builds its SQL in the inherited field d and reports success
-''' through f, so d must still hold the executed statement when it is passed to the log.
+''' Staff data access. Every method builds its SQL in sqlText and reports success through
+''' succeeded, so sqlText must still hold the executed statement when it is passed to the log.
 ''' </summary>
 Public Class Person
     Inherits Database
-    Private Property d() As String
+    Private Property sqlText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -12,7 +12,7 @@ Public Class Person
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private succeeded As Boolean
     Private _ERR As String
     Friend ReadOnly Property ERR() As String
         Get
@@ -74,12 +74,12 @@ Public Class Person
     End Function
 
     Friend Function Save_Person(ByVal record As MasterRecord) As Boolean
-        f = False
+        succeeded = False
         Try
             ' IsRecord chooses update over insert. It is not checked against the table, so the
             ' caller must set it, for example from Exist_Person.
             If record.IsRecord Then
-                d = " update person_master set " & _
+                sqlText = " update person_master set " & _
                     " position = " & CSQ(record.Position) & _
                     ",salesno = " & CSQ(record.SalesNo) & _
                     ",vanno = " & CSQ(record.VanNo) & _
@@ -87,7 +87,7 @@ Public Class Person
                     " where branchcode = " & CSQ(record.BranchCode) & _
                          " and vcode = " & CSQ(record.VCode)
             Else
-                d = " insert into person_master (branchcode,vcode,position,salesno,vanno,name) values ( " & _
+                sqlText = " insert into person_master (branchcode,vcode,position,salesno,vanno,name) values ( " & _
                         CSQ(record.BranchCode) & "," & _
                         CSQ(record.VCode) & "," & _
                         CSQ(record.Position) & "," & _
@@ -99,44 +99,44 @@ Public Class Person
             ' nothing is logged.
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
                 If record.IsRecord Then
                     ' The log call differs only in which flag is set. An update sets the sixth
                     ' argument, an insert the fifth and a delete the seventh.
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
                 Else
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
                 End If
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Save_Person", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Delete_Person(ByVal xBranchCode As String, ByVal xVCode As String) As Boolean
-        f = False
+        succeeded = False
         Try
-            d = " delete from person_master " & _
+            sqlText = " delete from person_master " & _
                 " where branchcode = " & CSQ(xBranchCode) & _
                 " and vcode = " & CSQ(xVCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 0, 1, 0)
+                succeeded = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Delete_Person", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Select_Person(ByRef dsData As DataSet, ByVal xBranchCode As String) As Boolean
-        f = False
+        succeeded = False
         Try
-            d = " select m.vcode,m.name,m.position,m.salesno,m.vanno,m.branchcode " & vbCrLf & _
+            sqlText = " select m.vcode,m.name,m.position,m.salesno,m.vanno,m.branchcode " & vbCrLf & _
                 " from person_master m" & vbCrLf & _
                 "left join  (select '1' as id,'Salesman' as position" & vbCrLf & _
                 "union" & vbCrLf & _
@@ -157,22 +157,22 @@ Public Class Person
 
             ' This is called before the order by is appended, so anything it adds to d stays in
             ' the where part.
-            Filter_Security_Branch(d, False, "")
+            Filter_Security_Branch(sqlText, False, "")
 
-            d &= " order by p.id,m.vcode "
+            sqlText &= " order by p.id,m.vcode "
 
             Fill_DataSet(dsData, "Person")
-            f = True
+            succeeded = True
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Select_Person", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Select_Person(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xIN_VCode As String) As Boolean
-        f = False
+        succeeded = False
         Try
-            d = " select m.vcode,m.name,m.position,m.salesno,m.vanno,m.branchcode " & vbCrLf & _
+            sqlText = " select m.vcode,m.name,m.position,m.salesno,m.vanno,m.branchcode " & vbCrLf & _
                 " from person_master m" & vbCrLf & _
                 "left join  (select '1' as id,'Salesman' as position" & vbCrLf & _
                 "union" & vbCrLf & _
@@ -192,83 +192,83 @@ Public Class Person
                 " where m.branchcode = " & CSQ(xBranchCode) & _
                 " and m.vcode in (" & In_List(xIN_VCode) & ")"
 
-            Filter_Security_Branch(d, False, "")
+            Filter_Security_Branch(sqlText, False, "")
 
-            d &= " order by p.id,m.vcode "
+            sqlText &= " order by p.id,m.vcode "
 
             Fill_DataSet(dsData, "Person")
-            f = True
+            succeeded = True
 
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Select_Person", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Exist_Person(ByVal xBranchCode As String, ByVal xVCode As String) As Boolean
-        f = False
+        succeeded = False
         Try
-            d = " select count(vcode) from person_master" & _
+            sqlText = " select count(vcode) from person_master" & _
                 " where branchcode = " & CSQ(xBranchCode) & _
                     " and vcode = " & CSQ(xVCode)
             ' Any error, including a failed connection, is swallowed and read as "not found". No
             ' message is shown, unlike in the other methods.
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
         End Try
 
-        Return f
+        Return succeeded
     End Function
     Friend Function Exist_Period(ByVal xBranchCode As String, ByVal xPeriod As String) As Boolean
-        f = False
+        succeeded = False
         Try
             ' This is true when any staff row exists for the branch and period.
-            d = " select count(period) from person_work" & _
+            sqlText = " select count(period) from person_work" & _
                 " where branchcode = " & CSQ(xBranchCode) & _
                     " and period = " & CSQ(xPeriod)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
         End Try
 
-        Return f
+        Return succeeded
     End Function
     Friend Function Exist_PersonWork(ByVal xBranchCode As String, ByVal xPeriod As String, ByVal xVCode As String) As Boolean
-        f = False
+        succeeded = False
         Try
-            d = " select count(vcode) from person_work" & _
+            sqlText = " select count(vcode) from person_work" & _
                 " where branchcode = " & CSQ(xBranchCode) & _
                     " and period = " & CSQ(xPeriod) & _
                     " and vcode = " & CSQ(xVCode)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     Friend Function Select_Position(ByRef dsData As DataSet) As Boolean
-        f = False
+        succeeded = False
         Try
             ' Id '0' is a placeholder that sorts first. Ids 1 to 8 must stay in step with the
             ' position lists used for sorting in the person queries.
-            d = " Select '0' as id,'== Select ==' as position" & vbCrLf & _
+            sqlText = " Select '0' as id,'== Select ==' as position" & vbCrLf & _
                 "union" & vbCrLf & _
                 "select '1' as id,'Salesman' as position" & vbCrLf & _
                 "union" & vbCrLf & _
@@ -288,21 +288,21 @@ Public Class Person
                 "order by id "
 
             Fill_DataSet(dsData, "Position")
-            f = True
+            succeeded = True
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Select_Position", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Select_Person_Work(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xPeriod As String, ByVal xDD As String) As Boolean
-        f = False
+        succeeded = False
         Try
             xDD = Day_Column(xDD)
             ' Day cell values: null or '0' means not worked, and '1' or '2' means worked. Anything
             ' else shows in dd with a leading '2|' removed. The only flag is set for any value
             ' starting with '2'.
-            d = " select m.vcode,m.position,m.name,m.vanno  " & vbCrLf & _
+            sqlText = " select m.vcode,m.position,m.name,m.vanno  " & vbCrLf & _
                 "                 , case when ifnull(w.d" & xDD & ",'0') in ('1','2') then true else false end  as worked " & vbCrLf & _
                 ", case when ifnull(w.d" & xDD & ",'0') in ('0','1','2') then '' else replace(w.d" & xDD & ",'2|','') end  as dd " & vbCrLf & _
                 ", ifnull((select name from person_master where branchcode=w.branchcode and vcode=replace(w.d" & xDD & ",'2|','')),'') as dd_name " & vbCrLf & _
@@ -325,23 +325,23 @@ Public Class Person
                       "select '8' as id,'Manager' as position ) as p on m.position = p.position " & _
                  " left join person_work w on m.vcode=w.vcode and m.branchcode=w.branchcode and w.period = " & CSQ(xPeriod) & _
                  " where m.branchcode = " & CSQ(xBranchCode)
-            d &= " order by m.branchcode,p.id,m.vcode "
+            sqlText &= " order by m.branchcode,p.id,m.vcode "
             Fill_DataSet(dsData, "PersonWork")
-            f = True
+            succeeded = True
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Select_Person_Work", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Save_Person_Work(ByVal record As WorkRecord, ByVal xDD As String) As Boolean
-        f = False
+        succeeded = False
         Try
             ' The day is checked before any SQL is built, so a bad day throws into the catch below
             ' and nothing is executed.
             xDD = Day_Column(xDD)
             If record.IsRecord Then
-                d = " update person_work set " & _
+                sqlText = " update person_work set " & _
                     " d" & xDD & " = " & CSQ(record.DD) & _
                     " where branchcode = " & CSQ(record.BranchCode) & _
                          " and period = " & CSQ(record.Period) & _
@@ -349,7 +349,7 @@ Public Class Person
             Else
                 ' The insert fills only the given day. The other day columns take the table
                 ' defaults.
-                d = " insert into person_work (branchcode,vcode,period,d" & xDD & " ) values ( " & _
+                sqlText = " insert into person_work (branchcode,vcode,period,d" & xDD & " ) values ( " & _
                         CSQ(record.BranchCode) & "," & _
                         CSQ(record.VCode) & "," & _
                         CSQ(record.Period) & "," & _
@@ -357,28 +357,28 @@ Public Class Person
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
                 If record.IsRecord Then
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
                 Else
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
                 End If
             Else
-                f = False
+                succeeded = False
             End If
 
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Save_Person_Work", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
     Friend Function Select_WorkDay(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal xPeriod As String) As Boolean
-        f = False
+        succeeded = False
         Try
             ' This gives one row of per-day sums for the period. Sum skips nulls, so a day with no
             ' values at all comes back null rather than 0.
-            d = " select sum(d01) as '01',sum(d02) as '02',sum(d03) as '03',sum(d04) as '04',sum(d05) as '05',sum(d06) as '06',sum(d07) as '07',sum(d08) as '08',sum(d09) as '09',sum(d10) as '10'" & vbCrLf & _
+            sqlText = " select sum(d01) as '01',sum(d02) as '02',sum(d03) as '03',sum(d04) as '04',sum(d05) as '05',sum(d06) as '06',sum(d07) as '07',sum(d08) as '08',sum(d09) as '09',sum(d10) as '10'" & vbCrLf & _
                 ",sum(d11) as '11',sum(d12) as '12',sum(d13) as '13',sum(d14) as '14',sum(d15) as '15',sum(d16) as '16',sum(d17) as '17',sum(d18) as '18',sum(d19) as '19',sum(d20) as '20'" & vbCrLf & _
                 ",sum(d21) as '21',sum(d22) as '22',sum(d23) as '23',sum(d24) as '24',sum(d25) as '25',sum(d26) as '26',sum(d27) as '27',sum(d28) as '28',sum(d29) as '29',sum(d30) as '30'" & vbCrLf & _
                 ",sum(d31) as '31' " & vbCrLf & _
@@ -387,11 +387,11 @@ Public Class Person
                 "where w.period = " & CSQ(xPeriod) & _
                 " and m.branchcode = " & CSQ(xBranchCode) & " "
             Fill_DataSet(dsData, "WorkDay")
-            f = True
+            succeeded = True
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Select_WorkDay", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 End Class

@@ -7,7 +7,7 @@ Partial Public Class Transac
 	Public Function AddARDetail(ByVal record As TransacDetailType) As Short
 		Try
 			
-			d = "INSERT INTO ARDetail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, Price, Amount, ItemDisc, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, NetAmount, VatAmount" & " ) " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ")"
+			sqlText = "INSERT INTO ARDetail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, Price, Amount, ItemDisc, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, NetAmount, VatAmount" & " ) " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ")"
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
@@ -26,7 +26,7 @@ Partial Public Class Transac
 	Public Function AddARDetail_Import(ByVal record As TransacDetailType) As Boolean
 		Try
 			
-			d = "INSERT INTO ARDetail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, Price, Amount, ItemDisc, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, NetAmount, VatAmount" & " ) " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ")"
+			sqlText = "INSERT INTO ARDetail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, Price, Amount, ItemDisc, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, NetAmount, VatAmount" & " ) " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ")"
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
@@ -48,7 +48,7 @@ Partial Public Class Transac
 	Public Function EditARDetail(ByVal record As TransacDetailType) As Short
 		Try
 			
-			d = "UPDATE ARDetail SET " & "PackSize = " & CStr(record.PackSize) & ", " & "Qty = " & CStr(record.Qty) & ", " & "Price = " & CStr(record.Price) & ", " & "Amount = " & CStr(record.Amount) & ", " & "ItemDisc = " & CStr(record.ItemDisc) & ", " & "AvgGroupDisc = " & CStr(record.AvgGroupDisc) & ", " & "AvgCustDisc = " & CStr(record.AvgCustDisc) & ", " & "AvgShopTypeDisc = " & CStr(record.AvgShopTypeDisc) & ", " & "NetAmount = " & CStr(record.NetAmount) & ", " & "VatAmount = " & CStr(record.VatAmount) & " WHERE DocNo = " & mFunction.CSQ(record.DocNo) & " AND TransacType = " & mFunction.CSQ(record.TransacType) & " AND Seq = " & CStr(record.Seq) & " AND ItemCode = " & mFunction.CSQ(record.ItemCode) & " AND IsFree = " & CStr(record.IsFree)
+			sqlText = "UPDATE ARDetail SET " & "PackSize = " & CStr(record.PackSize) & ", " & "Qty = " & CStr(record.Qty) & ", " & "Price = " & CStr(record.Price) & ", " & "Amount = " & CStr(record.Amount) & ", " & "ItemDisc = " & CStr(record.ItemDisc) & ", " & "AvgGroupDisc = " & CStr(record.AvgGroupDisc) & ", " & "AvgCustDisc = " & CStr(record.AvgCustDisc) & ", " & "AvgShopTypeDisc = " & CStr(record.AvgShopTypeDisc) & ", " & "NetAmount = " & CStr(record.NetAmount) & ", " & "VatAmount = " & CStr(record.VatAmount) & " WHERE DocNo = " & mFunction.CSQ(record.DocNo) & " AND TransacType = " & mFunction.CSQ(record.TransacType) & " AND Seq = " & CStr(record.Seq) & " AND ItemCode = " & mFunction.CSQ(record.ItemCode) & " AND IsFree = " & CStr(record.IsFree)
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
@@ -67,7 +67,7 @@ Partial Public Class Transac
 	Public Function EditARDetail_Import(ByVal record As TransacDetailType) As Boolean
 		Try
 			
-			d = "UPDATE ARDetail SET " & "PackSize = " & CStr(record.PackSize) & ", " & "Qty = " & CStr(record.Qty) & ", " & "Price = " & CStr(record.Price) & ", " & "Amount = " & CStr(record.Amount) & ", " & "ItemDisc = " & CStr(record.ItemDisc) & ", " & "AvgGroupDisc = " & CStr(record.AvgGroupDisc) & ", " & "AvgCustDisc = " & CStr(record.AvgCustDisc) & ", " & "AvgShopTypeDisc = " & CStr(record.AvgShopTypeDisc) & ", " & "NetAmount = " & CStr(record.NetAmount) & ", " & "VatAmount = " & CStr(record.VatAmount) & " WHERE DocNo = " & mFunction.CSQ(record.DocNo) & " AND TransacType = " & mFunction.CSQ(record.TransacType) & " AND Seq = " & CStr(record.Seq) & " AND ItemCode = " & mFunction.CSQ(record.ItemCode) & " AND IsFree = " & CStr(record.IsFree)
+			sqlText = "UPDATE ARDetail SET " & "PackSize = " & CStr(record.PackSize) & ", " & "Qty = " & CStr(record.Qty) & ", " & "Price = " & CStr(record.Price) & ", " & "Amount = " & CStr(record.Amount) & ", " & "ItemDisc = " & CStr(record.ItemDisc) & ", " & "AvgGroupDisc = " & CStr(record.AvgGroupDisc) & ", " & "AvgCustDisc = " & CStr(record.AvgCustDisc) & ", " & "AvgShopTypeDisc = " & CStr(record.AvgShopTypeDisc) & ", " & "NetAmount = " & CStr(record.NetAmount) & ", " & "VatAmount = " & CStr(record.VatAmount) & " WHERE DocNo = " & mFunction.CSQ(record.DocNo) & " AND TransacType = " & mFunction.CSQ(record.TransacType) & " AND Seq = " & CStr(record.Seq) & " AND ItemCode = " & mFunction.CSQ(record.ItemCode) & " AND IsFree = " & CStr(record.IsFree)
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
@@ -90,14 +90,14 @@ Partial Public Class Transac
 			
 			' Sets UpdateStkDate and Document_Modified from the database clock through GETDATE(),
 			' not from this machine's clock.
-			d = "UPDATE Transac_Header " & "SET UpdateStk = 1 " & ",UpdateStkDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND (UpdateStk = 0 OR UpdateStk IS NULL)"
+			sqlText = "UPDATE Transac_Header " & "SET UpdateStk = 1 " & ",UpdateStkDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND (UpdateStk = 0 OR UpdateStk IS NULL)"
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
 				UpdateStock_Document = True
 				' Logged only after a row has changed, and before d is reused, so the log holds
 				' the exact statement that ran.
-				LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+				LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
 			Else
 				UpdateStock_Document = False
 			End If
@@ -113,12 +113,12 @@ Partial Public Class Transac
 	''' </summary>
 	Friend Function Cancel_Document(ByVal iDocno As String, ByVal iTransacType As String) As Boolean
 		Try
-			d = "UPDATE Transac_Header " & "SET DocStatus = 'C' " & ",CanceledDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND DocStatus = 'N'"
+			sqlText = "UPDATE Transac_Header " & "SET DocStatus = 'C' " & ",CanceledDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND DocStatus = 'N'"
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
 				Cancel_Document = True
-				LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+				LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
 			Else
 				Cancel_Document = False
 			End If
@@ -135,12 +135,12 @@ Partial Public Class Transac
 	''' </summary>
 	Friend Function Cancel_Document(ByVal iDocno As String, ByVal iTransacType As String, ByVal xCurrentStatus As String) As Boolean
 		Try
-			d = "UPDATE Transac_Header " & "SET DocStatus = 'C' " & ",CanceledDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND DocStatus = " & mFunction.CSQ(xCurrentStatus)
+			sqlText = "UPDATE Transac_Header " & "SET DocStatus = 'C' " & ",CanceledDate = GETDATE() " & ",Document_Modified = GETDATE() " & "WHERE DocNo = " & mFunction.CSQ(iDocno) & " AND TransacType = " & mFunction.CSQ(iTransacType) & " AND DocStatus = " & mFunction.CSQ(xCurrentStatus)
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
 				Cancel_Document = True
-				LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+				LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
 			Else
 				Cancel_Document = False
 			End If
@@ -157,11 +157,11 @@ Partial Public Class Transac
 	Public Function EditCustNoOfOrder(ByVal iInvNo As String, ByVal iNewCustNo As String) As Short
 		Try
 			
-			d = "UPDATE Transac_Header SET "
-			d = d & " CustNo = " & mFunction.CSQ(iNewCustNo)
+			sqlText = "UPDATE Transac_Header SET "
+			sqlText = sqlText & " CustNo = " & mFunction.CSQ(iNewCustNo)
 			
-			d = d & " WHERE DocNo = " & mFunction.CSQ(iInvNo)
-			d = d & " AND TransacType = '3'"
+			sqlText = sqlText & " WHERE DocNo = " & mFunction.CSQ(iInvNo)
+			sqlText = sqlText & " AND TransacType = '3'"
 			
 			recordAffect = Execute_NonQuery(False)
 		Catch e As Exception 
@@ -180,10 +180,10 @@ Partial Public Class Transac
 		Dim mReturnValue As String = ""
 		Try
 			
-			d = "SELECT CustNo"
-			d = d & " FROM Transac_Header th"
-			d = d & " WHERE DocNo = " & mFunction.CSQ(iInvNo)
-			d = d & " AND th.TransacType = '3'"
+			sqlText = "SELECT CustNo"
+			sqlText = sqlText & " FROM Transac_Header th"
+			sqlText = sqlText & " WHERE DocNo = " & mFunction.CSQ(iInvNo)
+			sqlText = sqlText & " AND th.TransacType = '3'"
 			
 			mReturnValue = Execute_Scalar_String()
 		Catch e As Exception 
@@ -199,12 +199,12 @@ Partial Public Class Transac
 	Public Function AddTransacDetail(ByVal record As TransacDetailType) As Short
 		Try
 			
-			d = "INSERT INTO Transac_Detail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, RefQty, RefUnitCode, RefUnitFactor, Cost, " & "Price, Amount, ItemDisc, DiscLevel1, DiscLevel2, DiscLevel3, " & "ItemDiscPerAmt, ItemDiscBaht, AvgGroupDisc, " & "GroupDiscLevel1, GroupDiscLevel2, GroupDiscLevel3, " & "GroupDiscPerAmt, GroupDiscBaht, " & "AvgCustDisc, AvgShopTypeDisc, AvgDiscPer, AvgDiscBaht, " & "FreeItemDisc, FreeDiscLevel1, FreeDiscLevel2, FreeDiscLevel3, " & "FreeItemDiscPerAmt, FreeItemDiscBaht, " & "FreeAvgGroupDisc, FreeGroupDiscLevel1, " & "FreeGroupDiscLevel2, FreeGroupDiscLevel3, " & "FreeGroupDiscPerAmt, FreeGroupDiscBaht, " & "NetAmount, VatAmount, FreeBy, FlagFree, " & "FreeByPromType, FreeByPromNo, FreeByPromCode, FreeByStepNo, " & "RTypeCode, InvNumber, InvDate, Selected, TranNote, WhsCode, KeyInQty" & ", SuggestQty" & ", RequisVolume" & ", CurrentStock" & ", CurrentStockVolume" & ", TotalVolume " & _
+			sqlText = "INSERT INTO Transac_Detail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, RefQty, RefUnitCode, RefUnitFactor, Cost, " & "Price, Amount, ItemDisc, DiscLevel1, DiscLevel2, DiscLevel3, " & "ItemDiscPerAmt, ItemDiscBaht, AvgGroupDisc, " & "GroupDiscLevel1, GroupDiscLevel2, GroupDiscLevel3, " & "GroupDiscPerAmt, GroupDiscBaht, " & "AvgCustDisc, AvgShopTypeDisc, AvgDiscPer, AvgDiscBaht, " & "FreeItemDisc, FreeDiscLevel1, FreeDiscLevel2, FreeDiscLevel3, " & "FreeItemDiscPerAmt, FreeItemDiscBaht, " & "FreeAvgGroupDisc, FreeGroupDiscLevel1, " & "FreeGroupDiscLevel2, FreeGroupDiscLevel3, " & "FreeGroupDiscPerAmt, FreeGroupDiscBaht, " & "NetAmount, VatAmount, FreeBy, FlagFree, " & "FreeByPromType, FreeByPromNo, FreeByPromCode, FreeByStepNo, " & "RTypeCode, InvNumber, InvDate, Selected, TranNote, WhsCode, KeyInQty" & ", SuggestQty" & ", RequisVolume" & ", CurrentStock" & ", CurrentStockVolume" & ", TotalVolume " & _
 				", RequisWeight" & ", CurrentStockWeight" & ", TotalWeight" & ") " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.RefQty) & ", " & mFunction.CSQ(record.RefUnitCode) & ", " & CStr(record.RefUnitFactor) & ", " & CStr(record.Cost) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.DiscLevel1) & ", " & CStr(record.DiscLevel2) & ", " & CStr(record.DiscLevel3) & ", " & CStr(record.ItemDiscPerAmt) & ", " & CStr(record.ItemDiscBaht) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.GroupDiscLevel1) & ", " & CStr(record.GroupDiscLevel2) & ", " & CStr(record.GroupDiscLevel3) & ", " & CStr(record.GroupDiscPerAmt) & ", " & CStr(record.GroupDiscBaht) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.AvgDiscPer) & ", " & CStr(record.AvgDiscBaht) & ", " & CStr(record.FreeItemDisc) & ", " & CStr(record.FreeDiscLevel1) & ", " & CStr(record.FreeDiscLevel2) & ", " & CStr(record.FreeDiscLevel3) & ", " & CStr(record.FreeItemDiscPerAmt) & ", " & CStr(record.FreeItemDiscBaht) & ", " & CStr(record.FreeAvgGroupDisc) & ", " & CStr(record.FreeGroupDiscLevel1) & ", " & CStr(record.FreeGroupDiscLevel2) & ", " & CStr(record.FreeGroupDiscLevel3) & ", " & CStr(record.FreeGroupDiscPerAmt) & ", " & CStr(record.FreeGroupDiscBaht) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ", " & mFunction.CSQ(record.FreeBy) & ", " & mFunction.CSQ(record.FlagFree) & ", " & mFunction.CSQ(record.FreeByPromType) & ", " & mFunction.CSQ(record.FreeByPromNo) & ", " & mFunction.CSQ(record.FreeByPromCode) & ", " & CStr(record.FreeByStepNo) & ", " & mFunction.CSQ(record.RTypeCode) & ", " & mFunction.CSQ(record.InvNumber) & ", " & mFunction.CSQ(record.InvDate) & ", " & CStr(record.Selected) & ", " & mFunction.CSQ(record.TranNote) & ", " & mFunction.CSQ(record.WhsCode) & ", " & CStr(record.KeyInQty) & ", " & CStr(record.SuggestQty) & ", " & CStr(record.RequisVolume) & ", " & mFunction.CSQ(record.CurrentStock) & ", " & CStr(record.CurrentStockVolume) & ", " & CStr(record.TotalVolume) & ", " & CStr(record.RequisWeight) & ", " & CStr(record.CurrentStockWeight) & ", " & CStr(record.TotalWeight) & ")"
 			
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
-				LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+				LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
 			End If
 		Catch e As Exception 
 			' The error is shown but not rethrown, so the caller sees only the returned count.
@@ -222,7 +222,7 @@ Partial Public Class Transac
 	''' </summary>
 	Public Function AddTransacDetail_Import(ByVal record As TransacDetailType) As Short
 		Try
-			d = "INSERT INTO Transac_Detail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, RefQty, RefUnitCode, RefUnitFactor, Cost, " & "Price, Amount, ItemDisc, DiscLevel1, DiscLevel2, DiscLevel3, " & "ItemDiscPerAmt, ItemDiscBaht, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, AvgDiscPer, AvgDiscBaht, " & "NetAmount, VatAmount, FreeBy, " & "RTypeCode, InvNumber, InvDate, Selected, TranNote, WhsCode, KeyInQty" & ", SuggestQty" & ", RequisVolume" & ", CurrentStock" & ", CurrentStockVolume" & ", TotalVolume " & _
+			sqlText = "INSERT INTO Transac_Detail(" & "DocNo, TransacType, Seq, ItemCode, IsFree, PackSize, Qty, " & "UnitCode, UnitFactor, RefQty, RefUnitCode, RefUnitFactor, Cost, " & "Price, Amount, ItemDisc, DiscLevel1, DiscLevel2, DiscLevel3, " & "ItemDiscPerAmt, ItemDiscBaht, AvgGroupDisc, " & "AvgCustDisc, AvgShopTypeDisc, AvgDiscPer, AvgDiscBaht, " & "NetAmount, VatAmount, FreeBy, " & "RTypeCode, InvNumber, InvDate, Selected, TranNote, WhsCode, KeyInQty" & ", SuggestQty" & ", RequisVolume" & ", CurrentStock" & ", CurrentStockVolume" & ", TotalVolume " & _
 				", RequisWeight" & ", CurrentStockWeight" & ", TotalWeight" & " ) " & "VALUES(" & mFunction.CSQ(record.DocNo) & ", " & mFunction.CSQ(record.TransacType) & ", " & CStr(record.Seq) & ", " & mFunction.CSQ(record.ItemCode) & ", " & CStr(record.IsFree) & ", " & CStr(record.PackSize) & ", " & CStr(record.Qty) & ", " & mFunction.CSQ(record.UnitCode) & ", " & CStr(record.UnitFactor) & ", " & CStr(record.RefQty) & ", " & mFunction.CSQ(record.RefUnitCode) & ", " & CStr(record.RefUnitFactor) & ", " & CStr(record.Cost) & ", " & CStr(record.Price) & ", " & CStr(record.Amount) & ", " & CStr(record.ItemDisc) & ", " & CStr(record.DiscLevel1) & ", " & CStr(record.DiscLevel2) & ", " & CStr(record.DiscLevel3) & ", " & CStr(record.ItemDiscPerAmt) & ", " & CStr(record.ItemDiscBaht) & ", " & CStr(record.AvgGroupDisc) & ", " & CStr(record.AvgCustDisc) & ", " & CStr(record.AvgShopTypeDisc) & ", " & CStr(record.AvgDiscPer) & ", " & CStr(record.AvgDiscBaht) & ", " & CStr(record.NetAmount) & ", " & CStr(record.VatAmount) & ", " & mFunction.CSQ(record.FreeBy) & ", " & mFunction.CSQ(record.RTypeCode) & ", " & mFunction.CSQ(record.InvNumber) & ", " & mFunction.CSQ(record.InvDate) & ", " & CStr(record.Selected) & ", " & mFunction.CSQ(record.TranNote) & ", " & mFunction.CSQ(record.WhsCode) & ", " & CStr(record.KeyInQty) & ", " & CStr(record.SuggestQty) & ", " & CStr(record.RequisVolume) & ", " & mFunction.CSQ(record.CurrentStock) & ", " & CStr(record.CurrentStockVolume) & ", " & CStr(record.TotalVolume) & ", " & CStr(record.RequisWeight) & ", " & CStr(record.CurrentStockWeight) & ", " & CStr(record.TotalWeight) & ")"
 			
 			recordAffect = Execute_NonQuery(False)

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 
 Partial Public Class Transac
     Inherits Database
-    Private Property d() As String
+    Private Property sqlText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -13,7 +13,7 @@ Partial Public Class Transac
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private succeeded As Boolean
 
 #Region "Partial Functions"
 
@@ -23,95 +23,95 @@ Partial Public Class Transac
     ''' </summary>
     Public Function AddTransacDetail_OB(ByVal record As TransacDetailType) As Short
         Try
-            d = " INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,IsFree,PackSize,Qty,UnitCode,UnitFactor"
-            d &= " ,Cost,Price,Amount,ItemDisc,DiscLevel1,DiscLevel2,DiscLevel3,ItemDiscPerAmt,ItemDiscBaht"
-            d &= " ,AvgGroupDisc,GroupDiscLevel1,GroupDiscLevel2,GroupDiscLevel3,GroupDiscPerAmt,GroupDiscBaht"
-            d &= " ,AvgCustDisc,AvgShopTypeDisc,AvgDiscPer,AvgDiscBaht,NetAmount,VatAmount"
-            d &= " ,FreeBy,Selected,WhsCode,ItemPoint,GroupPoint,FlagFree"
-            d &= " ,FreeByPromType,FreeByPromNo,FreeByPromCode,FreeByStepNo,GLAccount,OrderType"
-            d &= " ,PointByPromType,PointByPromNo,PointByPromCode"
-            d &= " ,FreeItemDisc,FreeDiscLevel1,FreeDiscLevel2,FreeDiscLevel3,FreeItemDiscPerAmt,FreeItemDiscBaht"
-            d &= " ,FreeAvgGroupDisc,FreeGroupDiscLevel1,FreeGroupDiscLevel2,FreeGroupDiscLevel3,FreeGroupDiscPerAmt,FreeGroupDiscBaht"
-            d &= " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode,RefQty,SuggestQty,RTypeCode,InvNumber,InvDate,RefUnitCode,RefUnitFactor,AvgDiscComboSet)"
-            d &= " VALUES("
-            d &= " " & CSQ(record.DocNo)
-            d &= "," & CSQ(record.TransacType)
-            d &= "," & record.Seq
-            d &= "," & CSQ(record.ItemCode)
-            d &= "," & record.IsFree
-            d &= "," & record.PackSize
-            d &= "," & record.Qty
-            d &= "," & CSQ(record.UnitCode)
-            d &= "," & record.UnitFactor
-            d &= "," & record.Cost
-            d &= "," & record.Price
-            d &= "," & record.Amount
-            d &= "," & record.ItemDisc
-            d &= "," & record.DiscLevel1
-            d &= "," & record.DiscLevel2
-            d &= "," & record.DiscLevel3
-            d &= "," & record.ItemDiscPerAmt
-            d &= "," & record.ItemDiscBaht
-            d &= "," & record.AvgGroupDisc
-            d &= "," & record.GroupDiscLevel1
-            d &= "," & record.GroupDiscLevel2
-            d &= "," & record.GroupDiscLevel3
-            d &= "," & record.GroupDiscPerAmt
-            d &= "," & record.GroupDiscBaht
-            d &= "," & record.AvgCustDisc
-            d &= "," & record.AvgShopTypeDisc
-            d &= "," & record.AvgDiscPer
-            d &= "," & record.AvgDiscBaht
-            d &= "," & record.NetAmount
-            d &= "," & record.VatAmount
-            d &= "," & CSQ(record.FreeBy)
-            d &= "," & record.Selected
-            d &= "," & CSQ(record.WhsCode)
-            d &= "," & record.ItemPoint
-            d &= "," & record.GroupPoint
-            d &= "," & CSQ(record.FlagFree)
-            d &= "," & CSQ(record.FreeByPromType)
-            d &= "," & CSQ(record.FreeByPromNo)
-            d &= "," & CSQ(record.FreeByPromCode)
-            d &= "," & record.FreeByStepNo
-            d &= "," & CSQ(record.GLAccount)
-            d &= "," & CSQ(record.OrderType)
-            d &= "," & CSQ(record.PointByPromType)
-            d &= "," & CSQ(record.PointByPromNo)
-            d &= "," & CSQ(record.PointByPromCode)
-            d &= "," & record.FreeItemDisc
-            d &= "," & record.FreeDiscLevel1
-            d &= "," & record.FreeDiscLevel2
-            d &= "," & record.FreeDiscLevel3
-            d &= "," & record.FreeItemDiscPerAmt
-            d &= "," & record.FreeItemDiscBaht
-            d &= "," & record.FreeAvgGroupDisc
-            d &= "," & record.FreeGroupDiscLevel1
-            d &= "," & record.FreeGroupDiscLevel2
-            d &= "," & record.FreeGroupDiscLevel3
-            d &= "," & record.FreeGroupDiscPerAmt
-            d &= "," & record.FreeGroupDiscBaht
+            sqlText = " INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,IsFree,PackSize,Qty,UnitCode,UnitFactor"
+            sqlText &= " ,Cost,Price,Amount,ItemDisc,DiscLevel1,DiscLevel2,DiscLevel3,ItemDiscPerAmt,ItemDiscBaht"
+            sqlText &= " ,AvgGroupDisc,GroupDiscLevel1,GroupDiscLevel2,GroupDiscLevel3,GroupDiscPerAmt,GroupDiscBaht"
+            sqlText &= " ,AvgCustDisc,AvgShopTypeDisc,AvgDiscPer,AvgDiscBaht,NetAmount,VatAmount"
+            sqlText &= " ,FreeBy,Selected,WhsCode,ItemPoint,GroupPoint,FlagFree"
+            sqlText &= " ,FreeByPromType,FreeByPromNo,FreeByPromCode,FreeByStepNo,GLAccount,OrderType"
+            sqlText &= " ,PointByPromType,PointByPromNo,PointByPromCode"
+            sqlText &= " ,FreeItemDisc,FreeDiscLevel1,FreeDiscLevel2,FreeDiscLevel3,FreeItemDiscPerAmt,FreeItemDiscBaht"
+            sqlText &= " ,FreeAvgGroupDisc,FreeGroupDiscLevel1,FreeGroupDiscLevel2,FreeGroupDiscLevel3,FreeGroupDiscPerAmt,FreeGroupDiscBaht"
+            sqlText &= " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode,RefQty,SuggestQty,RTypeCode,InvNumber,InvDate,RefUnitCode,RefUnitFactor,AvgDiscComboSet)"
+            sqlText &= " VALUES("
+            sqlText &= " " & CSQ(record.DocNo)
+            sqlText &= "," & CSQ(record.TransacType)
+            sqlText &= "," & record.Seq
+            sqlText &= "," & CSQ(record.ItemCode)
+            sqlText &= "," & record.IsFree
+            sqlText &= "," & record.PackSize
+            sqlText &= "," & record.Qty
+            sqlText &= "," & CSQ(record.UnitCode)
+            sqlText &= "," & record.UnitFactor
+            sqlText &= "," & record.Cost
+            sqlText &= "," & record.Price
+            sqlText &= "," & record.Amount
+            sqlText &= "," & record.ItemDisc
+            sqlText &= "," & record.DiscLevel1
+            sqlText &= "," & record.DiscLevel2
+            sqlText &= "," & record.DiscLevel3
+            sqlText &= "," & record.ItemDiscPerAmt
+            sqlText &= "," & record.ItemDiscBaht
+            sqlText &= "," & record.AvgGroupDisc
+            sqlText &= "," & record.GroupDiscLevel1
+            sqlText &= "," & record.GroupDiscLevel2
+            sqlText &= "," & record.GroupDiscLevel3
+            sqlText &= "," & record.GroupDiscPerAmt
+            sqlText &= "," & record.GroupDiscBaht
+            sqlText &= "," & record.AvgCustDisc
+            sqlText &= "," & record.AvgShopTypeDisc
+            sqlText &= "," & record.AvgDiscPer
+            sqlText &= "," & record.AvgDiscBaht
+            sqlText &= "," & record.NetAmount
+            sqlText &= "," & record.VatAmount
+            sqlText &= "," & CSQ(record.FreeBy)
+            sqlText &= "," & record.Selected
+            sqlText &= "," & CSQ(record.WhsCode)
+            sqlText &= "," & record.ItemPoint
+            sqlText &= "," & record.GroupPoint
+            sqlText &= "," & CSQ(record.FlagFree)
+            sqlText &= "," & CSQ(record.FreeByPromType)
+            sqlText &= "," & CSQ(record.FreeByPromNo)
+            sqlText &= "," & CSQ(record.FreeByPromCode)
+            sqlText &= "," & record.FreeByStepNo
+            sqlText &= "," & CSQ(record.GLAccount)
+            sqlText &= "," & CSQ(record.OrderType)
+            sqlText &= "," & CSQ(record.PointByPromType)
+            sqlText &= "," & CSQ(record.PointByPromNo)
+            sqlText &= "," & CSQ(record.PointByPromCode)
+            sqlText &= "," & record.FreeItemDisc
+            sqlText &= "," & record.FreeDiscLevel1
+            sqlText &= "," & record.FreeDiscLevel2
+            sqlText &= "," & record.FreeDiscLevel3
+            sqlText &= "," & record.FreeItemDiscPerAmt
+            sqlText &= "," & record.FreeItemDiscBaht
+            sqlText &= "," & record.FreeAvgGroupDisc
+            sqlText &= "," & record.FreeGroupDiscLevel1
+            sqlText &= "," & record.FreeGroupDiscLevel2
+            sqlText &= "," & record.FreeGroupDiscLevel3
+            sqlText &= "," & record.FreeGroupDiscPerAmt
+            sqlText &= "," & record.FreeGroupDiscBaht
             ' The four coding fields are always written as empty strings, whatever the record
             ' holds.
-            d &= ",''" '//--- Budget Code
-            d &= ",''" '//--- Account Code
-            d &= ",''" '//--- SubAccountCode
-            d &= ",''" '//--- Cost Center Code
-            d &= "," & record.RefQty
-            d &= "," & record.SuggestQty
-            d &= "," & CSQ(CV.String(record.RTypeCode))
-            d &= "," & CSQ(CV.String(record.InvNumber))
-            d &= "," & CSQ(CV.String(record.InvDate))
-            d &= "," & CSQ(CV.String(record.RefUnitCode))
+            sqlText &= ",''" '//--- Budget Code
+            sqlText &= ",''" '//--- Account Code
+            sqlText &= ",''" '//--- SubAccountCode
+            sqlText &= ",''" '//--- Cost Center Code
+            sqlText &= "," & record.RefQty
+            sqlText &= "," & record.SuggestQty
+            sqlText &= "," & CSQ(CV.String(record.RTypeCode))
+            sqlText &= "," & CSQ(CV.String(record.InvNumber))
+            sqlText &= "," & CSQ(CV.String(record.InvDate))
+            sqlText &= "," & CSQ(CV.String(record.RefUnitCode))
             ' RefUnitFactor is turned into a whole number and then written as quoted text.
-            d &= "," & CSQ(CStr(CV.Integer(record.RefUnitFactor)))
-            d &= "," & record.AvgDiscComboSet
+            sqlText &= "," & CSQ(CStr(CV.Integer(record.RefUnitFactor)))
+            sqlText &= "," & record.AvgDiscComboSet
 
-            d &= ")"
+            sqlText &= ")"
             recordAffect = Execute_NonQuery(False)
             ' The log entry is written only when a row was actually inserted.
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -127,48 +127,48 @@ Partial Public Class Transac
     ''' </summary>
     Public Function UpdateDocStatus_OB(ByVal iDocNo As String, ByVal iNewStatus As String, Optional ByVal iCurrentOrderStaus As String = "") As Boolean
         Try
-            d = "UPDATE OrderHeader SET OrderStatus = " & CSQ(iNewStatus) & " WHERE OrderNo = " & CSQ(iDocNo)
+            sqlText = "UPDATE OrderHeader SET OrderStatus = " & CSQ(iNewStatus) & " WHERE OrderNo = " & CSQ(iDocNo)
             If iCurrentOrderStaus.Length > 0 Then
-                d &= " AND OrderStatus =" & CSQ(iCurrentOrderStaus)
+                sqlText &= " AND OrderStatus =" & CSQ(iCurrentOrderStaus)
             End If
             recordAffect = Execute_NonQuery(False)
             ' False means no row matched: either the order number is unknown or its status already
             ' differs from the expected one.
             If recordAffect > 0 Then
-                f = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                succeeded = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show("Could not update document's status!" & vbCrLf & ex.Message, "UpdateDocStatus_OB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 
     Public Function Update_LastModified_OB(ByVal iDocNo As String, Optional ByVal iCurrentOrderStaus As String = "") As Boolean
         Try
 
             ' NOW() takes the time from the database, not from this machine.
-            d = "UPDATE OrderHeader SET last_modified = NOW() "
-            d &= " WHERE OrderNo = " & CSQ(iDocNo)
+            sqlText = "UPDATE OrderHeader SET last_modified = NOW() "
+            sqlText &= " WHERE OrderNo = " & CSQ(iDocNo)
             ' The same optional status guard as in UpdateDocStatus_OB applies here.
             If iCurrentOrderStaus.Length > 0 Then
-                d &= " AND OrderStatus =" & CSQ(iCurrentOrderStaus)
+                sqlText &= " AND OrderStatus =" & CSQ(iCurrentOrderStaus)
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                succeeded = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show("Could not update document's status!" & vbCrLf & ex.Message, "UpdateDocStatus_OB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -177,13 +177,13 @@ Partial Public Class Transac
     ''' </summary>
     Public Function UpdateDocStatus_CN(ByVal iDocNo As String, ByVal iNewStatus As String, Optional ByVal iCurrentStaus As String = "") As Short
         Try
-            d = "UPDATE RefundHeader SET RefundStatus = " & CSQ(iNewStatus) & " WHERE RefundNo = " & CSQ(iDocNo)
+            sqlText = "UPDATE RefundHeader SET RefundStatus = " & CSQ(iNewStatus) & " WHERE RefundNo = " & CSQ(iDocNo)
             If iCurrentStaus.Length > 0 Then
-                d &= " AND RefundStatus =" & CSQ(iCurrentStaus)
+                sqlText &= " AND RefundStatus =" & CSQ(iCurrentStaus)
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -200,22 +200,22 @@ Partial Public Class Transac
         Try
             ' IFNULL treats an empty TransferQty as 0. For example, null + 5 gives 5, and a later
             ' + 3 gives 8.
-            d = "update OrderDetail set TransferQty = IFNULL(TransferQty,0) + " & iTransferQty
-            d &= " WHERE OrderNo = " & CSQ(iDocNo)
+            sqlText = "update OrderDetail set TransferQty = IFNULL(TransferQty,0) + " & iTransferQty
+            sqlText &= " WHERE OrderNo = " & CSQ(iDocNo)
             ' Seq is compared as quoted text.
-            d &= " and Seq = " & CSQ(CStr(iSeq))
+            sqlText &= " and Seq = " & CSQ(CStr(iSeq))
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
             MessageBox.Show("Could not update document's selected status!" & vbCrLf & ex.Message, "Update selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -224,21 +224,21 @@ Partial Public Class Transac
     ''' </summary>
     Public Function UpdateRefund_Detail_CN_TransferQtyField(ByVal iDocNo As String, ByVal iSeq As Integer, ByVal iReturnQty As Integer) As Boolean
         Try
-            d = "update RefundDetail set ReturnedQty = IFNULL(ReturnedQty,0) + " & iReturnQty
-            d &= " WHERE RefundNo = " & CSQ(iDocNo)
-            d &= " and Seq = " & CSQ(CStr(iSeq))
+            sqlText = "update RefundDetail set ReturnedQty = IFNULL(ReturnedQty,0) + " & iReturnQty
+            sqlText &= " WHERE RefundNo = " & CSQ(iDocNo)
+            sqlText &= " and Seq = " & CSQ(CStr(iSeq))
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
             MessageBox.Show("Could not update document's selected status!" & vbCrLf & ex.Message, "Update selected", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -246,11 +246,11 @@ Partial Public Class Transac
     ''' </summary>
     Public Function UpdateTransac_Detail_SelectedField(ByVal iDocNo As String, ByVal iDocType As String) As Short
         Try
-            d = "update transac_detail set selected = 1 where docno =" & CSQ(iDocNo)
-            d &= " and TransacType = " & CSQ(iDocType)
+            sqlText = "update transac_detail set selected = 1 where docno =" & CSQ(iDocNo)
+            sqlText &= " and TransacType = " & CSQ(iDocType)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -266,35 +266,35 @@ Partial Public Class Transac
     Public Function SaveOutStanding(ByVal rOutStanding As OutStanding) As Boolean
         Try
 
-            d = " INSERT INTO OutStanding(CustNo,InvNumber,InvDate,Balance,PayTotal,Completely,TransferAmt"
-            d &= " ,CompanyID,BranchCode, IsTemporary,BillingNo,BillingDate,InvoiceNo)"
-            d &= " VALUES("
-            d &= " " & CSQ(rOutStanding.CustNo)
-            d &= "," & CSQ(rOutStanding.InvNumber)
-            d &= "," & CSQ(rOutStanding.InvDate)
-            d &= "," & rOutStanding.Balance
-            d &= "," & rOutStanding.PayTotal
-            d &= "," & rOutStanding.Completely
-            d &= "," & rOutStanding.TransferAmt
-            d &= "," & CSQ(rOutStanding.CompanyID)
-            d &= "," & CSQ(rOutStanding.BranchCode)
-            d &= "," & rOutStanding.IsTemporary
-            d &= "," & CSQ(rOutStanding.BillingNo)
-            d &= "," & CSQ(rOutStanding.BillingDate)
-            d &= "," & CSQ(rOutStanding.InvoiceNo)
-            d &= ")"
+            sqlText = " INSERT INTO OutStanding(CustNo,InvNumber,InvDate,Balance,PayTotal,Completely,TransferAmt"
+            sqlText &= " ,CompanyID,BranchCode, IsTemporary,BillingNo,BillingDate,InvoiceNo)"
+            sqlText &= " VALUES("
+            sqlText &= " " & CSQ(rOutStanding.CustNo)
+            sqlText &= "," & CSQ(rOutStanding.InvNumber)
+            sqlText &= "," & CSQ(rOutStanding.InvDate)
+            sqlText &= "," & rOutStanding.Balance
+            sqlText &= "," & rOutStanding.PayTotal
+            sqlText &= "," & rOutStanding.Completely
+            sqlText &= "," & rOutStanding.TransferAmt
+            sqlText &= "," & CSQ(rOutStanding.CompanyID)
+            sqlText &= "," & CSQ(rOutStanding.BranchCode)
+            sqlText &= "," & rOutStanding.IsTemporary
+            sqlText &= "," & CSQ(rOutStanding.BillingNo)
+            sqlText &= "," & CSQ(rOutStanding.BillingDate)
+            sqlText &= "," & CSQ(rOutStanding.InvoiceNo)
+            sqlText &= ")"
             recordAffect = Execute_NonQuery(False)
             If (recordAffect >= 1) Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "SaveOutStanding", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -302,21 +302,21 @@ Partial Public Class Transac
     ''' </summary>
     Public Function DeleteOutStanding(ByVal CustNo As String, ByVal InvNumber As String) As Boolean
         Try
-            d = "DELETE FROM OutStanding"
-            d &= " WHERE CustNo = " & CSQ(CustNo)
-            d &= " AND InvNumber = " & CSQ(InvNumber)
+            sqlText = "DELETE FROM OutStanding"
+            sqlText &= " WHERE CustNo = " & CSQ(CustNo)
+            sqlText &= " AND InvNumber = " & CSQ(InvNumber)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 0, 1, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 0, 1, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "DeleteOutStanding", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
 
@@ -326,12 +326,12 @@ Partial Public Class Transac
     Friend Function Get_CustNo(ByVal xDocNo As String, ByVal xSalesNo As String) As String
         Dim aCustNo As String = ""
         Try
-            d = " SELECT CustNo FROM Transac_Header WHERE DocNo = " & CSQ(xDocNo)
-            d &= " AND SalesNo = " & CSQ(xSalesNo)
-            d &= " AND TransacType = '3'"
+            sqlText = " SELECT CustNo FROM Transac_Header WHERE DocNo = " & CSQ(xDocNo)
+            sqlText &= " AND SalesNo = " & CSQ(xSalesNo)
+            sqlText &= " AND TransacType = '3'"
             aCustNo = Execute_Scalar_String()
         Catch ex As Exception
-            f = False
+            succeeded = False
             aCustNo = ""
         End Try
         Get_CustNo = aCustNo
@@ -343,20 +343,20 @@ Partial Public Class Transac
     ''' </summary>
     Friend Function Exist_RefNo(ByVal xRefNo As String) As Boolean
         Try
-            d = " SELECT Count(DocNo) FROM Transac_Header WHERE RefNo = " & CSQ(xRefNo)
-            d &= " AND TransacType = '3'"
+            sqlText = " SELECT Count(DocNo) FROM Transac_Header WHERE RefNo = " & CSQ(xRefNo)
+            sqlText &= " AND TransacType = '3'"
             recordAffect = Execute_Scalar_Integer(False)
 
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
             MessageBox.Show("Could not read Transac_Header data!" & vbCrLf & ex.Message, "Exist_RefNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -365,15 +365,15 @@ Partial Public Class Transac
     ''' </summary>
     Friend Function Select_DocNo_by_OrderBookingNo(ByRef dsData As DataSet, ByVal xRefNo As String) As Boolean
         Try
-            d = " SELECT DocNo FROM Transac_Header WHERE RefNo = " & CSQ(xRefNo)
-            d &= " AND TransacType = '3'"
+            sqlText = " SELECT DocNo FROM Transac_Header WHERE RefNo = " & CSQ(xRefNo)
+            sqlText &= " AND TransacType = '3'"
             Fill_DataSet(dsData, "Transac_Header")
-            f = True
+            succeeded = True
         Catch ex As Exception
             MessageBox.Show("Could not read Transac_Header data!" & vbCrLf & ex.Message, "Exist_RefNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            succeeded = False
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -382,21 +382,21 @@ Partial Public Class Transac
     ''' </summary>
     Friend Function Update_Transac_Header_CustNo_From_OneTime(ByVal xSalesNo As String, ByVal xDocNo As String, ByVal xNewCustNo As String) As Boolean
         Try
-            d = " UPDATE Transac_Header SET CustNo = " & CSQ(xNewCustNo)
-            d &= " WHERE DocNo = " & CSQ(xDocNo)
-            d &= " AND SalesNo = " & CSQ(xSalesNo)
+            sqlText = " UPDATE Transac_Header SET CustNo = " & CSQ(xNewCustNo)
+            sqlText &= " WHERE DocNo = " & CSQ(xDocNo)
+            sqlText &= " AND SalesNo = " & CSQ(xSalesNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Update_Transac_Header_CustNo_From_OneTime", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 
     ''' <summary>
@@ -406,23 +406,23 @@ Partial Public Class Transac
     ''' </summary>
     Friend Function Update_Transac_Header_CustNo_From_OneTime_SalesInvoice(ByVal xSalesNo As String, ByVal xDocNo As String, ByVal xNewCustNo As String) As Boolean
         Try
-            d = " UPDATE Transac_Header SET CustNo = " & CSQ(xNewCustNo)
+            sqlText = " UPDATE Transac_Header SET CustNo = " & CSQ(xNewCustNo)
             ' If document A has no row, or its salesinvoiceno matches no row, nothing is updated
             ' and the function returns False.
-            d &= " WHERE DocNo = (select salesinvoiceno from transac_header where docno = " & CSQ(xDocNo) & ")"
-            d &= " AND SalesNo = " & CSQ(xSalesNo)
+            sqlText &= " WHERE DocNo = (select salesinvoiceno from transac_header where docno = " & CSQ(xDocNo) & ")"
+            sqlText &= " AND SalesNo = " & CSQ(xSalesNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
-                f = True
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
+                succeeded = True
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Update_Transac_Header_CustNo_From_OneTime_SalesInvoice", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 
 #End Region

@@ -99,22 +99,22 @@ Partial Public Class Transac : Inherits Database
             recordAffect = Execute_NonQuery(True)
 
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
                 ' The position of the 1 among Save_Log's counters marks the kind of change. The
                 ' second slot means insert, the third update and the fourth delete. A log entry is
                 ' written only when a row was affected.
                 Save_Log(LANRERO.CurrentTask, "", mSql, 0, 1, 0, 0, 0)
             Else
-                f = False
+                succeeded = False
             End If
 
         Catch ex As Exception
             ' Any exception is shown in a message box and turned into False, so callers cannot
             ' tell a database error from zero rows affected.
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Insert_TransacHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 #End Region
 
@@ -188,17 +188,17 @@ Partial Public Class Transac : Inherits Database
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect > 0 Then
-                f = True
+                succeeded = True
                 Save_Log(LANRERO.CurrentTask, "", mSql, 0, 0, 1, 0, 0)
             Else
-                f = False
+                succeeded = False
             End If
 
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Update_TransacHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 #End Region
 
@@ -292,16 +292,16 @@ Partial Public Class Transac : Inherits Database
 
             ' A document that had no lines returns False even though nothing went wrong.
             If recordAffect >= 1 Then
-                f = True
+                succeeded = True
                 Save_Log(LANRERO.CurrentTask, "", mSql, 0, 0, 0, 1, 0)
             Else
-                f = False
+                succeeded = False
             End If
         Catch ex As Exception
-            f = False
+            succeeded = False
             MessageBox.Show(ex.Message, "Delete_TransacDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return succeeded
     End Function
 #End Region
 
