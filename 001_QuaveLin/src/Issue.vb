@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Issue types (IssueType) and issue codes (IssueMaster) that salespeople pick when they record a
-''' CustomerIssue. Written from the calls of IssueBO and frmIssueMasterEntry; values go to the
+''' CustomerIssue. Values go to the
 ''' database as parameters of the shared command.
 ''' </summary>
 Public Class Issue
