@@ -960,7 +960,7 @@ Public Class Payment
 
     'Version ยังไม่ได้แยกตามบิล
     'Select_Header_ByTransferMoney_Export จะดึงข้อมูลทั้งหมดของใบโอนเงิน ตาม Parameter ที่ส่งเข้ามา
-    '2011-04-25 Update Query for sum function of CA and CQ for linking in Transfer money #13244
+    '2011-04-25 Update Query for sum function of CA and CQ for linking in Transfer money
     Friend Function Select_Header_ByTransferMoney_Export(ByRef dsData As DataSet _
                                                         , ByVal iModifiedOnly As Boolean) As Boolean
         Try
@@ -1089,7 +1089,7 @@ Public Class Payment
 
     End Function
     '2010-07-22  Calculate Transfer Money by type Return of Sales and Supervisor
-    '2011-04-26  Update Query for sum function of CA and CQ for linking in Transfer money #13244
+    '2011-04-26  Update Query for sum function of CA and CQ for linking in Transfer money
     Friend Function Select_Detail_ByTransferMoney_Export(ByRef dsData As DataSet _
                                       , ByVal xSalesNo As String _
                                       , ByVal xCustNo As String _
@@ -1234,7 +1234,6 @@ Public Class Payment
     ''' <returns>boolean</returns>
     ''' <remarks>
     ''' Date : 23-08-2013
-    ''' Management for Task #11260
     ''' </remarks>
     Friend Function Cancel_Document(ByVal xPaymentNo As String) As Boolean
         Try
