@@ -2,7 +2,6 @@ Partial Public Class Transac
     Inherits Database
 
 #Region "Update"
-    '#39
     Friend Function Get_Detail_AvgDiscProm(ByVal xDocNo As String) As Double
         Try
             ' Free lines are excluded, and the inner join drops lines whose ItemCode is missing
@@ -18,7 +17,6 @@ Partial Public Class Transac
             Return 0
         End Try
     End Function
-    '#38
     Friend Function Update_Diff_AvgCustDisc(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Adds xAvgDiff to exactly one non-free line: the one with the smallest AvgCustDisc.
@@ -41,7 +39,6 @@ Partial Public Class Transac
             Return False
         End Try
     End Function
-    '#37
     Friend Function Update_Diff_AvgShopTypeDisc(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Same rule as the other Update_Diff functions, applied to AvgShopTypeDisc: the lowest
@@ -60,7 +57,6 @@ Partial Public Class Transac
             Return False
         End Try
     End Function
-    '#36
     Friend Function Update_Diff_AvgDiscPer(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Same single-line correction, applied to AvgDiscPer.
@@ -78,7 +74,6 @@ Partial Public Class Transac
             Return False
         End Try
     End Function
-    '#35
     Friend Function Update_Diff_AvgDiscBaht(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Same single-line correction, applied to AvgDiscBaht.
@@ -96,7 +91,6 @@ Partial Public Class Transac
             Return False
         End Try
     End Function
-    '#34
     Friend Function Update_Diff_AvgDiscCoupon(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Same single-line correction, applied to AvgDiscCoupon.
@@ -114,7 +108,6 @@ Partial Public Class Transac
             Return False
         End Try
     End Function
-    '#33
     Friend Function Update_Diff_AvgDiscProm(ByVal xDocNo As String, ByVal xAvgDiff As Double) As Boolean
         Try
             ' Same single-line correction, applied to AvgDiscProm. A negative xAvgDiff lowers the
@@ -136,7 +129,6 @@ Partial Public Class Transac
 #End Region
 
 #Region "Get_Distribution"
-    '#32
     Friend Function Get_Distribution_Branch_Item(ByVal xBranchCode As String, ByVal xItemCode As String, ByVal xFromDate As String, ByVal xToDate As String) As Integer
         Dim ret As Integer = 0
         Try
@@ -155,7 +147,6 @@ Partial Public Class Transac
         End Try
         Return ret
     End Function
-    '#32
 	Friend Function Get_Distribution_Item(ByVal xSalesNo As String, ByVal xItemCode As String, ByVal xFromDate As String, ByVal xToDate As String) As Integer
         Dim ret As Integer = 0
 		Try
@@ -172,7 +163,6 @@ Partial Public Class Transac
 		End Try
 		Return ret
 	End Function
-    '#31
     Friend Function Get_Distribution_Branch_Item_All(ByVal xBranchCode As String, ByVal xItemCode As String, ByVal xFromDate As String, ByVal xToDate As String) As Integer
         Dim ret As Integer = 0
         Try
@@ -200,7 +190,6 @@ Partial Public Class Transac
         End Try
         Return ret
     End Function
-    '#31
 	Friend Function Get_Distribution_Item_All(ByVal xSalesNo As String, ByVal xItemCode As String, ByVal xFromDate As String, ByVal xToDate As String) As Integer
         Dim ret As Integer = 0
 		Try
