@@ -324,7 +324,7 @@ Public Class PriceList
             sc = "SELECT PriceListDesc FROM GroupPrice"
             sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
 
-            cPriceListDesc = CStr(Execute_Scalar_String)
+            cPriceListDesc = Execute_Scalar_String
         Catch ex As Exception
             MessageBox.Show("Could Not read price list data!" & vbNewLine & ex.Message, "GetPriceListDesc", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -757,7 +757,7 @@ Public Class PriceList
         Dim result As String = ""
         Try
             sc = " SELECT PriceListNo FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
-            result = CStr(Execute_Scalar_String())
+            result = Execute_Scalar_String()
         Catch ex As Exception
             result = ""
         End Try
@@ -771,7 +771,7 @@ Public Class PriceList
         Dim result As String = ""
         Try
             sc = " SELECT PriceListDesc FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
-            result = CStr(Execute_Scalar_String())
+            result = Execute_Scalar_String()
         Catch ex As Exception
             result = ""
         End Try

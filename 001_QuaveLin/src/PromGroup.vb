@@ -147,7 +147,7 @@ Public Class PromGroup
     Public Function GetGroupDesc(ByVal iGroupCode As String) As String
         Try
             commandString = "SELECT GroupDesc FROM PromGroup WHERE GroupCode = " & CSQ(iGroupCode)
-            GetGroupDesc = CStr(Execute_Scalar_String())
+            GetGroupDesc = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show("Could not read PromGroup data!" & VB.vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
