@@ -344,106 +344,106 @@ Partial Public Class Transac : Inherits Database
     ''' Errors return an empty string, the same as when no sales row is found.
     ''' </summary>
     Friend Function Get_CompanyID(ByVal iSalesNo As String) As String
-        Dim iCompanyID As String = ""
+        Dim companyID As String = ""
         Try
             mySQL = " SELECT CompanyID FROM Sales WHERE SalesNo = " & CSQ(iSalesNo)
-            iCompanyID = Execute_Scalar_String()
+            companyID = Execute_Scalar_String()
         Catch ex As Exception
-            iCompanyID = ""
+            companyID = ""
         End Try
-        Return iCompanyID
+        Return companyID
     End Function
 
     Friend Function Get_BranchCode(ByVal iSalesNo As String) As String
-        Dim str As String = ""
+        Dim branchCode As String = ""
         Try
             mySQL = " SELECT BranchCode FROM Sales WHERE SalesNo = " & CSQ(iSalesNo)
-            str = Execute_Scalar_String()
+            branchCode = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            branchCode = ""
         End Try
-        Return str
+        Return branchCode
     End Function
 
     Friend Function Get_BranchCode_ByVan(ByVal iVanNo As String) As String
-        Dim str As String = ""
+        Dim branchCode As String = ""
         Try
             mySQL = " SELECT BranchCode FROM Van WHERE VanNo = " & CSQ(iVanNo)
-            str = Execute_Scalar_String()
+            branchCode = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            branchCode = ""
         End Try
-        Return str
+        Return branchCode
     End Function
 
     ''' <summary>
     ''' No filter, so the value comes from the first row the query returns.
     ''' </summary>
     Friend Function Get_CompanyID() As String
-        Dim iCompanyID As String = ""
+        Dim companyID As String = ""
         Try
             mySQL = " SELECT CompanyID FROM Company"
-            iCompanyID = Execute_Scalar_String()
+            companyID = Execute_Scalar_String()
         Catch ex As Exception
-            iCompanyID = ""
+            companyID = ""
         End Try
-        Return iCompanyID
+        Return companyID
     End Function
 
     Friend Function Get_BranchCode() As String
-        Dim str As String = ""
+        Dim branchCode As String = ""
         Try
             mySQL = " SELECT BranchCode FROM Branch"
-            str = Execute_Scalar_String()
+            branchCode = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            branchCode = ""
         End Try
-        Return str
+        Return branchCode
     End Function
 
     Friend Function Get_SupplierCode() As String
-        Dim str As String = ""
+        Dim supplierCode As String = ""
         Try
             mySQL = " SELECT SuppCode FROM Supplier"
-            str = Execute_Scalar_String()
+            supplierCode = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            supplierCode = ""
         End Try
-        Return str
+        Return supplierCode
     End Function
 
     Friend Function Get_WHCode(ByVal xVanNo As String) As String
-        Dim str As String = ""
+        Dim whCode As String = ""
         Try
             mySQL = " SELECT WHCode FROM Van WHERE IsWarehouse = 1 And VanNo = " & CSQ(xVanNo)
-            str = Execute_Scalar_String()
+            whCode = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            whCode = ""
         End Try
-        Return str
+        Return whCode
     End Function
 
     Friend Function Get_SalesNo(ByVal iVanNo As String) As String
-        Dim str As String = ""
+        Dim salesNo As String = ""
         Try
             mySQL = " SELECT SalesNo FROM Sales WHERE VanNo = " & CSQ(iVanNo)
-            str = Execute_Scalar_String()
+            salesNo = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            salesNo = ""
         End Try
-        Return str
+        Return salesNo
     End Function
 
     Friend Function Get_First_WHCode() As String
-        Dim str As String = ""
+        Dim vanNo As String = ""
         Try
             ' Returns the VanNo, not the WHCode, of the warehouse with the lowest VanNo.
             mySQL = " SELECT VanNo FROM Van WHERE IsWarehouse = 1 ORDER BY VanNo LIMIT 1"
-            str = Execute_Scalar_String()
+            vanNo = Execute_Scalar_String()
         Catch ex As Exception
-            str = ""
+            vanNo = ""
         End Try
-        Return str
+        Return vanNo
     End Function
 
     Friend Function Get_Header_by_RefNo(ByRef DocNo As String, ByRef VanNo As String, ByRef VATRate As Double, ByVal xRefNo As String) As Boolean
