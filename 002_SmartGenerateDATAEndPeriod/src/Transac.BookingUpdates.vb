@@ -403,16 +403,16 @@ Partial Public Class Transac
     End Function
 
     Friend Function Get_CustNo(ByVal xDocNo As String, ByVal xSalesNo As String) As String
-        Dim Tmp As String = ""
+        Dim custNo As String = ""
         Try
             ' Looks only at TransacType '3' rows. Any exception yields an empty string with no
             ' message, so callers can't tell a failure from a blank CustNo.
             cmdText = " SELECT CustNo FROM Transac_Header WHERE DocNo = " & CSQ(xDocNo) & " AND SalesNo = " & CSQ(xSalesNo) & " AND TransacType = '3'"
-            Tmp = Execute_Scalar_String()
+            custNo = Execute_Scalar_String()
         Catch ex As Exception
-            Tmp = ""
+            custNo = ""
         End Try
-        Return Tmp
+        Return custNo
     End Function
     ''' <summary>
     ''' Parameter order is SalesNo then DocNo, the reverse of Get_CustNo. There is no TransacType

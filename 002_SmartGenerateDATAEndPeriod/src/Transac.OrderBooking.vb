@@ -357,29 +357,29 @@ Partial Public Class Transac
     End Function
 
     Public Function Get_PreCN_Status(ByVal iDocNo As String) As String
-        Dim Str As String = ""
+        Dim refundStatus As String = ""
         Try
             cmdText = " SELECT RefundStatus from RefundHeader WHERE RefundNo = " & CSQ(iDocNo)
             ' Returns an empty string when the query fails.
-            Str = Execute_Scalar_String()
+            refundStatus = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Get_PreCN_Status")
         End Try
-        Return Str
+        Return refundStatus
     End Function
 #End Region
 
 #Region " OrderBook "
     Public Function Get_OB_OrderStatus(ByVal iOrderNo As String) As String
-        Dim Str As String = ""
+        Dim orderStatus As String = ""
         Try
             cmdText = " SELECT OrderStatus from OrderHeader WHERE OrderNo = " & CSQ(iOrderNo)
             ' Returns an empty string when the query fails.
-            Str = Execute_Scalar_String()
+            orderStatus = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Get_OB_OrderStatus")
         End Try
-        Return Str
+        Return orderStatus
     End Function
 
     Public Function Get_OB_BookedQty(ByVal iOrderNo As String, ByVal iItemCode As String, ByVal iSeq As Integer) As Integer
