@@ -755,9 +755,7 @@ Partial Public Class Transac
             _CountNumber = 0
         End Try
 
-        Get_Distribution_Branch_Item = _CountNumber
-
-        Return Get_Distribution_Branch_Item
+        Return _CountNumber
     End Function
 
 #End Region

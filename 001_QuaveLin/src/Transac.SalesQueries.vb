@@ -322,7 +322,6 @@ Partial Public Class Transac
     ''' the one in use.
     ''' </summary>
     Public Function GetTransac_Modified_OB(ByVal iDocno As String) As String
-        Dim lcTransModified As String
 
         Try
             If DB_DRIVER = "MySQL ODBC" Then
@@ -334,9 +333,8 @@ Partial Public Class Transac
             sql += " FROM OrderHeader"
             sql += " WHERE OrderNo = " & CSQ(iDocno)
 
-            lcTransModified = Execute_Scalar_String()
+            Return Execute_Scalar_String()
 
-            Return lcTransModified
         Catch ex As Exception
             Return ""
         End Try
@@ -346,7 +344,6 @@ Partial Public Class Transac
     ''' Reads an IR document's last_modified as text, for a later HasIR_Modified check.
     ''' </summary>
     Public Function GetTransac_Modified_IR(ByVal iDocno As String) As String
-        Dim lcTransModified As String
 
         Try
 
@@ -359,9 +356,8 @@ Partial Public Class Transac
             sql += " FROM IRHeader"
             sql += " WHERE IRNo = " & CSQ(iDocno)
 
-            lcTransModified = Execute_Scalar_String()
+            Return Execute_Scalar_String()
 
-            Return lcTransModified
         Catch ex As Exception
             Return ""
         End Try
@@ -371,7 +367,6 @@ Partial Public Class Transac
     ''' check.
     ''' </summary>
     Public Function GetTransac_Modified(ByVal iDocno As String, ByVal iTransacType As String) As String
-        Dim lcTransModified As String
 
         Try
             If DB_DRIVER = "MySQL ODBC" Then
@@ -384,9 +379,8 @@ Partial Public Class Transac
             sql += " WHERE DocNo = " & CSQ(iDocno)
             sql += " AND TransacType = " & CSQ(iTransacType)
 
-            lcTransModified = Execute_Scalar_String()
+            Return Execute_Scalar_String()
 
-            Return lcTransModified
         Catch ex As Exception
             ' Any error yields an empty string and shows no message, unlike the Has methods.
             Return ""
