@@ -1998,7 +1998,7 @@ Public Class ImportLogic
     Friend Shared Function Bank(ByRef iProgress As System.Windows.Forms.ProgressBar) As ImportData.AffectRow
         Dim DBBank As New Bank
         Dim LANRERO_DSET As New DataSet
-        Dim Bankzill As New Bank.BankType
+        Dim BankRec As New Bank.BankType
         Dim row As DataRow
 
         Dim oAffectRow As ImportData.AffectRow = Nothing
@@ -2020,18 +2020,18 @@ Public Class ImportLogic
 
                 If Asc(row("BankCode")) <> 26 Then
 
-                    Bankzill = New Bank.BankType
+                    BankRec = New Bank.BankType
 
-                    Bankzill.BankCode = CV.String(row("BankCode"))
-                    Bankzill.BankName = CV.String(row("BankName"))
-                    Bankzill.CompanyID = CV.String(row("CompanyID"))
+                    BankRec.BankCode = CV.String(row("BankCode"))
+                    BankRec.BankName = CV.String(row("BankName"))
+                    BankRec.CompanyID = CV.String(row("CompanyID"))
 
                     Select Case CV.String(row("Status")).ToUpper
                         Case "A", "M"
-                            Result = DBBank.EditBank_Import(Bankzill)
+                            Result = DBBank.EditBank_Import(BankRec)
 
                             If Not Result Then
-                                Result = DBBank.AddBank_Import(Bankzill)
+                                Result = DBBank.AddBank_Import(BankRec)
 
                                 If Result Then
                                     oAffectRow.Inserted += 1
@@ -2047,7 +2047,7 @@ Public Class ImportLogic
                             End If
 
                         Case "D"
-                            Result = DBBank.DeleteBank_Import(Bankzill.BankCode)
+                            Result = DBBank.DeleteBank_Import(BankRec.BankCode)
 
                             If Result Then
                                 oAffectRow.Deleted += 1
@@ -2104,7 +2104,7 @@ Public Class ImportLogic
         Dim PrcList As New PriceList.PriceListType
         Dim PrcBody As New PriceList.PriceListItemType
         Dim row As DataRow
-        Dim roww As DataRowView
+        Dim itemRow As DataRowView
 
         Dim oAffectRowList As ImportData.AffectRow = Nothing
         Dim oAffectRowListItem As ImportData.AffectRow = Nothing
@@ -2183,19 +2183,19 @@ Public Class ImportLogic
                     ' of a list marked D are still applied, each with its own Status.
                     oDvPriceListItem.RowFilter = " PriceListNo = " & CSQ(PrcList.PriceListNo)
 
-                    For Each roww In oDvPriceListItem
-                        If Asc(roww("ItemCode")) <> 26 Then
+                    For Each itemRow In oDvPriceListItem
+                        If Asc(itemRow("ItemCode")) <> 26 Then
 
                             PrcBody = New PriceList.PriceListItemType
 
-                            PrcBody.PriceListNo = CV.String(roww("PriceListNo"))
-                            PrcBody.ItemCode = CV.String(roww("ItemCode"))
-                            PrcBody.UnitCode = CV.String(roww("UnitCode"))
-                            PrcBody.UnitFactor = CV.Double(roww("UnitFactor"))
-                            PrcBody.UnitPrice = CV.Double(roww("UnitPrice"))
-                            PrcBody.CompanyID = CV.String(roww("CompanyID"))
+                            PrcBody.PriceListNo = CV.String(itemRow("PriceListNo"))
+                            PrcBody.ItemCode = CV.String(itemRow("ItemCode"))
+                            PrcBody.UnitCode = CV.String(itemRow("UnitCode"))
+                            PrcBody.UnitFactor = CV.Double(itemRow("UnitFactor"))
+                            PrcBody.UnitPrice = CV.Double(itemRow("UnitPrice"))
+                            PrcBody.CompanyID = CV.String(itemRow("CompanyID"))
 
-                            Select Case CV.String(roww("Status")).ToUpper
+                            Select Case CV.String(itemRow("Status")).ToUpper
                                 Case "A", "M"
                                     Result = DBPrice.EditPriceListItem_Import(PrcBody)
 
@@ -2397,7 +2397,7 @@ Public Class ImportLogic
         Dim CNDN As New AR.HEADER
         Dim DBCNDN_Item As New AR.DETAIL
         Dim row As DataRow
-        Dim roww As DataRowView
+        Dim itemRow As DataRowView
         Dim oOutStand As New AR.OutstandingRecord
 
         Dim oAffectRowCNDN As ImportData.AffectRow = Nothing
@@ -2527,32 +2527,32 @@ Public Class ImportLogic
                         ' the header with the same number and type.
                         oDvCNDNItem.RowFilter = " DocNo = " & CSQ(CNDN.DocNo) & " AND TransacType = " & CSQ(CNDN.TransacType)
 
-                        For Each roww In oDvCNDNItem
-                            If Asc(roww("ItemCode")) <> 26 Then
+                        For Each itemRow In oDvCNDNItem
+                            If Asc(itemRow("ItemCode")) <> 26 Then
 
                                 DBCNDN_Item = New AR.DETAIL
 
-                                DBCNDN_Item.DocNo = CV.String(roww("DocNo"))
-                                DBCNDN_Item.TransacType = CV.String(roww("TransacType"))
-                                DBCNDN_Item.Seq = CV.Integer(roww("Seq"))
-                                DBCNDN_Item.ItemCode = CV.String(roww("ItemCode"))
-                                DBCNDN_Item.IsFree = CV.Bit(roww("IsFree"))
-                                DBCNDN_Item.Qty = CV.Integer(roww("Qty"))
-                                DBCNDN_Item.UnitCode = CV.String(roww("UnitCode"))
-                                DBCNDN_Item.UnitFactor = CV.Double(roww("UnitFactor"))
-                                DBCNDN_Item.Price = CV.Double(roww("Price"))
-                                DBCNDN_Item.Amount = CV.Double(roww("Amount"))
-                                DBCNDN_Item.ItemDisc = CV.Double(roww("ItemDisc"))
-                                DBCNDN_Item.AvgGroupDisc = CV.Double(roww("AvgGroupDisc"))
-                                DBCNDN_Item.AvgCustDisc = CV.Double(roww("AvgCustDisc"))
-                                DBCNDN_Item.AvgShopTypeDisc = CV.Double(roww("AvgShopTypeDisc"))
-                                DBCNDN_Item.NetAmount = CV.Double(roww("NetAmount"))
-                                DBCNDN_Item.VatAmount = CV.Double(roww("VatAmount"))
-                                DBCNDN_Item.CompanyID = CV.String(roww("CompanyID"))
-                                DBCNDN_Item.BranchCode = CV.String(roww("BranchCode"))
-                                DBCNDN_Item.DocCode = CV.String(roww("DocCode"))
+                                DBCNDN_Item.DocNo = CV.String(itemRow("DocNo"))
+                                DBCNDN_Item.TransacType = CV.String(itemRow("TransacType"))
+                                DBCNDN_Item.Seq = CV.Integer(itemRow("Seq"))
+                                DBCNDN_Item.ItemCode = CV.String(itemRow("ItemCode"))
+                                DBCNDN_Item.IsFree = CV.Bit(itemRow("IsFree"))
+                                DBCNDN_Item.Qty = CV.Integer(itemRow("Qty"))
+                                DBCNDN_Item.UnitCode = CV.String(itemRow("UnitCode"))
+                                DBCNDN_Item.UnitFactor = CV.Double(itemRow("UnitFactor"))
+                                DBCNDN_Item.Price = CV.Double(itemRow("Price"))
+                                DBCNDN_Item.Amount = CV.Double(itemRow("Amount"))
+                                DBCNDN_Item.ItemDisc = CV.Double(itemRow("ItemDisc"))
+                                DBCNDN_Item.AvgGroupDisc = CV.Double(itemRow("AvgGroupDisc"))
+                                DBCNDN_Item.AvgCustDisc = CV.Double(itemRow("AvgCustDisc"))
+                                DBCNDN_Item.AvgShopTypeDisc = CV.Double(itemRow("AvgShopTypeDisc"))
+                                DBCNDN_Item.NetAmount = CV.Double(itemRow("NetAmount"))
+                                DBCNDN_Item.VatAmount = CV.Double(itemRow("VatAmount"))
+                                DBCNDN_Item.CompanyID = CV.String(itemRow("CompanyID"))
+                                DBCNDN_Item.BranchCode = CV.String(itemRow("BranchCode"))
+                                DBCNDN_Item.DocCode = CV.String(itemRow("DocCode"))
 
-                                Select Case CV.String(roww("Status")).ToUpper
+                                Select Case CV.String(itemRow("Status")).ToUpper
                                     Case "A", "M"
                                         Result = DBCNDN.Update_ARDetail_Import(DBCNDN_Item)
 
@@ -2771,7 +2771,7 @@ Public Class ImportLogic
         Dim Trans_Item As New Transac.TransacDetailType
         Dim LANRERO_DSET As New DataSet
         Dim row As DataRow
-        Dim roww As DataRowView
+        Dim itemRow As DataRowView
         Dim NewDocNo As String = ""
         Dim DocType As String
         Dim oAffectTrans As ImportData.AffectRow = Nothing
@@ -2857,24 +2857,24 @@ Public Class ImportLogic
                         ' Lines are matched by the source DocNo kept in RefNo.
                         oDvTransItem.RowFilter = " DocNo = " & CSQ(Trans.RefNo)
 
-                        For Each roww In oDvTransItem
-                            If CV.String(roww("ItemCode")) <> "" Then
+                        For Each itemRow In oDvTransItem
+                            If CV.String(itemRow("ItemCode")) <> "" Then
                                 Trans_Item = New Transac.TransacDetailType
 
                                 Trans_Item.DocNo = NewDocNo
                                 Trans_Item.TransacType = DocType
-                                Trans_Item.Seq = CV.Integer(roww("Seq"))
-                                Trans_Item.ItemCode = CV.String(roww("ItemCode"))
-                                Trans_Item.KeyInQty = CV.Integer(roww("Qty"))
-                                Trans_Item.UnitCode = CV.String(roww("UnitCode"))
-                                Trans_Item.UnitFactor = CV.Double(roww("UnitFactor"))
+                                Trans_Item.Seq = CV.Integer(itemRow("Seq"))
+                                Trans_Item.ItemCode = CV.String(itemRow("ItemCode"))
+                                Trans_Item.KeyInQty = CV.Integer(itemRow("Qty"))
+                                Trans_Item.UnitCode = CV.String(itemRow("UnitCode"))
+                                Trans_Item.UnitFactor = CV.Double(itemRow("UnitFactor"))
                                 ' Qty is KeyInQty times UnitFactor, rounded by CInt. For example,
                                 ' 4 with factor 6 gives 24.
                                 Trans_Item.Qty = CInt(Trans_Item.KeyInQty * Trans_Item.UnitFactor)
-                                Trans_Item.Price = CV.Double(roww("Price"))
-                                Trans_Item.Amount = CV.Double(roww("Amount"))
+                                Trans_Item.Price = CV.Double(itemRow("Price"))
+                                Trans_Item.Amount = CV.Double(itemRow("Amount"))
 
-                                Select Case CV.String(roww("Status")).ToUpper
+                                Select Case CV.String(itemRow("Status")).ToUpper
                                     Case "A", "M"
                                         If DBTrans.AddTransacDetail_Import(Trans_Item) = 1 Then
                                             oAffectTrans_Item.Inserted += 1
@@ -3007,7 +3007,7 @@ NextSeq:
         Dim Trans_Item As New Transac.TransacDetailType
         Dim LANRERO_DSET As New DataSet
         Dim row As DataRow
-        Dim roww As DataRowView
+        Dim itemRow As DataRowView
         Dim NewDocNo As String
         Dim NewRefNo As String
         Dim NewRecvDocNo As String
@@ -3235,12 +3235,12 @@ NextSeq:
                         ' not part of the filter.
                         oDvTransItem.RowFilter = " DocNo = " & CSQ(Trans.RefNo)
 
-                        For Each roww In oDvTransItem
+                        For Each itemRow In oDvTransItem
                             ' Lines with an empty ItemCode are skipped, and no counter records
                             ' them.
-                            If CV.String(roww("ItemCode")) <> "" Then
+                            If CV.String(itemRow("ItemCode")) <> "" Then
                                 Trans_Item = New Transac.TransacDetailType
-                                Status = CV.String(roww("Status"))
+                                Status = CV.String(itemRow("Status"))
 
                                 ' The return document gets this line only when the header drew a
                                 ' return number.
@@ -3249,18 +3249,18 @@ NextSeq:
 
                                     Trans_Item.DocNo = NewDocNo
                                     Trans_Item.TransacType = NewRefNo
-                                    Trans_Item.Seq = CV.Integer(roww("Seq"))
-                                    Trans_Item.ItemCode = CV.String(roww("ItemCode"))
-                                    Trans_Item.KeyInQty = CV.Integer(roww("Qty"))
-                                    Trans_Item.UnitCode = CV.String(roww("UnitCode"))
-                                    Trans_Item.UnitFactor = CV.Double(roww("UnitFactor"))
+                                    Trans_Item.Seq = CV.Integer(itemRow("Seq"))
+                                    Trans_Item.ItemCode = CV.String(itemRow("ItemCode"))
+                                    Trans_Item.KeyInQty = CV.Integer(itemRow("Qty"))
+                                    Trans_Item.UnitCode = CV.String(itemRow("UnitCode"))
+                                    Trans_Item.UnitFactor = CV.Double(itemRow("UnitFactor"))
                                     ' Qty is the base-unit quantity, KeyInQty times UnitFactor.
                                     ' CInt rounds to the nearest whole number, with halves going
                                     ' to the even number. For example, 3 with factor 12 gives 36,
                                     ' and 5 with factor 0.5 gives 2.5, which is stored as 2.
                                     Trans_Item.Qty = CInt(Trans_Item.KeyInQty * Trans_Item.UnitFactor)
-                                    Trans_Item.Price = CV.Double(roww("Price"))
-                                    Trans_Item.Amount = CV.Double(roww("Amount"))
+                                    Trans_Item.Price = CV.Double(itemRow("Price"))
+                                    Trans_Item.Amount = CV.Double(itemRow("Amount"))
 
                                     Select Case Status.ToUpper
                                         Case "A", "M"
@@ -3312,14 +3312,14 @@ NextSeq:
 
                                     Trans_Item.DocNo = NewRecvDocNo
                                     Trans_Item.TransacType = NewRecvRefNo
-                                    Trans_Item.Seq = CV.Integer(roww("Seq"))
-                                    Trans_Item.ItemCode = CV.String(roww("ItemCode"))
-                                    Trans_Item.KeyInQty = CV.Integer(roww("Qty"))
-                                    Trans_Item.UnitCode = CV.String(roww("UnitCode"))
-                                    Trans_Item.UnitFactor = CV.Double(roww("UnitFactor"))
+                                    Trans_Item.Seq = CV.Integer(itemRow("Seq"))
+                                    Trans_Item.ItemCode = CV.String(itemRow("ItemCode"))
+                                    Trans_Item.KeyInQty = CV.Integer(itemRow("Qty"))
+                                    Trans_Item.UnitCode = CV.String(itemRow("UnitCode"))
+                                    Trans_Item.UnitFactor = CV.Double(itemRow("UnitFactor"))
                                     Trans_Item.Qty = CInt(Trans_Item.KeyInQty * Trans_Item.UnitFactor)
-                                    Trans_Item.Price = CV.Double(roww("Price"))
-                                    Trans_Item.Amount = CV.Double(roww("Amount"))
+                                    Trans_Item.Price = CV.Double(itemRow("Price"))
+                                    Trans_Item.Amount = CV.Double(itemRow("Amount"))
 
                                     Select Case Status.ToUpper
                                         Case "A", "M"
