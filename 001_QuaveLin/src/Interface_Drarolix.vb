@@ -22,61 +22,61 @@ Public Class Interface_Drarolix
     ''' that finished before a failure stay committed. Only the Boolean Result of a step is read
     ''' here; its ERR text is not shown.
     ''' </summary>
-    Friend Shared Function Import_Data(ByRef lable As System.Windows.Forms.Label, ByRef progress As ProgressBar) As Boolean
+    Friend Shared Function Import_Data(ByRef statusLabel As System.Windows.Forms.Label, ByRef progress As ProgressBar) As Boolean
         Cursor.Current = Cursors.WaitCursor
         Try
             Dim SQLServer_Drarolix As New SQLServer_Drarolix
-            lable.Text = "[dbo].[SalesPool]"
+            statusLabel.Text = "[dbo].[SalesPool]"
             result = IN_Salesman(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
             ' Trip groups are built from the same SalesPool rows as salesmen, which is why the
             ' label repeats.
-            lable.Text = "[dbo].[SalesPool]"
+            statusLabel.Text = "[dbo].[SalesPool]"
             result = IN_TripGroup(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[ItemType]"
+            statusLabel.Text = "[dbo].[ItemType]"
             result = IN_Category(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[ITEM]"
+            statusLabel.Text = "[dbo].[ITEM]"
             result = IN_Product(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[UNIT]"
+            statusLabel.Text = "[dbo].[UNIT]"
             result = IN_Unit(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[UnitConvert]"
+            statusLabel.Text = "[dbo].[UnitConvert]"
             result = IN_UnitOfItem(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[REGION]"
+            statusLabel.Text = "[dbo].[REGION]"
             result = IN_Region(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[CHANNEL]"
+            statusLabel.Text = "[dbo].[CHANNEL]"
             result = IN_ShopType(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[CUSTTABLE]"
+            statusLabel.Text = "[dbo].[CUSTTABLE]"
             result = IN_Customer(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[DeliveryAddress]"
+            statusLabel.Text = "[dbo].[DeliveryAddress]"
             result = IN_Customer_Address(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[DELIVERYMODE]"
+            statusLabel.Text = "[dbo].[DELIVERYMODE]"
             result = IN_DeliveryMode(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[PRICEDISCTABLE]"
+            statusLabel.Text = "[dbo].[PRICEDISCTABLE]"
             result = IN_Promotion_DCI_I(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[PRICEDISCTABLE]"
+            statusLabel.Text = "[dbo].[PRICEDISCTABLE]"
             result = IN_Promotion_DCI_I_Mapping(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[SUPPITEMTABLE]"
+            statusLabel.Text = "[dbo].[SUPPITEMTABLE]"
             result = IN_Promotion_DCI_II(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[SUPPITEMTABLE]"
+            statusLabel.Text = "[dbo].[SUPPITEMTABLE]"
             result = IN_Promotion_DCI_II_Mapping(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[OUTSTANDING]"
+            statusLabel.Text = "[dbo].[OUTSTANDING]"
             result = IN_Outstanding(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
-            lable.Text = "[dbo].[SalesOrderStatus]"
+            statusLabel.Text = "[dbo].[SalesOrderStatus]"
             result = IN_DocumentStatus(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
         Catch ex As Exception
@@ -229,7 +229,7 @@ Public Class Interface_Drarolix
         Dim ds As New DataSet
         Dim row As New ImportData.AffectRow
         Dim record As TripGroup.TripGroupType
-        Dim record_tris As TripSchedule.TripScheduleType
+        Dim record_trip As TripSchedule.TripScheduleType
         Try
             SQLServer_Drarolix.Select_Salesman(ds)
             row.Total = ds.Tables("SalesPool").Rows.Count
@@ -249,11 +249,11 @@ Public Class Interface_Drarolix
                     If result = True Then
                         ' A trip schedule with VisitDate NONE is added only when the group is
                         ' newly inserted. Existing groups keep their schedules untouched.
-                        record_tris = New TripSchedule.TripScheduleType
-                        record_tris.SalesNo = record.GroupCode
-                        record_tris.GroupCode = record.GroupCode
-                        record_tris.VisitDate = "NONE"
-                        result = Trip_schedule.AddTripSchedule_Import(record_tris)
+                        record_trip = New TripSchedule.TripScheduleType
+                        record_trip.SalesNo = record.GroupCode
+                        record_trip.GroupCode = record.GroupCode
+                        record_trip.VisitDate = "NONE"
+                        result = Trip_schedule.AddTripSchedule_Import(record_trip)
                         row.Inserted += 1
                         row.Result = True
                     Else
@@ -1514,7 +1514,7 @@ Public Class Interface_Drarolix
         Dim ds As New DataSet
         Dim row As New ImportData.AffectRow
         Dim cur_orderno As String = ""
-        Dim saleysStatus As String = ""
+        Dim salesStatus As String = ""
         Try
             Oracle_Transac.Select_OrderHeader_Drarolix_Export(ds)
             row.Total = ds.Tables("OrderHeader").Rows.Count
@@ -1526,10 +1526,10 @@ Public Class Interface_Drarolix
             For Each ROW_DB As DataRow In ds.Tables("OrderHeader").Rows
                 cur_orderno = CV.String(ROW_DB("OrderNo"))
                 ' The status is fetched with one ERP call per order.
-                saleysStatus = SQLServer_Drarolix.Get_SalesStatus(cur_orderno)
+                salesStatus = SQLServer_Drarolix.Get_SalesStatus(cur_orderno)
 
                 'Update Sales Status
-                result = Oracle_Transac.Update_Order_SalesStatus_Import(cur_orderno, saleysStatus)
+                result = Oracle_Transac.Update_Order_SalesStatus_Import(cur_orderno, salesStatus)
                 If result = True Then
                     row.Updated += 1
                     row.Result = True
@@ -1552,7 +1552,7 @@ Public Class Interface_Drarolix
                 Dim cur_rowstatus As String = ""
                 Dim seq As Integer = 0
                 Dim itemcode As String = ""
-                Dim ordedqty As Integer = 0
+                Dim orderedQty As Integer = 0
                 Dim unitcode As String = ""
                 'Update Line Status
                 For Each ROW_DBline As DataRow In ds.Tables("OrderDetail").Rows
@@ -1563,11 +1563,11 @@ Public Class Interface_Drarolix
                     ' number, with ties going to even: 24 over 12 gives 2, 30 over 12 (2.5) gives
                     ' 2, and 42 over 12 (3.5) gives 4. A UnitFactor of 0 makes the quotient
                     ' infinite, the conversion throws, and the whole step rolls back.
-                    ordedqty = CV.Integer(ROW_DBline("OrderQty")) / CV.Double(ROW_DBline("UnitFactor"))
+                    orderedQty = CV.Integer(ROW_DBline("OrderQty")) / CV.Double(ROW_DBline("UnitFactor"))
                     unitcode = CV.String(ROW_DBline("UnitCode"))
                     ' The ERP line is matched by order, item, quantity and unit, and the local
                     ' line is then updated by its Seq.
-                    cur_rowstatus = SQLServer_Drarolix.Get_LineStatus(cur_orderno, itemcode, ordedqty, unitcode)
+                    cur_rowstatus = SQLServer_Drarolix.Get_LineStatus(cur_orderno, itemcode, orderedQty, unitcode)
                     result = Oracle_Transac.Update_Order_LineStatus_Import(cur_orderno, seq, itemcode, cur_rowstatus)
                     If result = False Then
                         row.Result = False
@@ -1608,11 +1608,11 @@ Public Class Interface_Drarolix
     ''' <summary>
     ''' Export has a single step, so the result comes straight from OUT_SalesOrders.
     ''' </summary>
-    Friend Shared Function Export_Data(ByRef lable As System.Windows.Forms.Label, ByRef progress As ProgressBar) As Boolean
+    Friend Shared Function Export_Data(ByRef statusLabel As System.Windows.Forms.Label, ByRef progress As ProgressBar) As Boolean
         Cursor.Current = Cursors.WaitCursor
         Try
             Dim SQLServer_Drarolix As New SQLServer_Drarolix
-            lable.Text = "[dbo].[orders]"
+            statusLabel.Text = "[dbo].[orders]"
             result = OUT_SalesOrders(SQLServer_Drarolix, progress).Result
             If result = False Then Exit Try
         Catch ex As Exception
