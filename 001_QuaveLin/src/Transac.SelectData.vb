@@ -8,7 +8,7 @@ Partial Public Class Transac
 
     Friend Function Exist_Document(ByVal iDocNo As String, ByVal iDocType As String) As Boolean
         Dim ds As New DataSet
-        Dim recordAffect As Integer
+        Dim matchCount As Integer
         Try
             mySQL = " SELECT Count(DocNo) FROM Transac_Header " & _
                     "WHERE DocNo = " & CSQ(iDocNo)
@@ -21,8 +21,8 @@ Partial Public Class Transac
                     mySQL &= " AND TransacType = " & CSQ(iDocType)
             End Select
 
-            recordAffect = Execute_Scalar_Integer(False)
-            If recordAffect > 0 Then
+            matchCount = Execute_Scalar_Integer(False)
+            If matchCount > 0 Then
                 Exist_Document = True
             Else
                 Exist_Document = False
@@ -39,8 +39,8 @@ Partial Public Class Transac
                     "WHERE TransacType = " & CSQ(iDocType) & _
                     " AND InvNumber = " & CSQ(iDocNo)
 
-            Dim recordAffect As Integer = Execute_Scalar_Integer(False)
-            If recordAffect > 0 Then
+            Dim matchCount As Integer = Execute_Scalar_Integer(False)
+            If matchCount > 0 Then
                 Exist_Detail_DocNo_Import = True
             Else
                 Exist_Detail_DocNo_Import = False
@@ -53,7 +53,7 @@ Partial Public Class Transac
     End Function
     Friend Function Exist_Document_OneTime(ByVal xSalesNo As String, ByVal xDocNo As String, ByVal xDocType As String) As Boolean
         Dim ds As New DataSet
-        Dim recordAffect As Integer
+        Dim matchCount As Integer
         Try
             mySQL = " SELECT Count(DocNo) FROM Transac_Header " & _
                         "WHERE SalesNo = " & CSQ(xSalesNo) & _
@@ -67,8 +67,8 @@ Partial Public Class Transac
                     mySQL &= " AND TransacType = " & CSQ(xDocType)
             End Select
 
-            recordAffect = Execute_Scalar_Integer(False)
-            If recordAffect > 0 Then
+            matchCount = Execute_Scalar_Integer(False)
+            If matchCount > 0 Then
                 Exist_Document_OneTime = True
             Else
                 Exist_Document_OneTime = False
@@ -81,14 +81,14 @@ Partial Public Class Transac
     End Function
     Friend Function Exist_Order_Document_OneTime(ByVal xSalesNo As String, ByVal xDocNo As String) As Boolean
         Dim ds As New DataSet
-        Dim recordAffect As Integer
+        Dim matchCount As Integer
         Try
             mySQL = " SELECT Count(OrderNo) FROM OrderHeader " & _
                         "WHERE SalesNo = " & CSQ(xSalesNo) & _
                     " AND OrderNo = " & CSQ(xDocNo)
 
-            recordAffect = Execute_Scalar_Integer(False)
-            If recordAffect > 0 Then
+            matchCount = Execute_Scalar_Integer(False)
+            If matchCount > 0 Then
                 Exist_Order_Document_OneTime = True
             Else
                 Exist_Order_Document_OneTime = False
