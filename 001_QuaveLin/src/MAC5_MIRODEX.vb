@@ -3,7 +3,7 @@
 ''' Salesman, Transac_Header and Transac_Detail.
 ''' </summary>
 Public Class MAC5_MIRODEX : Inherits Database
-    Private Property d() As String
+    Private Property sqlText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -23,7 +23,7 @@ Public Class MAC5_MIRODEX : Inherits Database
     Friend Function Get_VATTYPE() As String
         Dim VATType As String = ""
         Try
-            d = " select VATTYPE from SysConf limit 1"
+            sqlText = " select VATTYPE from SysConf limit 1"
             VATType = Execute_Scalar_String()
         Catch ex As Exception
             VATType = ""
@@ -38,7 +38,7 @@ Public Class MAC5_MIRODEX : Inherits Database
     Friend Function Get_VatRate() As Double
         Dim VatRate As Double = 0
         Try
-            d = " select TaxRate from SysConf limit 1"
+            sqlText = " select TaxRate from SysConf limit 1"
             VatRate = Execute_Scalar_Double()
         Catch ex As Exception
             VatRate = 0
@@ -53,26 +53,26 @@ Public Class MAC5_MIRODEX : Inherits Database
     ''' </summary>
     Friend Function Select_Salesman(ByRef dsData As DataSet, ByVal xExportType As String, ByVal xTransacType As String, ByVal xFromDate As String, ByVal xToDate As String) As Boolean
         Try
-            d = " select distinct salesno,docdate"
-            d &= " from transac_header"
-            d &= " where updatestk = true and transactype = " & CSQ(xTransacType) & " and docstatus not in ('C')"
+            sqlText = " select distinct salesno,docdate"
+            sqlText &= " from transac_header"
+            sqlText &= " where updatestk = true and transactype = " & CSQ(xTransacType) & " and docstatus not in ('C')"
             ' StartsWith is case-sensitive, so "cash" gets no type filter. These CASH and CREDIT
             ' filters must match the ones in Select_Transac_Header and Select_Transac_Detail, or a
             ' listed pair returns no documents.
             If xExportType.StartsWith("CASH") Then
-                d &= " and flag1 is null and ordertype in ('VSCA','VSCQ')"
+                sqlText &= " and flag1 is null and ordertype in ('VSCA','VSCQ')"
             ElseIf xExportType.StartsWith("CREDIT") Then
-                d &= " and (flag1 = 'PC' or ordertype = 'VSCR')"
+                sqlText &= " and (flag1 = 'PC' or ordertype = 'VSCR')"
             End If
             ' If either date is empty, only documents not yet exported are listed. With both
             ' dates, the range is inclusive and the export flag is ignored, so documents already
             ' exported are picked up again.
             If xFromDate.Equals("") Or xToDate.Equals("") Then
-                d &= " and export = false"
+                sqlText &= " and export = false"
             Else
-                d &= " and docdate between " & CSQ(xFromDate) & " and " & CSQ(xToDate)
+                sqlText &= " and docdate between " & CSQ(xFromDate) & " and " & CSQ(xToDate)
             End If
-            d &= " order by salesno,docdate"
+            sqlText &= " order by salesno,docdate"
             Fill_DataSet(dsData, "Salesman")
             Return True
         Catch ex As Exception
@@ -87,78 +87,78 @@ Public Class MAC5_MIRODEX : Inherits Database
     Friend Function Select_Transac_Header(ByRef dsData As DataSet, ByVal xExportType As String, ByVal xTransacType As String, ByVal xSalesNo As String, ByVal xDocDate As String) As Boolean
         Try
             If xExportType.StartsWith("CASH") Then
-                d = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
-                d &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
+                sqlText = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
+                sqlText &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
                 ' In SQL, a NULL in any of the four discount columns makes billdisc NULL, not a
                 ' partial sum.
-                d &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
-                d &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
+                sqlText &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
+                sqlText &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
                 ' Takes the payment type from a payment dated the same day as the document. With
                 ' several matches, limit 1 has no order, so which one is returned is not fixed.
                 ' With none, the result is NULL.
-                d &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
-                d &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
-                d &= " from transac_header h"
+                sqlText &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
+                sqlText &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
+                sqlText &= " from transac_header h"
                 ' One-time customers are left out of the join, so their term comes back NULL while
                 ' the header row stays.
-                d &= " left join customer c on h.custno = c.custno and c.onetime = false"
-                d &= " left join sales s on h.salesno = s.salesno"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and h.flag1 is null and h.ordertype in ('VSCA','VSCQ')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.salesno,h.docdate,h.docno"
+                sqlText &= " left join customer c on h.custno = c.custno and c.onetime = false"
+                sqlText &= " left join sales s on h.salesno = s.salesno"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and h.flag1 is null and h.ordertype in ('VSCA','VSCQ')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.salesno,h.docdate,h.docno"
             ElseIf xExportType.StartsWith("CREDIT") Then
-                d = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
-                d &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
-                d &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
-                d &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
-                d &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
-                d &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
-                d &= " from transac_header h"
-                d &= " left join customer c on h.custno = c.custno and c.onetime = false"
-                d &= " left join sales s on h.salesno = s.salesno"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and (h.flag1 = 'PC' or h.ordertype = 'VSCR')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.salesno,h.docdate,h.docno"
+                sqlText = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
+                sqlText &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
+                sqlText &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
+                sqlText &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
+                sqlText &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
+                sqlText &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
+                sqlText &= " from transac_header h"
+                sqlText &= " left join customer c on h.custno = c.custno and c.onetime = false"
+                sqlText &= " left join sales s on h.salesno = s.salesno"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and (h.flag1 = 'PC' or h.ordertype = 'VSCR')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.salesno,h.docdate,h.docno"
             ElseIf xExportType.StartsWith("SALES") Then
-                d = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
-                d &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
-                d &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
-                d &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
-                d &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
-                d &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
-                d &= " from transac_header h"
-                d &= " left join customer c on h.custno = c.custno and c.onetime = false"
-                d &= " left join sales s on h.salesno = s.salesno"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.salesno,h.docdate,h.docno"
+                sqlText = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
+                sqlText &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
+                sqlText &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
+                sqlText &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
+                sqlText &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
+                sqlText &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
+                sqlText &= " from transac_header h"
+                sqlText &= " left join customer c on h.custno = c.custno and c.onetime = false"
+                sqlText &= " left join sales s on h.salesno = s.salesno"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.salesno,h.docdate,h.docno"
             ElseIf xExportType.StartsWith("RETURN") Then
-                d = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
-                d &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
-                d &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
-                d &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
-                d &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
-                d &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
-                d &= " from transac_header h"
-                d &= " left join customer c on h.custno = c.custno and c.onetime = false"
-                d &= " left join sales s on h.salesno = s.salesno"
-                d &= " where h.updatestk = true and h.transactype = '3' and h.docstatus not in ('C')"
-                d &= " and h.docno in ( select distinct refno from transac_header where transactype='4' and docstatus='P'"
-                d &= " and salesno = " & CSQ(xSalesNo) & " and docdate = " & CSQ(xDocDate) & ") "
-                d &= " order by h.salesno,h.docdate,h.docno"
+                sqlText = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
+                sqlText &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
+                sqlText &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
+                sqlText &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
+                sqlText &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
+                sqlText &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
+                sqlText &= " from transac_header h"
+                sqlText &= " left join customer c on h.custno = c.custno and c.onetime = false"
+                sqlText &= " left join sales s on h.salesno = s.salesno"
+                sqlText &= " where h.updatestk = true and h.transactype = '3' and h.docstatus not in ('C')"
+                sqlText &= " and h.docno in ( select distinct refno from transac_header where transactype='4' and docstatus='P'"
+                sqlText &= " and salesno = " & CSQ(xSalesNo) & " and docdate = " & CSQ(xDocDate) & ") "
+                sqlText &= " order by h.salesno,h.docdate,h.docno"
             Else
-                d = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
-                d &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
-                d &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
-                d &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
-                d &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
-                d &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
-                d &= " from transac_header h"
-                d &= " left join customer c on h.custno = c.custno and c.onetime = false"
-                d &= " left join sales s on h.salesno = s.salesno"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.salesno,h.docdate,h.docno"
+                sqlText = " select h.salesno,h.docdate,h.docno,h.custno,h.fromvanno"
+                sqlText &= ",h.vanno,h.vattype,h.shipdate,h.refno,h.refdate "
+                sqlText &= ",h.totalbeforedisc,(h.shoptypedisc+h.custdisc+h.discperamt+h.discbaht) as billdisc,h.totalafterdisc,h.vattotal,h.nettotal "
+                sqlText &= ",h.shipaddr,h.flag1,c.term,h.note,s.salesname "
+                sqlText &= ",(select pd.paymenttype from paymentdetail pd inner join paymentheader ph"
+                sqlText &= " on pd.paymentno = ph.paymentno where pd.invno = h.docno and ph.paymentdate = h.docdate limit 1) as paymenttype"
+                sqlText &= " from transac_header h"
+                sqlText &= " left join customer c on h.custno = c.custno and c.onetime = false"
+                sqlText &= " left join sales s on h.salesno = s.salesno"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.salesno,h.docdate,h.docno"
             End If
             Fill_DataSet(dsData, "Transac_Header")
             Return True
@@ -174,64 +174,64 @@ Public Class MAC5_MIRODEX : Inherits Database
     Friend Function Select_Transac_Detail(ByRef dsData As DataSet, ByVal xExportType As String, ByVal xTransacType As String, ByVal xSalesNo As String, ByVal xDocDate As String) As Boolean
         Try
             If xExportType.StartsWith("CASH") Then
-                d = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
-                d &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
-                d &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
-                d &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
+                sqlText = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
+                sqlText &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
+                sqlText &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
+                sqlText &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
                 ' Joining on both docno and transactype keeps lines of another document type with
                 ' the same number out of the result.
-                d &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
+                sqlText &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
                 ' The inner joins drop any line whose item or unit is missing from its master
                 ' table. The exported lines then no longer add up to the header totals.
-                d &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and h.flag1 is null and h.ordertype in ('VSCA','VSCQ')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and h.flag1 is null and h.ordertype in ('VSCA','VSCQ')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
                 ' isfree is the last sort key, so the free and charged lines of one item sit next
                 ' to each other.
-                d &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
+                sqlText &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
             ElseIf xExportType.StartsWith("CREDIT") Then
-                d = " select h.vanno,h.docno ,d.itemcode,d.isfree,item.itemdesc "
-                d &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
-                d &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
-                d &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
-                d &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
-                d &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and (h.flag1 = 'PC' or h.ordertype = 'VSCR')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
+                sqlText = " select h.vanno,h.docno ,d.itemcode,d.isfree,item.itemdesc "
+                sqlText &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
+                sqlText &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
+                sqlText &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
+                sqlText &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
+                sqlText &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C') and (h.flag1 = 'PC' or h.ordertype = 'VSCR')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
             ElseIf xExportType.StartsWith("SALES") Then
-                d = " select h.vanno,h.docno ,d.itemcode,d.isfree,item.itemdesc "
-                d &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
-                d &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
-                d &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
-                d &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
-                d &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
+                sqlText = " select h.vanno,h.docno ,d.itemcode,d.isfree,item.itemdesc "
+                sqlText &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
+                sqlText &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
+                sqlText &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
+                sqlText &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
+                sqlText &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
             ElseIf xExportType.StartsWith("RETURN") Then
-                d = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
-                d &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
-                d &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
-                d &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
-                d &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
-                d &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
+                sqlText = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
+                sqlText &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
+                sqlText &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
+                sqlText &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
+                sqlText &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
+                sqlText &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
                 ' Same referenced-document rule as the RETURN header select, so both return the
                 ' same set of documents.
-                d &= " where h.updatestk = true and h.transactype = '3' and h.docstatus not in ('C')"
-                d &= " and h.docno in ( select distinct refno from transac_header where transactype='4' and docstatus='P'"
-                d &= " and salesno = " & CSQ(xSalesNo) & " and docdate = " & CSQ(xDocDate) & ") "
-                d &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
+                sqlText &= " where h.updatestk = true and h.transactype = '3' and h.docstatus not in ('C')"
+                sqlText &= " and h.docno in ( select distinct refno from transac_header where transactype='4' and docstatus='P'"
+                sqlText &= " and salesno = " & CSQ(xSalesNo) & " and docdate = " & CSQ(xDocDate) & ") "
+                sqlText &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
             Else
-                d = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
-                d &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
-                d &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
-                d &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
-                d &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
-                d &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
-                d &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
-                d &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
-                d &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
+                sqlText = " select h.vanno,h.docno, d.itemcode,d.isfree,item.itemdesc "
+                sqlText &= ",d.qty,d.unitfactor,d.price,d.amount,d.netamount,d.vatamount"
+                sqlText &= ",(d.avgcustdisc+d.avgshoptypedisc+d.avgdiscper+d.avgdiscbaht) as billdisc "
+                sqlText &= ",(d.itemdisc+d.avggroupdisc+d.freeitemdisc+d.freeavggroupdisc) as detaildisc "
+                sqlText &= ",unit.unitname From transac_detail d inner join transac_header h on d.docno = h.docno and d.transactype = h.transactype"
+                sqlText &= " inner Join item on d.itemcode = item.itemcode inner Join unit on d.unitcode = unit.unitcode"
+                sqlText &= " where h.updatestk = true and h.transactype = " & CSQ(xTransacType) & " and h.docstatus not in ('C')"
+                sqlText &= " and h.salesno = " & CSQ(xSalesNo) & " and h.docdate = " & CSQ(xDocDate)
+                sqlText &= " order by h.vanno,h.docno,d.itemcode,d.isfree"
             End If
             Fill_DataSet(dsData, "Transac_Detail")
             Return True
