@@ -1,7 +1,7 @@
 Imports QuaveLin.ClassMain
 Public Class PriceList
     Inherits Database
-    Private Property sc() As String
+    Private Property sqlText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -60,22 +60,22 @@ Public Class PriceList
     Public Function AddPriceList(ByVal record As PriceListType) As Short
         Try
 
-            sc = " INSERT INTO GroupPrice(PriceListNo, PriceListDesc"
-            sc += ", Approved,PriceRequest, Alway,StartDate,EndDate"
-            sc += ") VALUES("
-            sc += " " & CSQ(record.PriceListNo)
-            sc += "," & CSQ(record.PriceListDesc)
-            sc += "," & record.Approved
-            sc += "," & record.PriceRequest
-            sc += "," & record.Alway
-            sc += "," & CSQ(record.StartDate)
-            sc += "," & CSQ(record.EndDate)
-            sc += ")"
+            sqlText = " INSERT INTO GroupPrice(PriceListNo, PriceListDesc"
+            sqlText += ", Approved,PriceRequest, Alway,StartDate,EndDate"
+            sqlText += ") VALUES("
+            sqlText += " " & CSQ(record.PriceListNo)
+            sqlText += "," & CSQ(record.PriceListDesc)
+            sqlText += "," & record.Approved
+            sqlText += "," & record.PriceRequest
+            sqlText += "," & record.Alway
+            sqlText += "," & CSQ(record.StartDate)
+            sqlText += "," & CSQ(record.EndDate)
+            sqlText += ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 ' The flag pattern 0,1,0,0,0 is the one used by every insert in this class; edits
                 ' use 0,0,1,0,0 and deletes 0,0,0,1,0.
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 1, 0, 0, 0)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -93,11 +93,11 @@ Public Class PriceList
 
             ' Only the number and description are written; Approved, PriceRequest, Alway and the
             ' dates are left to the table's own values.
-            sc = " INSERT INTO GroupPrice(PriceListNo, PriceListDesc)"
-            sc += " VALUES("
-            sc += CSQ(record.PriceListNo)
-            sc += ", " & CSQ(record.PriceListDesc)
-            sc += ")"
+            sqlText = " INSERT INTO GroupPrice(PriceListNo, PriceListDesc)"
+            sqlText += " VALUES("
+            sqlText += CSQ(record.PriceListNo)
+            sqlText += ", " & CSQ(record.PriceListDesc)
+            sqlText += ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 Return True
@@ -116,19 +116,19 @@ Public Class PriceList
     Public Function EditPriceList(ByVal record As PriceListType) As Short
         Try
 
-            sc = " UPDATE GroupPrice SET"
-            sc += " PriceListDesc = " & CSQ(record.PriceListDesc)
-            sc += ", Approved = " & record.Approved
-            sc += ", PriceRequest = " & record.PriceRequest
-            sc += ", Alway = " & record.Alway
-            sc += ", StartDate = " & CSQ(record.StartDate)
-            sc += ", EndDate = " & CSQ(record.EndDate)
-            sc += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
+            sqlText = " UPDATE GroupPrice SET"
+            sqlText += " PriceListDesc = " & CSQ(record.PriceListDesc)
+            sqlText += ", Approved = " & record.Approved
+            sqlText += ", PriceRequest = " & record.PriceRequest
+            sqlText += ", Alway = " & record.Alway
+            sqlText += ", StartDate = " & CSQ(record.StartDate)
+            sqlText += ", EndDate = " & CSQ(record.EndDate)
+            sqlText += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
             recordAffect = Execute_NonQuery(False)
             ' The log entry is written only when a row actually changed, so an unknown list number
             ' leaves no trace.
             If recordAffect > 0 Then
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 1, 0, 0)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -141,9 +141,9 @@ Public Class PriceList
     Public Function EditPriceList_Import(ByVal record As PriceListType) As Boolean
         Try
 
-            sc = " UPDATE GroupPrice SET"
-            sc += " PriceListDesc = " & CSQ(record.PriceListDesc)
-            sc += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
+            sqlText = " UPDATE GroupPrice SET"
+            sqlText += " PriceListDesc = " & CSQ(record.PriceListDesc)
+            sqlText += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 Return True
@@ -159,14 +159,14 @@ Public Class PriceList
         Try
 
             ' UnitVat is not part of the import insert, unlike AddPriceListItem.
-            sc = "INSERT INTO GroupPriceList(PriceListNo, ItemCode, UnitCode, UnitFactor, UnitPrice)"
-            sc += " VALUES("
-            sc += CSQ(record.PriceListNo)
-            sc += ", " & CSQ(record.ItemCode)
-            sc += ", " & CSQ(record.UnitCode)
-            sc += ", " & record.UnitFactor
-            sc += ", " & record.UnitPrice
-            sc += ")"
+            sqlText = "INSERT INTO GroupPriceList(PriceListNo, ItemCode, UnitCode, UnitFactor, UnitPrice)"
+            sqlText += " VALUES("
+            sqlText += CSQ(record.PriceListNo)
+            sqlText += ", " & CSQ(record.ItemCode)
+            sqlText += ", " & CSQ(record.UnitCode)
+            sqlText += ", " & record.UnitFactor
+            sqlText += ", " & record.UnitPrice
+            sqlText += ")"
 
             recordAffect = Execute_NonQuery(False)
 
@@ -185,12 +185,12 @@ Public Class PriceList
 
             ' A unit price row is keyed by list, item and unit together; all three must match or
             ' nothing is updated and the method returns False.
-            sc = " UPDATE GroupPriceList SET"
-            sc += " UnitFactor = " & record.UnitFactor
-            sc += ", UnitPrice = " & record.UnitPrice
-            sc += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
-            sc += " And ItemCode = " & CSQ(record.ItemCode)
-            sc += " And UnitCode = " & CSQ(record.UnitCode)
+            sqlText = " UPDATE GroupPriceList SET"
+            sqlText += " UnitFactor = " & record.UnitFactor
+            sqlText += ", UnitPrice = " & record.UnitPrice
+            sqlText += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
+            sqlText += " And ItemCode = " & CSQ(record.ItemCode)
+            sqlText += " And UnitCode = " & CSQ(record.UnitCode)
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect > 0 Then
@@ -209,7 +209,7 @@ Public Class PriceList
 
             ' With no argument this empties every price list header. The matching item rows are
             ' cleared separately by DeleteGroupPriceList.
-            sc = "DELETE FROM GroupPrice"
+            sqlText = "DELETE FROM GroupPrice"
 
             recordAffect = Execute_NonQuery(False)
 
@@ -228,7 +228,7 @@ Public Class PriceList
     Public Function DeleteGroupPrice(ByVal iPriceListNo As String) As Boolean
         Try
 
-            sc = "DELETE FROM GroupPrice WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "DELETE FROM GroupPrice WHERE PriceListNo = " & CSQ(iPriceListNo)
             recordAffect = Execute_NonQuery(False)
 
             ' As with the other deletes, a list number that matches nothing still returns True.
@@ -246,7 +246,7 @@ Public Class PriceList
     Public Function DeleteGroupPriceList() As Boolean
         Try
 
-            sc = "DELETE FROM GroupPriceList"
+            sqlText = "DELETE FROM GroupPriceList"
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 0 Then
                 Return True
@@ -262,7 +262,7 @@ Public Class PriceList
     Public Function DeleteGroupPriceList(ByVal iPriceListNo As String) As Boolean
         Try
 
-            sc = "DELETE FROM GroupPriceList WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "DELETE FROM GroupPriceList WHERE PriceListNo = " & CSQ(iPriceListNo)
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect >= 0 Then
@@ -280,7 +280,7 @@ Public Class PriceList
         Try
 
             ' This removes every unit of the item on that list, not one unit.
-            sc = "DELETE FROM GroupPriceList WHERE PriceListNo = " & CSQ(iPriceListNo) & " And ItemCode = " & CSQ(iItemCode)
+            sqlText = "DELETE FROM GroupPriceList WHERE PriceListNo = " & CSQ(iPriceListNo) & " And ItemCode = " & CSQ(iItemCode)
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect >= 0 Then
@@ -300,11 +300,11 @@ Public Class PriceList
 
             ' Only the list header is removed here; its unit prices stay in GroupPriceList until
             ' DeletePriceListItemByPriceNo is called.
-            sc = "DELETE FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "DELETE FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 0, 1, 0)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             recordAffect = 0
@@ -321,8 +321,8 @@ Public Class PriceList
         Dim cPriceListDesc As String = ""
         Try
 
-            sc = "SELECT PriceListDesc FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "SELECT PriceListDesc FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
 
             cPriceListDesc = Execute_Scalar_String
         Catch ex As Exception
@@ -337,15 +337,15 @@ Public Class PriceList
             ' MySQL needs CONCAT, while the other driver joins text with +. Both give the same
             ' label, for example "P01" and "Retail" become "P01  Retail" with two spaces.
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                sc = " SELECT PriceListNo, CONCAT(PriceListNo,'  ',PriceListDesc) AS PriceListDesc"
+                sqlText = " SELECT PriceListNo, CONCAT(PriceListNo,'  ',PriceListDesc) AS PriceListDesc"
             Else
-                sc = " SELECT PriceListNo, (PriceListNo+'  '+PriceListDesc) AS PriceListDesc"
+                sqlText = " SELECT PriceListNo, (PriceListNo+'  '+PriceListDesc) AS PriceListDesc"
             End If
-            sc += " FROM GroupPrice"
+            sqlText += " FROM GroupPrice"
             ' Only approved lists are offered here; unapproved ones appear through
             ' Lookup_PriceList, which has no such filter.
-            sc += " WHERE Approved = 1"
-            sc += " ORDER BY PriceListNo"
+            sqlText += " WHERE Approved = 1"
+            sqlText += " ORDER BY PriceListNo"
             Fill_DataSet(ds, "PriceList")
         Catch ex As Exception
             MessageBox.Show("Could not read price list data!" & vbNewLine & ex.Message, "GetPriceListAll", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -357,9 +357,9 @@ Public Class PriceList
         Dim ds As New DataSet
         Try
 
-            sc = "SELECT PriceListNo, PriceListDesc"
-            sc += " FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "SELECT PriceListNo, PriceListDesc"
+            sqlText += " FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
 
             Fill_DataSet(ds, "PriceList")
         Catch ex As Exception
@@ -374,7 +374,7 @@ Public Class PriceList
     ''' </summary>
     Friend Function Exist_PriceList(ByVal xPriceListNo As String) As Boolean
         Try
-            sc = " SELECT COUNT(PriceListNo) FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
+            sqlText = " SELECT COUNT(PriceListNo) FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
                 Return True
@@ -389,7 +389,7 @@ Public Class PriceList
 
     Friend Function Exist_PriceListItem(ByVal xPriceListNo As String, ByVal xItemCode As String, ByVal xUnitCode As String) As Boolean
         Try
-            sc = " SELECT COUNT(ItemCode) FROM GroupPriceList WHERE PriceListNo = " & CSQ(xPriceListNo) & " AND ItemCode = " & CSQ(xItemCode) & " AND UnitCode = " & CSQ(xUnitCode)
+            sqlText = " SELECT COUNT(ItemCode) FROM GroupPriceList WHERE PriceListNo = " & CSQ(xPriceListNo) & " AND ItemCode = " & CSQ(xItemCode) & " AND UnitCode = " & CSQ(xUnitCode)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
                 Return True
@@ -403,18 +403,18 @@ Public Class PriceList
     Public Function AddPriceListItem(ByVal record As PriceListItemType) As Short
         Try
 
-            sc = " INSERT INTO GroupPriceList(PriceListNo, ItemCode, UnitCode, UnitFactor, UnitPrice, UnitVat)"
-            sc += " VALUES("
-            sc += CSQ(record.PriceListNo)
-            sc += "," & CSQ(record.ItemCode)
-            sc += "," & CSQ(record.UnitCode)
-            sc += "," & record.UnitFactor
-            sc += "," & record.UnitPrice
-            sc += "," & record.UnitVat
-            sc += ")"
+            sqlText = " INSERT INTO GroupPriceList(PriceListNo, ItemCode, UnitCode, UnitFactor, UnitPrice, UnitVat)"
+            sqlText += " VALUES("
+            sqlText += CSQ(record.PriceListNo)
+            sqlText += "," & CSQ(record.ItemCode)
+            sqlText += "," & CSQ(record.UnitCode)
+            sqlText += "," & record.UnitFactor
+            sqlText += "," & record.UnitPrice
+            sqlText += "," & record.UnitVat
+            sqlText += ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 1, 0, 0, 0)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to price list item!" & vbNewLine & ex.Message, "AddPriceListItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -426,12 +426,12 @@ Public Class PriceList
         Try
 
             ' UnitVat is not changed by an edit; only the factor and price are rewritten.
-            sc = "UPDATE GroupPriceList SET"
-            sc += " UnitFactor = " & record.UnitFactor
-            sc += ",UnitPrice = " & record.UnitPrice
-            sc += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
-            sc += " AND ItemCode = " & CSQ(record.ItemCode)
-            sc += " AND UnitCode = " & CSQ(record.UnitCode)
+            sqlText = "UPDATE GroupPriceList SET"
+            sqlText += " UnitFactor = " & record.UnitFactor
+            sqlText += ",UnitPrice = " & record.UnitPrice
+            sqlText += " WHERE PriceListNo = " & CSQ(record.PriceListNo)
+            sqlText += " AND ItemCode = " & CSQ(record.ItemCode)
+            sqlText += " AND UnitCode = " & CSQ(record.UnitCode)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not edit record to price list item!" & vbNewLine & ex.Message, "EditPriceListItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -442,11 +442,11 @@ Public Class PriceList
     Public Function DeletePriceListItemByPriceNo(ByVal iPriceListNo As String) As Short
         Try
 
-            sc = "DELETE FROM GroupPriceList"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = "DELETE FROM GroupPriceList"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 0, 1, 0)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             ' Setting -1 here lets callers tell a failed delete apart from one that matched zero
@@ -459,9 +459,9 @@ Public Class PriceList
     Public Function DeletePriceListItemByPriceNoByItem(ByVal iPriceListNo As String, ByVal iItemCode As String) As Short
         Try
 
-            sc = "DELETE FROM GroupPriceList"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
-            sc += " AND ItemCode = " & CSQ(iItemCode)
+            sqlText = "DELETE FROM GroupPriceList"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " AND ItemCode = " & CSQ(iItemCode)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record from price list item!" & vbNewLine & ex.Message, "DeletePriceListItemByPriceNoByItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -472,10 +472,10 @@ Public Class PriceList
         Dim ds As New DataSet
         Try
 
-            sc = "SELECT PriceListNo, ItemCode, Price, DiscLevel1, DiscLevel2, DiscLevel3, DiscBaht"
-            sc += " FROM GroupPriceList"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
-            sc += " ORDER BY ItemCode"
+            sqlText = "SELECT PriceListNo, ItemCode, Price, DiscLevel1, DiscLevel2, DiscLevel3, DiscBaht"
+            sqlText += " FROM GroupPriceList"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " ORDER BY ItemCode"
 
             Fill_DataSet(ds, "PriceListItem")
         Catch ex As Exception
@@ -488,10 +488,10 @@ Public Class PriceList
         Dim ds As New DataSet
         Try
 
-            sc = "SELECT PriceListNo, ItemCode, Price, DiscLevel1, DiscLevel2, DiscLevel3, DiscBaht"
-            sc += " FROM GroupPriceList"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
-            sc += " AND ItemCode = " & CSQ(iItemCode)
+            sqlText = "SELECT PriceListNo, ItemCode, Price, DiscLevel1, DiscLevel2, DiscLevel3, DiscBaht"
+            sqlText += " FROM GroupPriceList"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " AND ItemCode = " & CSQ(iItemCode)
 
             Fill_DataSet(ds, "PriceListItem")
         Catch ex As Exception
@@ -505,11 +505,11 @@ Public Class PriceList
 
             ' StdPrice is the item's own price, shown beside the list price; the inner join drops
             ' rows for items no longer in Item.
-            sc = "SELECT p.PriceListNo, p.ItemCode, p.Price, p.DiscLevel1, p.DiscLevel2, p.DiscLevel3, p.DiscBaht, i.ItemDesc, i.PackSize, (i.Price) as StdPrice"
-            sc += " FROM GroupPriceList p"
-            sc += " INNER JOIN Item i ON p.ItemCode = i.ItemCode"
-            sc += " WHERE p.PriceListNo = " & CSQ(iPriceListNo)
-            sc += " ORDER BY p.ItemCode"
+            sqlText = "SELECT p.PriceListNo, p.ItemCode, p.Price, p.DiscLevel1, p.DiscLevel2, p.DiscLevel3, p.DiscBaht, i.ItemDesc, i.PackSize, (i.Price) as StdPrice"
+            sqlText += " FROM GroupPriceList p"
+            sqlText += " INNER JOIN Item i ON p.ItemCode = i.ItemCode"
+            sqlText += " WHERE p.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " ORDER BY p.ItemCode"
             Fill_DataSet(ds, "PriceListItem")
         Catch ex As Exception
             MessageBox.Show("Could not read price list item data!" & vbNewLine & ex.Message, "GetPriceListItemInfoByPriceNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -521,11 +521,11 @@ Public Class PriceList
         Dim ds As New DataSet
         Try
 
-            sc = "SELECT p.PriceListNo, p.ItemCode, p.Price, p.DiscLevel1, p.DiscLevel2, p.DiscLevel3, p.DiscBaht, i.ItemDesc, i.PackSize, (i.Price) as StdPrice"
-            sc += " FROM GroupPriceList p"
-            sc += " INNER JOIN Item i ON p.ItemCode = i.ItemCode"
-            sc += " WHERE p.PriceListNo = " & CSQ(iPriceListNo)
-            sc += " AND p.ItemCode = " & CSQ(iItemCode)
+            sqlText = "SELECT p.PriceListNo, p.ItemCode, p.Price, p.DiscLevel1, p.DiscLevel2, p.DiscLevel3, p.DiscBaht, i.ItemDesc, i.PackSize, (i.Price) as StdPrice"
+            sqlText += " FROM GroupPriceList p"
+            sqlText += " INNER JOIN Item i ON p.ItemCode = i.ItemCode"
+            sqlText += " WHERE p.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " AND p.ItemCode = " & CSQ(iItemCode)
             Fill_DataSet(ds, "PriceListItem")
         Catch ex As Exception
             MessageBox.Show("Could not read price list item data!" & vbNewLine & ex.Message, "GetPriceListItemInfoByPriceNoByItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -537,9 +537,9 @@ Public Class PriceList
         Dim iCount As Short = 0
         Try
 
-            sc = " SELECT COUNT(*) "
-            sc += " FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = " SELECT COUNT(*) "
+            sqlText += " FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
             iCount = CShort(Execute_Scalar_Integer(False))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "IsExistGroupPriceList")
@@ -554,9 +554,9 @@ Public Class PriceList
         Dim iCount As Short = 0
         Try
 
-            sc = " SELECT Approved "
-            sc += " FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = " SELECT Approved "
+            sqlText += " FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
             iCount = CShort(Execute_Scalar_Integer(False))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "IsExistGroupPriceList")
@@ -573,9 +573,9 @@ Public Class PriceList
         Dim record As New PriceListType
         Try
 
-            sc = " SELECT PriceListNo, PriceListDesc, Approved,PriceRequest, Alway,StartDate,EndDate"
-            sc += " FROM GroupPrice"
-            sc += " WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = " SELECT PriceListNo, PriceListDesc, Approved,PriceRequest, Alway,StartDate,EndDate"
+            sqlText += " FROM GroupPrice"
+            sqlText += " WHERE PriceListNo = " & CSQ(iPriceListNo)
 
             Execute_Reader()
 
@@ -621,16 +621,16 @@ Public Class PriceList
 
         Try
 
-            sc = " SELECT G.PriceListNo, G.ItemCode, G.UnitCode, G.UnitFactor, G.UnitPrice"
-            sc += " ,Item.ItemDesc"
-            sc += " ,Unit.UnitName"
-            sc += " FROM GroupPriceList G"
+            sqlText = " SELECT G.PriceListNo, G.ItemCode, G.UnitCode, G.UnitFactor, G.UnitPrice"
+            sqlText += " ,Item.ItemDesc"
+            sqlText += " ,Unit.UnitName"
+            sqlText += " FROM GroupPriceList G"
             ' Both joins are inner, so a price list row whose item or unit no longer exists is
             ' left out of the result.
-            sc += " INNER JOIN Item ON G.ItemCode = Item.ItemCode"
-            sc += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
-            sc += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
-            sc += " ORDER BY G.ItemCode,G.UnitCode"
+            sqlText += " INNER JOIN Item ON G.ItemCode = Item.ItemCode"
+            sqlText += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
+            sqlText += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " ORDER BY G.ItemCode,G.UnitCode"
 
             Fill_DataSet(dsDetail, "PriceListItem")
         Catch ex As Exception
@@ -645,12 +645,12 @@ Public Class PriceList
 
             ' DISTINCT covers ItemCode, ItemDesc and UnitVat together, so an item whose units
             ' carry two different UnitVat values is listed twice.
-            sc = " SELECT DISTINCT(G.ItemCode)"
-            sc += " ,Item.ItemDesc, G.UnitVat"
-            sc += " FROM GroupPriceList G"
-            sc += " INNER JOIN Item ON G.ItemCode = Item.ItemCode"
-            sc += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
-            sc += " ORDER BY G.ItemCode"
+            sqlText = " SELECT DISTINCT(G.ItemCode)"
+            sqlText += " ,Item.ItemDesc, G.UnitVat"
+            sqlText += " FROM GroupPriceList G"
+            sqlText += " INNER JOIN Item ON G.ItemCode = Item.ItemCode"
+            sqlText += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " ORDER BY G.ItemCode"
 
             Fill_DataSet(dsDetail, "PriceListItem")
         Catch ex As Exception
@@ -662,16 +662,16 @@ Public Class PriceList
     Public Function SelectPriceListUnit(ByVal dsUnit As DataSet, ByVal iPriceListNo As String) As DataSet
 
         Try
-            sc = " SELECT G.ItemCode, G.UnitCode, G.UnitFactor, G.UnitPrice, G.UnitVat ,Unit.UnitName,UI.UnitPrice AS StandardPrice "
-            sc += " FROM GroupPriceList G"
-            sc += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
+            sqlText = " SELECT G.ItemCode, G.UnitCode, G.UnitFactor, G.UnitPrice, G.UnitVat ,Unit.UnitName,UI.UnitPrice AS StandardPrice "
+            sqlText += " FROM GroupPriceList G"
+            sqlText += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
             ' The inner join with UnitOfItem drops any price list unit that has no matching item
             ' unit, and it supplies StandardPrice for comparison.
-            sc += " INNER JOIN UnitOfItem UI ON G.ItemCode = UI.ItemCode AND G.UnitCode = UI.UnitCode"
-            sc += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " INNER JOIN UnitOfItem UI ON G.ItemCode = UI.ItemCode AND G.UnitCode = UI.UnitCode"
+            sqlText += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
             ' Ordering by UnitFactor puts the smallest unit first; rows are not grouped by item
             ' here.
-            sc += " ORDER BY G.UnitFactor"
+            sqlText += " ORDER BY G.UnitFactor"
 
             Fill_DataSet(dsUnit, "PriceListUnit")
         Catch ex As Exception
@@ -684,13 +684,13 @@ Public Class PriceList
 
         Try
 
-            sc = " SELECT G.UnitCode, G.UnitFactor, G.UnitPrice"
-            sc += " ,Unit.UnitName"
-            sc += " FROM GroupPriceList G"
-            sc += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
-            sc += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
-            sc += " AND G.ItemCode = " & CSQ(iItemCode)
-            sc += " ORDER BY G.UnitFactor"
+            sqlText = " SELECT G.UnitCode, G.UnitFactor, G.UnitPrice"
+            sqlText += " ,Unit.UnitName"
+            sqlText += " FROM GroupPriceList G"
+            sqlText += " INNER JOIN Unit ON G.UnitCode = Unit.UnitCode"
+            sqlText += " WHERE G.PriceListNo = " & CSQ(iPriceListNo)
+            sqlText += " AND G.ItemCode = " & CSQ(iItemCode)
+            sqlText += " ORDER BY G.UnitFactor"
 
             Fill_DataSet(dsUnit, "PriceListUnit")
         Catch ex As Exception
@@ -705,7 +705,7 @@ Public Class PriceList
 
             ' No approval filter here, so this lookup lists every price list with all its flags
             ' and dates.
-            sc = " SELECT PriceListNo,PriceListDesc,Approved,PriceRequest, Alway,StartDate,EndDate FROM GroupPrice ORDER BY PriceListNo"
+            sqlText = " SELECT PriceListNo,PriceListDesc,Approved,PriceRequest, Alway,StartDate,EndDate FROM GroupPrice ORDER BY PriceListNo"
             Fill_DataSet(dsData, "GroupPrice")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Lookup_PriceList", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -719,7 +719,7 @@ Public Class PriceList
     ''' </summary>
     Friend Function Get_Approved(ByVal iPriceListNo As String) As Boolean
         Try
-            sc = " SELECT Approved FROM GroupPrice WHERE PriceListNo = " & CSQ(iPriceListNo)
+            sqlText = " SELECT Approved FROM GroupPrice WHERE PriceListNo = " & CSQ(iPriceListNo)
             recordAffect = CV.Bit(Execute_Scalar_Integer(False))
             If recordAffect > 0 Then
                 Return True
@@ -735,11 +735,11 @@ Public Class PriceList
         Try
             ' The AND Approved = 0 guard makes approval happen once: a second call matches no row,
             ' returns False and writes no log entry.
-            sc = " UPDATE GroupPrice SET Approved = 1 WHERE PriceListNo = " & CSQ(iPriceListNo) & " AND Approved = 0"
+            sqlText = " UPDATE GroupPrice SET Approved = 1 WHERE PriceListNo = " & CSQ(iPriceListNo) & " AND Approved = 0"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 ' Approval logs with the edit pattern plus a final 1, unlike a plain edit.
-                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sc, 0, 0, 1, 0, 1)
+                Call LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 1)
                 Return True
             Else
                 Return False
@@ -756,7 +756,7 @@ Public Class PriceList
     Friend Function Get_PriceListNo(ByVal xPriceListNo As String) As String
         Dim result As String = ""
         Try
-            sc = " SELECT PriceListNo FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
+            sqlText = " SELECT PriceListNo FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
             result = Execute_Scalar_String()
         Catch ex As Exception
             result = ""
@@ -770,7 +770,7 @@ Public Class PriceList
     Friend Function Get_PriceListDesc(ByVal xPriceListNo As String) As String
         Dim result As String = ""
         Try
-            sc = " SELECT PriceListDesc FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
+            sqlText = " SELECT PriceListDesc FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
             result = Execute_Scalar_String()
         Catch ex As Exception
             result = ""
@@ -784,7 +784,7 @@ Public Class PriceList
     ''' </summary>
     Friend Function Get_PriceRequest(ByVal xPriceListNo As String) As Boolean
         Try
-            sc = " SELECT PriceRequest FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
+            sqlText = " SELECT PriceRequest FROM GroupPrice WHERE PriceListNo = " & CSQ(xPriceListNo)
             recordAffect = CV.Bit(Execute_Scalar_Integer(False))
             If recordAffect > 0 Then
                 Return True
@@ -803,7 +803,7 @@ Public Class PriceList
         Try
             ' Promotion steps of type PPL keep the price list number in FreeItemCode1, so a match
             ' there means a promotion points at this list.
-            sc = " SELECT COUNT(FreeItemCode1) FROM PromStep WHERE PromType = 'PPL' AND FreeItemCode1 = " & CSQ(xPriceListNo)
+            sqlText = " SELECT COUNT(FreeItemCode1) FROM PromStep WHERE PromType = 'PPL' AND FreeItemCode1 = " & CSQ(xPriceListNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
                 Return True
@@ -819,7 +819,7 @@ Public Class PriceList
         Try
             ' A list named by any customerpromotion row counts as in use, however many customers
             ' share it.
-            sc = " SELECT COUNT(CustNo) FROM customerpromotion WHERE PriceListNo = " & CSQ(xPriceListNo)
+            sqlText = " SELECT COUNT(CustNo) FROM customerpromotion WHERE PriceListNo = " & CSQ(xPriceListNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
                 Return True
@@ -835,7 +835,7 @@ Public Class PriceList
         Try
             ' Exports every GroupPriceList column plus item description, unit name and standard
             ' price, ordered by item and then unit factor.
-            sc = " select g.*, item.itemdesc,unit.unitname,ui.unitprice as stdprice from grouppricelist g inner join item On g.itemcode = item.itemcode inner Join unit on g.unitcode = unit.unitcode inner join unitofitem ui on g.itemcode = ui.itemcode and g.unitcode = ui.unitcode where pricelistno = " & CSQ(xPriceListNo) & " order by g.itemcode,g.unitfactor"
+            sqlText = " select g.*, item.itemdesc,unit.unitname,ui.unitprice as stdprice from grouppricelist g inner join item On g.itemcode = item.itemcode inner Join unit on g.unitcode = unit.unitcode inner join unitofitem ui on g.itemcode = ui.itemcode and g.unitcode = ui.unitcode where pricelistno = " & CSQ(xPriceListNo) & " order by g.itemcode,g.unitfactor"
             Return Fill_DataSet(dsDetail, "PriceListItem")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_PriceListItem_Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
