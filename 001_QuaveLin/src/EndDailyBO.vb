@@ -559,7 +559,7 @@ Public Class EndDailyBO
                                 End If
 
                                 OtherStepQty = OtherStepQty + PG_SumQty
-                                SumStepAmount = CSng(SumStepAmount + PG_SumAmount)
+                                SumStepAmount = SumStepAmount + PG_SumAmount
                             End If
 
                         Else
@@ -683,7 +683,7 @@ Public Class EndDailyBO
                     ' This keeps the amount already used. A new total of 500 with 120 used leaves
                     ' 380, and the balance goes below zero if the new total is under what was
                     ' used.
-                    rPUGA.BalanceDiscAmt = CSng(rPUGA.DiscAmt - rPUGA.UseDiscAmt)
+                    rPUGA.BalanceDiscAmt = rPUGA.DiscAmt - rPUGA.UseDiscAmt
                     rPUGA.Alway = rPromHeader.UseAlway
                     rPUGA.StartDate = rPromHeader.UseStartDate
                     rPUGA.EndDate = rPromHeader.UseEndDate
