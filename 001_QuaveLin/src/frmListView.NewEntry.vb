@@ -10,14 +10,14 @@ Partial Public Class frmListView
         With rGroupPermission
         If Mode = "Edit" Then
             ' Editing is allowed when the group has either the Modified or the Approved right. A
-            ' flag counts as granted only when it converts to exactly 1.
-            If (CType(.Modified, Integer) <> 1) AndAlso (CType(.Approved, Integer) <> 1) Then
+            ' flag counts as granted only when it is exactly 1.
+            If (.Modified <> RecordPermission.Allow) AndAlso (.Approved <> RecordPermission.Allow) Then
                 Show_MSG_Permission()
                 Exit Sub
             End If
         Else
             ' Every mode other than "Edit" needs the Created right.
-            If CType(.Created, Integer) <> 1 Then : Show_MSG_Permission() : Exit Sub : End If
+            If .Created <> RecordPermission.Allow Then : Show_MSG_Permission() : Exit Sub : End If
         End If
         End With
         ' The grid's first row is the header, so a count above 1 means at least one data row
