@@ -84,7 +84,7 @@ Partial Public Class frmListView
 
             ' The log is written after CurrentTask is filled, so it records the title-derived task
             ' and screen name.
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         End With
 
@@ -113,15 +113,15 @@ Partial Public Class frmListView
     End Sub
     Private Sub Show_ListView_Name()
 
-        Dim uMeLang As String
+        Dim ListName As String
         ' Any exception here is ignored, so the form still opens with these controls left as they
         ' were.
         Try
             ' The name is trimmed and lowercased, so matching here ignores case, unlike
             ' DisplayListView.
-            uMeLang = gListViewName.Trim.ToLower
+            ListName = gListViewName.Trim.ToLower
 
-            Select Case uMeLang
+            Select Case ListName
 
                 Case "group of product"
 
@@ -131,13 +131,13 @@ Partial Public Class frmListView
                 Case "customer"
 
 
-                    Dim uMe As String
+                    Dim LoginUser As String
 
                     ' Only the "supportadmin" account, in any letter case, gets the image-verify
                     ' button and the progress bar.
-                    uMe = Login_Account.UserID.ToLower().Trim
+                    LoginUser = Login_Account.UserID.ToLower().Trim
 
-                    Select Case uMe
+                    Select Case LoginUser
                         Case "supportadmin"
 
                             btnVerifyImage.Enabled = True
