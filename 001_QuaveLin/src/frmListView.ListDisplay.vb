@@ -60,9 +60,9 @@ Partial Public Class frmListView
     Public Sub SearchFilterListView(ByVal Searching As Boolean)
         Dim searchtext As String = ""
         If Searching = True Then
-            Dim Passing As String = LanguageRM.Get_Language("Please enter keyword to search.")
+            Dim PromptText As String = LanguageRM.Get_Language("Please enter keyword to search.")
             ' In InputBox, -1 for both positions places the box at its default centred position.
-            searchtext = InputBox(Passing, LanguageRM.Get_Language("Search"), , -1, -1)
+            searchtext = InputBox(PromptText, LanguageRM.Get_Language("Search"), , -1, -1)
         End If
 
         ' InputBox returns an empty string when the user cancels or enters nothing, so a search
