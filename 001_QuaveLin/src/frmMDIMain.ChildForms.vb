@@ -200,17 +200,17 @@ Partial Public Class frmMDIMain
     Private Function New_Request() As Short
         Try
             Dim Employee As New Employee
-            Dim RequestHeader As String
+            Dim BranchCode As String
 
             ' Reads Login_Account.UserID, not this form's UserID property.
-            RequestHeader = Employee.Get_Employee_BranchCode(Login_Account.UserID)
+            BranchCode = Employee.Get_Employee_BranchCode(Login_Account.UserID)
             ' An empty branch code from the first lookup falls back to the second lookup. If the
             ' first lookup returns Nothing, the Equals call throws, and the function returns 0
             ' through the catch block.
-            If RequestHeader.Equals("") Then RequestHeader = Employee.Get_EmpOfBranch_BranchCode(Login_Account.UserID)
+            If BranchCode.Equals("") Then BranchCode = Employee.Get_EmpOfBranch_BranchCode(Login_Account.UserID)
             ' RequestObj is replaced on every call.
             RequestObj = New Request
-            New_Request = RequestObj.Exist_Request(RequestHeader)
+            New_Request = RequestObj.Exist_Request(BranchCode)
         Catch ex As Exception
             ' A failed lookup returns 0, the same value used for the error case, after the message
             ' box closes.
