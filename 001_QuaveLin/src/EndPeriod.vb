@@ -1,6 +1,6 @@
 Public Class EndPeriod
     Inherits Database
-    Private Property D() As String
+    Private Property cmdText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -59,7 +59,7 @@ Public Class EndPeriod
     End Property
     Friend Function Exist_LastEndPeriod() As Boolean
         Try
-            D = " SELECT COUNT(PropertyName) FROM SystemConf WHERE PropertyName = 'LastEndPeriod'"
+            cmdText = " SELECT COUNT(PropertyName) FROM SystemConf WHERE PropertyName = 'LastEndPeriod'"
             ' Any error is treated the same as no setting and returns False.
             RecordAffect = Execute_Scalar_Integer(False)
             If RecordAffect >= 1 Then
@@ -81,11 +81,11 @@ Public Class EndPeriod
             ' only as 'yyyy/mm/dd'. Callers compare this text with similarly formatted document
             ' dates, so the two must stay in the same format.
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT date_format(value1,'%Y/%m/%d %T') AS LastEndPeriod"
+                cmdText = " SELECT date_format(value1,'%Y/%m/%d %T') AS LastEndPeriod"
             Else
-                D = " SELECT CONVERT( VARCHAR(10), CAST(Value1 AS DATE) , 111 ) AS LastEndPeriod"
+                cmdText = " SELECT CONVERT( VARCHAR(10), CAST(Value1 AS DATE) , 111 ) AS LastEndPeriod"
             End If
-            D &= " FROM SystemConf WHERE PropertyName = 'LastEndPeriod'"
+            cmdText &= " FROM SystemConf WHERE PropertyName = 'LastEndPeriod'"
             ' On error this shows the message and returns an empty string.
             xResult = Execute_Scalar_String()
         Catch ex As Exception
@@ -104,7 +104,7 @@ Public Class EndPeriod
             str_value = LANRERO.CurrentDate & " " & LANRERO.CurrentTime_HHmmss
             ' This returns True only when exactly one row changes. If the LastEndPeriod setting
             ' does not exist yet, it returns False, and Add_LastEndPeriod must be used instead.
-            D = " UPDATE SystemConf SET Value1 = " & CSQ(str_value) & " ,Value2 = GETDATE() WHERE PropertyName = 'LastEndPeriod'"
+            cmdText = " UPDATE SystemConf SET Value1 = " & CSQ(str_value) & " ,Value2 = GETDATE() WHERE PropertyName = 'LastEndPeriod'"
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect = 1 Then
                 Result = True
@@ -123,13 +123,13 @@ Public Class EndPeriod
             'Update PropertyName to LastEndPeriod
             Dim xSeq As Integer = 0
             ' The new setting gets the next sequence number after the highest Seq in SystemConf.
-            D = " select max(seq) from SystemConf"
+            cmdText = " select max(seq) from SystemConf"
             xSeq = Execute_Scalar_Integer(False)
             xSeq += 1
             Dim str_value As String = ""
 
             str_value = LANRERO.CurrentDate & " " & LANRERO.CurrentTime_HHmmss
-            D = " INSERT INTO SystemConf (PropertyName,Value2,Value1,Seq) values  ('LastEndPeriod' ,GETDATE() ," & CSQ(str_value) & "," & xSeq & " )"
+            cmdText = " INSERT INTO SystemConf (PropertyName,Value2,Value1,Seq) values  ('LastEndPeriod' ,GETDATE() ," & CSQ(str_value) & "," & xSeq & " )"
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect = 1 Then
                 Result = True
@@ -149,13 +149,13 @@ Public Class EndPeriod
                 ' Taking the first seven characters of 'yyyy/mm/dd ...' leaves the 'yyyy/mm'
                 ' period key. Because the year comes first and the month is zero-padded, these
                 ' keys sort and compare as text in date order.
-                D = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
             Else
-                D = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
             End If
             ' This picks up only open stock documents: not cancelled ('C'), marked to update
             ' stock, and not yet closed (EndPeriod 0 or NULL).
-            D &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) ORDER BY Document_Period"
+            cmdText &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) ORDER BY Document_Period"
             Fill_DataSet(dsData, "Document_Period")
             Result = True
         Catch ex As Exception
@@ -168,16 +168,16 @@ Public Class EndPeriod
         Dim SQLnSTR As String = ""
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
                 ' This is a text comparison, not a date comparison. It is correct only while
                 ' xLastEndPeriod uses the same 'yyyy/mm/dd' layout as the formatted column.
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d %T') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
-            D &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) AND" & SQLnSTR
-            D &= " ORDER BY Document_Period"
+            cmdText &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) AND" & SQLnSTR
+            cmdText &= " ORDER BY Document_Period"
             Fill_DataSet(dsData, "Document_Period")
             Result = True
         Catch ex As Exception
@@ -190,16 +190,16 @@ Public Class EndPeriod
         Dim SQLnSTR As String = ""
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d %T'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d %T') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
             ' Unlike Select_Period_Transaction, this has no EndPeriod filter, so documents already
             ' closed are counted again when a period is rerun by hand.
-            D &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND" & SQLnSTR
-            D &= " ORDER BY Document_Period"
+            cmdText &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND" & SQLnSTR
+            cmdText &= " ORDER BY Document_Period"
             Fill_DataSet(dsData, "Document_Period")
             Result = True
         Catch ex As Exception
@@ -213,16 +213,16 @@ Public Class EndPeriod
         Try
             'Select Transaction Between LastEndPeriod Until Current
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT date_format(Document_Modified,'%Y/%m/%d %T') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
+                cmdText = " SELECT date_format(Document_Modified,'%Y/%m/%d %T') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d %T') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
-            D &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " FROM Transac_Header H"
-            D &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR
-            D &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
+            cmdText &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " FROM Transac_Header H"
+            cmdText &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR
+            cmdText &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "TransacHeader")
             Result = True
         Catch ex As Exception
@@ -236,17 +236,17 @@ Public Class EndPeriod
         Try
             'Select Transaction Between LastEndPeriod Until Current
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT date_format(Document_Modified,'%Y/%m/%d %T') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
+                cmdText = " SELECT date_format(Document_Modified,'%Y/%m/%d %T') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d %T') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
-            D &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " FROM Transac_Header H"
+            cmdText &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " FROM Transac_Header H"
             ' Already-closed documents are included here as well, for a manual rerun.
-            D &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND " & SQLnSTR
-            D &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
+            cmdText &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND " & SQLnSTR
+            cmdText &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "TransacHeader")
             Result = True
         Catch ex As Exception
@@ -262,20 +262,20 @@ Public Class EndPeriod
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 ' The formatting here is date only, without the time, even on MySQL.
                 ' xLastEndPeriod should therefore be compared at day precision.
-                D = " SELECT date_format(Document_Modified,'%Y/%m/%d') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
+                cmdText = " SELECT date_format(Document_Modified,'%Y/%m/%d') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d') >= " & CSQ(xLastEndPeriod)
                 SQLnPeriod = " LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) = " & CSQ(xDocument_Period)
             Else
-                D = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
                 SQLnPeriod = " LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) = " & CSQ(xDocument_Period)
             End If
-            D &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " FROM Transac_Header H"
+            cmdText &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " FROM Transac_Header H"
             ' Both conditions must hold: the document is on or after the last closing, and it
             ' falls inside the one period given as 'yyyy/mm'.
-            D &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR & " AND " & SQLnPeriod
-            D &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
+            cmdText &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR & " AND " & SQLnPeriod
+            cmdText &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "TransacHeader")
             Result = True
         Catch ex As Exception
@@ -286,11 +286,11 @@ Public Class EndPeriod
     End Function
     Friend Function Select_Transac_Detail(ByRef dsData As DataSet, ByVal xDocNo As String, ByVal xTransacType As String) As DataSet
         Try
-            D = " SELECT D.ItemCode,D.Cost,D.Qty,D.RTypeCode,D.AdjIncrease"
-            D &= " FROM Transac_Detail D"
+            cmdText = " SELECT D.ItemCode,D.Cost,D.Qty,D.RTypeCode,D.AdjIncrease"
+            cmdText &= " FROM Transac_Detail D"
             ' Detail lines belong to one document, matched on both DocNo and TransacType.
-            D &= " WHERE D.DocNo = " & CSQ(xDocNo) & " AND D.TransacType = " & CSQ(xTransacType)
-            D &= " ORDER BY D.ItemCode"
+            cmdText &= " WHERE D.DocNo = " & CSQ(xDocNo) & " AND D.TransacType = " & CSQ(xTransacType)
+            cmdText &= " ORDER BY D.ItemCode"
             ' The rows are added to the DataSet that was passed in, under the table name
             ' "TransacDetail", and the same DataSet is returned.
             Fill_DataSet(dsData, "TransacDetail")
@@ -304,22 +304,22 @@ Public Class EndPeriod
         Try
             'Select Transaction Between LastEndPeriod Until Current
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT date_format(Document_Modified,'%Y/%m/%d') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
+                cmdText = " SELECT date_format(Document_Modified,'%Y/%m/%d') AS DocumentModified ,LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT CONVERT( VARCHAR(10), H.Document_Modified , 111 ) AS DocumentModified ,LEFT(CONVERT( VARCHAR(10), H.Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
-            D &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode,D.AdjIncrease"
-            D &= " FROM Transac_Header H"
+            cmdText &= " ,H.DocDate,H.FromVanNo,H.VanNo ,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode,D.AdjIncrease"
+            cmdText &= " FROM Transac_Header H"
             ' The join returns one row per detail line, and the header columns repeat on each line
             ' of the same document.
-            D &= " INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
-            D &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR
+            cmdText &= " INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
+            cmdText &= " WHERE H.DocStatus NOT IN ('C') AND H.UpdateStk = 1 AND (H.EndPeriod = 0 OR H.EndPeriod IS NULL) AND " & SQLnSTR
             ' Rows come in time order, then by van and item. Consecutive rows for the same van and
             ' item can be accumulated without a lookup.
-            D &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
+            cmdText &= " ORDER BY H.Document_Modified,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "Transaction")
             Result = True
         Catch ex As Exception
@@ -330,11 +330,11 @@ Public Class EndPeriod
     End Function
     Friend Function Get_MonthlyStkBal(ByRef rMonthlyStkBal As MonthlyStkBal, ByVal xPeriod As String, ByVal xVanNo As String, ByVal xItemCode As String) As Boolean
         Try
-            D = " SELECT VanNo,ItemCode,Period,PackSize,Cost "
-            D &= " ,BFQty,BFVal,ReceivedQty,ReceivedVal,IssuedQty,IssuedVal,BalanceQty,BalanceVal "
-            D &= " ,BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage,IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
-            D &= " FROM MonthlyStkBal"
-            D &= " WHERE Period = " & CSQ(xPeriod) & " AND VanNo = " & CSQ(xVanNo) & " AND ItemCode = " & CSQ(xItemCode)
+            cmdText = " SELECT VanNo,ItemCode,Period,PackSize,Cost "
+            cmdText &= " ,BFQty,BFVal,ReceivedQty,ReceivedVal,IssuedQty,IssuedVal,BalanceQty,BalanceVal "
+            cmdText &= " ,BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage,IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
+            cmdText &= " FROM MonthlyStkBal"
+            cmdText &= " WHERE Period = " & CSQ(xPeriod) & " AND VanNo = " & CSQ(xVanNo) & " AND ItemCode = " & CSQ(xItemCode)
             Execute_Reader()
             ' Rows are read only on an ODBC connection. For any other connection type,
             ' rMonthlyStkBal comes back unchanged.
@@ -384,14 +384,14 @@ Public Class EndPeriod
     End Function
     Friend Function Get_MonthlyStkBal_BF(ByRef rMonthlyStkBal As MonthlyStkBal, ByVal xPeriod As String, ByVal xVanNo As String, ByVal xItemCode As String) As Boolean
         Try
-            D = " SELECT VanNo,ItemCode,Period,PackSize,Cost "
-            D &= " ,BFQty,BFVal,ReceivedQty,ReceivedVal,IssuedQty,IssuedVal,BalanceQty,BalanceVal "
-            D &= " ,BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage,IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
-            D &= " FROM MonthlyStkBal"
-            D &= " WHERE Period < " & CSQ(xPeriod) & " AND VanNo = " & CSQ(xVanNo) & " AND ItemCode = " & CSQ(xItemCode)
+            cmdText = " SELECT VanNo,ItemCode,Period,PackSize,Cost "
+            cmdText &= " ,BFQty,BFVal,ReceivedQty,ReceivedVal,IssuedQty,IssuedVal,BalanceQty,BalanceVal "
+            cmdText &= " ,BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage,IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
+            cmdText &= " FROM MonthlyStkBal"
+            cmdText &= " WHERE Period < " & CSQ(xPeriod) & " AND VanNo = " & CSQ(xVanNo) & " AND ItemCode = " & CSQ(xItemCode)
             ' Filtering with Period < xPeriod and sorting descending puts the nearest earlier
             ' period first. That closing balance becomes this period's opening.
-            D &= " ORDER BY Period DESC"
+            cmdText &= " ORDER BY Period DESC"
             Execute_Reader()
             Select Case LANRERO.Use_Connection_Type.ToUpper
                 Case "ODBC"
@@ -428,12 +428,12 @@ Public Class EndPeriod
     ''' </summary>
     Friend Function Select_MonthlyStkBal(ByRef dsData As DataSet, ByVal xLast_EndPeriod As String) As Boolean
         Try
-            D = " SELECT Period,VanNo,ItemCode"
-            D &= " ,BalanceQty,BalanceVal"
-            D &= " ,BalanceQtyDamage,BalanceValDamage"
-            D &= " FROM MonthlyStkBal"
-            D &= " WHERE Period = " & CSQ(xLast_EndPeriod)
-            D &= " ORDER BY Period,VanNo,ItemCode"
+            cmdText = " SELECT Period,VanNo,ItemCode"
+            cmdText &= " ,BalanceQty,BalanceVal"
+            cmdText &= " ,BalanceQtyDamage,BalanceValDamage"
+            cmdText &= " FROM MonthlyStkBal"
+            cmdText &= " WHERE Period = " & CSQ(xLast_EndPeriod)
+            cmdText &= " ORDER BY Period,VanNo,ItemCode"
             Result = Fill_DataSet(dsData, "MonthlyStkBal")
         Catch ex As Exception
             Result = False
@@ -445,7 +445,7 @@ Public Class EndPeriod
         Dim xResult As String = ""
         Try
             ' The descending sort puts the latest period in the first row.
-            D = " SELECT DISTINCT Period FROM MonthlyStkBal ORDER BY Period DESC"
+            cmdText = " SELECT DISTINCT Period FROM MonthlyStkBal ORDER BY Period DESC"
             xResult = Execute_Scalar_String()
         Catch ex As Exception
             ' Any failure gives an empty string.
@@ -457,18 +457,18 @@ Public Class EndPeriod
         Dim xResult As String = ""
         Dim SQLnSTR As String = ""
         Try
-            D = ""
+            cmdText = ""
             'Select Transaction Between LastEndPeriod Until Current
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                D = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(date_format(Document_Modified,'%Y/%m/%d'),7) AS Document_Period"
                 SQLnSTR = " date_format(Document_Modified,'%Y/%m/%d') >= " & CSQ(xLastEndPeriod)
             Else
-                D = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
+                cmdText = " SELECT DISTINCT LEFT(CONVERT( VARCHAR(10), Document_Modified , 111 ),7) AS Document_Period"
                 SQLnSTR = " CONVERT( VARCHAR(10), Document_Modified , 111 ) >= " & CSQ(xLastEndPeriod)
             End If
-            D &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) AND " & SQLnSTR
+            cmdText &= " FROM Transac_Header WHERE DocStatus NOT IN ('C') AND UpdateStk = 1 AND (EndPeriod = 0 OR EndPeriod IS NULL) AND " & SQLnSTR
             ' The descending sort puts the latest open period in the first row.
-            D &= " ORDER BY Document_Period DESC"
+            cmdText &= " ORDER BY Document_Period DESC"
             xResult = Execute_Scalar_String()
         Catch ex As Exception
             ' An empty string means no open document was found, or the query failed.
@@ -479,11 +479,11 @@ Public Class EndPeriod
 
     Friend Function Select_StockOnVan(ByRef dsStock As DataSet) As DataSet
         Try
-            D = " SELECT S.VanNo, S.ItemCode, S.OnhandQty, S.DamageQty, S.BFQty"
-            D &= " ,Van.IsWarehouse,Van.WHCode"
+            cmdText = " SELECT S.VanNo, S.ItemCode, S.OnhandQty, S.DamageQty, S.BFQty"
+            cmdText &= " ,Van.IsWarehouse,Van.WHCode"
             ' The inner joins leave out stock rows whose item or van has no matching record.
-            D &= " FROM Item INNER JOIN StockOnVan S ON Item.ItemCode = S.ItemCode INNER JOIN Van ON S.VanNo = Van.VanNo"
-            D &= " ORDER BY S.VanNo, S.ItemCode"
+            cmdText &= " FROM Item INNER JOIN StockOnVan S ON Item.ItemCode = S.ItemCode INNER JOIN Van ON S.VanNo = Van.VanNo"
+            cmdText &= " ORDER BY S.VanNo, S.ItemCode"
             Fill_DataSet(dsStock, "StockOnVan")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_StockOnVan", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -492,15 +492,15 @@ Public Class EndPeriod
     End Function
     Friend Function Select_StockOnVan_byFilterBranchs(ByRef dsStock As DataSet, ByVal iFilterBranchs As String) As DataSet
         Try
-            D = " SELECT S.VanNo, S.ItemCode, S.OnhandQty, S.DamageQty, S.BFQty"
-            D &= " ,Van.IsWarehouse,Van.WHCode"
-            D &= " FROM Item INNER JOIN StockOnVan S ON Item.ItemCode = S.ItemCode INNER JOIN Van ON S.VanNo = Van.VanNo"
+            cmdText = " SELECT S.VanNo, S.ItemCode, S.OnhandQty, S.DamageQty, S.BFQty"
+            cmdText &= " ,Van.IsWarehouse,Van.WHCode"
+            cmdText &= " FROM Item INNER JOIN StockOnVan S ON Item.ItemCode = S.ItemCode INNER JOIN Van ON S.VanNo = Van.VanNo"
             ' iFilterBranchs is placed inside IN (...) as given. It must already be a
             ' comma-separated list of quoted branch codes. An empty string means no branch filter.
             If iFilterBranchs.Length > 0 Then
-                D &= " WHERE S.BranchCode IN (" & iFilterBranchs & ")"
+                cmdText &= " WHERE S.BranchCode IN (" & iFilterBranchs & ")"
             End If
-            D &= " ORDER BY Van.VanNo, S.ItemCode"
+            cmdText &= " ORDER BY Van.VanNo, S.ItemCode"
             Fill_DataSet(dsStock, "StockOnVan")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_StockOnVan", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -510,13 +510,13 @@ Public Class EndPeriod
 
     Friend Function Select_Transaction(ByRef dsData As DataSet, ByVal iPeriod As String) As DataSet
         Try
-            D = " SELECT H.DocDate,H.FromVanNo,H.VanNo,LEFT(H.DocDate,7) AS DocPeriod,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode ,D.AdjIncrease"
-            D &= " FROM Transac_Header H INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
+            cmdText = " SELECT H.DocDate,H.FromVanNo,H.VanNo,LEFT(H.DocDate,7) AS DocPeriod,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode ,D.AdjIncrease"
+            cmdText &= " FROM Transac_Header H INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
             ' The period is the first seven characters of DocDate and must equal iPeriod exactly.
             ' Cancelled documents are excluded.
-            D &= " WHERE LEFT(H.DocDate,7) = " & CSQ(iPeriod) & " AND H.DocStatus <> 'C'"
-            D &= " ORDER BY H.DocDate,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
+            cmdText &= " WHERE LEFT(H.DocDate,7) = " & CSQ(iPeriod) & " AND H.DocStatus <> 'C'"
+            cmdText &= " ORDER BY H.DocDate,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "Transaction")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -525,15 +525,15 @@ Public Class EndPeriod
     End Function
     Friend Function Select_Transaction_byFilterBranchs(ByRef dsData As DataSet, ByVal iPeriod As String, ByVal iFilterBranchs As String) As DataSet
         Try
-            D = " SELECT H.DocDate,H.FromVanNo,H.VanNo,LEFT(H.DocDate,7) AS DocPeriod,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
-            D &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode ,D.AdjIncrease"
-            D &= " FROM Transac_Header H INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
-            D &= " WHERE LEFT(H.DocDate,7) = " & CSQ(iPeriod) & " AND H.DocStatus <> 'C'"
+            cmdText = " SELECT H.DocDate,H.FromVanNo,H.VanNo,LEFT(H.DocDate,7) AS DocPeriod,H.TransacType,H.DocNo,H.DocStatus,H.UpdateStk"
+            cmdText &= " ,D.ItemCode,D.Cost,D.Qty,D.RTypeCode ,D.AdjIncrease"
+            cmdText &= " FROM Transac_Header H INNER JOIN Transac_Detail D ON H.TransacType = D.TransacType AND H.DocNo = D.DocNo"
+            cmdText &= " WHERE LEFT(H.DocDate,7) = " & CSQ(iPeriod) & " AND H.DocStatus <> 'C'"
             ' An empty iFilterBranchs leaves the query unfiltered by branch.
             If iFilterBranchs.Length > 0 Then
-                D &= " AND H.BranchCode IN (" & iFilterBranchs & ")"
+                cmdText &= " AND H.BranchCode IN (" & iFilterBranchs & ")"
             End If
-            D &= " ORDER BY H.DocDate,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
+            cmdText &= " ORDER BY H.DocDate,H.FromVanNo,H.VanNo,D.ItemCode,H.TransacType,H.DocNo"
             Fill_DataSet(dsData, "Transaction")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Transaction", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -543,7 +543,7 @@ Public Class EndPeriod
     Friend Function Get_Refund_IsIncrement(ByVal iRTypeCode As String) As Integer
         Dim IsIncrease As Integer
         Try
-            D = " SELECT IsIncrement FROM RefundType WHERE RTypeCode = " & CSQ(iRTypeCode)
+            cmdText = " SELECT IsIncrement FROM RefundType WHERE RTypeCode = " & CSQ(iRTypeCode)
             IsIncrease = Execute_Scalar_Integer(False)
         Catch ex As Exception
             ' Any failure is reported as 0.
@@ -556,13 +556,13 @@ Public Class EndPeriod
         Try
             ' This removes the given period and every later one, so those months can be rebuilt in
             ' order from the earlier closing.
-            D = "DELETE FROM MonthlyStkBal WHERE Period >= " & CSQ(iPeriod)
+            cmdText = "DELETE FROM MonthlyStkBal WHERE Period >= " & CSQ(iPeriod)
             RecordAffect = Execute_NonQuery(False)
             ' Deleting nothing returns False, the same as a failure. The log entry is written only
             ' when rows were removed.
             If RecordAffect > 0 Then
                 Result = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", D, 0, 0, 0, 1, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 0, 1, 0)
             Else
                 Result = False
             End If
@@ -574,13 +574,13 @@ Public Class EndPeriod
     End Function
     Friend Function Delete_MonthlyStkBal(ByVal iVanNo As String, ByVal iItemCode As String, ByVal iPeriod As String) As Boolean
         Try
-            D = "DELETE FROM MonthlyStkBal"
-            D &= " WHERE VanNo = " & CSQ(iVanNo) & " AND ItemCode = " & CSQ(iItemCode)
-            D &= " AND Period = " & CSQ(iPeriod)
+            cmdText = "DELETE FROM MonthlyStkBal"
+            cmdText &= " WHERE VanNo = " & CSQ(iVanNo) & " AND ItemCode = " & CSQ(iItemCode)
+            cmdText &= " AND Period = " & CSQ(iPeriod)
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 Result = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", D, 0, 0, 0, 1, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 0, 1, 0)
             Else
                 Result = False
             End If
@@ -595,57 +595,57 @@ Public Class EndPeriod
             ' IsRecord, set by Get_MonthlyStkBal, selects UPDATE for an existing row or INSERT for
             ' a new one. Both paths report success only when exactly one row is affected.
             If rMonthlyStkBal.IsRecord = True Then
-                D = " UPDATE MonthlyStkBal SET"
-                D &= " PackSize = " & rMonthlyStkBal.PackSize
-                D &= ",Cost = " & rMonthlyStkBal.Cost
-                D &= ",BFQty = " & rMonthlyStkBal.BFQty
-                D &= ",BFVal = " & rMonthlyStkBal.BFVal
-                D &= ",ReceivedQty = " & rMonthlyStkBal.ReceivedQty
-                D &= ",ReceivedVal = " & rMonthlyStkBal.ReceivedVal
-                D &= ",IssuedQty = " & rMonthlyStkBal.IssuedQty
-                D &= ",IssuedVal = " & rMonthlyStkBal.IssuedVal
-                D &= ",BalanceQty = " & rMonthlyStkBal.BalanceQty
-                D &= ",BalanceVal = " & rMonthlyStkBal.BalanceVal
-                D &= ",BFQtyDamage = " & rMonthlyStkBal.Damage.BFQty
-                D &= ",BFValDamage = " & rMonthlyStkBal.Damage.BFVal
-                D &= ",ReceivedQtyDamage = " & rMonthlyStkBal.Damage.ReceivedQty
-                D &= ",ReceivedValDamage = " & rMonthlyStkBal.Damage.ReceivedVal
-                D &= ",IssuedQtyDamage = " & rMonthlyStkBal.Damage.IssuedQty
-                D &= ",IssuedValDamage = " & rMonthlyStkBal.Damage.IssuedVal
-                D &= ",BalanceQtyDamage = " & rMonthlyStkBal.Damage.BalanceQty
-                D &= ",BalanceValDamage = " & rMonthlyStkBal.Damage.BalanceVal
-                D &= " WHERE VanNo = " & CSQ(rMonthlyStkBal.VanNo) & " AND ItemCode = " & CSQ(rMonthlyStkBal.ItemCode) & " AND Period = " & CSQ(rMonthlyStkBal.Period)
+                cmdText = " UPDATE MonthlyStkBal SET"
+                cmdText &= " PackSize = " & rMonthlyStkBal.PackSize
+                cmdText &= ",Cost = " & rMonthlyStkBal.Cost
+                cmdText &= ",BFQty = " & rMonthlyStkBal.BFQty
+                cmdText &= ",BFVal = " & rMonthlyStkBal.BFVal
+                cmdText &= ",ReceivedQty = " & rMonthlyStkBal.ReceivedQty
+                cmdText &= ",ReceivedVal = " & rMonthlyStkBal.ReceivedVal
+                cmdText &= ",IssuedQty = " & rMonthlyStkBal.IssuedQty
+                cmdText &= ",IssuedVal = " & rMonthlyStkBal.IssuedVal
+                cmdText &= ",BalanceQty = " & rMonthlyStkBal.BalanceQty
+                cmdText &= ",BalanceVal = " & rMonthlyStkBal.BalanceVal
+                cmdText &= ",BFQtyDamage = " & rMonthlyStkBal.Damage.BFQty
+                cmdText &= ",BFValDamage = " & rMonthlyStkBal.Damage.BFVal
+                cmdText &= ",ReceivedQtyDamage = " & rMonthlyStkBal.Damage.ReceivedQty
+                cmdText &= ",ReceivedValDamage = " & rMonthlyStkBal.Damage.ReceivedVal
+                cmdText &= ",IssuedQtyDamage = " & rMonthlyStkBal.Damage.IssuedQty
+                cmdText &= ",IssuedValDamage = " & rMonthlyStkBal.Damage.IssuedVal
+                cmdText &= ",BalanceQtyDamage = " & rMonthlyStkBal.Damage.BalanceQty
+                cmdText &= ",BalanceValDamage = " & rMonthlyStkBal.Damage.BalanceVal
+                cmdText &= " WHERE VanNo = " & CSQ(rMonthlyStkBal.VanNo) & " AND ItemCode = " & CSQ(rMonthlyStkBal.ItemCode) & " AND Period = " & CSQ(rMonthlyStkBal.Period)
             Else
-                D = " INSERT INTO MonthlyStkBal ("
-                D &= "VanNo,ItemCode,Period"
-                D &= ",PackSize,Cost,BFQty,BFVal"
-                D &= ",ReceivedQty,ReceivedVal,IssuedQty,IssuedVal"
-                D &= ",BalanceQty,BalanceVal"
-                D &= ",BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage"
-                D &= ",IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
-                D &= ") VALUES("
-                D &= " " & CSQ(rMonthlyStkBal.VanNo)
-                D &= "," & CSQ(rMonthlyStkBal.ItemCode)
-                D &= "," & CSQ(rMonthlyStkBal.Period)
-                D &= "," & rMonthlyStkBal.PackSize
-                D &= "," & rMonthlyStkBal.Cost
-                D &= "," & rMonthlyStkBal.BFQty
-                D &= "," & rMonthlyStkBal.BFVal
-                D &= "," & rMonthlyStkBal.ReceivedQty
-                D &= "," & rMonthlyStkBal.ReceivedVal
-                D &= "," & rMonthlyStkBal.IssuedQty
-                D &= "," & rMonthlyStkBal.IssuedVal
-                D &= "," & rMonthlyStkBal.BalanceQty
-                D &= "," & rMonthlyStkBal.BalanceVal
-                D &= "," & rMonthlyStkBal.Damage.BFQty
-                D &= "," & rMonthlyStkBal.Damage.BFVal
-                D &= "," & rMonthlyStkBal.Damage.ReceivedQty
-                D &= "," & rMonthlyStkBal.Damage.ReceivedVal
-                D &= "," & rMonthlyStkBal.Damage.IssuedQty
-                D &= "," & rMonthlyStkBal.Damage.IssuedVal
-                D &= "," & rMonthlyStkBal.Damage.BalanceQty
-                D &= "," & rMonthlyStkBal.Damage.BalanceVal
-                D &= ")"
+                cmdText = " INSERT INTO MonthlyStkBal ("
+                cmdText &= "VanNo,ItemCode,Period"
+                cmdText &= ",PackSize,Cost,BFQty,BFVal"
+                cmdText &= ",ReceivedQty,ReceivedVal,IssuedQty,IssuedVal"
+                cmdText &= ",BalanceQty,BalanceVal"
+                cmdText &= ",BFQtyDamage,BFValDamage,ReceivedQtyDamage,ReceivedValDamage"
+                cmdText &= ",IssuedQtyDamage,IssuedValDamage,BalanceQtyDamage,BalanceValDamage"
+                cmdText &= ") VALUES("
+                cmdText &= " " & CSQ(rMonthlyStkBal.VanNo)
+                cmdText &= "," & CSQ(rMonthlyStkBal.ItemCode)
+                cmdText &= "," & CSQ(rMonthlyStkBal.Period)
+                cmdText &= "," & rMonthlyStkBal.PackSize
+                cmdText &= "," & rMonthlyStkBal.Cost
+                cmdText &= "," & rMonthlyStkBal.BFQty
+                cmdText &= "," & rMonthlyStkBal.BFVal
+                cmdText &= "," & rMonthlyStkBal.ReceivedQty
+                cmdText &= "," & rMonthlyStkBal.ReceivedVal
+                cmdText &= "," & rMonthlyStkBal.IssuedQty
+                cmdText &= "," & rMonthlyStkBal.IssuedVal
+                cmdText &= "," & rMonthlyStkBal.BalanceQty
+                cmdText &= "," & rMonthlyStkBal.BalanceVal
+                cmdText &= "," & rMonthlyStkBal.Damage.BFQty
+                cmdText &= "," & rMonthlyStkBal.Damage.BFVal
+                cmdText &= "," & rMonthlyStkBal.Damage.ReceivedQty
+                cmdText &= "," & rMonthlyStkBal.Damage.ReceivedVal
+                cmdText &= "," & rMonthlyStkBal.Damage.IssuedQty
+                cmdText &= "," & rMonthlyStkBal.Damage.IssuedVal
+                cmdText &= "," & rMonthlyStkBal.Damage.BalanceQty
+                cmdText &= "," & rMonthlyStkBal.Damage.BalanceVal
+                cmdText &= ")"
             End If
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect = 1 Then
@@ -663,14 +663,14 @@ Public Class EndPeriod
         Try
             ' Setting last_modified to itself keeps that column's value unchanged by this update,
             ' so flagging a document as closed does not restamp it.
-            D = " UPDATE Transac_Header SET EndPeriod = 1,last_modified = last_modified"
+            cmdText = " UPDATE Transac_Header SET EndPeriod = 1,last_modified = last_modified"
             ' The period here is taken from the first seven characters of DocDate. The period
             ' queries above group by Document_Modified instead.
-            D &= " WHERE Left(DocDate,7) = " & CSQ(iPeriod_yyyymm) & " AND DocStatus <> 'C'"
+            cmdText &= " WHERE Left(DocDate,7) = " & CSQ(iPeriod_yyyymm) & " AND DocStatus <> 'C'"
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 Result = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", D, 0, 0, 1, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             Else
                 Result = False
             End If
@@ -682,12 +682,12 @@ Public Class EndPeriod
     End Function
     Friend Function Update_Transac_EndPeriod(ByVal iPeriod_yyyymm As String, ByVal byDocNo As String) As Boolean
         Try
-            D = " UPDATE Transac_Header SET EndPeriod = 1,last_modified = last_modified"
-            D &= " WHERE Left(DocDate,7) = " & CSQ(iPeriod_yyyymm) & " AND DocStatus <> 'C' AND DocNo = " & CSQ(byDocNo)
+            cmdText = " UPDATE Transac_Header SET EndPeriod = 1,last_modified = last_modified"
+            cmdText &= " WHERE Left(DocDate,7) = " & CSQ(iPeriod_yyyymm) & " AND DocStatus <> 'C' AND DocNo = " & CSQ(byDocNo)
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 Result = True
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", D, 0, 0, 1, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             Else
                 Result = False
             End If
@@ -701,8 +701,8 @@ Public Class EndPeriod
         Try
             ' This flags a single document by its key and stamps EndPeriodDate. Unlike
             ' Update_Transac_EndPeriod, it does not filter on DocStatus and writes no log.
-            D = " UPDATE Transac_Header SET EndPeriod = 1,EndPeriodDate = GETDATE()"
-            D &= " WHERE DocNo = " & CSQ(xDocNo) & " AND TransacType = " & CSQ(xTransacType)
+            cmdText = " UPDATE Transac_Header SET EndPeriod = 1,EndPeriodDate = GETDATE()"
+            cmdText &= " WHERE DocNo = " & CSQ(xDocNo) & " AND TransacType = " & CSQ(xTransacType)
             RecordAffect = Execute_NonQuery(False)
             If RecordAffect > 0 Then
                 Result = True

@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class GenerateData
     Inherits Database
-    Private Property d() As String
+    Private Property cmdText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -21,7 +21,7 @@ Public Class GenerateData
     ''' </summary>
     Public Function GetCustomer(ByVal mySet As DataSet) As DataSet
         Try
-            d = " SELECT DISTINCT th.CustNo FROM Transac_Header th WHERE th.TransacType = '3' AND th.DocStatus='P' UNION SELECT DISTINCT CustNo FROM CustStockHeader ORDER BY CustNo"
+            cmdText = " SELECT DISTINCT th.CustNo FROM Transac_Header th WHERE th.TransacType = '3' AND th.DocStatus='P' UNION SELECT DISTINCT CustNo FROM CustStockHeader ORDER BY CustNo"
             Fill_DataSet(mySet, "dtCust")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -34,18 +34,18 @@ Public Class GenerateData
 
     Public Function GetItem(ByVal mySet As DataSet) As DataSet
         Try
-            d = " SELECT th.DocDate, th.SalesNo, th.CustNo, td.ItemCode , Sum(td.Qty) AS SumOfQty"
+            cmdText = " SELECT th.DocDate, th.SalesNo, th.CustNo, td.ItemCode , Sum(td.Qty) AS SumOfQty"
             ' Net amount per line has the four average discounts taken off. For example, 100 - 5 -
             ' 3 - 2 - 0 gives 90.
-            d &= " , SUM(td.NetAmount - AvgShopTypeDisc - AvgCustDisc - AvgDiscPer - AvgDiscBaht) AS SumOfNetAmount"
-            d &= " FROM Transac_Header th"
-            d &= " INNER JOIN Transac_Detail td ON (th.TransacType=td.TransacType) AND (th.DocNo=td.DocNo)"
+            cmdText &= " , SUM(td.NetAmount - AvgShopTypeDisc - AvgCustDisc - AvgDiscPer - AvgDiscBaht) AS SumOfNetAmount"
+            cmdText &= " FROM Transac_Header th"
+            cmdText &= " INNER JOIN Transac_Detail td ON (th.TransacType=td.TransacType) AND (th.DocNo=td.DocNo)"
             ' Free lines are left out, so quantities and amounts cover sold goods only.
-            d &= " WHERE th.TransacType='3' AND th.DocStatus='P' AND td.IsFree=0"
+            cmdText &= " WHERE th.TransacType='3' AND th.DocStatus='P' AND td.IsFree=0"
             ' Gives one row per sales number, date, customer and item. Several invoices on the
             ' same day for the same item are summed.
-            d &= " GROUP BY th.DocDate, th.SalesNo, th.CustNo, td.ItemCode"
-            d &= " ORDER BY th.SalesNo,th.DocDate,th.CustNo,td.ItemCode"
+            cmdText &= " GROUP BY th.DocDate, th.SalesNo, th.CustNo, td.ItemCode"
+            cmdText &= " ORDER BY th.SalesNo,th.DocDate,th.CustNo,td.ItemCode"
             Fill_DataSet(mySet, "dtItem")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -58,7 +58,7 @@ Public Class GenerateData
         Try
             ' Count dates come in with SumNetTotal 0. Within each customer the newest dates come
             ' first, and on a shared date the invoice row comes before the zero count row.
-            d = " SELECT th.SalesNo, th.CustNo, th.DocDate AS InvDate, Sum(th.NetTotal) AS SumNetTotal FROM Transac_Header th WHERE th.DocStatus='P' AND th.TransacType='3' GROUP BY th.SalesNo, th.CustNo, DocDate" & _
+            cmdText = " SELECT th.SalesNo, th.CustNo, th.DocDate AS InvDate, Sum(th.NetTotal) AS SumNetTotal FROM Transac_Header th WHERE th.DocStatus='P' AND th.TransacType='3' GROUP BY th.SalesNo, th.CustNo, DocDate" & _
             " UNION SELECT DISTINCT s.SalesNo, s.CustNo, s.CountDate as InvDate, (0) AS SumNetTotal FROM CustStockHeader s ORDER BY CustNo, InvDate DESC, SumNetTotal DESC"
             Fill_DataSet(mySet, "dtDate")
         Catch ex As Exception
@@ -71,7 +71,7 @@ Public Class GenerateData
     Public Function GetStock(ByVal mySet As DataSet) As DataSet
         Try
             ' The inner join on Item drops count lines whose ItemCode has no Item row.
-            d = " SELECT h.CountDate, h.SalesNo, h.CustNo, d.ItemCode, d.CountQty FROM CustStockHeader h INNER JOIN CustStockDetail d ON h.CountNo = d.CountNo INNER JOIN Item i ON d.ItemCode = i.ItemCode ORDER BY h.CustNo"
+            cmdText = " SELECT h.CountDate, h.SalesNo, h.CustNo, d.ItemCode, d.CountQty FROM CustStockHeader h INNER JOIN CustStockDetail d ON h.CountNo = d.CountNo INNER JOIN Item i ON d.ItemCode = i.ItemCode ORDER BY h.CustNo"
 
             Fill_DataSet(mySet, "dtStock")
         Catch ex As Exception
@@ -86,10 +86,10 @@ Public Class GenerateData
     ''' </summary>
     Public Function DeleteOrderHistory()
         Try
-            d = "DELETE FROM OrderHistory"
+            cmdText = "DELETE FROM OrderHistory"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", cmdText, 0, 0, 0, 1, 0)
                 Return True
             End If
         Catch ex As Exception
@@ -101,10 +101,10 @@ Public Class GenerateData
 
     Public Function DeleteOrderHistory_del()
         Try
-            d = "DELETE FROM OrderHistory_del"
+            cmdText = "DELETE FROM OrderHistory_del"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", cmdText, 0, 0, 0, 1, 0)
                 Return True
             End If
         Catch ex As Exception
@@ -118,7 +118,7 @@ Public Class GenerateData
         Try
             ' Stock rows carry PackSize 1 and zero invoice quantity and amount. CountQty becomes
             ' BeginStkQty and CountDate is stored as InvDate.
-            d = " INSERT INTO OrderHistory (" & _
+            cmdText = " INSERT INTO OrderHistory (" & _
             "SalesNo, CustNo, InvDate, ItemCode, PackSize,InvQty,InvNetAmount, BeginStkQty" & _
             ") VALUES(" & _
             CSQ(drStock("SalesNo")) & ", " & _
@@ -128,7 +128,7 @@ Public Class GenerateData
             drStock("CountQty") & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_log(CurrentTask, "", cmdText, 0, 1, 0, 0, 0)
                 Return True
             End If
         Catch ex As Exception
@@ -141,7 +141,7 @@ Public Class GenerateData
         Try
             ' Invoice rows start with BeginStkQty 0. A matching stock count can later set it
             ' through UpdateOrderHistory.
-            d = " INSERT INTO OrderHistory (" & _
+            cmdText = " INSERT INTO OrderHistory (" & _
             "SalesNo, CustNo, InvDate, ItemCode, PackSize,InvQty,InvNetAmount,BeginStkQty" & _
             ") VALUES(" & _
             CSQ(drItem("SalesNo")) & ", " & _
@@ -152,7 +152,7 @@ Public Class GenerateData
             drItem("SumOfNetAmount") & ", " & 0 & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_log(CurrentTask, "", cmdText, 0, 1, 0, 0, 0)
                 Return True
             End If
         Catch ex As Exception
@@ -167,7 +167,7 @@ Public Class GenerateData
     ''' </summary>
     Public Function UpdateOrderHistory(ByVal drStock As DataRowView) As Int16
         Try
-            d = " UPDATE OrderHistory SET" & _
+            cmdText = " UPDATE OrderHistory SET" & _
             " BeginStkQty = " & drStock("CountQty") & _
             " WHERE SalesNo = " & CSQ(drStock("SalesNo")) & _
             " AND CustNo = " & CSQ(drStock("CustNo")) & _
@@ -175,7 +175,7 @@ Public Class GenerateData
             " AND ItemCode = " & CSQ(drStock("ItemCode"))
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_log(CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
                 Return recordAffect
             End If
         Catch ex As Exception
@@ -186,13 +186,13 @@ Public Class GenerateData
 
     Public Function UpateCustomer(ByVal AvgSKU As Integer, ByVal AvgSales As Double, ByVal custNo As String) As Boolean
         ' AvgSales is rounded to 2 decimals, so 1234.567 is stored as 1234.57.
-        d = " UPDATE Customer SET AvgItem = " & AvgSKU & ",AvgSale = " & Math.Round(AvgSales, 2)
+        cmdText = " UPDATE Customer SET AvgItem = " & AvgSKU & ",AvgSale = " & Math.Round(AvgSales, 2)
         ' Single quotes are doubled so that a CustNo containing ' stays inside the literal.
-        d &= " WHERE CustNo = '" & Replace(custNo, "'", "''") & "'"
+        cmdText &= " WHERE CustNo = '" & Replace(custNo, "'", "''") & "'"
         Try
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_log(CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
                 Return True
             End If
         Catch ex As Exception
