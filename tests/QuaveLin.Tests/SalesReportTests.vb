@@ -70,8 +70,8 @@ Public Class SalesReportTests
 
     <Fact>
     Public Sub Report_screens_opened_one_after_another_build_their_class_lists_afresh()
-        ' The second screen builds its class list afresh (it was appended to the first one's, so
-        ' the category lookup found none and the preview failed).
+        ' The second screen builds its class list afresh rather than adding to the first one's, so
+        ' its category lookup finds the classes and the preview opens.
         Dim previews As New List(Of ReportDocument)
         Using t As New Timer With {.Interval = 50}
             AddHandler t.Tick, Sub()
