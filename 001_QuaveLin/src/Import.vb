@@ -296,10 +296,10 @@ Public Class Import
     Friend Shared Function Import_Bank(ByRef iProgress As System.Windows.Forms.ProgressBar) As ImportData.AffectRow
         Dim DS As New DataSet
         Dim HTB As Bank.BankType
-        Dim CAR As New Bank
+        Dim BNK As New Bank
         Dim FileName As String = ""
         Dim AR As New ImportData.AffectRow
-        CAR.BEGIN_TRANS()
+        BNK.BEGIN_TRANS()
         Try
             FileName = ImportData.Read_Use_FileName(_InterfacePath, "Bank")
             If FileName = "" Then FileName = "Bank.txt"
@@ -315,13 +315,13 @@ Public Class Import
                     HTB.BankCode = ROW("BankCode")
                     HTB.BankName = ROW("BankName")
 
-                    If CAR.EditBank_Import(HTB) = False Then
-                        If CAR.AddBank_Import(HTB) = True Then
+                    If BNK.EditBank_Import(HTB) = False Then
+                        If BNK.AddBank_Import(HTB) = True Then
                             AR.Inserted += 1
                         Else
-                            CAR.ROLLBACK_TRANS()
+                            BNK.ROLLBACK_TRANS()
                             AR.Result = False
-                            AR.ERR = CAR.ERR
+                            AR.ERR = BNK.ERR
                             Exit Function
                         End If
                     Else
@@ -331,16 +331,16 @@ Public Class Import
                     Application.DoEvents()
                 Next
             End If
-            CAR.COMMIT_TRANS()
+            BNK.COMMIT_TRANS()
             AR.Result = True
         Catch ex As Exception
-            CAR.ROLLBACK_TRANS()
+            BNK.ROLLBACK_TRANS()
             AR.Result = False
-            AR.ERR = CAR.ERR
+            AR.ERR = BNK.ERR
             MessageBox.Show(ex.Message, "Import_Bank", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            If CAR.Exist_Transaction = True Then
-                CAR.ROLLBACK_TRANS()
+            If BNK.Exist_Transaction = True Then
+                BNK.ROLLBACK_TRANS()
                 AR.Result = False
             End If
             iProgress.Value = 0
@@ -351,10 +351,10 @@ Public Class Import
     Friend Shared Function Import_Class(ByRef iProgress As System.Windows.Forms.ProgressBar) As ImportData.AffectRow
         Dim DS As New DataSet
         Dim HTB As ProductClass.ClassType
-        Dim CAR As New ProductClass
+        Dim CLS As New ProductClass
         Dim FileName As String = ""
         Dim AR As New ImportData.AffectRow
-        CAR.BEGIN_TRANS()
+        CLS.BEGIN_TRANS()
         Try
             FileName = ImportData.Read_Use_FileName(_InterfacePath, "Class")
             If FileName = "" Then FileName = "Class.txt"
@@ -376,13 +376,13 @@ Public Class Import
                         HTB.ClassName = CV.String(ROW("ClassName"))
 
 
-                        If CAR.EditClass_Import(HTB) = False Then
-                            If CAR.AddClass_Import(HTB) = True Then
+                        If CLS.EditClass_Import(HTB) = False Then
+                            If CLS.AddClass_Import(HTB) = True Then
                                 AR.Inserted += 1
                             Else
-                                CAR.ROLLBACK_TRANS()
+                                CLS.ROLLBACK_TRANS()
                                 AR.Result = False
-                                AR.ERR = CAR.ERR
+                                AR.ERR = CLS.ERR
                                 Exit Function
                             End If
                         Else
@@ -393,16 +393,16 @@ Public Class Import
                     Application.DoEvents()
                 Next
             End If
-            CAR.COMMIT_TRANS()
+            CLS.COMMIT_TRANS()
             AR.Result = True
         Catch ex As Exception
-            CAR.ROLLBACK_TRANS()
+            CLS.ROLLBACK_TRANS()
             AR.Result = False
-            AR.ERR = CAR.ERR
+            AR.ERR = CLS.ERR
             MessageBox.Show(ex.Message, "Import_Class", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            If CAR.Exist_Transaction = True Then
-                CAR.ROLLBACK_TRANS()
+            If CLS.Exist_Transaction = True Then
+                CLS.ROLLBACK_TRANS()
                 AR.Result = False
             End If
             iProgress.Value = 0
@@ -413,10 +413,10 @@ Public Class Import
     Friend Shared Function Import_Category(ByRef iProgress As System.Windows.Forms.ProgressBar) As ImportData.AffectRow
         Dim DS As New DataSet
         Dim HTB As Category.CategoryType
-        Dim CAR As New Category
+        Dim CAT As New Category
         Dim FileName As String = ""
         Dim AR As New ImportData.AffectRow
-        CAR.BEGIN_TRANS()
+        CAT.BEGIN_TRANS()
         Try
             FileName = ImportData.Read_Use_FileName(_InterfacePath, "Category")
             If FileName = "" Then FileName = "Category.txt"
@@ -438,13 +438,13 @@ Public Class Import
                         HTB.ClassCode = CV.String(ROW("ClassCode"))
 
 
-                        If CAR.EditCategory_Import(HTB) = False Then
-                            If CAR.AddCategory_Import(HTB) = True Then
+                        If CAT.EditCategory_Import(HTB) = False Then
+                            If CAT.AddCategory_Import(HTB) = True Then
                                 AR.Inserted += 1
                             Else
-                                CAR.ROLLBACK_TRANS()
+                                CAT.ROLLBACK_TRANS()
                                 AR.Result = False
-                                AR.ERR = CAR.ERR
+                                AR.ERR = CAT.ERR
                                 Exit Function
                             End If
                         Else
@@ -455,16 +455,16 @@ Public Class Import
                     Application.DoEvents()
                 Next
             End If
-            CAR.COMMIT_TRANS()
+            CAT.COMMIT_TRANS()
             AR.Result = True
         Catch ex As Exception
-            CAR.ROLLBACK_TRANS()
+            CAT.ROLLBACK_TRANS()
             AR.Result = False
-            AR.ERR = CAR.ERR
+            AR.ERR = CAT.ERR
             MessageBox.Show(ex.Message, "Import_Category", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            If CAR.Exist_Transaction = True Then
-                CAR.ROLLBACK_TRANS()
+            If CAT.Exist_Transaction = True Then
+                CAT.ROLLBACK_TRANS()
                 AR.Result = False
             End If
             iProgress.Value = 0
