@@ -12,7 +12,7 @@ Public Class ExportLogic
     ''' <param name="iProgress">แถบแสดงสถานะ</param>
     Friend Shared Function Sales_TransacHeader(ByRef iProgress As ProgressBar) As ExportData.AffectRow
         Dim TRS As New Transac
-        Dim AGE As New Customer
+        Dim CUST As New Customer
         Dim OneTime As New CustOneTime
         Dim ds As New DataSet
         Dim dsTRS As New DataSet
@@ -78,7 +78,7 @@ Public Class ExportLogic
                 Else
                     ' When the sale has no ship address of its own, the customer's address is used
                     ' instead.
-                    H.ShipAddr = AGE.GetAddress(H.CustNo)
+                    H.ShipAddr = CUST.GetAddress(H.CustNo)
                 End If
                 H.OrderType = CV.String(row("OrderType"))
                 H.TotalCoupon = CV.Double(row("TotalCoupon"))
@@ -90,7 +90,7 @@ Public Class ExportLogic
                 ' One-time customers get their name and address from the one-time record keyed by
                 ' SalesNo and DocNo. Carriage returns become spaces so each value stays on one
                 ' line.
-                If AGE.Exist_OneTime(H.CustNo) Then
+                If CUST.Exist_OneTime(H.CustNo) Then
                     CustAdr = OneTime.Get_OneTime(H.SalesNo, H.DocNo)
                     H.OnetimeName = CustAdr.CustName.Replace(vbCr, " ")
                     H.Addr1 = CustAdr.Addr1.Replace(vbCr, " ")
@@ -120,7 +120,7 @@ Public Class ExportLogic
 
                     ' The van is taken from the customer master first. The row's own VanNo is used
                     ' only when the customer has none.
-                    H.VanNo = AGE.Get_VanNo(H.CustNo)
+                    H.VanNo = CUST.Get_VanNo(H.CustNo)
                     If H.VanNo.Trim = "" Then
                         H.VanNo = CV.String(row("VanNo"))
                     End If
@@ -219,13 +219,13 @@ Public Class ExportLogic
                 If CV.String(orderRow("ShipAddr")) <> "" Then
                     H.ShipAddr = CV.String(orderRow("ShipAddr"))
                 Else
-                    H.ShipAddr = AGE.GetAddress(H.CustNo)
+                    H.ShipAddr = CUST.GetAddress(H.CustNo)
                 End If
                 H.OrderType = CV.String(orderRow("OrderType"))
                 H.TotalCoupon = CV.Double(orderRow("TotalCoupon"))
 
                 Dim CustAdr As New CustOneTime.OneTime
-                If AGE.Exist_OneTime(H.CustNo) = True Then
+                If CUST.Exist_OneTime(H.CustNo) = True Then
                     CustAdr = OneTime.Get_OneTime(H.SalesNo, H.DocNo)
                     H.OnetimeName = CustAdr.CustName.Replace(vbCr, " ")
                     H.Addr1 = CustAdr.Addr1.Replace(vbCr, " ")
@@ -728,7 +728,7 @@ Public Class ExportLogic
     ''' <param name="iProgress">แถบแสดงสถานะ</param>
     Friend Shared Function Refund_TransacHeader(ByRef iProgress As ProgressBar) As ExportData.AffectRow
         Dim TRS As New Transac
-        Dim AGE As New Customer
+        Dim CUST As New Customer
         Dim ds As New DataSet
         Dim dsTRS As New DataSet
         Dim Affect As New ExportData.AffectRow
@@ -763,7 +763,7 @@ Public Class ExportLogic
                 RefundHeader.CustNo = CV.String(row("CustNo"))
                 ' This overwrites the VanNo set just above with the customer master's van. The
                 ' row's VanNo is restored only when the customer has none.
-                RefundHeader.VanNo = AGE.Get_VanNo(RefundHeader.CustNo)
+                RefundHeader.VanNo = CUST.Get_VanNo(RefundHeader.CustNo)
                 If RefundHeader.VanNo.Trim = "" Then
                     RefundHeader.VanNo = CV.String(row("VanNo"))
                 End If
@@ -785,7 +785,7 @@ Public Class ExportLogic
                 If CV.String(row("ShipAddr")) <> "" Then
                     RefundHeader.ShipAddr = CV.String(row("ShipAddr"))
                 Else
-                    RefundHeader.ShipAddr = AGE.GetAddress(RefundHeader.CustNo)
+                    RefundHeader.ShipAddr = CUST.GetAddress(RefundHeader.CustNo)
                 End If
                 RefundHeader.OrderType = CV.String(row("OrderType"))
 
@@ -936,7 +936,7 @@ Public Class ExportLogic
     Friend Shared Function PaymentHeader(ByRef iProgress As ProgressBar) As ExportData.AffectRow
         Dim PM As New Payment
         Dim TRS As New Transac
-        Dim AGE As New Customer
+        Dim CUST As New Customer
         Dim ds As New DataSet
         Dim dsTRS As New DataSet
         Dim Affect As New ExportData.AffectRow
@@ -964,7 +964,7 @@ Public Class ExportLogic
                 PayHeader.CustNo = CV.String(row("CustNo"))
                 ' The van comes from the customer master. If it is blank, the header code lookup
                 ' fills it in below.
-                PayHeader.VanNo = AGE.Get_VanNo(PayHeader.CustNo)
+                PayHeader.VanNo = CUST.Get_VanNo(PayHeader.CustNo)
                 PayHeader.TotalCash = CV.Double(row("TotalCash"))
                 PayHeader.TotalCheq = CV.Double(row("TotalCheq"))
                 PayHeader.TotalDraff = CV.Double(row("TotalDraff"))
@@ -1669,7 +1669,7 @@ Public Class ExportLogic
     ''' <param name="iProgress">แถบแสดงสถานะ</param>
     Friend Shared Function Transfer_TransacHeader(ByRef iProgress As ProgressBar) As ExportData.AffectRow
         Dim TRS As New Transac
-        Dim AGE As New Customer
+        Dim CUST As New Customer
         Dim ds As New DataSet
         Dim dsTRS As New DataSet
         Dim Affect As New ExportData.AffectRow
