@@ -152,7 +152,7 @@ Partial Public Class frmMDIMain
             CurrentTask.TaskID = "999"
             CurrentTask.ScreenName = "Main Menu"
             CurrentTask.ChangeData = ""
-            Save_Log(CurrentTask, "", "Main Menu", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "Main Menu", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             Timer1.Interval = 1000
             Timer1.Start()
