@@ -108,15 +108,15 @@ Partial Public Class frmMDIMain
                         ' Any other ID, including the default "", keeps Print visible.
                         Select Case xTaskID
                             Case "32", "33", "34", "35"
-                                Dim TotalGroupRecord As GroupPermission.GroupPermissionRecord
-                                TotalGroupRecord = GroupPermissionObj.Get_GroupPermission(_GroupID, xTaskID)
+                                Dim TaskPermission As GroupPermission.GroupPermissionRecord
+                                TaskPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, xTaskID)
                                 ' When the group has no record for the task, Print stays visible
                                 ' from the line above. Only an existing record with Printed = 0
                                 ' hides it.
-                                If TotalGroupRecord.IsRecord = True Then
+                                If TaskPermission.IsRecord = True Then
                                     ' Any nonzero Printed value counts as allowed. For example, 1
                                     ' shows Print and 0 hides it.
-                                    If TotalGroupRecord.Printed <> 0 Then
+                                    If TaskPermission.Printed <> 0 Then
                                         PrintToolButton.Visible = True
                                     Else
                                         PrintToolButton.Visible = False
