@@ -10,7 +10,7 @@ Partial Public Class frmListView
     ''' </summary>
     Private Use_PriceList_From As String
 
-#Region " Windows Form Designer generated code "
+#Region "C1 Flex grid Layout"
     Friend WithEvents AmphurCode As System.Windows.Forms.DataGridTextBoxColumn
     Friend WithEvents BranchName As System.Windows.Forms.DataGridTextBoxColumn
 
