@@ -1152,7 +1152,7 @@ Public Class ExportEpicor
 
         Dim FilePath As String = ""
         Dim xline_Count As Boolean
-        Dim xxUpdate_K1_P2 As String
+        Dim strLine As String
 
         Dim file As FileStream
         Dim stream As StreamWriter
@@ -1246,53 +1246,53 @@ Public Class ExportEpicor
                     ' H1 columns, in order: cheque no, customer, currency, amount, cheque or
                     ' payment date, payment date, bank, return marker, type, salesperson, payment
                     ' code, transfer date, transfer no, TotalAmt share.
-                    xxUpdate_K1_P2 = "H1"
-                    xxUpdate_K1_P2 += "|" & xCheqNo
-                    xxUpdate_K1_P2 += "|" & (CV.String(Detail_Rows("CustNo")) & "")
-                    xxUpdate_K1_P2 += "|" & "THB"
-                    xxUpdate_K1_P2 += "|" & xCashAmt.ToString("###0.00")
+                    strLine = "H1"
+                    strLine += "|" & xCheqNo
+                    strLine += "|" & (CV.String(Detail_Rows("CustNo")) & "")
+                    strLine += "|" & "THB"
+                    strLine += "|" & xCashAmt.ToString("###0.00")
                     ' A cheque takes its cheque date. Every other type uses the payment date in
                     ' this column.
                     If xPaymentType.ToUpper = "CQ" Then
-                        xxUpdate_K1_P2 += "|" & CV.StringDDMMYY(xCheqDate, "/")
+                        strLine += "|" & CV.StringDDMMYY(xCheqDate, "/")
                     Else
-                        xxUpdate_K1_P2 += "|" & CV.StringDDMMYY(PaymentDate, "/")
+                        strLine += "|" & CV.StringDDMMYY(PaymentDate, "/")
                     End If
-                    xxUpdate_K1_P2 += "|" & CV.StringDDMMYY(PaymentDate, "/")
-                    xxUpdate_K1_P2 += "|" & CV.String(Detail_Rows("BankCode")) & ""
+                    strLine += "|" & CV.StringDDMMYY(PaymentDate, "/")
+                    strLine += "|" & CV.String(Detail_Rows("BankCode")) & ""
 
-                    xxUpdate_K1_P2 += "|" & xTotalReturn
+                    strLine += "|" & xTotalReturn
                     ' Only CQ is written as Check. Every other payment type is written as Cash.
                     Select Case xPaymentType.ToUpper
                         Case "CA"
-                            xxUpdate_K1_P2 += "|" & "Cash"
+                            strLine += "|" & "Cash"
                         Case "CQ"
-                            xxUpdate_K1_P2 += "|" & "Check"
+                            strLine += "|" & "Check"
                         Case Else
-                            xxUpdate_K1_P2 += "|" & "Cash"
+                            strLine += "|" & "Cash"
                     End Select
-                    xxUpdate_K1_P2 += "|" & CV.String(Detail_Rows("SalesNo")) & ""
-                    xxUpdate_K1_P2 += "|" & CV.String(Detail_Rows("PaymentCode")) & ""
-                    xxUpdate_K1_P2 += "|" & CV.StringDDMMYY(xTransferDate, "/")
-                    xxUpdate_K1_P2 += "|" & xTransferNo
+                    strLine += "|" & CV.String(Detail_Rows("SalesNo")) & ""
+                    strLine += "|" & CV.String(Detail_Rows("PaymentCode")) & ""
+                    strLine += "|" & CV.StringDDMMYY(xTransferDate, "/")
+                    strLine += "|" & xTransferNo
                     ' The TotalAmt of 200 goes only on that same first cash line, in the last
                     ' column. Later cash lines, cheque lines and return lines write 0.00.
                     ' "#,##0.00" adds thousands separators, so 1234.5 becomes "1,234.50".
                     If xReturnFlag = False Then
                         If xPaymentType.ToUpper = "CA" Then
                             If xline_Count = False Then
-                                xxUpdate_K1_P2 += "|" & TotalAmt.ToString("#,##0.00")
+                                strLine += "|" & TotalAmt.ToString("#,##0.00")
                                 xline_Count = True
                             Else
-                                xxUpdate_K1_P2 += "|" & 0.ToString("#,##0.00")
+                                strLine += "|" & 0.ToString("#,##0.00")
                             End If
                         Else
-                            xxUpdate_K1_P2 += "|" & 0.ToString("#,##0.00")
+                            strLine += "|" & 0.ToString("#,##0.00")
                         End If
                     Else
-                        xxUpdate_K1_P2 += "|" & 0.ToString("#,##0.00")
+                        strLine += "|" & 0.ToString("#,##0.00")
                     End If
-                    stream.WriteLine(xxUpdate_K1_P2)
+                    stream.WriteLine(strLine)
 
                     Dim q_Detail As New DataSet
                     Dim xInvNo As String = ""
@@ -1339,12 +1339,12 @@ Public Class ExportEpicor
                             End If
                         End If
 
-                        xxUpdate_K1_P2 = "D1"
-                        xxUpdate_K1_P2 += "|" & xInvNo
-                        xxUpdate_K1_P2 += "|" & xMoneyAMT.ToString("###0.00")
-                        xxUpdate_K1_P2 += "|" & TotalCash.ToString("###0.00")
-                        xxUpdate_K1_P2 += "|" & TotalDisc.ToString("###0.00")
-                        stream.WriteLine(xxUpdate_K1_P2)
+                        strLine = "D1"
+                        strLine += "|" & xInvNo
+                        strLine += "|" & xMoneyAMT.ToString("###0.00")
+                        strLine += "|" & TotalCash.ToString("###0.00")
+                        strLine += "|" & TotalDisc.ToString("###0.00")
+                        stream.WriteLine(strLine)
                         ' Payment numbers are collected across the whole transfer. The trailing
                         ' comma is removed before the list is flagged below.
                         xTakePaymentNo += mFunction.CSQ(PaymentNo) & ","
