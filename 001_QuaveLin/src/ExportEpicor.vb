@@ -660,8 +660,8 @@ Public Class ExportEpicor
                         ' The quantity is cut to five decimals, not rounded. 1/3 prints as
                         ' "0.33333" and 2.5 prints as "2.50000". Split(".") expects the current
                         ' culture to use a period as the decimal separator.
-                        Dim xxSellingQuantity() As String = SellingQuantity.ToString("###0.0000000000").Split(".")
-                        Dim xSellingQuantity As String = xxSellingQuantity(0) & "." & Left(xxSellingQuantity(1), 5)
+                        Dim QuantityParts() As String = SellingQuantity.ToString("###0.0000000000").Split(".")
+                        Dim xSellingQuantity As String = QuantityParts(0) & "." & Left(QuantityParts(1), 5)
                         strDT = xInvoiceRef
 
                         strDT += "|" & RecordType
@@ -997,8 +997,8 @@ Public Class ExportEpicor
 
                         xSpecialDisAmount_c = xSpecialDisAmount_c / CV.Double(Detail_Rows("SumQty")) * xMaxUnitFactor
 
-                        Dim xxSellingQuantity() As String = SellingQuantity.ToString("###0.0000000000").Split(".")
-                        Dim xSellingQuantity As String = xxSellingQuantity(0) & "." & Left(xxSellingQuantity(1), 5)
+                        Dim QuantityParts() As String = SellingQuantity.ToString("###0.0000000000").Split(".")
+                        Dim xSellingQuantity As String = QuantityParts(0) & "." & Left(QuantityParts(1), 5)
                         strDT = xInvoiceRef
 
                         strDT += "|" & RecordType
