@@ -61,7 +61,7 @@ Public Class EndPeriodBL
         Dim Qty As Integer = 0
         Dim UpdateStk As Boolean = False
         Dim RTypeCode As String = ""
-        Dim IncreaseRed As Boolean = False
+        Dim AdjIncrease As Boolean = False
 
         Cursor.Current = Cursors.WaitCursor
         Result = False
@@ -154,7 +154,7 @@ Public Class EndPeriodBL
                         ItemCode = CV.String(rDetail("ItemCode"))
                         Qty = CV.Integer(rDetail("Qty"))
                         RTypeCode = CV.String(rDetail("RTypeCode"))
-                        IncreaseRed = CV.Bit(rDetail("AdjIncrease"))
+                        AdjIncrease = CV.Bit(rDetail("AdjIncrease"))
 
                         ' This is the issuing van. A blank FromVanNo means the document only moves
                         ' stock into VanNo.
@@ -404,7 +404,7 @@ Public Class EndPeriodBL
         Dim Qty As Integer = 0
         Dim UpdateStk As Boolean = False
         Dim RTypeCode As String = ""
-        Dim IncreaseRed As Boolean = False
+        Dim AdjIncrease As Boolean = False
 
         Cursor.Current = Cursors.WaitCursor
         Result = False
@@ -508,7 +508,7 @@ Public Class EndPeriodBL
                         ItemCode = CV.String(rDetail("ItemCode"))
                         Qty = CV.Integer(rDetail("Qty"))
                         RTypeCode = CV.String(rDetail("RTypeCode"))
-                        IncreaseRed = CV.Bit(rDetail("AdjIncrease"))
+                        AdjIncrease = CV.Bit(rDetail("AdjIncrease"))
 
                         If FromVanNo.Trim <> "" Then
                             stkBal = New EndPeriod.MonthlyStkBal
