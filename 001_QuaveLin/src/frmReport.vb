@@ -676,27 +676,27 @@ Public Class frmReport
 
                 ' Relative widths of 20 and five times 10 give the shop-type column 20/70, about
                 ' 29% of the page width.
-                Dim perTestCases As New PdfPTable(6)
-                perTestCases.DefaultCell.Padding = 3
-                Dim perTestCasesWidths() As Single = New Single() {20, 10, 10, 10, 10, 10}
-                perTestCases.SetWidths(perTestCasesWidths)
-                perTestCases.WidthPercentage = 100
-                perTestCases.DefaultCell.BorderWidth = 1
+                Dim shopTypeTable As New PdfPTable(6)
+                shopTypeTable.DefaultCell.Padding = 3
+                Dim shopTypeWidths() As Single = New Single() {20, 10, 10, 10, 10, 10}
+                shopTypeTable.SetWidths(shopTypeWidths)
+                shopTypeTable.WidthPercentage = 100
+                shopTypeTable.DefaultCell.BorderWidth = 1
                 ' DefaultCell alignment applies to cells added after it is set, so it is changed
                 ' before each group of AddCell calls.
-                perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_CENTER
+                shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_CENTER
                 'Row1
-                perTestCases.AddCell(New iTextSharp.text.Phrase("ShopType", fTahoma08B_2))
-                perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
-                perTestCases.AddCell(New iTextSharp.text.Phrase("Number of Customer", fTahoma08B_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase("Number of Sales Order", fTahoma08B_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase("% ShopType", fTahoma08B_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase("Sales Amount", fTahoma08B_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase("Average per Bill", fTahoma08B_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("ShopType", fTahoma08B_2))
+                shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("Number of Customer", fTahoma08B_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("Number of Sales Order", fTahoma08B_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("% ShopType", fTahoma08B_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("Sales Amount", fTahoma08B_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("Average per Bill", fTahoma08B_2))
                 ' The first row repeats at the top of each page when one salesman's table breaks
                 ' across pages.
-                perTestCases.HeaderRows = 1
-                perTestCases.DefaultCell.BorderWidth = 1
+                shopTypeTable.HeaderRows = 1
+                shopTypeTable.DefaultCell.BorderWidth = 1
 
                 Dim TotalCustomer As Double = 0, TotalOrder As Double = 0, TotalAmtBill As Double = 0
                 Dim TotalAmtBillPCent, Average As Double
@@ -717,15 +717,15 @@ Public Class frmReport
                     TotalAmtBillPCent = IIf(_Customer = 0, 0, (_Order / _Customer))
                     Average = IIf(_Order = 0, 0, (_Amt / _Order))
 
-                    perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_LEFT
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(_ShopTypeCode & "  " & _ShopTypeName, fTahoma08_2))
-                    perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(_Customer.ToString("#,##0"), fTahoma08_2))
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(_Order.ToString("#,##0"), fTahoma08_2))
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(TotalAmtBillPCent.ToString("###0%"), fTahoma08_2))
+                    shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_LEFT
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(_ShopTypeCode & "  " & _ShopTypeName, fTahoma08_2))
+                    shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(_Customer.ToString("#,##0"), fTahoma08_2))
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(_Order.ToString("#,##0"), fTahoma08_2))
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(TotalAmtBillPCent.ToString("###0%"), fTahoma08_2))
 
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(_Amt.ToString("#,##0.00"), fTahoma08_2))
-                    perTestCases.AddCell(New iTextSharp.text.Phrase(Average.ToString("###0"), fTahoma08_2))
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(_Amt.ToString("#,##0.00"), fTahoma08_2))
+                    shopTypeTable.AddCell(New iTextSharp.text.Phrase(Average.ToString("###0"), fTahoma08_2))
 
                     TotalCustomer += _Customer
                     TotalOrder += _Order
@@ -738,16 +738,16 @@ Public Class frmReport
                 'Grand Total Average
                 _GrandAverageBill = IIf(TotalOrder = 0, 0, (TotalAmtBill / TotalOrder))
 
-                perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_CENTER
-                perTestCases.AddCell(New iTextSharp.text.Phrase("TOTAL", fTahoma08B_2))
-                perTestCases.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
-                perTestCases.AddCell(New iTextSharp.text.Phrase(TotalCustomer.ToString("#,##0"), fTahoma08_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase(TotalOrder.ToString("#,##0"), fTahoma08_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase(_GrandPercentShopType.ToString("###0%"), fTahoma08_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase(TotalAmtBill.ToString("#,##0.00"), fTahoma08_2))
-                perTestCases.AddCell(New iTextSharp.text.Phrase(_GrandAverageBill.ToString("###0"), fTahoma08_2))
+                shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_CENTER
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase("TOTAL", fTahoma08B_2))
+                shopTypeTable.DefaultCell.HorizontalAlignment = Element.ALIGN_RIGHT
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase(TotalCustomer.ToString("#,##0"), fTahoma08_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase(TotalOrder.ToString("#,##0"), fTahoma08_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase(_GrandPercentShopType.ToString("###0%"), fTahoma08_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase(TotalAmtBill.ToString("#,##0.00"), fTahoma08_2))
+                shopTypeTable.AddCell(New iTextSharp.text.Phrase(_GrandAverageBill.ToString("###0"), fTahoma08_2))
 
-                doc.Add(perTestCases)
+                doc.Add(shopTypeTable)
                 ' Each salesman starts on a new page.
                 doc.NewPage()
 
