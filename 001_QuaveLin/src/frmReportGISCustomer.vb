@@ -4,7 +4,7 @@ Imports System.IO
 
 
 Public Class frmReportGISCustomer
-    Dim GIS_jb As New GIS
+    Dim GISObj As New GIS
     Dim dsArea As New DataSet
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         If Create_File_KML() Then
@@ -28,7 +28,7 @@ Public Class frmReportGISCustomer
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub Show_Area()
-        Call GIS_jb.Select_Area(dsArea)
+        Call GISObj.Select_Area(dsArea)
         ListView1.Items.Clear()
         For Each dr As DataRow In dsArea.Tables("Area").Rows
 
@@ -72,8 +72,8 @@ Public Class frmReportGISCustomer
 
             Dim ds As New DataSet
             ' The top of the range is the larger maximum of invoices and orders.
-            Dim max As Double = GIS_jb.Get_MaxNetTotal_Invoice(Shop_Area, DateFrom, DateTo)
-            Dim max1 As Double = GIS_jb.Get_MaxNetTotal_Order(Shop_Area, DateFrom, DateTo)
+            Dim max As Double = GISObj.Get_MaxNetTotal_Invoice(Shop_Area, DateFrom, DateTo)
+            Dim max1 As Double = GISObj.Get_MaxNetTotal_Order(Shop_Area, DateFrom, DateTo)
             Dim MaxNetTotal As Double
             Dim Lat As Double, log As Double
             If max > max1 Then
@@ -185,7 +185,7 @@ Public Class frmReportGISCustomer
                 ' Band i asks for a(i) up to a(i + 1), so with the numbers above band 0 covers
                 ' 0 to 1000 and band 1 covers 1000 to 2000. A value on the edge of two bands goes
                 ' to the upper one, and the last band keeps the largest.
-                GIS_jb.Select_View(ds, Shop_Area, DateFrom, DateTo, a(i), a(i + 1))
+                GISObj.Select_View(ds, Shop_Area, DateFrom, DateTo, a(i), a(i + 1))
 
                 strKML &= "<Folder> " & vbNewLine
                 strKML &= "<name>" & a(i).ToString("#,##0.00") & " - " & a(i + 1).ToString("#,##0.00") & "</name>" & vbNewLine
