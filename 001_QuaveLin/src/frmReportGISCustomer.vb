@@ -75,27 +75,27 @@ Public Class frmReportGISCustomer
             Dim max As Double = GISObj.Get_MaxNetTotal_Invoice(Shop_Area, DateFrom, DateTo)
             Dim max1 As Double = GISObj.Get_MaxNetTotal_Order(Shop_Area, DateFrom, DateTo)
             Dim MaxNetTotal As Double
-            Dim Lat As Double, log As Double
+            Dim min As Double, min1 As Double
             If max > max1 Then
                 MaxNetTotal = max
             Else
                 MaxNetTotal = max1
             End If
             Dim MinNetTotal As Double
-            If Lat < log Then
-                MinNetTotal = Lat
+            If min < min1 Then
+                MinNetTotal = min
             Else
-                MinNetTotal = log
+                MinNetTotal = min1
             End If
             Dim a(8) As Double
-            ' The range is cut into eight equal bands. With MinNetTotal 0 and MaxNetTotal 8000, pi
+            ' The range is cut into eight equal bands. With MinNetTotal 0 and MaxNetTotal 8000, interval
             ' is 1000 and a holds 0, 1000, ..., 8000; a has nine elements (0 to 8) because band i
             ' needs both a(i) and a(i + 1). Each edge is rounded to the 4 decimals the totals are
             ' stored with, so the band query and the edge test below read the same number.
-            Dim pi As Double = (MaxNetTotal - MinNetTotal) / 8
+            Dim interval As Double = (MaxNetTotal - MinNetTotal) / 8
             a(0) = MinNetTotal
             For j As Integer = 1 To 8
-                a(j) = Math.Round(a(0) + pi * j, 4)
+                a(j) = Math.Round(a(0) + interval * j, 4)
             Next j
 
             Dim SourcePath As String = file
