@@ -413,7 +413,7 @@ Public Class frmRptSummarySalesByCustomer
 
                 ' With no matching products, _ItemTo keeps the value taken from lbItem.Tag.
                 If dt.Rows.Count > 0 Then
-                    _ItemFrom = CStr(_ItemFrom.Substring(0, _ItemFrom.Length - 1))
+                    _ItemFrom = _ItemFrom.Substring(0, _ItemFrom.Length - 1)
                     _ItemTo = _ItemFrom
                 End If
             End If
