@@ -276,7 +276,7 @@ Public Class frmReportTransportSummary_Month
                 ' The sequence number is written as text, not as a number.
                 worksheet.Cells(i16, j).Value = Li.ToString
                 worksheet.Cells(i16, j + 1).Value = CV.String(row("Description"))
-                worksheet.Cells(i16, j + 2).Value = CInt(Ri)
+                worksheet.Cells(i16, j + 2).Value = Ri
                 worksheet.Cells(i16, j + 3).Value = CV.Double(row("Amount"))
                 worksheet.Cells(i16, j + 4).Value = CV.Integer(row("Qty"))
                 worksheet.Cells(i16, j + 5).Value = CV.Integer(row("Qty_T"))
