@@ -373,7 +373,7 @@ Partial Public Class frmTransferBetweenVan
 
                 If NewRecord = True Then
                     ' The cursor is moved to the line only in add mode.
-                    .Row = CType(seq, Short)
+                    .Row = seq
                 End If
             End With
 
