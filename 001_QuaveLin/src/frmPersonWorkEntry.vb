@@ -31,7 +31,7 @@ Public Class frmPersonWorkEntry
 
     Private Sub frmPersonWorkEntry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Cursor.Current = Cursors.WaitCursor
-        Call LanguageRM.Set_Language(CType(Me, Object))
+        Call LanguageRM.Set_Language(Me)
         _CompanyID = BranchObj.Get_CompanyID
         Call Show_Branch(_CompanyID)
         Cursor.Current = Cursors.Default
