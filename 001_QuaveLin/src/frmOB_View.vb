@@ -32,7 +32,7 @@ Public Class frmOB_View
         ' The status is taken from the first letter of the text that ShowDocStatusDesc returns, so
         ' that text must start with F, C or P. For any other letter, both buttons keep their
         ' designer setting, which is visible.
-        Select Case lblDocStatus.Text.ToString.ToUpper.Substring(0, 1)
+        Select Case lblDocStatus.Text.ToUpper.Substring(0, 1)
             Case "F" 'Finished
                 Button_Cancel.Visible = False
                 Button_Finish.Visible = False
