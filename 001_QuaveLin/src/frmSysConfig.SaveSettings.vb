@@ -404,18 +404,15 @@ Partial Public Class frmSysConfig
     End Function
 
     Private Function Save_OnlineTrackingURL_BackOffice() As Boolean
-        Dim bResult As Boolean = False
-        Return bResult
+        Return False
     End Function
 
     Private Function Save_AutoResetDeviceTime() As Boolean
-        Dim bResult As Boolean = False
-        Return bResult
+        Return False
     End Function
 
     Private Function Save_PhotoPath_BackOffice() As Boolean
-        Dim bResult As Boolean = False
-        Return bResult
+        Return False
     End Function
 
     ''' <summary>
