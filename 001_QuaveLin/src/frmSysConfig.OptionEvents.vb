@@ -82,7 +82,7 @@ Partial Public Class frmSysConfig
     ''' Has no LoadedForm check, so values set in code also set IsModified. A radio switch fires for
     ''' both buttons, which is harmless because this only sets True.
     ''' </summary>
-    Private Sub radio(sender As Object, e As EventArgs) Handles radioIV.CheckedChanged, _
+    Private Sub Setting_CheckedChanged(sender As Object, e As EventArgs) Handles radioIV.CheckedChanged, _
                                                                 RadioBranch.CheckedChanged, _
                                                                 RadioHeadOffice.CheckedChanged, _
                                                                 RadioPoint.CheckedChanged, _
