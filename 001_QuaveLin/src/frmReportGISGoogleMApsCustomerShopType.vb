@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.IO
 
 Public Class frmReportGISGoogleMApsCustomerShopType
-    Dim GIS_jb As New GIS
+    Dim GISObj As New GIS
     Dim BranchObj As New Branch
     Dim dsArea As New DataSet
     Dim dsRegion As New DataSet
@@ -119,7 +119,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
     End Sub
     Private Sub Show_Area()
 
-        GIS_jb.Select_Area(dsArea)
+        GISObj.Select_Area(dsArea)
         Me.ListView1.Items.Clear()
         For Each row As DataRow In dsArea.Tables("Area").Rows
             Dim item As New ListViewItem
@@ -132,7 +132,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
     End Sub
     Private Sub Show_Region()
 
-        GIS_jb.Select_Region(dsRegion)
+        GISObj.Select_Region(dsRegion)
         Me.ListView2.Items.Clear()
         For Each row As DataRow In dsRegion.Tables("Region").Rows
             Dim item As New ListViewItem
@@ -145,7 +145,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
     End Sub
     Private Sub Show_ShopType()
 
-        GIS_jb.Select_ShopType(dsShopType)
+        GISObj.Select_ShopType(dsShopType)
         Me.ListView1.Items.Clear()
         For Each row As DataRow In dsShopType.Tables("ShopType").Rows
             Dim item As New ListViewItem
@@ -255,10 +255,10 @@ Public Class frmReportGISGoogleMApsCustomerShopType
             dsMarkers2 = New DataSet
             dsRegion = New DataSet
             dsRegion = New DataSet
-            GIS_jb.Select_Region(dsRegion, sRegionCode, sProvCode, sAmphurCode, sTripGroup)
+            GISObj.Select_Region(dsRegion, sRegionCode, sProvCode, sAmphurCode, sTripGroup)
 
             dsMarkers2 = New DataSet
-            GIS_jb.Select_ShopType(dsMarkers2, sAreaCode)
+            GISObj.Select_ShopType(dsMarkers2, sAreaCode)
 
             Dim markers As String = ""
             Dim j As Long = 0
@@ -286,7 +286,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
                     dsMarkers = New DataSet
                     ' One query runs for every region and shop type pair. For example, 5 regions
                     ' and 8 shop types give 40 calls.
-                    GIS_jb.Select_ViewShopType(dsMarkers, ShopTypeCode, RegionCode, sProvCode, sAmphurCode, sTripGroup)
+                    GISObj.Select_ViewShopType(dsMarkers, ShopTypeCode, RegionCode, sProvCode, sAmphurCode, sTripGroup)
 
                     Dim v As Long = 0
                     ' Only rows with both coordinates become markers. v counts plotted rows only
@@ -577,10 +577,10 @@ Public Class frmReportGISGoogleMApsCustomerShopType
             dsMarkers2 = New DataSet
             dsRegion = New DataSet
             dsRegion = New DataSet
-            GIS_jb.Select_Region(dsRegion, sRegionCode, "", "", "ALL")
+            GISObj.Select_Region(dsRegion, sRegionCode, "", "", "ALL")
 
             dsMarkers2 = New DataSet
-            GIS_jb.Select_ShopType(dsMarkers2, sAreaCode)
+            GISObj.Select_ShopType(dsMarkers2, sAreaCode)
 
             Dim markers As String = ""
             Dim j As Long = 0
@@ -599,7 +599,7 @@ Public Class frmReportGISGoogleMApsCustomerShopType
                     markers2 = markers2 & "[" & i & ",'" & JsHtmlText(CV.String(row3("ShopTypeName"))) & "','" & JsHtmlText(CV.String(row("RegionDesc"))) & "','" & JsHtmlText(ShopTypeCode & RegionCode) & "']" & ","
 
                     dsMarkers = New DataSet
-                    GIS_jb.Select_ViewShopType(dsMarkers, ShopTypeCode, RegionCode, "", "", "ALL")
+                    GISObj.Select_ViewShopType(dsMarkers, ShopTypeCode, RegionCode, "", "", "ALL")
 
                     Dim v As Long = 0
                     For Each row2 As DataRow In dsMarkers.Tables("vGISCustomer").Rows

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class frmReportGISGoogleMapsSales
 
-    Dim GIS_jb As New GIS
+    Dim GISObj As New GIS
 
     Dim dsBranch As New DataSet
     Dim dsSales As New DataSet
@@ -22,7 +22,7 @@ Public Class frmReportGISGoogleMapsSales
 
     Private Sub Select_Branch()
         dsBranch = New DataSet
-        GIS_jb.Select_Branch(dsBranch)
+        GISObj.Select_Branch(dsBranch)
 
         ComboBox1.Items.Clear()
         ' DisplayMember and ValueMember are set before DataSource. This way the first
@@ -40,7 +40,7 @@ Public Class frmReportGISGoogleMapsSales
     ''' </summary>
     Private Sub Select_Sales(ByVal iBranchCode As String)
         dsSales = New DataSet
-        GIS_jb.Select_Sales(dsSales, iBranchCode)
+        GISObj.Select_Sales(dsSales, iBranchCode)
 
         ListView1.Items.Clear()
         For Each rowSales As DataRow In dsSales.Tables("Sales").Rows
@@ -128,7 +128,7 @@ Public Class frmReportGISGoogleMapsSales
                     dSales = dSales & "[" & numSales & ",'" & JsText(saleno) & "']" & ","
 
                     dsDocDate = New DataSet
-                    GIS_jb.Select_Date(dsDocDate, saleno, datefrom, dateto)
+                    GISObj.Select_Date(dsDocDate, saleno, datefrom, dateto)
 
                     Dim numDocDate As Integer = 0
 
@@ -142,7 +142,7 @@ Public Class frmReportGISGoogleMapsSales
                         ' page script links markers to their day by that match.
                         dDocDate = dDocDate & "[" & numDocDate & ",'" & JsText(CV.String(rowDocDate("DocDate"))) & "','" & JsText(saleno) & "','" & JsText(ddate & saleno) & "']" & ","
 
-                        GIS_jb.Select_ViewSales(dsDocDate, saleno, CV.String(rowDocDate("DocDate")))
+                        GISObj.Select_ViewSales(dsDocDate, saleno, CV.String(rowDocDate("DocDate")))
 
                         Dim numlocations As Integer = 0
 
@@ -153,7 +153,7 @@ Public Class frmReportGISGoogleMapsSales
                                 ' Rows with no longitude or latitude get no marker and no sidebar
                                 ' link.
                                 If CV.String(row("Longitude")) <> "" AndAlso CV.String(row("Latitude")) <> "" Then
-                                    custname = GIS_jb.Get_CustomerName(CV.String(row("CustNo")))
+                                    custname = GISObj.Get_CustomerName(CV.String(row("CustNo")))
                                     numlocations = numlocations + 1
                                     ' Each entry's position is read by index in the page script: 0
                                     ' document label, 1 latitude, 2 longitude, 3 sequence within

@@ -6,7 +6,7 @@ Imports System.Text
 ''' and one subfolder per day.
 ''' </summary>
 Public Class frmReportGISSales
-    Dim GIS_jb As New GIS
+    Dim GISObj As New GIS
 
     Dim dsBranch As New DataSet
     Dim dsSales As New DataSet
@@ -28,7 +28,7 @@ Public Class frmReportGISSales
     End Sub
     Private Sub Select_Branch()
         dsBranch = New DataSet
-        GIS_jb.Select_Branch(dsBranch)
+        GISObj.Select_Branch(dsBranch)
 
         ComboBox1.Items.Clear()
         With ComboBox1
@@ -43,7 +43,7 @@ Public Class frmReportGISSales
 
     Private Sub Select_Sales(ByVal iBranchCode As String)
         dsSales = New DataSet
-        GIS_jb.Select_Sales(dsSales, iBranchCode)
+        GISObj.Select_Sales(dsSales, iBranchCode)
 
         Dim itm As ListViewItem
         Dim dr As DataRow
@@ -137,7 +137,7 @@ Public Class frmReportGISSales
                     SalesCode = itm.Text
 
                     ds = New DataSet
-                    GIS_jb.Select_Date(ds, SalesCode, FrmDateEN, ToDateEN)
+                    GISObj.Select_Date(ds, SalesCode, FrmDateEN, ToDateEN)
 
                     strRow = strRow & "<Folder> " & vbNewLine
                     strRow = strRow & "<name>" & SalesCode & "</name>" & vbNewLine
@@ -157,7 +157,7 @@ Public Class frmReportGISSales
 
                         End Try
 
-                        GIS_jb.Select_ViewSales(ds, SalesCode, CV.String(dr1.Item("DocDate")))
+                        GISObj.Select_ViewSales(ds, SalesCode, CV.String(dr1.Item("DocDate")))
 
                         ' Numbering restarts for each day and counts only rows that have both
                         ' coordinates, so three plotted rows give #1, #2, #3 even if rows without
