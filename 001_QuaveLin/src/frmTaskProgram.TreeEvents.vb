@@ -293,7 +293,7 @@ Partial Public Class frmTaskProgram
         ' Must be set before any Checked change below, so the AfterCheck events those changes
         ' raise exit early.
         UseCheckedNode = True
-        Dim B As Boolean = False
+        Dim anySiblingChecked As Boolean = False
         Dim tView As TreeView = CurrentNode.TreeView
         ' Disabling the tree moves the focus off it, so it is given back afterwards.
         Dim tFocused As Boolean = tView IsNot Nothing AndAlso tView.Focused
@@ -316,15 +316,15 @@ Partial Public Class frmTaskProgram
                         CurrentNode.Parent.Checked = CurrentNode.Checked
                     Else
                         ' Unticking a leaf clears the parent only when no sibling is still ticked.
-                        ' B becomes True at the first ticked sibling found.
+                        ' anySiblingChecked becomes True at the first ticked sibling found.
                         For Each tNode In CurrentNode.Parent.Nodes
                             If tNode.Checked Then
-                                B = tNode.Checked
+                                anySiblingChecked = tNode.Checked
                                 Exit For
                             End If
                             Application.DoEvents()
                         Next
-                        CurrentNode.Parent.Checked = B
+                        CurrentNode.Parent.Checked = anySiblingChecked
                     End If
                 End If
             End If
