@@ -183,11 +183,11 @@ Partial Public Class frmReportByMonthBranch
             Finally
                 r1.Select_Salesman_Summary_YYYYMM(ds0, xBranchCode, xFromDate, xToDate, xFromInvoice)
             End Try
-            ' Data starts right under the two-row header. i6 keeps this first data row for the SUM
+            ' Data starts right under the two-row header. firstDataRow keeps this first data row for the SUM
             ' ranges and the styling loop.
             i_Row = 7
             i_Col = 0
-            Dim i6 As Integer = i_Row
+            Dim firstDataRow As Integer = i_Row
             ' nCount counts salesperson rows. It is written into the TOTAL row and used as the
             ' divisor in every AVG/VAN formula.
             Dim nCount As Integer = 0
@@ -236,24 +236,24 @@ Partial Public Class frmReportByMonthBranch
             worksheet.Cells(i_Row, i_Col + 1).Value = nCount
             i_Col = i_Col + 2
             For Each dr0 As DataRow In ds_Category.Tables("Category").Rows
-                ' Each SUM runs from the first data row (i6) down to the last salesperson row,
+                ' Each SUM runs from the first data row (firstDataRow) down to the last salesperson row,
                 ' just above this TOTAL row.
-                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i6, i_Col, i_Row - 1, i_Col).ToString & ")"
+                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(firstDataRow, i_Col, i_Row - 1, i_Col).ToString & ")"
                 i_Col = i_Col + 1
                 Application.DoEvents()
             Next
             For Each dr0 As DataRow In ds_Category.Tables("Category").Rows
-                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i6, i_Col, i_Row - 1, i_Col).ToString & ")"
+                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(firstDataRow, i_Col, i_Row - 1, i_Col).ToString & ")"
                 i_Col = i_Col + 1
                 Application.DoEvents()
             Next
             For Each dr0 As DataRow In ds_Category.Tables("Category").Rows
-                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i6, i_Col, i_Row - 1, i_Col).ToString & ")"
+                worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(firstDataRow, i_Col, i_Row - 1, i_Col).ToString & ")"
                 i_Col = i_Col + 1
                 Application.DoEvents()
             Next
-            worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i6, i_Col, i_Row - 1, i_Col).ToString & ")"
-            worksheet.Cells(i_Row, i_Col + 1).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(i6, i_Col + 1, i_Row - 1, i_Col + 1).ToString & ")"
+            worksheet.Cells(i_Row, i_Col).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(firstDataRow, i_Col, i_Row - 1, i_Col).ToString & ")"
+            worksheet.Cells(i_Row, i_Col + 1).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(firstDataRow, i_Col + 1, i_Row - 1, i_Col + 1).ToString & ")"
             ' The TOTAL-row ratio divides the summed sales by the summed invoices instead of
             ' adding the per-row ratios, so it is weighted by invoices. For example, 100/1 and
             ' 900/9 give 1,000/10 = 100.
@@ -287,7 +287,7 @@ Partial Public Class frmReportByMonthBranch
 
             ' The loop covers every salesperson row plus the TOTAL and AVG/VAN rows. Only the last
             ' two rows (i3 >= i_Row - 1) also get bold styles.
-            For i3 = i6 To i_Row
+            For i3 = firstDataRow To i_Row
 
                 If i3 >= i_Row - 1 Then
 
