@@ -237,74 +237,74 @@ Public Class frmReportTransportSummary_Month
             ' are merged over both header rows. Columns 7–12 share one heading in row 3 and split
             ' in row 4 into two triplets: within 3 days (7–9) and over 3 days (10–12). Each
             ' triplet is count, an "=" sign, then a percentage.
-            Dim i16 As Short = 3
+            Dim sheetRow As Short = 3
             Dim j As Short = 0
-            worksheet.Cells(i16, j).Value = "ลำดับ"
-            worksheet.Cells(i16, j + 1).Value = "ชื่อบริษัทจัดส่ง"
-            worksheet.Cells(i16, j + 2).Value = "จำนวน Order (แพ็ค)"
-            worksheet.Cells(i16, j + 3).Value = "ค่าขนส่ง"
-            worksheet.Cells(i16, j + 4).Value = "จำนวนรถที่ใช้ (คัน)"
-            worksheet.Cells(i16, j + 5).Value = "จำนวนเที่ยวทั้งหมด/เดือน"
-            worksheet.Cells(i16, j + 6).Value = "% การจัดส่ง"
-            worksheet.Cells(i16, j + 7).Value = "จำนวนเที่ยวจัดส่งสินค้า"
-            worksheet.Cells(i16 + 1, j + 7).Value = "<= 3 วัน(%)"
+            worksheet.Cells(sheetRow, j).Value = "ลำดับ"
+            worksheet.Cells(sheetRow, j + 1).Value = "ชื่อบริษัทจัดส่ง"
+            worksheet.Cells(sheetRow, j + 2).Value = "จำนวน Order (แพ็ค)"
+            worksheet.Cells(sheetRow, j + 3).Value = "ค่าขนส่ง"
+            worksheet.Cells(sheetRow, j + 4).Value = "จำนวนรถที่ใช้ (คัน)"
+            worksheet.Cells(sheetRow, j + 5).Value = "จำนวนเที่ยวทั้งหมด/เดือน"
+            worksheet.Cells(sheetRow, j + 6).Value = "% การจัดส่ง"
+            worksheet.Cells(sheetRow, j + 7).Value = "จำนวนเที่ยวจัดส่งสินค้า"
+            worksheet.Cells(sheetRow + 1, j + 7).Value = "<= 3 วัน(%)"
             ' The labels sit at the first column of each triplet, so the merges in row 4 must
             ' start at 7 and 10.
-            worksheet.Cells(i16 + 1, j + 10).Value = "> 3 วัน(%)"
+            worksheet.Cells(sheetRow + 1, j + 10).Value = "> 3 วัน(%)"
 
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16 + 1, j).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow + 1, j).Merged = True
 
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 1, i16 + 1, j + 1).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 2, i16 + 1, j + 2).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 3, i16 + 1, j + 3).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 4, i16 + 1, j + 4).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16 + 1, j + 5).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 6, i16 + 1, j + 6).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 7, i16, j + 12).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16 + 1, j + 7, i16 + 1, j + 9).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16 + 1, j + 10, i16 + 1, j + 12).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 1, sheetRow + 1, j + 1).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 2, sheetRow + 1, j + 2).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 3, sheetRow + 1, j + 3).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 4, sheetRow + 1, j + 4).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow + 1, j + 5).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 6, sheetRow + 1, j + 6).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 7, sheetRow, j + 12).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow + 1, j + 7, sheetRow + 1, j + 9).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow + 1, j + 10, sheetRow + 1, j + 12).Merged = True
 
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16 + 1, j + 12).Style = cellStyleTh
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow + 1, j + 12).Style = cellStyleTh
 
             Dim Li As Integer = 1
             Dim Ri As Integer = 0
-            i16 = 5
+            sheetRow = 5
             j = 0
-            Dim StartRow As Short = i16
+            Dim StartRow As Short = sheetRow
             For Each row As DataRow In dsRep.Tables("Transport_Summary").Rows
                 objRpt.Get_Detail_Qty_Class1(Ri, xBranchCode, xYYYYMM, CV.String(row("TransportCode")))
                 ' The sequence number is written as text, not as a number.
-                worksheet.Cells(i16, j).Value = Li.ToString
-                worksheet.Cells(i16, j + 1).Value = CV.String(row("Description"))
-                worksheet.Cells(i16, j + 2).Value = Ri
-                worksheet.Cells(i16, j + 3).Value = CV.Double(row("Amount"))
-                worksheet.Cells(i16, j + 4).Value = CV.Integer(row("Qty"))
-                worksheet.Cells(i16, j + 5).Value = CV.Integer(row("Qty_T"))
+                worksheet.Cells(sheetRow, j).Value = Li.ToString
+                worksheet.Cells(sheetRow, j + 1).Value = CV.String(row("Description"))
+                worksheet.Cells(sheetRow, j + 2).Value = Ri
+                worksheet.Cells(sheetRow, j + 3).Value = CV.Double(row("Amount"))
+                worksheet.Cells(sheetRow, j + 4).Value = CV.Integer(row("Qty"))
+                worksheet.Cells(sheetRow, j + 5).Value = CV.Integer(row("Qty_T"))
                 ' Left blank here and filled with a formula after the loop, once the total row
                 ' position is known.
-                worksheet.Cells(i16, j + 6).Value = ""
-                worksheet.Cells(i16, j + 7).Value = CV.Integer(row("Diff_3"))
+                worksheet.Cells(sheetRow, j + 6).Value = ""
+                worksheet.Cells(sheetRow, j + 7).Value = CV.Integer(row("Diff_3"))
                 ' A literal "=" text cell that separates the count from its percentage, not a
                 ' formula.
-                worksheet.Cells(i16, j + 8).Value = "="
+                worksheet.Cells(sheetRow, j + 8).Value = "="
                 If CV.Integer(row("Qty_T")) > 0 Then
                     ' The numbers are baked into the formula, e.g. Diff_3 = 12 and Qty_T = 40 give
                     ' =(12/40), shown as 30.00%. A zero Qty_T writes 0 instead, which avoids
                     ' #DIV/0!.
-                    worksheet.Cells(i16, j + 9).Formula = "=(" & CV.Integer(row("Diff_3")) & "/" & CV.Integer(row("Qty_T")) & ")"
+                    worksheet.Cells(sheetRow, j + 9).Formula = "=(" & CV.Integer(row("Diff_3")) & "/" & CV.Integer(row("Qty_T")) & ")"
                 Else
-                    worksheet.Cells(i16, j + 9).Value = 0
+                    worksheet.Cells(sheetRow, j + 9).Value = 0
                 End If
-                worksheet.Cells(i16, j + 10).Value = CV.Integer(row("Diff_Over3"))
-                worksheet.Cells(i16, j + 11).Value = "="
+                worksheet.Cells(sheetRow, j + 10).Value = CV.Integer(row("Diff_Over3"))
+                worksheet.Cells(sheetRow, j + 11).Value = "="
                 If CV.Integer(row("Qty_T")) > 0 Then
-                    worksheet.Cells(i16, j + 12).Formula = "=(" & CV.Integer(row("Diff_Over3")) & "/" & CV.Integer(row("Qty_T")) & ")"
+                    worksheet.Cells(sheetRow, j + 12).Formula = "=(" & CV.Integer(row("Diff_Over3")) & "/" & CV.Integer(row("Qty_T")) & ")"
                 Else
-                    worksheet.Cells(i16, j + 12).Value = 0
+                    worksheet.Cells(sheetRow, j + 12).Value = 0
                 End If
 
                 Li = Li + 1
-                i16 += 1
+                sheetRow += 1
 
                 progress.Value += 1
                 Application.DoEvents()
@@ -312,32 +312,32 @@ Public Class frmReportTransportSummary_Month
             Next
 
 
-            ' The total row sits directly below the last data row, and its SUM ranges end at i16 -
+            ' The total row sits directly below the last data row, and its SUM ranges end at sheetRow -
             ' 1.
-            worksheet.Cells(i16, j).Value = "รวม"
-            worksheet.Cells(i16, j + 2).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 2, i16 - 1, j + 2).ToString() & ")"
-            worksheet.Cells(i16, j + 3).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 3, i16 - 1, j + 3).ToString() & ")"
-            worksheet.Cells(i16, j + 4).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 4, i16 - 1, j + 4).ToString() & ")"
-            worksheet.Cells(i16, j + 5).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 5, i16 - 1, j + 5).ToString() & ")"
-            worksheet.Cells(i16, j + 6).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 6, i16 - 1, j + 6).ToString() & ")"
-            worksheet.Cells(i16, j + 7).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 7, i16 - 1, j + 7).ToString() & ")"
-            worksheet.Cells(i16, j + 8).Value = "="
+            worksheet.Cells(sheetRow, j).Value = "รวม"
+            worksheet.Cells(sheetRow, j + 2).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 2, sheetRow - 1, j + 2).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 3).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 3, sheetRow - 1, j + 3).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 4).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 4, sheetRow - 1, j + 4).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 5).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 5, sheetRow - 1, j + 5).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 6).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 6, sheetRow - 1, j + 6).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 7).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 7, sheetRow - 1, j + 7).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 8).Value = "="
             ' The total percentage is recomputed from the summed counts rather than by adding row
             ' percentages, and the IF returns 0 when the total trip count is 0.
-            worksheet.Cells(i16, j + 9).Formula = "=IF(" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16, j + 5).ToString() & ">0,(" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 7, i16, j + 7).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16, j + 5).ToString() & "),0)"
-            worksheet.Cells(i16, j + 10).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 10, i16 - 1, j + 10).ToString() & ")"
-            worksheet.Cells(i16, j + 11).Value = "="
-            worksheet.Cells(i16, j + 12).Formula = "=IF(" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16, j + 5).ToString() & ">0,(" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 10, i16, j + 10).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16, j + 5).ToString() & "),0)"
+            worksheet.Cells(sheetRow, j + 9).Formula = "=IF(" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow, j + 5).ToString() & ">0,(" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 7, sheetRow, j + 7).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow, j + 5).ToString() & "),0)"
+            worksheet.Cells(sheetRow, j + 10).Formula = "=SUM(" & worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 10, sheetRow - 1, j + 10).ToString() & ")"
+            worksheet.Cells(sheetRow, j + 11).Value = "="
+            worksheet.Cells(sheetRow, j + 12).Formula = "=IF(" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow, j + 5).ToString() & ">0,(" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 10, sheetRow, j + 10).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow, j + 5).ToString() & "),0)"
 
             ' The whole block is styled first, then the "=" columns are re-styled centred.
             ' Reversing the order would lose the centring.
-            worksheet.Cells.GetSubrangeAbsolute(StartRow, 0, i16 - 1, j + 12).Style = cellStyle
-            worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 8, i16 - 1, j + 8).Style = cellStyleCenter
-            worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 11, i16 - 1, j + 11).Style = cellStyleCenter
-            For i As Integer = StartRow To i16 - 1
+            worksheet.Cells.GetSubrangeAbsolute(StartRow, 0, sheetRow - 1, j + 12).Style = cellStyle
+            worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 8, sheetRow - 1, j + 8).Style = cellStyleCenter
+            worksheet.Cells.GetSubrangeAbsolute(StartRow, j + 11, sheetRow - 1, j + 11).Style = cellStyleCenter
+            For i As Integer = StartRow To sheetRow - 1
                 ' Each row's share of all trips, e.g. 40 of a total 160 gives 25.00%. The total
                 ' row is referenced, so this must run after the total formulas exist.
-                worksheet.Cells(i, j + 6).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(i, j + 5, i, j + 5).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16, j + 5).ToString() & ")"
+                worksheet.Cells(i, j + 6).Formula = "=(" & worksheet.Cells.GetSubrangeAbsolute(i, j + 5, i, j + 5).ToString() & "/" & worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow, j + 5).ToString() & ")"
 
                 ' Number formats come after the Style assignments above, because assigning a Style
                 ' replaces the whole style, including its number format.
@@ -354,22 +354,22 @@ Public Class frmReportTransportSummary_Month
             Next
 
             ' The total label spans columns 0–1, matching the sequence and company-name columns.
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16, j + 1).Merged = True
-            worksheet.Cells(i16, j).Style = cellStyleBoldCenter
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow, j + 1).Merged = True
+            worksheet.Cells(sheetRow, j).Style = cellStyleBoldCenter
             ' The same order as for the data rows: bold block first, centred "=" cells next,
             ' number formats last.
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 2, i16, j + 12).Style = cellStyleBoldNo
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 8, i16, j + 8).Style = cellStyleCenter
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 11, i16, j + 11).Style = cellStyleCenter
-            worksheet.Cells(i16, j + 2).Style.NumberFormat = "#,##0"
-            worksheet.Cells(i16, j + 3).Style.NumberFormat = "#,##0.00"
-            worksheet.Cells(i16, j + 4).Style.NumberFormat = "#,##0"
-            worksheet.Cells(i16, j + 5).Style.NumberFormat = "#,##0"
-            worksheet.Cells(i16, j + 6).Style.NumberFormat = "##0.00%"
-            worksheet.Cells(i16, j + 7).Style.NumberFormat = "#,##0"
-            worksheet.Cells(i16, j + 9).Style.NumberFormat = "##0.00%"
-            worksheet.Cells(i16, j + 10).Style.NumberFormat = "#,##0"
-            worksheet.Cells(i16, j + 12).Style.NumberFormat = "##0.00%"
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 2, sheetRow, j + 12).Style = cellStyleBoldNo
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 8, sheetRow, j + 8).Style = cellStyleCenter
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 11, sheetRow, j + 11).Style = cellStyleCenter
+            worksheet.Cells(sheetRow, j + 2).Style.NumberFormat = "#,##0"
+            worksheet.Cells(sheetRow, j + 3).Style.NumberFormat = "#,##0.00"
+            worksheet.Cells(sheetRow, j + 4).Style.NumberFormat = "#,##0"
+            worksheet.Cells(sheetRow, j + 5).Style.NumberFormat = "#,##0"
+            worksheet.Cells(sheetRow, j + 6).Style.NumberFormat = "##0.00%"
+            worksheet.Cells(sheetRow, j + 7).Style.NumberFormat = "#,##0"
+            worksheet.Cells(sheetRow, j + 9).Style.NumberFormat = "##0.00%"
+            worksheet.Cells(sheetRow, j + 10).Style.NumberFormat = "#,##0"
+            worksheet.Cells(sheetRow, j + 12).Style.NumberFormat = "##0.00%"
             j = 0
             ' Widths are in 1/256 of a character, so 1280 is 5 characters and 10240 is 40.
             worksheet.Columns.Item(j).Width = ((1280)) '10*128
@@ -512,63 +512,63 @@ Public Class frmReportTransportSummary_Month
             worksheet.Cells(0, 0).Style = cellStyleHead
             worksheet.Cells(1, 0).Style = cellStyleHead
 
-            Dim i16 As Short = 3
+            Dim sheetRow As Short = 3
             Dim j As Short = 0
-            worksheet.Cells(i16, j).Value = "ลำดับ"
-            worksheet.Cells(i16, j + 1).Value = "ชื่อลูกค้า"
-            worksheet.Cells(i16, j + 2).Value = "ที่อยู่ (อำเภอ/จังหวัด)"
-            worksheet.Cells(i16, j + 3).Value = "จำนวน"
+            worksheet.Cells(sheetRow, j).Value = "ลำดับ"
+            worksheet.Cells(sheetRow, j + 1).Value = "ชื่อลูกค้า"
+            worksheet.Cells(sheetRow, j + 2).Value = "ที่อยู่ (อำเภอ/จังหวัด)"
+            worksheet.Cells(sheetRow, j + 3).Value = "จำนวน"
 
             ' Product columns start at 3. After the loop, j is the first fixed column, e.g. 4
             ' products fill columns 3–6, the IV number lands at 7 and the transport company at 13.
             j = j + 3
             For Each row As DataRow In dsProduct.Tables("Products").Rows
-                worksheet.Cells(i16 + 1, j).Value = CV.String(row("itemdesc"))
+                worksheet.Cells(sheetRow + 1, j).Value = CV.String(row("itemdesc"))
                 j = j + 1
                 Application.DoEvents()
             Next
-            worksheet.Cells(i16, j).Value = "เลขที่สั่งซื้อ IV"
-            worksheet.Cells(i16, j + 1).Value = "วันที่รับน้ำลูกค้าระบุ"
-            worksheet.Cells(i16, j + 2).Value = "วันที่ขึ้นน้ำ (Admin ขนส่งระบุ)"
-            worksheet.Cells(i16, j + 3).Value = "วันที่โรงงานขึ้นน้ำจริง"
-            worksheet.Cells(i16, j + 4).Value = "วันที่ลูกค้าได้รับน้ำจริง"
-            worksheet.Cells(i16, j + 5).Value = "ประเภทรถขนส่ง"
-            worksheet.Cells(i16, j + 6).Value = "ชื่อบริษัทขนส่ง"
+            worksheet.Cells(sheetRow, j).Value = "เลขที่สั่งซื้อ IV"
+            worksheet.Cells(sheetRow, j + 1).Value = "วันที่รับน้ำลูกค้าระบุ"
+            worksheet.Cells(sheetRow, j + 2).Value = "วันที่ขึ้นน้ำ (Admin ขนส่งระบุ)"
+            worksheet.Cells(sheetRow, j + 3).Value = "วันที่โรงงานขึ้นน้ำจริง"
+            worksheet.Cells(sheetRow, j + 4).Value = "วันที่ลูกค้าได้รับน้ำจริง"
+            worksheet.Cells(sheetRow, j + 5).Value = "ประเภทรถขนส่ง"
+            worksheet.Cells(sheetRow, j + 6).Value = "ชื่อบริษัทขนส่ง"
 
             j = 0
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16 + 1, j).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 1, i16 + 1, j + 1).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 2, i16 + 1, j + 2).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow + 1, j).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 1, sheetRow + 1, j + 1).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 2, sheetRow + 1, j + 2).Merged = True
             j = j + 3
             ' The quantity heading in row 3 spans every product column. Product names sit below it
             ' in row 4.
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16, j + dsProduct.Tables("Products").Rows.Count - 1).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow, j + dsProduct.Tables("Products").Rows.Count - 1).Merged = True
             j = j + dsProduct.Tables("Products").Rows.Count
-            worksheet.Cells.GetSubrangeAbsolute(i16, j, i16 + 1, j).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 1, i16 + 1, j + 1).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 2, i16 + 1, j + 2).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 3, i16 + 1, j + 3).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 4, i16 + 1, j + 4).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 5, i16 + 1, j + 5).Merged = True
-            worksheet.Cells.GetSubrangeAbsolute(i16, j + 6, i16 + 1, j + 6).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow + 1, j).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 1, sheetRow + 1, j + 1).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 2, sheetRow + 1, j + 2).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 3, sheetRow + 1, j + 3).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 4, sheetRow + 1, j + 4).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 5, sheetRow + 1, j + 5).Merged = True
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, j + 6, sheetRow + 1, j + 6).Merged = True
 
             ' The header style runs to j + 6, the last fixed column, with j at the first fixed
             ' column again.
-            worksheet.Cells.GetSubrangeAbsolute(i16, 0, i16 + 1, j + 6).Style = cellStyleTh
+            worksheet.Cells.GetSubrangeAbsolute(sheetRow, 0, sheetRow + 1, j + 6).Style = cellStyleTh
 
             Dim Li As Integer = 1
-            i16 = 5
+            sheetRow = 5
             j = 0
-            Dim StartRow As Short = i16
+            Dim StartRow As Short = sheetRow
             For Each row As DataRow In dsRep.Tables("Transport_7O3").Rows
                 Dim num As Integer
                 Dim qty As Integer
                 ' Reset per order, so every row restarts at column 0 and ends with j at the same
                 ' first fixed column as the header.
                 j = 0
-                worksheet.Cells(i16, j).Value = Li.ToString
-                worksheet.Cells(i16, j + 1).Value = CV.String(row("CustName"))
-                worksheet.Cells(i16, j + 2).Value = CV.String(row("amphurdesc")) & "/" & CV.String(row("provdesc"))
+                worksheet.Cells(sheetRow, j).Value = Li.ToString
+                worksheet.Cells(sheetRow, j + 1).Value = CV.String(row("CustName"))
+                worksheet.Cells(sheetRow, j + 2).Value = CV.String(row("amphurdesc")) & "/" & CV.String(row("provdesc"))
                 j = j + 3
                 For Each prow As DataRow In dsProduct.Tables("Products").Rows
                     objRpt.Get_Quantity(qty, 0, "", CV.String(row("th_docno")), CV.String(prow("ItemCode")))
@@ -578,27 +578,27 @@ Public Class frmReportTransportSummary_Month
                         ' factor 12 shows 4. A factor of 0 throws and ends the report.
                         Dim qtyctn As Integer = qty \ CV.Double(prow("UnitFactor_Default"))
                         Dim qtypack As Integer = qty Mod CV.Double(prow("UnitFactor_Default"))
-                        worksheet.Cells(i16, j).Value = qtyctn
+                        worksheet.Cells(sheetRow, j).Value = qtyctn
                     Else
                         num = 0
                         ' Products not on the order are left blank rather than shown as 0.
-                        worksheet.Cells(i16, j).Value = ""
+                        worksheet.Cells(sheetRow, j).Value = ""
                     End If
 
                     j += 1
                     Application.DoEvents()
                 Next
 
-                worksheet.Cells(i16, j).Value = CV.String(row("th_docno"))
-                worksheet.Cells(i16, j + 1).Value = CV.String(row("ShipDate"))
-                worksheet.Cells(i16, j + 2).Value = CV.String(row("PickupDate"))
-                worksheet.Cells(i16, j + 3).Value = CV.String(row("FinishDate"))
-                worksheet.Cells(i16, j + 4).Value = CV.String(row("FinishDateCustomer"))
-                worksheet.Cells(i16, j + 5).Value = CV.String(row("Car1Desc"))
-                worksheet.Cells(i16, j + 6).Value = CV.String(row("TransportDesc"))
+                worksheet.Cells(sheetRow, j).Value = CV.String(row("th_docno"))
+                worksheet.Cells(sheetRow, j + 1).Value = CV.String(row("ShipDate"))
+                worksheet.Cells(sheetRow, j + 2).Value = CV.String(row("PickupDate"))
+                worksheet.Cells(sheetRow, j + 3).Value = CV.String(row("FinishDate"))
+                worksheet.Cells(sheetRow, j + 4).Value = CV.String(row("FinishDateCustomer"))
+                worksheet.Cells(sheetRow, j + 5).Value = CV.String(row("Car1Desc"))
+                worksheet.Cells(sheetRow, j + 6).Value = CV.String(row("TransportDesc"))
 
                 Li = Li + 1
-                i16 += 1
+                sheetRow += 1
 
                 progress.Value += 1
                 Application.DoEvents()
@@ -607,13 +607,13 @@ Public Class frmReportTransportSummary_Month
 
             ' j is still the first fixed column from the last data row, so this covers every
             ' column written.
-            worksheet.Cells.GetSubrangeAbsolute(StartRow, 0, i16 - 1, j + 6).Style = cellStyle
+            worksheet.Cells.GetSubrangeAbsolute(StartRow, 0, sheetRow - 1, j + 6).Style = cellStyle
             j = 0
             j = j + 3
             For Each prow As DataRow In dsProduct.Tables("Products").Rows
                 ' Per-cell number formats come after the range style, since that assignment would
                 ' replace them.
-                For Irow As Integer = StartRow To i16 - 1
+                For Irow As Integer = StartRow To sheetRow - 1
                     worksheet.Cells(Irow, j).Style.NumberFormat = "#,##0"
                     Application.DoEvents()
                 Next
