@@ -266,17 +266,17 @@ Public Class frmReportTransportSummary_Month
 
             worksheet.Cells.GetSubrangeAbsolute(sheetRow, j, sheetRow + 1, j + 12).Style = cellStyleTh
 
-            Dim Li As Integer = 1
-            Dim Ri As Integer = 0
+            Dim seqNo As Integer = 1
+            Dim orderQty As Integer = 0
             sheetRow = 5
             j = 0
             Dim StartRow As Short = sheetRow
             For Each row As DataRow In dsRep.Tables("Transport_Summary").Rows
-                objRpt.Get_Detail_Qty_Class1(Ri, xBranchCode, xYYYYMM, CV.String(row("TransportCode")))
+                objRpt.Get_Detail_Qty_Class1(orderQty, xBranchCode, xYYYYMM, CV.String(row("TransportCode")))
                 ' The sequence number is written as text, not as a number.
-                worksheet.Cells(sheetRow, j).Value = Li.ToString
+                worksheet.Cells(sheetRow, j).Value = seqNo.ToString
                 worksheet.Cells(sheetRow, j + 1).Value = CV.String(row("Description"))
-                worksheet.Cells(sheetRow, j + 2).Value = Ri
+                worksheet.Cells(sheetRow, j + 2).Value = orderQty
                 worksheet.Cells(sheetRow, j + 3).Value = CV.Double(row("Amount"))
                 worksheet.Cells(sheetRow, j + 4).Value = CV.Integer(row("Qty"))
                 worksheet.Cells(sheetRow, j + 5).Value = CV.Integer(row("Qty_T"))
@@ -303,7 +303,7 @@ Public Class frmReportTransportSummary_Month
                     worksheet.Cells(sheetRow, j + 12).Value = 0
                 End If
 
-                Li = Li + 1
+                seqNo = seqNo + 1
                 sheetRow += 1
 
                 progress.Value += 1
@@ -556,7 +556,7 @@ Public Class frmReportTransportSummary_Month
             ' column again.
             worksheet.Cells.GetSubrangeAbsolute(sheetRow, 0, sheetRow + 1, j + 6).Style = cellStyleTh
 
-            Dim Li As Integer = 1
+            Dim seqNo As Integer = 1
             sheetRow = 5
             j = 0
             Dim StartRow As Short = sheetRow
@@ -566,7 +566,7 @@ Public Class frmReportTransportSummary_Month
                 ' Reset per order, so every row restarts at column 0 and ends with j at the same
                 ' first fixed column as the header.
                 j = 0
-                worksheet.Cells(sheetRow, j).Value = Li.ToString
+                worksheet.Cells(sheetRow, j).Value = seqNo.ToString
                 worksheet.Cells(sheetRow, j + 1).Value = CV.String(row("CustName"))
                 worksheet.Cells(sheetRow, j + 2).Value = CV.String(row("amphurdesc")) & "/" & CV.String(row("provdesc"))
                 j = j + 3
@@ -597,7 +597,7 @@ Public Class frmReportTransportSummary_Month
                 worksheet.Cells(sheetRow, j + 5).Value = CV.String(row("Car1Desc"))
                 worksheet.Cells(sheetRow, j + 6).Value = CV.String(row("TransportDesc"))
 
-                Li = Li + 1
+                seqNo = seqNo + 1
                 sheetRow += 1
 
                 progress.Value += 1
