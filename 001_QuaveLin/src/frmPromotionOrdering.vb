@@ -88,16 +88,16 @@ Public Class frmPromotionOrdering
                 PromObj.Select_PromHeader_Ordering_All_BLL(dsData, _promtype)
             End If
             _selected_index = 0
-            Dim lord As Integer = 1
+            Dim nOrder As Integer = 1
             ' The 1-based row position of the preselected promotion is captured while the column
             ' is overwritten with 1..n. For example, with stored values 1,2,3 and a match on 2,
             ' _selected_index becomes 2 and later row 1.
             For Each drow As DataRow In dsData.Tables("PromHeader").Rows
                 If _promno.Trim = CV.String(drow("PromNo")) Then
-                    _selected_index = lord
+                    _selected_index = nOrder
                 End If
-                drow("Ordering") = lord
-                lord = lord + 1
+                drow("Ordering") = nOrder
+                nOrder = nOrder + 1
             Next
             ' Ordering is made the primary key only after renumbering, so the values are unique.
             ' dgOrdering_Click needs this key for Rows.Find.
