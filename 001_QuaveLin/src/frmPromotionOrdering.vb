@@ -215,7 +215,7 @@ Public Class frmPromotionOrdering
     Private Sub Move_Up_Down_Promotion(ByVal xMoveUp As Boolean)
         Try
             If dgOrdering.RowCount = 0 Then Exit Sub
-            Dim dtmm As System.Data.DataTable = dsData.Tables("PromHeader")
+            Dim dtPromHeader As System.Data.DataTable = dsData.Tables("PromHeader")
             Dim indx1 As Integer, indx2 As Integer
             ' _selected_index is a DataTable row index, not a grid row index. dgOrdering_Click
             ' keeps the two in step.
@@ -225,33 +225,33 @@ Public Class frmPromotionOrdering
                 If indx2 = 0 Then Exit Sub
                 indx1 = indx2 - 1
             Else
-                If indx2 = dtmm.Rows.Count - 1 Then Exit Sub
+                If indx2 = dtPromHeader.Rows.Count - 1 Then Exit Sub
                 indx1 = indx2 + 1
             End If
             ' Both ItemArrays are copied before any field is overwritten, so neither row reads
             ' half-swapped values. The positions 1 to 6 assume the query returns the columns in
             ' the order Ordering, PromType, PromNo, PromDesc, Alway, StartDate, EndDate.
-            Dim drow1 As System.Object() = dtmm.Rows(indx2).ItemArray
-            Dim drow2 As System.Object() = dtmm.Rows(indx1).ItemArray
-            dtmm.Rows(indx2)("PromType") = drow2(1)
-            dtmm.Rows(indx2)("PromNo") = drow2(2)
-            dtmm.Rows(indx2)("PromDesc") = drow2(3)
-            dtmm.Rows(indx2)("Alway") = drow2(4)
-            dtmm.Rows(indx2)("StartDate") = drow2(5)
-            dtmm.Rows(indx2)("EndDate") = drow2(6)
-            dtmm.Rows(indx1)("PromType") = drow1(1)
-            dtmm.Rows(indx1)("PromNo") = drow1(2)
-            dtmm.Rows(indx1)("PromDesc") = drow1(3)
-            dtmm.Rows(indx1)("Alway") = drow1(4)
-            dtmm.Rows(indx1)("StartDate") = drow1(5)
-            dtmm.Rows(indx1)("EndDate") = drow1(6)
+            Dim drow1 As System.Object() = dtPromHeader.Rows(indx2).ItemArray
+            Dim drow2 As System.Object() = dtPromHeader.Rows(indx1).ItemArray
+            dtPromHeader.Rows(indx2)("PromType") = drow2(1)
+            dtPromHeader.Rows(indx2)("PromNo") = drow2(2)
+            dtPromHeader.Rows(indx2)("PromDesc") = drow2(3)
+            dtPromHeader.Rows(indx2)("Alway") = drow2(4)
+            dtPromHeader.Rows(indx2)("StartDate") = drow2(5)
+            dtPromHeader.Rows(indx2)("EndDate") = drow2(6)
+            dtPromHeader.Rows(indx1)("PromType") = drow1(1)
+            dtPromHeader.Rows(indx1)("PromNo") = drow1(2)
+            dtPromHeader.Rows(indx1)("PromDesc") = drow1(3)
+            dtPromHeader.Rows(indx1)("Alway") = drow1(4)
+            dtPromHeader.Rows(indx1)("StartDate") = drow1(5)
+            dtPromHeader.Rows(indx1)("EndDate") = drow1(6)
             ' Row states are cleared here. The save writes every row regardless of state, so
             ' nothing depends on them.
-            dtmm.AcceptChanges()
+            dtPromHeader.AcceptChanges()
             ' Sorting the view by Ordering keeps grid row i showing table row i. The selection
             ' below relies on this.
-            dtmm.DefaultView.Sort = "Ordering"
-            dtmm = Nothing
+            dtPromHeader.DefaultView.Sort = "Ordering"
+            dtPromHeader = Nothing
             dgOrdering.Rows(indx1).Selected = True
             _selected_index = indx1
             _moved = True
