@@ -108,7 +108,7 @@ Public Class frmRptGISCustomer
         Dim vMaxLimit As Double
         Dim vMinLimit As Double
         Dim fs As FileStream = Nothing
-        Dim sr As StreamWriter = Nothing
+        Dim sw As StreamWriter = Nothing
 
         Try
             j = 0
@@ -218,7 +218,7 @@ Public Class frmRptGISCustomer
             Dim filePath As String = FileName
             ' FileMode.Create replaces any existing file at this path.
             fs = New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.Write)
-            sr = New StreamWriter(fs, System.Text.Encoding.UTF8)
+            sw = New StreamWriter(fs, System.Text.Encoding.UTF8)
 
             Dim sText As String
             sText = ""
@@ -349,10 +349,10 @@ Public Class frmRptGISCustomer
             sText = sText & "</Document>" & vbCrLf
             sText = sText & "</kml>" & vbCrLf
 
-            sr.WriteLine(sText)
+            sw.WriteLine(sText)
             'close the stream
-            sr.Dispose()
-            sr.Close()
+            sw.Dispose()
+            sw.Close()
             fs.Dispose()
             fs.Close()
             ' This opens the file with whatever program Windows associates with .kml.
@@ -362,7 +362,7 @@ Public Class frmRptGISCustomer
             Create_File_KML = True
 
         Catch ex As Exception
-            If sr IsNot Nothing Then sr.Dispose()
+            If sw IsNot Nothing Then sw.Dispose()
             If fs IsNot Nothing Then fs.Dispose()
             MessageBox.Show(ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
