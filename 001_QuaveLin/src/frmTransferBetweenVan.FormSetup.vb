@@ -29,8 +29,7 @@ Partial Public Class frmTransferBetweenVan
                 e.Cancel = True
                 Exit Sub
             ElseIf res = Windows.Forms.DialogResult.Yes Then
-                Dim ret As Boolean = Update_Transaction()
-                If Not ret Then
+                If Not Update_Transaction() Then
                     e.Cancel = True
                     Exit Sub
                 End If
