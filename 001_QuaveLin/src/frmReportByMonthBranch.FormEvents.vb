@@ -81,8 +81,7 @@ Partial Public Class frmReportByMonthBranch
 
     Private Sub Show_Company()
         Try
-            Dim strCompanyID As String = CompanyObj.Get_CompanyID
-            lblCompany.Text = CompanyObj.Get_CompanyName(strCompanyID)
+            lblCompany.Text = CompanyObj.Get_CompanyName(CompanyObj.Get_CompanyID)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "Show_Company", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
