@@ -21,8 +21,7 @@ Public Class frmRptStockCard_WarehouseNew
         End Set
     End Property
     Private Sub frmRptStockCard_WarehouseNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim _Language As Object = Me
-        LanguageRM.Set_Language(_Language)
+        LanguageRM.Set_Language(Me)
 
         ' sALL must hold exactly the text that PrintSalesRpt recognises as "all".
         If LANRERO.Use_Language = "TH" Then
