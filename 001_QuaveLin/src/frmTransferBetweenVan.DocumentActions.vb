@@ -623,7 +623,7 @@ Partial Public Class frmTransferBetweenVan
 
 #End Region
 
-#Region " Events joined from the designer "
+#Region " Source, Items and Approval "
 
     ''' <summary>
     ''' Source of the goods: the source salesman's van, or the source warehouse.
