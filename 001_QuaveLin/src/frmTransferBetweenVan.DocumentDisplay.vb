@@ -238,18 +238,18 @@ Partial Public Class frmTransferBetweenVan
                     .Item(Seq, "ColSeq") = rowDetail("Seq")                          ' Seq
                     .Item(Seq, "ColItemCode") = rowDetail("ItemCode")                          ' code of item
                     .Item(Seq, "ColDescription") = rowDetail("ItemDesc")                          ' Description
-                    Dim y As Integer = 0
+                    Dim onhandBiggestUnit As Integer = 0
                     If rdoVan.Checked Then
                         If rdoTransferDamage.Checked Then
-                            .Item(Seq, "ColCurrentStock") = StkBO.Get_Damage_TotalUnit(lblFromVanNo.Text, CStr(rowDetail("ItemCode")), y)
+                            .Item(Seq, "ColCurrentStock") = StkBO.Get_Damage_TotalUnit(lblFromVanNo.Text, CStr(rowDetail("ItemCode")), onhandBiggestUnit)
                         Else
-                            .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblFromVanNo.Text, CStr(rowDetail("ItemCode")), y)
+                            .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblFromVanNo.Text, CStr(rowDetail("ItemCode")), onhandBiggestUnit)
                         End If
                     ElseIf rdoWH.Checked Then
                         If rdoTransferDamage.Checked Then
-                            .Item(Seq, "ColCurrentStock") = StkBO.Get_Damage_TotalUnit(txtFromWarehouse.Text, CStr(rowDetail("ItemCode")), y)
+                            .Item(Seq, "ColCurrentStock") = StkBO.Get_Damage_TotalUnit(txtFromWarehouse.Text, CStr(rowDetail("ItemCode")), onhandBiggestUnit)
                         Else
-                            .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(txtFromWarehouse.Text, CStr(rowDetail("ItemCode")), y)
+                            .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(txtFromWarehouse.Text, CStr(rowDetail("ItemCode")), onhandBiggestUnit)
                         End If
                     End If
                     .Item(Seq, "ColSuggestQty") = rowDetail("SuggestQty")                          ' Quantity
@@ -366,13 +366,13 @@ Partial Public Class frmTransferBetweenVan
                     ' Amount is key-in quantity times the unit price; 2 at 50 gives 100.
                     Amount = .Item(Seq, "ColQty") * Price
                     .Item(Seq, "ColAmount") = Amount                                          ' Amount
-                    Dim y As Integer = 0
+                    Dim onhandBiggestUnit As Integer = 0
                     ' Current stock here is read for the van in lblVanNo.
-                    .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblVanNo.Text, CStr(rowDetail("ItemCode")), y)
-                    ' y holds the unit count returned with the on-hand stock; Factor4 0.5 and y 10
+                    .Item(Seq, "ColCurrentStock") = StkBO.GetOnhandTotalUnit(lblVanNo.Text, CStr(rowDetail("ItemCode")), onhandBiggestUnit)
+                    ' onhandBiggestUnit holds the unit count returned with the on-hand stock; Factor4 0.5 and onhandBiggestUnit 10
                     ' give a current volume of 5.
-                    .Item(Seq, "ColCurrentStockVolume") = Convert.ToString(rowDetail("Factor4") * y)          ' Current Volume
-                    .Item(Seq, "ColCurrentStockWeight") = Convert.ToString(rowDetail("Weight") * y)          ' Current Weight
+                    .Item(Seq, "ColCurrentStockVolume") = Convert.ToString(rowDetail("Factor4") * onhandBiggestUnit)          ' Current Volume
+                    .Item(Seq, "ColCurrentStockWeight") = Convert.ToString(rowDetail("Weight") * onhandBiggestUnit)          ' Current Weight
                     ' Requested volume is the item volume times the key-in quantity; Factor4 0.5
                     ' with 24 / 12 gives 1.0.
                     .Item(Seq, "ColRequisVolume") = rowDetail("Factor4") * (rowDetail("RequestQty") / rowDetail("RequestUnitFactor"))          ' Volume
