@@ -8,34 +8,26 @@ Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Partial Public Class Promotion
     Inherits Database
-    Private Property d() As String
-        Get
-            Return sSqlCmdText
-        End Get
-        Set(ByVal value As String)
-            sSqlCmdText = value
-        End Set
-    End Property
-    Private f As Boolean
+    Private bResult As Boolean
     Friend Function Get_FreeGroup(ByVal iPromType As String, ByVal iPromNo As String, ByVal iPromCode As String, ByVal iStepNo As Short) As Boolean
         Try
-            d = " SELECT FreeGroup FROM PromStep" _
+            sSQL = " SELECT FreeGroup FROM PromStep" _
               & " WHERE PromType = " & CSQ(iPromType) _
               & " AND PromNo = " & CSQ(iPromNo) _
               & " AND PromCode = " & CSQ(iPromCode) _
               & " AND Step = " & iStepNo
             recordAffect = CV.Bit(Execute_Scalar_Integer(False))
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
             ' Errors are swallowed and read the same as an unset FreeGroup, so callers cannot tell
             ' a failed query from a cleared flag.
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
 
 
@@ -43,7 +35,7 @@ Partial Public Class Promotion
         Try
             ' BETWEEN includes both the start and the end date; rows with Alway = 1 are returned
             ' whatever their dates are.
-            d = " SELECT PromType,PromNo FROM PromHeader" _
+            sSQL = " SELECT PromType,PromNo FROM PromHeader" _
               & " WHERE (" & CSQ(iCurrentDate) & " BETWEEN StartDate AND EndDate OR Alway = 1)" _
               & " ORDER BY PromType,PromNo"
             ' On failure the message is shown and dsData is returned as passed in, possibly
@@ -59,38 +51,38 @@ Partial Public Class Promotion
         Try
             ' Totals are overwritten, not added to, so the caller passes the full quantity and
             ' amount for the promotion.
-            d = " UPDATE PromHeader SET" _
+            sSQL = " UPDATE PromHeader SET" _
               & " ActualQty = " & iActualQty _
               & " ,ActualAmt = " & iActualAmt _
               & " WHERE PromType = " & CSQ(iPromType) _
               & " AND PromNo = " & CSQ(iPromNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
                 ' Logged only when a row actually changed; an update that matches nothing leaves
                 ' no log entry.
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 1)
+                Save_Log(LANRERO.CurrentTask, "", sSQL, 0, 0, 1, 0, 1)
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Update_Actual", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
 
     Friend Function Exist_Budget(ByVal xBudgetCode As String) As Boolean
         Try
-            d = " SELECT COUNT(*) FROM Budget" _
+            sSQL = " SELECT COUNT(*) FROM Budget" _
               & " WHERE BudgetCode = " & CSQ(xBudgetCode)
-            f = CV.Boolean(Execute_Scalar_Integer(False))
+            bResult = CV.Boolean(Execute_Scalar_Integer(False))
         Catch ex As Exception
             ' No message box here, so a database failure reads the same as a budget code that does
             ' not exist.
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
 
 
@@ -100,7 +92,7 @@ Partial Public Class Promotion
             ' Get_Budget first; inserting a code that already exists raises a database error,
             ' which is shown to the user.
             If rBudget.IsRecord = True Then
-                d = " UPDATE Budget SET" _
+                sSQL = " UPDATE Budget SET" _
                  & " BudgetDesc = " & CSQ(rBudget.BudgetDesc) _
                  & ",AccountCode = " & CSQ(rBudget.AccountCode) _
                  & ",SubAccountCode = " & CSQ(rBudget.SubAccountCode) _
@@ -108,7 +100,7 @@ Partial Public Class Promotion
                  & ",Active = " & rBudget.Active _
                  & " WHERE BudgetCode = " & CSQ(rBudget.BudgetCode)
             Else
-                d = " INSERT INTO Budget(BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active)" _
+                sSQL = " INSERT INTO Budget(BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active)" _
                   & " VALUES( " & CSQ(rBudget.BudgetCode) _
                   & "," & CSQ(rBudget.BudgetDesc) _
                   & "," & CSQ(rBudget.AccountCode) _
@@ -122,35 +114,35 @@ Partial Public Class Promotion
             ' An update that matches no row, for example a code removed since it was loaded,
             ' returns False with no message.
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Save_Budget", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Delete_Budget(ByVal ibudgetcode As String) As Boolean
         Try
-            d = "DELETE FROM Budget" _
+            sSQL = "DELETE FROM Budget" _
               & " WHERE BudgetCode = " & CSQ(ibudgetcode)
 
             recordAffect = Execute_NonQuery(False)
 
             ' Reported as success whether or not a row matched, since only an exception gives
             ' False; deleting a code that was never there still returns True.
-            f = True
+            bResult = True
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Delete_Budget", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Get_Budget(ByRef rBudget As Budget, ByVal ibudgetcode As String) As Budget
         Try
-            d = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
+            sSQL = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
               & " FROM Budget" _
               & " WHERE BudgetCode = " & CSQ(ibudgetcode)
             Execute_Reader()
@@ -184,11 +176,11 @@ Partial Public Class Promotion
         Try
             ' Budget and account fields come from the copy stored on the promotion header, not
             ' from the Budget table, so they can differ from the budget's current values.
-            d = " SELECT PromType,PromNo" _
+            sSQL = " SELECT PromType,PromNo" _
               & " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode"
-            d &= " FROM PromHeader"
-            d &= " WHERE PromType = " & CSQ(PromType)
-            d &= " AND PromNo = " & CSQ(PromNo)
+            sSQL &= " FROM PromHeader"
+            sSQL &= " WHERE PromType = " & CSQ(PromType)
+            sSQL &= " AND PromNo = " & CSQ(PromNo)
             Execute_Reader()
             Select Case Use_Connection_Type.ToUpper
                 Case "ODBC"
@@ -220,7 +212,7 @@ Partial Public Class Promotion
     End Function
     Friend Function Get_BudgetDesc(ByVal ibudgetcode As String) As String
         Try
-            d = " SELECT BudgetDesc FROM Budget WHERE BudgetCode = " & CSQ(ibudgetcode)
+            sSQL = " SELECT BudgetDesc FROM Budget WHERE BudgetCode = " & CSQ(ibudgetcode)
             Return Execute_Scalar_String()
         Catch ex As Exception
             ' Errors return an empty string, the same result as a code with no description.
@@ -229,7 +221,7 @@ Partial Public Class Promotion
     End Function
     Friend Function Select_Budget(ByRef dsData As DataSet) As DataSet
         Try
-            d = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
+            sSQL = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
               & " FROM Budget" _
               & " ORDER BY BudgetCode"
             Fill_DataSet(dsData, "Budget")
@@ -240,7 +232,7 @@ Partial Public Class Promotion
     End Function
     Friend Function Select_Budget(ByRef dsData As DataSet, ByVal iBudgetCode As String) As DataSet
         Try
-            d = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
+            sSQL = " SELECT BudgetCode,BudgetDesc,AccountCode,SubAccountCode,CostCenterCode,Active" _
               & " FROM Budget" _
               & " WHERE BudgetCode = " & CSQ(iBudgetCode) _
               & " ORDER BY BudgetCode"
@@ -252,7 +244,7 @@ Partial Public Class Promotion
     End Function
     Friend Function Select_Budget_Lookup(ByRef dsData As DataSet) As DataSet
         Try
-            d = " SELECT BudgetCode,BudgetDesc,Active" _
+            sSQL = " SELECT BudgetCode,BudgetDesc,Active" _
               & " FROM Budget" _
               & " ORDER BY BudgetCode"
             Fill_DataSet(dsData, "Budget")
@@ -263,7 +255,7 @@ Partial Public Class Promotion
     End Function
     Friend Function Select_Budget_Lookup(ByRef dsData As DataSet, ByVal ifiltertext As String) As DataSet
         Try
-            d = " SELECT BudgetCode,BudgetDesc,Active" _
+            sSQL = " SELECT BudgetCode,BudgetDesc,Active" _
               & " FROM Budget" _
               & " WHERE BudgetCode LIKE " & CSQ(ifiltertext & "%") _
               & " ORDER BY BudgetCode"
@@ -279,7 +271,7 @@ Partial Public Class Promotion
         Try
             ' Properties are only ever inserted here; there is no UPDATE branch.
             If Not rPromProperty.IsRecord Then
-                d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
+                sSQL = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
                   & "," & CSQ(rPromProperty.PromNo) _
                   & "," & CSQ(rPromProperty.TableCode) _
@@ -291,19 +283,19 @@ Partial Public Class Promotion
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Save_PromProperty", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Delete_PromProperty(ByVal ipromtype As String, ByVal ipromno As String) As Boolean
         Try
-            d = "DELETE FROM PromProperty" _
+            sSQL = "DELETE FROM PromProperty" _
               & " WHERE PromType = " & CSQ(ipromtype) _
               & " AND PromNo = " & CSQ(ipromno)
             recordAffect = Execute_NonQuery(False)
@@ -311,53 +303,53 @@ Partial Public Class Promotion
             ' A promotion with no properties deletes zero rows and returns False, so False here
             ' does not by itself mean the delete failed.
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Delete_PromProperty", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     ''' <summary>
     ''' Removes properties for every promotion number of this type, not for a single promotion.
     ''' </summary>
     Friend Function Delete_PromProperty(ByVal ipromtype As String) As Boolean
         Try
-            d = " DELETE FROM PromProperty " _
+            sSQL = " DELETE FROM PromProperty " _
               & " WHERE PromType = " & CSQ(ipromtype)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Delete_PromProperty", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     ''' <summary>
     ''' Clears CustPromotion rows for all promotions of the type at once.
     ''' </summary>
     Friend Function Delete_CustPromotion(ByVal ipromtype As String) As Boolean
         Try
-            d = " DELETE FROM CustPromotion " _
+            sSQL = " DELETE FROM CustPromotion " _
               & " WHERE PromType = " & CSQ(ipromtype)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Delete_CustPromotion", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     ''' <summary>
     ''' Same insert as Save_PromProperty, but a failure returns False with no message box, leaving
@@ -366,7 +358,7 @@ Partial Public Class Promotion
     Friend Function Save_PromProperty_Import(ByVal rPromProperty As PromProperty) As Boolean
         Try
             If Not rPromProperty.IsRecord Then
-                d = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
+                sSQL = " INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode,CreatedDate,Priority)" _
                   & " VALUES( " & CSQ(rPromProperty.PromType) _
                   & "," & CSQ(rPromProperty.PromNo) _
                   & "," & CSQ(rPromProperty.TableCode) _
@@ -378,51 +370,51 @@ Partial Public Class Promotion
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Exist_PromProperty(ByVal xPromType As String, ByVal xPromNo As String) As Boolean
         Try
             ' Counts every property except DataCode 'SPC'; Exist_PromProperty_SPC counts only
             ' those, so the two together cover all properties of the promotion.
-            d = " SELECT COUNT(PromNo) FROM PromProperty" _
+            sSQL = " SELECT COUNT(PromNo) FROM PromProperty" _
               & " WHERE PromType = " & CSQ(xPromType) _
               & " AND PromNo = " & CSQ(xPromNo) _
               & " AND DataCode <> 'SPC'"
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Exist_PromProperty_SPC(ByVal xPromType As String, ByVal xPromNo As String) As Boolean
         Try
-            d = " SELECT COUNT(PromNo) FROM PromProperty" _
+            sSQL = " SELECT COUNT(PromNo) FROM PromProperty" _
               & " WHERE PromType = " & CSQ(xPromType) _
               & " AND PromNo = " & CSQ(xPromNo) _
               & " AND DataCode = 'SPC'"
 
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
 
 
@@ -431,66 +423,66 @@ Partial Public Class Promotion
     ''' </summary>
     Friend Function Exist_PromProperty(ByVal xPromType As String, ByVal xPromNo As String, ByVal xTableCode As String) As Boolean
         Try
-            d = " SELECT COUNT( (TableCode || DataCode) ) FROM PromProperty" _
+            sSQL = " SELECT COUNT( (TableCode || DataCode) ) FROM PromProperty" _
               & " WHERE PromType = " & CSQ(xPromType) _
               & " AND PromNo = " & CSQ(xPromNo) _
               & " AND TableCode = " & CSQ(xTableCode)
 
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Exist_PromProperty_Other(ByVal xPromType As String, ByVal xPromNo As String) As Boolean
         Try
             ' Counts properties whose TableCode is outside the six codes listed.
-            d = " SELECT COUNT( (TableCode || DataCode) ) FROM PromProperty" _
+            sSQL = " SELECT COUNT( (TableCode || DataCode) ) FROM PromProperty" _
               & " WHERE PromType = " & CSQ(xPromType) _
               & " AND PromNo = " & CSQ(xPromNo) _
               & " AND TableCode NOT IN ('BR','RE','AR','PR','SH','PT')"
 
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Delete_PromExclude(ByVal ipromtype As String, ByVal ipromno As String) As Boolean
         Try
-            d = " DELETE FROM PromExclude" _
+            sSQL = " DELETE FROM PromExclude" _
               & " WHERE PromType = " & CSQ(ipromtype) _
               & " AND PromNo = " & CSQ(ipromno)
             recordAffect = Execute_NonQuery(False)
             ' As with the property delete, a promotion with no exclusions gives False without any
             ' error being shown.
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Delete_PromExclude", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
     Friend Function Save_PromExclude(ByVal rPromExclude As PromExclude) As Boolean
         Try
             ' Exclusions are insert-only; Delete_PromExclude removes all exclusions of a promotion
             ' together.
             If Not rPromExclude.IsRecord Then
-                d = " INSERT INTO PromExclude(PromType,PromNo,CustNo,CreatedDate)" _
+                sSQL = " INSERT INTO PromExclude(PromType,PromNo,CustNo,CreatedDate)" _
                   & " VALUES( " & CSQ(rPromExclude.PromType) _
                   & "," & CSQ(rPromExclude.PromNo) _
                   & "," & CSQ(rPromExclude.CustNo) _
@@ -502,20 +494,20 @@ Partial Public Class Promotion
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect > 0 Then
-                f = True
+                bResult = True
             Else
-                f = False
+                bResult = False
             End If
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Save_PromExclude", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
 
     Friend Function Get_Promotion_Header(ByRef rPromHeader As PromotionHeader, ByVal iPromType As String, ByVal iPromNo As String) As Boolean
         Try
-            d = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note" _
+            sSQL = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note" _
                   & " ,Approved,CreatedDate" _
                   & " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode" _
                   & " ,UseAlway,UseStartDate,UseEndDate" _
@@ -555,11 +547,11 @@ Partial Public Class Promotion
             End Select
             ' Set even when no row matched, so True only means the query ran; check
             ' rPromHeader.IsRecord to know whether the promotion exists.
-            f = True
+            bResult = True
         Catch ex As Exception
-            f = False
+            bResult = False
             MessageBox.Show(ex.Message, "Get_Promotion_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return bResult
     End Function
 End Class

@@ -10,17 +10,17 @@ Partial Public Class Promotion
                                     , ByVal rPromotionItem As PromotionItem _
                                     , ByVal QtyBigUnit As Integer, ByVal Amount As Double) As Boolean
         Try
-            d = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
-            d &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
-            d &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
-            d &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
-            d &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
-            d &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
-            d &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
-            d &= " FROM PromStep"
-            d &= " WHERE PromType = " & CSQ(rPromotionItem.PromType)
-            d &= " AND PromNo = " & CSQ(rPromotionItem.PromNo)
-            d &= " AND PromCode = " & CSQ(rPromotionItem.PromCode)
+            sSQL = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
+            sSQL &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
+            sSQL &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
+            sSQL &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
+            sSQL &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
+            sSQL &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
+            sSQL &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
+            sSQL &= " FROM PromStep"
+            sSQL &= " WHERE PromType = " & CSQ(rPromotionItem.PromType)
+            sSQL &= " AND PromNo = " & CSQ(rPromotionItem.PromNo)
+            sSQL &= " AND PromCode = " & CSQ(rPromotionItem.PromCode)
             ' Any BreakBy other than Q or A adds no threshold, so the highest step of the code is
             ' taken whatever the quantity or amount.
             Select Case rPromotionItem.BreakBy.ToUpper
@@ -28,13 +28,13 @@ Partial Public Class Promotion
                     ' BreakQty is held in the break unit, so dividing by BreakUnitFactor turns it
                     ' into big units. For example, BreakQty 24 with factor 12 is 2 big units, so a
                     ' QtyBigUnit of 3 qualifies.
-                    d &= " AND (BreakQty / BreakUnitFactor) <= " & QtyBigUnit
+                    sSQL &= " AND (BreakQty / BreakUnitFactor) <= " & QtyBigUnit
                 Case "A"
-                    d &= " AND BreakAmt <= " & Amount
+                    sSQL &= " AND BreakAmt <= " & Amount
             End Select
             ' Only the first row is read, so sorting by Step descending makes that row the highest
             ' step that qualifies.
-            d &= " ORDER BY Step DESC "
+            sSQL &= " ORDER BY Step DESC "
             Execute_Reader()
             ' The reader is only consumed on the ODBC path. For any other connection type
             ' rPromStep is left as it was.
@@ -109,18 +109,18 @@ Partial Public Class Promotion
                                     , ByVal xPromType As String, ByVal xPromNo As String _
                                     , ByVal xPromCode As String, ByVal xStepNo As Integer) As Boolean
         Try
-            d = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
-            d &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
-            d &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
-            d &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
-            d &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
-            d &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
-            d &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
-            d &= " FROM PromStep"
-            d &= " WHERE PromType = " & CSQ(xPromType)
-            d &= " AND PromNo = " & CSQ(xPromNo)
-            d &= " AND PromCode = " & CSQ(xPromCode)
-            d &= " AND Step = " & xStepNo
+            sSQL = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
+            sSQL &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
+            sSQL &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
+            sSQL &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
+            sSQL &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
+            sSQL &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
+            sSQL &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
+            sSQL &= " FROM PromStep"
+            sSQL &= " WHERE PromType = " & CSQ(xPromType)
+            sSQL &= " AND PromNo = " & CSQ(xPromNo)
+            sSQL &= " AND PromCode = " & CSQ(xPromCode)
+            sSQL &= " AND Step = " & xStepNo
             Execute_Reader()
             Select Case LANRERO.Use_Connection_Type.ToUpper
                 Case "ODBC"
@@ -193,25 +193,25 @@ Partial Public Class Promotion
     ''' </summary>
     Friend Function Select_PromotionStep(ByRef dsData As DataSet, ByVal rPromItem As PromotionItem, ByVal Qty As Integer, ByVal Amount As Double) As Boolean
         Try
-            d = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
-            d &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
-            d &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
-            d &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
-            d &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
-            d &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
-            d &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
-            d &= " ,FreeGroup"
-            d &= " FROM PromStep"
-            d &= " WHERE PromType = " & CSQ(rPromItem.PromType)
-            d &= " AND PromNo = " & CSQ(rPromItem.PromNo)
-            d &= " AND PromCode = " & CSQ(rPromItem.PromCode)
+            sSQL = " SELECT PromType,PromNo,PromCode,Step,BreakQty,BreakUnitCode,BreakUnitFactor,BreakAmt"
+            sSQL &= " ,DiscPerLevel1,DiscPerLevel2,DiscPerLevel3,DiscBaht"
+            sSQL &= " ,FreeItemCode1,FreeQty1,FreeUnitCode1,FreeUnitFactor1"
+            sSQL &= " ,FreeItemCode2,FreeQty2,FreeUnitCode2,FreeUnitFactor2"
+            sSQL &= " ,FreeItemCode3,FreeQty3,FreeUnitCode3,FreeUnitFactor3"
+            sSQL &= " ,FreeItemCode4,FreeQty4,FreeUnitCode4,FreeUnitFactor4,Point"
+            sSQL &= " ,GLAccount1,GLAccount2,GLAccount3,GLAccount4"
+            sSQL &= " ,FreeGroup"
+            sSQL &= " FROM PromStep"
+            sSQL &= " WHERE PromType = " & CSQ(rPromItem.PromType)
+            sSQL &= " AND PromNo = " & CSQ(rPromItem.PromNo)
+            sSQL &= " AND PromCode = " & CSQ(rPromItem.PromCode)
             Select Case rPromItem.BreakBy.ToUpper
                 Case "Q"
-                    d &= " AND BreakQty <= " & Qty
+                    sSQL &= " AND BreakQty <= " & Qty
                 Case "A"
-                    d &= " AND BreakAmt <= " & Amount
+                    sSQL &= " AND BreakAmt <= " & Amount
             End Select
-            d &= " ORDER BY Step DESC"
+            sSQL &= " ORDER BY Step DESC"
             Fill_DataSet(dsData, "PromotionStep")
             Return True
         Catch ex As Exception
@@ -226,15 +226,15 @@ Partial Public Class Promotion
         Try
             ' DISTINCT applies to the whole selected row, not just PromCode. A code appears once
             ' per distinct combination of group columns.
-            d = " SELECT DISTINCT(PromCode)"
-            d &= " ,GroupDesc,MinimumSKU,BigUnit,EqualPackSize"
-            d &= " FROM PromItem"
+            sSQL = " SELECT DISTINCT(PromCode)"
+            sSQL &= " ,GroupDesc,MinimumSKU,BigUnit,EqualPackSize"
+            sSQL &= " FROM PromItem"
             ' The inner join leaves out promotion codes that have no PromGroup row. The columns
             ' are unqualified, so each name must exist in only one of the two tables.
-            d &= " INNER JOIN PromGroup ON PromCode = GroupCode"
-            d &= " WHERE PromType = " & CSQ(xPromType)
-            d &= " AND PromNo = " & CSQ(xPromNo)
-            d &= " ORDER BY PromCode"
+            sSQL &= " INNER JOIN PromGroup ON PromCode = GroupCode"
+            sSQL &= " WHERE PromType = " & CSQ(xPromType)
+            sSQL &= " AND PromNo = " & CSQ(xPromNo)
+            sSQL &= " ORDER BY PromCode"
             Fill_DataSet(dsData, "PromGroup")
             Return True
         Catch ex As Exception
@@ -248,7 +248,7 @@ Partial Public Class Promotion
             ' Lists every item as a member of the group with MinimumOrder 0. It uses the same
             ' columns and table name as Select_PromotionGroupItem, so callers can use either.
             ' GROUP BY keeps one row per item code.
-            d = " SELECT " & CSQ(PromCode) & " AS GroupCode,Item.ItemCode,0 AS MinimumOrder FROM Item GROUP BY Item.ItemCode ORDER BY Item.ItemCode"
+            sSQL = " SELECT " & CSQ(PromCode) & " AS GroupCode,Item.ItemCode,0 AS MinimumOrder FROM Item GROUP BY Item.ItemCode ORDER BY Item.ItemCode"
             Fill_DataSet(dsData, "PromGroupItem")
             Return True
         Catch ex As Exception
@@ -259,10 +259,10 @@ Partial Public Class Promotion
 
     Public Function Select_PromotionGroupItem(ByRef dsData As DataSet, ByVal PromCode As String) As Boolean
         Try
-            d = " SELECT GroupCode,ItemCode,MinimumOrder"
-            d &= " FROM PromGroupItem"
-            d &= " WHERE GroupCode = " & CSQ(PromCode)
-            d &= " ORDER BY GroupCode,ItemCode"
+            sSQL = " SELECT GroupCode,ItemCode,MinimumOrder"
+            sSQL &= " FROM PromGroupItem"
+            sSQL &= " WHERE GroupCode = " & CSQ(PromCode)
+            sSQL &= " ORDER BY GroupCode,ItemCode"
             Fill_DataSet(dsData, "PromGroupItem")
             Return True
         Catch ex As Exception
@@ -279,20 +279,20 @@ Partial Public Class Promotion
                                     , ByVal xCustNo As String _
                                     , ByVal xPromCode As String) As Boolean
         Try
-            d = " SELECT PGI.GroupCode,PGI.ItemCode,PGI.MinimumOrder"
-            d &= " ,SUM(P.Qty) AS SumQty"
-            d &= " ,SUM(P.Amount) AS SumAmount"
-            d &= " FROM PromGroupItem PGI"
+            sSQL = " SELECT PGI.GroupCode,PGI.ItemCode,PGI.MinimumOrder"
+            sSQL &= " ,SUM(P.Qty) AS SumQty"
+            sSQL &= " ,SUM(P.Amount) AS SumAmount"
+            sSQL &= " FROM PromGroupItem PGI"
             ' The customer filter sits in the join condition rather than in WHERE. Items the
             ' customer never bought still appear, with SumQty and SumAmount null. Moving the
             ' filter to WHERE would drop those items.
-            d &= " LEFT OUTER JOIN Purchase P ON PGI.ItemCode = P.ItemCode"
-            d &= " AND P.CustNo = " & CSQ(xCustNo)
-            d &= " GROUP BY PGI.GroupCode,PGI.ItemCode,PGI.MinimumOrder"
+            sSQL &= " LEFT OUTER JOIN Purchase P ON PGI.ItemCode = P.ItemCode"
+            sSQL &= " AND P.CustNo = " & CSQ(xCustNo)
+            sSQL &= " GROUP BY PGI.GroupCode,PGI.ItemCode,PGI.MinimumOrder"
             ' GroupCode is a grouped column, so filtering it in HAVING gives the same rows as a
             ' WHERE filter would.
-            d &= " HAVING PGI.GroupCode = " & CSQ(xPromCode)
-            d &= " ORDER BY PGI.GroupCode,PGI.ItemCode"
+            sSQL &= " HAVING PGI.GroupCode = " & CSQ(xPromCode)
+            sSQL &= " ORDER BY PGI.GroupCode,PGI.ItemCode"
             Fill_DataSet(dsData, "PromGroupItem")
             Return True
         Catch ex As Exception
@@ -307,10 +307,10 @@ Partial Public Class Promotion
     Friend Function Select_PromHeader_Ordering_All(ByRef dsData As DataSet _
                                     , ByVal xPromType As String) As Boolean
         Try
-            d = " SELECT Ordering,PromType,PromNo,PromDesc, Alway,StartDate,EndDate"
-            d &= " FROM PromHeader"
-            d &= " WHERE PromType = " & CSQ(xPromType)
-            d &= " ORDER BY Ordering,StartDate,PromNo"
+            sSQL = " SELECT Ordering,PromType,PromNo,PromDesc, Alway,StartDate,EndDate"
+            sSQL &= " FROM PromHeader"
+            sSQL &= " WHERE PromType = " & CSQ(xPromType)
+            sSQL &= " ORDER BY Ordering,StartDate,PromNo"
             Fill_DataSet(dsData, "PromHeader")
             Return True
         Catch ex As Exception
@@ -322,14 +322,14 @@ Partial Public Class Promotion
     Friend Function Select_PromHeader_Ordering_Active(ByRef dsData As DataSet _
                                     , ByVal xPromType As String) As Boolean
         Try
-            d = " SELECT Ordering,PromType,PromNo,PromDesc, Alway,StartDate,EndDate"
-            d &= " FROM PromHeader"
-            d &= " WHERE PromType = " & CSQ(xPromType)
+            sSQL = " SELECT Ordering,PromType,PromNo,PromDesc, Alway,StartDate,EndDate"
+            sSQL &= " FROM PromHeader"
+            sSQL &= " WHERE PromType = " & CSQ(xPromType)
             ' A header is kept if it is marked Alway, if the current date falls between StartDate
             ' and EndDate inclusive, or if it starts on or after today. Upcoming promotions are
             ' therefore listed as well as running ones.
-            d &= " AND (Alway = 1 OR " & CSQ(LANRERO.CurrentDate) & " BETWEEN StartDate AND EndDate OR StartDate >= " & CSQ(LANRERO.CurrentDate) & ")"
-            d &= " ORDER BY Ordering,StartDate,PromNo"
+            sSQL &= " AND (Alway = 1 OR " & CSQ(LANRERO.CurrentDate) & " BETWEEN StartDate AND EndDate OR StartDate >= " & CSQ(LANRERO.CurrentDate) & ")"
+            sSQL &= " ORDER BY Ordering,StartDate,PromNo"
             Fill_DataSet(dsData, "PromHeader")
             Return True
         Catch ex As Exception
@@ -348,22 +348,22 @@ Partial Public Class Promotion
             ' The cast syntax differs by driver: MySQL needs CAST AS SIGNED and the other driver
             ' takes Convert(Integer, ...). Both cast branches must produce the same aliases.
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT Cast(DiscType as signed) AS Ordering"
-                d &= ",'BLL' AS PromType,DiscSeq AS PromNo,FreeItemCode AS PromDesc"
-                d &= ",Cast(IsPromotion as signed) AS Alway"
+                sSQL = " SELECT Cast(DiscType as signed) AS Ordering"
+                sSQL &= ",'BLL' AS PromType,DiscSeq AS PromNo,FreeItemCode AS PromDesc"
+                sSQL &= ",Cast(IsPromotion as signed) AS Alway"
             Else
-                d = " SELECT Convert(Integer,DiscType) AS Ordering"
-                d &= ",'BLL' AS PromType,DiscSeq AS PromNo,FreeItemCode AS PromDesc"
-                d &= ",Convert(Integer,IsPromotion) AS Alway"
+                sSQL = " SELECT Convert(Integer,DiscType) AS Ordering"
+                sSQL &= ",'BLL' AS PromType,DiscSeq AS PromNo,FreeItemCode AS PromDesc"
+                sSQL &= ",Convert(Integer,IsPromotion) AS Alway"
             End If
-            d &= " ,PromoStartDate AS StartDate,PromoEndDate AS EndDate"
-            d &= " FROM DiscSeqHeader"
+            sSQL &= " ,PromoStartDate AS StartDate,PromoEndDate AS EndDate"
+            sSQL &= " FROM DiscSeqHeader"
             ' Unlike the PromHeader version, only entries flagged IsPromotion or running today are
             ' returned. Entries that start later are not included.
-            d &= " WHERE (IsPromotion = 1 OR (" & CSQ(LANRERO.CurrentDate) & " BETWEEN PromoStartDate AND PromoEndDate))"
+            sSQL &= " WHERE (IsPromotion = 1 OR (" & CSQ(LANRERO.CurrentDate) & " BETWEEN PromoStartDate AND PromoEndDate))"
             ' The sort order mirrors Ordering, StartDate, PromNo through the underlying columns,
             ' so both active lists are ordered alike.
-            d &= " ORDER BY DiscType,PromoStartDate,DiscSeq"
+            sSQL &= " ORDER BY DiscType,PromoStartDate,DiscSeq"
             Fill_DataSet(dsData, "PromHeader")
             Return True
         Catch ex As Exception

@@ -7,10 +7,10 @@ Partial Public Class Promotion
     
     Public Function AddPromHeader(ByVal record As PromHeaderType) As Int16
         Try
-            ' The statement is built in d before the call, because Execute_NonQuery takes no SQL
+            ' The statement is built in sSQL before the call, because Execute_NonQuery takes no SQL
             ' argument. Text values go through CSQ, while numeric values are appended by CStr
             ' without quotes.
-            d = " INSERT INTO PromHeader" & _
+            sSQL = " INSERT INTO PromHeader" & _
                 "(PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note, Approved, " & _
                 "BudgetCode,AccountCode,SubAccountCode,CostCenterCode, CreatedDate," & _
                 "TargetQty,TargetAmt,ActualQty,ActualAmt, " & _
@@ -53,7 +53,7 @@ Partial Public Class Promotion
         Try
             ' CreatedDate, the target and actual columns and the Use columns are not listed, so a
             ' header added by import gets whatever the table supplies for them.
-            d = "INSERT INTO PromHeader" & _
+            sSQL = "INSERT INTO PromHeader" & _
                 "(PromType, PromNo, PromDesc, StartDate, EndDate, Alway, Priority, Note, BudgetCode,AccountCode,SubAccountCode,CostCenterCode, Ordering ,Approved) " & _
                 "VALUES(" & CSQ(record.PromType) & ", " & CSQ(record.PromNo) & ", " & CSQ(record.PromDesc) & ", " & CSQ(record.StartDate) & ", " & CSQ(record.EndDate) & ", " & _
                 CStr(record.Alway) & ", " & CStr(record.Priority) & ", " & CSQ(record.Note) & ", " & CSQ(record.BudgetCode) & ", " & CSQ(record.AccountCode) & ", " & CSQ(record.SubAccountCode) & ", " & CSQ(record.CostCenterCode) & ", " & CStr(record.Ordering) & ", " & CStr(record.Approved) & ")"
@@ -75,7 +75,7 @@ Partial Public Class Promotion
             ' PromType and PromNo appear only in the WHERE clause, so an edit cannot change a key.
             ' ActualQty, ActualAmt, CreatedDate and Ordering are not in the SET list and keep
             ' their stored values.
-            d = " UPDATE PromHeader" & _
+            sSQL = " UPDATE PromHeader" & _
                 " SET PromDesc = " & CSQ(record.PromDesc) & _
                 ", StartDate = " & CSQ(record.StartDate) & _
                 ", EndDate = " & CSQ(record.EndDate) & _
@@ -98,7 +98,7 @@ Partial Public Class Promotion
             If recordAffect > 0 Then
                 ' The log is written only when at least one row changed. The third flag is 1 here,
                 ' while the item add sets the second and the deletes set the fourth.
-                Call Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Call Save_Log(CurrentTask, "", sSQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not edit record to PromHeader!" & vbCrLf & ex.Message, "EditPromHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -112,7 +112,7 @@ Partial Public Class Promotion
         Try
             ' This narrower update leaves the budget codes, the targets and UseAlway, UseStartDate
             ' and UseEndDate as they are in the database.
-            d = "UPDATE PromHeader" & _
+            sSQL = "UPDATE PromHeader" & _
                 " SET PromDesc = " & CSQ(record.PromDesc) & _
                 ", StartDate = " & CSQ(record.StartDate) & _
                 ", EndDate = " & CSQ(record.EndDate) & _
@@ -137,7 +137,7 @@ Partial Public Class Promotion
         Try
             ' No WHERE clause, so this empties the whole table. Success is tested with >= 0, so an
             ' already empty table still returns True.
-            d = "DELETE FROM PromHeader"
+            sSQL = "DELETE FROM PromHeader"
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 0 Then
                 Return True
@@ -153,7 +153,7 @@ Partial Public Class Promotion
     Public Function Delete_PromHeader(ByVal iPromType As String) As Boolean
         Try
             ' Removes every header of one type; zero matching rows still counts as success.
-            d = " DELETE FROM PromHeader" & _
+            sSQL = " DELETE FROM PromHeader" & _
                 " WHERE PromType = " & CSQ(iPromType)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 0 Then
@@ -171,14 +171,14 @@ Partial Public Class Promotion
         Try
             ' Only the header row is removed. The items of the promotion stay in PromItem until
             ' DeletePromItem is called with the same type and number.
-            d = "DELETE FROM PromHeader" & _
+            sSQL = "DELETE FROM PromHeader" & _
                 " WHERE PromType = " & CSQ(iPromType) & _
                 " AND PromNo = " & CSQ(iPromNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 ' Same flag position as the PromItem delete log, and likewise written only when a
                 ' row was removed.
-                Call Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Call Save_Log(CurrentTask, "", sSQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record from PromHeader!" & vbCrLf & ex.Message, "DeletePromHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -189,12 +189,12 @@ Partial Public Class Promotion
     Public Function GetPromHeaderByType(ByVal iPromType As String) As DataSet
         Dim vReturnValue As New DataSet
         Try
-            d = " SELECT PromType, PromNo, PromDesc, StartDate, EndDate, Alway, Priority, Note"
-            d &= " ,Approved"
-            d &= " FROM PromHeader"
-            d &= " WHERE PromType  = " & CSQ(iPromType)
+            sSQL = " SELECT PromType, PromNo, PromDesc, StartDate, EndDate, Alway, Priority, Note"
+            sSQL &= " ,Approved"
+            sSQL &= " FROM PromHeader"
+            sSQL &= " WHERE PromType  = " & CSQ(iPromType)
             ' Rows come back sorted by PromNo. The type match is exact, with no trimming.
-            d &= " ORDER BY PromNo"
+            sSQL &= " ORDER BY PromNo"
             Call Fill_DataSet(vReturnValue, "PromHeader")
         Catch ex As Exception
             MessageBox.Show("Could not read promotion header data!" & vbCrLf & ex.Message, "GetPromHeaderByType", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -207,18 +207,18 @@ Partial Public Class Promotion
         Try
             ' This is the fullest header read, including Ordering, which Get_PromHeader does not
             ' select.
-            d = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note"
-            d &= " ,Approved"
-            d &= " ,CreatedDate"
-            d &= " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode"
-            d &= " ,TargetQty,TargetAmt,ActualQty,ActualAmt"
-            d &= " ,UseAlway,UseStartDate,UseEndDate,Ordering"
-            d &= " FROM PromHeader"
+            sSQL = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note"
+            sSQL &= " ,Approved"
+            sSQL &= " ,CreatedDate"
+            sSQL &= " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode"
+            sSQL &= " ,TargetQty,TargetAmt,ActualQty,ActualAmt"
+            sSQL &= " ,UseAlway,UseStartDate,UseEndDate,Ordering"
+            sSQL &= " FROM PromHeader"
             ' RTRIM on the column and Trim on the argument let keys with trailing spaces match, so
             ' a stored "P01  " is found with "P01" or "P01 ". A Nothing argument makes Trim throw,
             ' which lands in the Catch and returns an empty DataSet.
-            d &= " WHERE RTRIM(PromType)  = " & CSQ(iPromType.Trim)
-            d &= " AND RTRIM(PromNo) = " & CSQ(iPromNo.Trim)
+            sSQL &= " WHERE RTRIM(PromType)  = " & CSQ(iPromType.Trim)
+            sSQL &= " AND RTRIM(PromNo) = " & CSQ(iPromNo.Trim)
             Call Fill_DataSet(vReturnValue, "PromHeader")
         Catch ex As Exception
             MessageBox.Show("Could not read promotion header data!" & vbCrLf & ex.Message, "GetPromHeaderByTypeByPromNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -230,7 +230,7 @@ Partial Public Class Promotion
         ' Stays empty if the query throws.
         Dim vReturnValue As String = ""
         Try
-            d = "SELECT PromDesc FROM PromHeader WHERE PromType = " & CSQ(iPromType) & " AND PromNo = " & CSQ(iPromNo)
+            sSQL = "SELECT PromDesc FROM PromHeader WHERE PromType = " & CSQ(iPromType) & " AND PromNo = " & CSQ(iPromNo)
             vReturnValue = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show("Could not read promotion group data!" & vbCrLf & ex.Message, "GetPromDesc", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -243,10 +243,10 @@ Partial Public Class Promotion
         ' budget, target, actual and Use columns.
         Dim vReturnValue As New DataTable("PromHeader")
         Try
-            d = "SELECT PromType, PromNo, PromDesc, StartDate, EndDate, Alway, Priority, Note"
-            d &= " FROM PromHeader"
-            d &= " WHERE PromType  = " & CSQ(iPromType)
-            d &= " AND PromNo = " & CSQ(iPromNo)
+            sSQL = "SELECT PromType, PromNo, PromDesc, StartDate, EndDate, Alway, Priority, Note"
+            sSQL &= " FROM PromHeader"
+            sSQL &= " WHERE PromType  = " & CSQ(iPromType)
+            sSQL &= " AND PromNo = " & CSQ(iPromNo)
             Call Fill_DataTable(vReturnValue, "PromHeader")
         Catch ex As Exception
             MessageBox.Show("Could not read promotion header data!" & vbCrLf & ex.Message, "GetPromHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -256,7 +256,7 @@ Partial Public Class Promotion
 
     Friend Function Get_PromHeader(ByRef rPromHeader As PromotionHeader, ByVal iPromType As String, ByVal iPromNo As String) As Boolean
         Try
-            d = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note" & _
+            sSQL = " SELECT PromType,PromNo,PromDesc,StartDate,EndDate,Alway,Priority,Note" & _
                 " ,Approved" & _
                 " ,CreatedDate" & _
                 " ,BudgetCode,AccountCode,SubAccountCode,CostCenterCode" & _
@@ -312,7 +312,7 @@ Partial Public Class Promotion
 
     Public Function AddPromItem(ByVal record As PromItemType) As Int16
         Try
-            d = "INSERT INTO PromItem" & _
+            sSQL = "INSERT INTO PromItem" & _
                 "(PromType, PromNo, PromCode, BreakBy, DiscFor, PerPC)" & _
                 " VALUES(" & _
                 CSQ(record.PromType) & _
@@ -323,7 +323,7 @@ Partial Public Class Promotion
                 ", " & CStr(record.PerPC) & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Call Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Call Save_Log(CurrentTask, "", sSQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to PromItem!" & vbCrLf & ex.Message, "AddPromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -335,7 +335,7 @@ Partial Public Class Promotion
     Public Function AddPromItem_Import(ByVal record As PromItemType) As Boolean
         Dim vReturnValue As Boolean
         Try
-            d = "INSERT INTO PromItem" & _
+            sSQL = "INSERT INTO PromItem" & _
                 "(PromType, PromNo, PromCode, BreakBy, DiscFor, PerPC)" & _
                 " VALUES(" & _
                 CSQ(record.PromType) & _
@@ -356,15 +356,15 @@ Partial Public Class Promotion
     End Function
     Public Function EditPromItem(ByVal record As PromItemType) As Int16
         Try
-            d = "UPDATE PromItem SET"
+            sSQL = "UPDATE PromItem SET"
             ' PromType, PromNo and PromCode together pick one item; only BreakBy, DiscFor and
             ' PerPC can be changed. No log entry is written here.
-            d &= " BreakBy = " & CSQ(CStr(record.BreakBy))
-            d &= " , DiscFor = " & CSQ(CStr(record.DiscFor))
-            d &= " , PerPC = " & CStr(record.PerPC)
-            d &= " WHERE PromType = " & CSQ(record.PromType)
-            d &= " AND PromNo = " & CSQ(record.PromNo)
-            d &= " AND PromCode = " & CSQ(record.PromCode)
+            sSQL &= " BreakBy = " & CSQ(CStr(record.BreakBy))
+            sSQL &= " , DiscFor = " & CSQ(CStr(record.DiscFor))
+            sSQL &= " , PerPC = " & CStr(record.PerPC)
+            sSQL &= " WHERE PromType = " & CSQ(record.PromType)
+            sSQL &= " AND PromNo = " & CSQ(record.PromNo)
+            sSQL &= " AND PromCode = " & CSQ(record.PromCode)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not edit record to PromItem!" & vbCrLf & ex.Message, "EditPromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -376,13 +376,13 @@ Partial Public Class Promotion
     Public Function EditPromItem_Import(ByVal record As PromItemType) As Boolean
         Dim vReturnValue As Boolean
         Try
-            d = "UPDATE PromItem SET"
-            d &= " BreakBy = " & CSQ(CStr(record.BreakBy))
-            d &= " , DiscFor = " & CSQ(CStr(record.DiscFor))
-            d &= " , PerPC = " & CStr(record.PerPC)
-            d &= " WHERE PromType = " & CSQ(record.PromType)
-            d &= " AND PromNo = " & CSQ(record.PromNo)
-            d &= " AND PromCode = " & CSQ(record.PromCode)
+            sSQL = "UPDATE PromItem SET"
+            sSQL &= " BreakBy = " & CSQ(CStr(record.BreakBy))
+            sSQL &= " , DiscFor = " & CSQ(CStr(record.DiscFor))
+            sSQL &= " , PerPC = " & CStr(record.PerPC)
+            sSQL &= " WHERE PromType = " & CSQ(record.PromType)
+            sSQL &= " AND PromNo = " & CSQ(record.PromNo)
+            sSQL &= " AND PromCode = " & CSQ(record.PromCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 vReturnValue = True
@@ -398,7 +398,7 @@ Partial Public Class Promotion
         Try
             ' No WHERE clause, so this empties the whole PromItem table. Zero rows deleted still
             ' counts as success.
-            d = "DELETE FROM PromItem"
+            sSQL = "DELETE FROM PromItem"
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 0 Then
                 Return True
@@ -414,7 +414,7 @@ Partial Public Class Promotion
     Public Function Delete_PromItem(ByVal iPromType As String) As Boolean
         Try
             ' Removes every item of one type; zero matching rows still returns True.
-            d = " DELETE FROM PromItem" & _
+            sSQL = " DELETE FROM PromItem" & _
                 " WHERE PromType = " & CSQ(iPromType)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 0 Then
@@ -432,9 +432,9 @@ Partial Public Class Promotion
         Try
             ' Removes all items of one promotion and writes no log, unlike the three-key overload
             ' below.
-            d = "DELETE FROM PromItem"
-            d &= " WHERE PromType = " & CSQ(iPromType)
-            d &= " AND PromNo = " & CSQ(iPromNo)
+            sSQL = "DELETE FROM PromItem"
+            sSQL &= " WHERE PromType = " & CSQ(iPromType)
+            sSQL &= " AND PromNo = " & CSQ(iPromNo)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record from PromItem!" & vbCrLf & ex.Message, "DeletePromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -444,13 +444,13 @@ Partial Public Class Promotion
 
     Public Function DeletePromItem(ByVal iPromType As String, ByVal iPromNo As String, ByVal iPromCode As String) As Int16
         Try
-            d = "DELETE FROM PromItem"
-            d &= " WHERE PromType = " & CSQ(iPromType)
-            d &= " AND PromNo = " & CSQ(iPromNo)
-            d &= " AND PromCode = " & CSQ(iPromCode)
+            sSQL = "DELETE FROM PromItem"
+            sSQL &= " WHERE PromType = " & CSQ(iPromType)
+            sSQL &= " AND PromNo = " & CSQ(iPromNo)
+            sSQL &= " AND PromCode = " & CSQ(iPromCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Call Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Call Save_Log(CurrentTask, "", sSQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record from PromItem!" & vbCrLf & ex.Message, "DeletePromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
