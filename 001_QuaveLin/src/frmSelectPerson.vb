@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Person selection, written from its caller frmPersonWorkEntry (Lookup_Person) and from
-''' frmSelectEmployee beside it: lists the persons of BranchCode among the worked codes
+''' Person selection for frmPersonWorkEntry (Lookup_Person): lists the persons of BranchCode
+''' among the worked codes
 ''' (Worked_VCode, a comma list of CSQ-quoted codes) and hands back VCode and VName.
 ''' </summary>
 Public Class frmSelectPerson

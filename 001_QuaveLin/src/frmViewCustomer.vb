@@ -1,6 +1,6 @@
 ''' <summary>
-''' The customers that use a price list (frmGroupPriceList's View Customer). Written from its
-''' caller (PriceListNo, ShowDialog) on Customer.Select_CustomerPriceList.
+''' The customers that use a price list (frmGroupPriceList's View Customer): the caller sets
+''' PriceListNo and calls ShowDialog, and the list comes from Customer.Select_CustomerPriceList.
 ''' </summary>
 Public Class frmViewCustomer
     Private CustObj As New Customer

@@ -1,6 +1,6 @@
-' Menu 7H (View User Log): frmMDIMain opens this screen, which no file held. Written from its
-' opener (a view screen that only offers Close) and the UserLog class's Select_UserLog_View
-' overloads: the log of one user, or of every user when User ID is blank, between two dates.
+' Menu 7H (View User Log): frmMDIMain opens this view screen, which only offers Close. Through
+' the UserLog class's Select_UserLog_View overloads it lists the log of one user, or of every
+' user when User ID is blank, between two dates.
 Public Class frmViewUserLog
     Dim UserLogObj As New UserLog
     Dim dsUserLog As New DataSet
