@@ -310,7 +310,7 @@ Public Class frmUpdateCountStockOnVan
         Dim rTransacHeader As Transac.TransacHeaderType
         Dim rTransacDetail As Transac.TransacDetailType
         Dim lcDocNo As String
-        Dim lnStatus As Int16
+        Dim lnSeq As Int16
         Dim lnErrorStatus As Int16 = 0
         Dim rTransac As New Transac
         Dim objDocNumber As New DocNumber
@@ -318,7 +318,7 @@ Public Class frmUpdateCountStockOnVan
         Dim rStock As StockOnVan.StockOnVanType
         Dim objCountStkOnVan As New CountStockOnVan
 
-        Dim lnDocNo As Int32 = 0
+        Dim lnUnitQty As Int32 = 0
         Dim lcItemCode As String = ""
         Dim lnQty As Int32 = 0
 
@@ -352,8 +352,8 @@ Public Class frmUpdateCountStockOnVan
                 'Set countstock status to final
                 objCountStkOnVan.UpdateCountStatus(CStr(dtrCountStkHead("CountNo")), "F")
 
-                lnStatus = 1
-                lnDocNo = 0
+                lnSeq = 1
+                lnUnitQty = 0
                 lcItemCode = ""
                 lnQty = 0
 
@@ -385,11 +385,11 @@ Public Class frmUpdateCountStockOnVan
 
                         ' A positive difference is spread over the item's successive unit rows.
                         ' With DiffQty 27 and factors 12 then 1, the rows get 2 and 3. A zero or
-                        ' negative remainder gives Qty 0, which is not written (884).
+                        ' negative remainder gives Qty 0, which is not written.
                         If lnQty > 0 Then
-                            lnDocNo = lnQty \ dtrCountStkDetl("UnitFactor")
-                            lnQty = lnQty - (lnDocNo * dtrCountStkDetl("UnitFactor"))
-                            rTransacDetail.Qty = lnDocNo
+                            lnUnitQty = lnQty \ dtrCountStkDetl("UnitFactor")
+                            lnQty = lnQty - (lnUnitQty * dtrCountStkDetl("UnitFactor"))
+                            rTransacDetail.Qty = lnUnitQty
 
                         Else
                             rTransacDetail.Qty = 0
@@ -398,14 +398,14 @@ Public Class frmUpdateCountStockOnVan
 
                         rTransacDetail.DocNo = lcDocNo
                         rTransacDetail.TransacType = varTransacType
-                        rTransacDetail.Seq = lnStatus
+                        rTransacDetail.Seq = lnSeq
                         rTransacDetail.ItemCode = dtrCountStkDetl("ItemCode")
                         rTransacDetail.Price = dtrCountStkDetl("UnitPrice")
                         rTransacDetail.UnitCode = dtrCountStkDetl("UnitCode")
 
                         If rTransacDetail.Qty <> 0 Then
                             rTransac.AddTransacDetail(rTransacDetail)
-                            lnStatus = CShort(lnStatus + 1)
+                            lnSeq = CShort(lnSeq + 1)
                         End If
 
                     End If
@@ -438,7 +438,7 @@ Public Class frmUpdateCountStockOnVan
         Dim rTransacHeader As Transac.TransacHeaderType
         Dim rTransacDetail As Transac.TransacDetailType
         Dim lcDocNo As String
-        Dim lnStatus As Int16
+        Dim lnSeq As Int16
         Dim rTransac As New Transac
         Dim objVan As New Van
         Dim objDocNumber As New DocNumber
@@ -483,7 +483,7 @@ Public Class frmUpdateCountStockOnVan
                 Do
                     lnGen = lnGen + 1
                     lcDocNo = objDocNumber.GenDocNo(lcBranchCode, DocNumber.TransactionType.AdjustByTake, True, lnGen)
-                Loop Until rTransac.DocumentExist(lcDocNo, CStr(8)) = False
+                Loop Until rTransac.DocumentExist(lcDocNo, varTransacType) = False
 
                 With GridCountStkHeader
                     rTransacHeader.DocNo = lcDocNo
@@ -505,7 +505,7 @@ Public Class frmUpdateCountStockOnVan
                 'Set countstock status to final
                 objCountStkOnVan.UpdateCountStatus(CV.String(dtrCountStkHead("CountNo")), "F")
 
-                lnStatus = 1
+                lnSeq = 1
                 lcItemCode = ""
                 lnQty = 0
 
@@ -536,7 +536,7 @@ Public Class frmUpdateCountStockOnVan
 
                     rTransacDetail.DocNo = lcDocNo
                     rTransacDetail.TransacType = varTransacType
-                    rTransacDetail.Seq = lnStatus
+                    rTransacDetail.Seq = lnSeq
                     rTransacDetail.ItemCode = iItemCode
                     rTransacDetail.Price = Unitprice
                     rTransacDetail.UnitCode = Unitcode
@@ -548,7 +548,7 @@ Public Class frmUpdateCountStockOnVan
                     ' 1..n without gaps.
                     If rTransacDetail.Qty <> 0 Then
                         rTransac.AddTransacDetail(rTransacDetail)
-                        lnStatus = CShort(lnStatus + 1)
+                        lnSeq = CShort(lnSeq + 1)
                     End If
 
                     ' Lets the form repaint and the progress bar move while the loop runs on the
