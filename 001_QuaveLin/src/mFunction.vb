@@ -112,7 +112,7 @@ Module mFunction
         Select Case FieldType
             Case TypeOfField.typeBit
                 If IsDBNull(Value) Then
-                    FieldValue = CInt(0)
+                    FieldValue = 0
                 Else
                     FieldValue = CInt(Val(Value))
                 End If
@@ -126,7 +126,7 @@ Module mFunction
                 If IsDBNull(Value) Then
                     FieldValue = 0
                 Else
-                    FieldValue = CDbl(Val(Value))
+                    FieldValue = Val(Value)
                 End If
             Case TypeOfField.typeString
                 If IsDBNull(Value) Or Value.GetType().ToString().Trim().Length = 0 Then
@@ -136,7 +136,7 @@ Module mFunction
                 End If
             Case TypeOfField.typeBoolean
                 If IsDBNull(Value) Then
-                    FieldValue = CInt(0)
+                    FieldValue = 0
                 Else
                     FieldValue = CInt(Val(Value))
                 End If

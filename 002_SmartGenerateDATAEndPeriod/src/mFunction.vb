@@ -84,7 +84,7 @@ Module mFunction
                 End If
             Case TypeOfField.typeIntegerOrLong
                 If IsDBNull(Value) Then
-                    FieldValue = CInt(0)
+                    FieldValue = 0
                 Else
                     FieldValue = CLng(Val(Value))
                 End If
@@ -92,7 +92,7 @@ Module mFunction
                 If IsDBNull(Value) Then
                     FieldValue = 0
                 Else
-                    FieldValue = CDbl(Val(Value))
+                    FieldValue = Val(Value)
                 End If
             Case TypeOfField.typeString
                 If IsDBNull(Value) Or Value.GetType.ToString.Trim.Length = 0 Then
