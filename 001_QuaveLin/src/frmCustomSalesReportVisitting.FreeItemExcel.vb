@@ -108,7 +108,7 @@ Partial Public Class frmCustomSalesReportVisitting
                     ' The header loop also seeds twelve zeroed accumulators, one per month. Slot j
                     ' - 1 holds month j, whose value goes in column 1 + j.
                     For j = 1 To 12
-                        MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(CInt(j), False)
+                        MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(j, False)
                         Dim MyMonthStr As New Month_CS_PC
                         MyMonthStr.CS = 0
                         MyMonthStr.PC = 0
@@ -292,7 +292,7 @@ Partial Public Class frmCustomSalesReportVisitting
                 MySheet.Cells(Row, 1).Value = "Standard Price"
                 Dim j As Integer
                 For j = 1 To 12
-                    MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(CInt(j), False)
+                    MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(j, False)
                     Dim MyMonthStr As New Month_CS_PC
                     MyMonthStr.CS = 0
                     MyMonthStr.PC = 0
@@ -408,7 +408,7 @@ Partial Public Class frmCustomSalesReportVisitting
                     MySheet.Cells(Row, 1).Value = "Standard Price"
                     Dim j As Integer
                     For j = 1 To 12
-                        MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(CInt(j), False)
+                        MySheet.Cells(Row, 1 + j).Value = DateAndTime.MonthName(j, False)
                         Dim MyMonthStr As New Month_CS_PC
                         MyMonthStr.CS = 0
                         MyMonthStr.PC = 0

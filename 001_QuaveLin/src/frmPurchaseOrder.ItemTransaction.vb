@@ -69,7 +69,7 @@ Partial Public Class frmPurchaseOrder
             ' line being edited and is not a duplicate.
             Dim nRow As DataGridViewRow
             For Each nRow In Me.dgvPO.Rows
-                If txtItemCode.Text.ToString.Equals(nRow.Cells("colItemCode").Value.ToString) AndAlso _
+                If txtItemCode.Text.Equals(nRow.Cells("colItemCode").Value.ToString) AndAlso _
                _UnitCode.Equals(nRow.Cells("colUnitCode").Value.ToString) AndAlso _
                chbIsFree.Checked = CV.Boolean(nRow.Cells("ColIsFree").Value) Then
                     If EditItem Then
