@@ -113,7 +113,7 @@ Partial Public Class frmCustomSalesReportVisitting
 
                     ' Twelve month accumulators, index 0 being January. They are rebuilt for each
                     ' salesman so totals never carry from one sheet to the next.
-                    Dim xx As Collection(Of Month_CS_PC) = New Collection(Of Month_CS_PC)
+                    Dim MonthTotals As Collection(Of Month_CS_PC) = New Collection(Of Month_CS_PC)
 
                     _SalesNo = CV.String(dataRow0("SalesNo"))
                     Dim _SalesName As String = CV.String(dataRow0("SalesName"))
@@ -150,7 +150,7 @@ Partial Public Class frmCustomSalesReportVisitting
                         objMonth_CS_PC.CS = 0
                         objMonth_CS_PC.PC = 0
                         objMonth_CS_PC.Total_PC = 0
-                        xx.Add(objMonth_CS_PC)
+                        MonthTotals.Add(objMonth_CS_PC)
                     Next
 
                     ' 14 columns by 1 row: salesman label, product and the twelve months.
@@ -200,7 +200,7 @@ Partial Public Class frmCustomSalesReportVisitting
                                 ws.Cells(row, col + 1 + i).Value = _Qty_CS.ToString & " / " & _Qty_PC.ToString
                             End If
 
-                            Dim objMonth_CS_PC As Month_CS_PC = xx.Item(i - 1)
+                            Dim objMonth_CS_PC As Month_CS_PC = MonthTotals.Item(i - 1)
                             ' Cases and pieces are summed separately and never re-split, so the
                             ' pieces total can pass one case. Two products at 0 / 8 with factor 12
                             ' total "0 / 16", while Total_PC is 16. Products with different
@@ -210,7 +210,7 @@ Partial Public Class frmCustomSalesReportVisitting
                             objMonth_CS_PC.Total_PC = objMonth_CS_PC.Total_PC + _Qty1
                             ' Writing the item back keeps the running totals right however the
                             ' type is copied on read.
-                            xx.Item(i - 1) = objMonth_CS_PC
+                            MonthTotals.Item(i - 1) = objMonth_CS_PC
 
                             ' Lets the form repaint the progress bar and label between the
                             ' per-month queries.
@@ -227,8 +227,8 @@ Partial Public Class frmCustomSalesReportVisitting
                     row = row + 1
 
                     ws.Cells(row, col + 0).Value = "รวมทั้งหมด(หน่วยขาย / ชิ้น) : "
-                    For i As Integer = 1 To xx.Count
-                        Dim objMonth_CS_PC As Month_CS_PC = xx.Item(i - 1)
+                    For i As Integer = 1 To MonthTotals.Count
+                        Dim objMonth_CS_PC As Month_CS_PC = MonthTotals.Item(i - 1)
                         ws.Cells(row, col + 1 + i).Value = objMonth_CS_PC.CS.ToString & " / " & objMonth_CS_PC.PC.ToString
                     Next
 
@@ -237,8 +237,8 @@ Partial Public Class frmCustomSalesReportVisitting
                     row = row + 1
 
                     ws.Cells(row, col + 0).Value = "รวมทั้งหมด(ชิ้น) : "
-                    For i As Integer = 1 To xx.Count
-                        Dim objMonth_CS_PC As Month_CS_PC = xx.Item(i - 1)
+                    For i As Integer = 1 To MonthTotals.Count
+                        Dim objMonth_CS_PC As Month_CS_PC = MonthTotals.Item(i - 1)
                         ws.Cells(row, col + 1 + i).Value = objMonth_CS_PC.Total_PC
                     Next
 

@@ -497,7 +497,7 @@ Public Class AccumulateBO
                 Dim iBigUnitFactor As Single
                 Dim dAmt As Single
 
-                Dim Q As Integer
+                Dim BigUnitQty As Integer
                 Try
                     ' The table does not exist before the first group, so Tables returns Nothing
                     ' and the exception is ignored. Later groups clear it so that it holds only
@@ -535,8 +535,8 @@ Public Class AccumulateBO
                                 iBigUnitFactor = ProductObj.Get_BigUnitFactor(xItemCode)
                                 ' Only whole big units count: 25 pcs with a factor of 12 give 2,
                                 ' and the 1 leftover piece is dropped.
-                                If iBigUnitFactor > 0 Then Q = iQty \ iBigUnitFactor
-                                SumBigUnit += Q
+                                If iBigUnitFactor > 0 Then BigUnitQty = iQty \ iBigUnitFactor
+                                SumBigUnit += BigUnitQty
                             End If
                             'Sum
                             sumQty += iQty
@@ -818,7 +818,7 @@ Public Class AccumulateBO
                 Dim iBigUnitFactor As Single
                 Dim dAmt As Single
 
-                Dim Q As Integer
+                Dim BigUnitQty As Integer
                 Try
                     dsPromGroup.Tables("PromGroupItem").Clear()
                 Catch ex As Exception
@@ -847,8 +847,8 @@ Public Class AccumulateBO
                             '-----------------------------
                             If cGroupBigUnit = 1 Then
                                 iBigUnitFactor = ProductObj.Get_BigUnitFactor(xItemCode)
-                                If iBigUnitFactor > 0 Then Q = iQty \ iBigUnitFactor
-                                SumBigUnit += Q
+                                If iBigUnitFactor > 0 Then BigUnitQty = iQty \ iBigUnitFactor
+                                SumBigUnit += BigUnitQty
                             End If
                             'Sum
                             sumQty += iQty
