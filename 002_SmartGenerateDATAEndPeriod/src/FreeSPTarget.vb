@@ -220,11 +220,9 @@ Public Class FreeSPTarget
         End Try
     End Function
     Friend Function Get_TargetDesc(ByVal iTargetCode As String) As String
-        Dim rTargetDesc As String = ""
         Try
             cmdText = " SELECT TargetDesc FROM PromTargetHeader WHERE TargetCode = " & CSQ(iTargetCode)
-            rTargetDesc = Execute_Scalar_String()
-            Return rTargetDesc
+            Return Execute_Scalar_String()
         Catch ex As Exception
             Return ""
         End Try
@@ -245,7 +243,6 @@ Public Class FreeSPTarget
         End Try
     End Function
     Friend Function Get_Last_Modified(ByVal iTargetCode As String) As String
-        Dim rValue As String = ""
         Try
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
@@ -254,8 +251,7 @@ Public Class FreeSPTarget
                     cmdText = " SELECT CAST( last_modified AS varchar )"
             End Select
             cmdText &= " FROM PromTargetHeader WHERE TargetCode = " & CSQ(iTargetCode)
-            rValue = Execute_Scalar_String()
-            Return rValue
+            Return Execute_Scalar_String()
         Catch ex As Exception
             Return ""
         End Try
