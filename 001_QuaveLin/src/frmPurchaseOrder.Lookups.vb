@@ -275,7 +275,7 @@ Partial Public Class frmPurchaseOrder
         Dim DTa As New DataSet
         Dim DR As DataRow
         Dim I As Int16
-        Dim Itot As Integer
+        Dim OrderQty As Integer
         Dim Vat As Double
         Dim RecQty As Integer
 
@@ -336,7 +336,7 @@ Partial Public Class frmPurchaseOrder
                 ' unit: Qty 24 with UnitFactor 12 shows 2. The result is rounded to an Integer, so
                 ' 30 / 12 = 2.5 shows as 2 under banker's rounding. A zero UnitFactor throws into
                 ' the Catch and leaves only the rows added so far.
-                Itot = DTa_D.Tables(0).Rows(I)("Qty") / DTa_D.Tables(0).Rows(I)("UnitFactor")
+                OrderQty = DTa_D.Tables(0).Rows(I)("Qty") / DTa_D.Tables(0).Rows(I)("UnitFactor")
                 ' vatType must be set before any detail row is read, because a Nothing value
                 ' throws here. For "IV" the total column is NetAmount alone. Otherwise VatAmount
                 ' is rounded and added: NetAmount 100 with VatAmount 6.999 gives 107.00.
@@ -355,11 +355,11 @@ Partial Public Class frmPurchaseOrder
                     .Rows.Item(I).Cells(1).Value = DTa_D.Tables(0).Rows(I)("ItemCode")
                     .Rows.Item(I).Cells(2).Value = DTa_D.Tables(0).Rows(I)("ItemDesc")
                     .Rows.Item(I).Cells(3).Value = DTa_D.Tables(0).Rows(I)("IsFree")
-                    .Rows.Item(I).Cells(4).Value = Itot
+                    .Rows.Item(I).Cells(4).Value = OrderQty
                     .Rows.Item(I).Cells(5).Value = RecQty
                     ' Outstanding quantity is ordered minus received, both in the line's unit: 5
                     ' ordered and 2 received leaves 3.
-                    .Rows.Item(I).Cells(6).Value = Itot - RecQty
+                    .Rows.Item(I).Cells(6).Value = OrderQty - RecQty
                     .Rows.Item(I).Cells(7).Value = DTa_D.Tables(0).Rows(I)("UnitCode")
                     .Rows.Item(I).Cells(8).Value = DTa_D.Tables(0).Rows(I)("UnitFactor")
                     .Rows.Item(I).Cells(9).Value = DTa_D.Tables(0).Rows(I)("UnitName")
