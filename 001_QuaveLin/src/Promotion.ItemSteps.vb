@@ -63,7 +63,7 @@ Partial Public Class Promotion
 	''' this type.
 	''' </summary>
 	Public Function IsExistPromItem(ByVal iPromType As String, ByVal iPromCode As String) As Boolean
-		Dim ssql1 As String
+		Dim FoundCode As String
 		
 		Try
 			sSQL = "SELECT PromCode"
@@ -72,14 +72,14 @@ Partial Public Class Promotion
 			sSQL = sSQL & " AND PromCode = " & CSQ(iPromCode)
 			' Execute_Scalar_String is given no query text, so sSQL must be complete before this
 			' call.
-			ssql1 = Execute_Scalar_String()
+			FoundCode = Execute_Scalar_String()
 		Catch ex As Exception
 			MessageBox.Show("Could not read promotion item data!" & vbCrLf & ex.Message, "IsExistPromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
-		' If the query throws, ssql1 stays Nothing, and VB compares Nothing equal to "", so a read
+		' If the query throws, FoundCode stays Nothing, and VB compares Nothing equal to "", so a read
 		' error comes back as False, the same as "not found".
-		If ssql1 = "" Then
+		If FoundCode = "" Then
 			IsExistPromItem = False
 		Else
 			IsExistPromItem = True
@@ -87,7 +87,7 @@ Partial Public Class Promotion
 	End Function
 	
 	Public Function IsExistPromItem(ByVal iPromType As String, ByVal iPromNo As String, ByVal iPromCode As String) As Boolean
-		Dim ssql1 As String
+		Dim FoundCode As String
 		
 		Try
 			sSQL = "SELECT PromCode"
@@ -95,13 +95,13 @@ Partial Public Class Promotion
 			sSQL = sSQL & " WHERE PromType  = " & CSQ(iPromType)
 			sSQL = sSQL & " AND PromNo = " & CSQ(iPromNo)
 			sSQL = sSQL & " AND PromCode = " & CSQ(iPromCode)
-			ssql1 = Execute_Scalar_String()
+			FoundCode = Execute_Scalar_String()
 		Catch ex As Exception
 			MessageBox.Show("Could not read promotion item data!" & vbCrLf & ex.Message, "IsExistPromItem", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 		
-		' As above, a failed read leaves ssql1 as Nothing and is reported as False.
-		If ssql1 = "" Then
+		' As above, a failed read leaves FoundCode as Nothing and is reported as False.
+		If FoundCode = "" Then
 			IsExistPromItem = False
 		Else
 			IsExistPromItem = True
