@@ -654,25 +654,25 @@ Public Class frmSalesReportByStock
                 StartColumn2 = 0
                 StartRow = StartColumn1
 
-                Dim StrBataless As String = ""
+                Dim StrOptions As String = ""
 
                 ws1.Cells(0, StartColumn2).Value = " Printed Date : " & CV.StringDDMMMYYYY(LANRERO.CurrentDate, " ") & " " & CV.StringTimeHHMM(Now, ":")
 
                 ' The options text is added to the title so the printed sheet shows which
                 ' credit-note and free-item settings were used.
                 If IncludeCN = True Then
-                    StrBataless = StrBataless & "  " & "[Including Credit Note] "
+                    StrOptions = StrOptions & "  " & "[Including Credit Note] "
                 Else
-                    StrBataless = StrBataless & "  " & "[Excluding Credit Note] "
+                    StrOptions = StrOptions & "  " & "[Excluding Credit Note] "
                 End If
 
                 If IncludeFreeQty = True Then
-                    StrBataless = StrBataless & "  " & "[Including Free Item] "
+                    StrOptions = StrOptions & "  " & "[Including Free Item] "
                 Else
-                    StrBataless = StrBataless & "  " & "[Excluding Free Item] "
+                    StrOptions = StrOptions & "  " & "[Excluding Free Item] "
                 End If
 
-                ws1.Cells(1, StartColumn2).Value = Me.xpcReportName.Text & "  " & StrBataless
+                ws1.Cells(1, StartColumn2).Value = Me.xpcReportName.Text & "  " & StrOptions
                 ws1.Cells(2, StartColumn2).Value = " วันที่(Date) : " & CV.StringDDMMMYYYY(FromDate, " ") & " To " & CV.StringDDMMMYYYY(ToDate, " ")
                 ws1.Cells(3, StartColumn2).Value = "พนักงานขาย : " & SalesNo & "  " & SalesName
 
