@@ -129,7 +129,7 @@ Public Class frmAdjustStock
             LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
 
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator"
                     Case "administrators"
@@ -155,7 +155,7 @@ Public Class frmAdjustStock
         Try
             ' Load calls this with False before Set_Permission has filled rGroupPermission, so the
             ' first reset skips the right check.
-            If iNewDocument AndAlso Not rGroupPermission.Created = 1 Then
+            If iNewDocument AndAlso Not rGroupPermission.Created = RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -225,12 +225,12 @@ Public Class frmAdjustStock
 
         With rGroupPermission
             If _New_Document Then
-                If .Created <> 1 Then
+                If .Created <> RecordPermission.Allow Then
                     LANRERO.Show_MSG_Permission()
                     Exit Function
                 End If
             Else
-                If .Modified <> 1 Then
+                If .Modified <> RecordPermission.Allow Then
                     LANRERO.Show_MSG_Permission()
                     Exit Function
                 End If
@@ -485,14 +485,14 @@ Public Class frmAdjustStock
                 btnUpdateStk.Enabled = False
 
                 With rGroupPermission
-                    If .Approved = 1 Then
+                    If .Approved = RecordPermission.Allow Then
                         btnApproved.Enabled = True
                         btnApproved.Visible = True
                     Else
                         btnApproved.Enabled = False
                         btnApproved.Visible = False
                     End If
-                    If .Created = 1 OrElse .Modified = 1 Then
+                    If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                         btnAddItem.Enabled = True
                         btnEditItem.Enabled = True
                         gbStockStatus.Enabled = True
@@ -501,7 +501,7 @@ Public Class frmAdjustStock
                         btnEditItem.Enabled = False
                         gbStockStatus.Enabled = True
                     End If
-                    If .Deleted = 1 Then
+                    If .Deleted = RecordPermission.Allow Then
                         btnDeleteItem.Enabled = True
                     Else
                         btnDeleteItem.Enabled = False
@@ -536,7 +536,7 @@ Public Class frmAdjustStock
 
         If Me.IsLoading Then Exit Function
         '----------------------------------------------------
-        If Not rGroupPermission.Deleted = 1 Then
+        If Not rGroupPermission.Deleted = RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If

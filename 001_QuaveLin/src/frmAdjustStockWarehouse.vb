@@ -104,7 +104,7 @@ Public Class frmAdjustStockWarehouse
 
             ' The permissions loaded here drive every check in this form.
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                 End Select
@@ -138,7 +138,7 @@ Public Class frmAdjustStockWarehouse
             If iNewDocument = True Then
                 ' The create right is checked only for a user-requested new document. The call
                 ' from Load passes False so the form can open.
-                If rGroupPermission.Created <> 1 Then
+                If rGroupPermission.Created <> RecordPermission.Allow Then
                     Show_MSG_Permission()
                     Exit Function
                 End If
@@ -194,12 +194,12 @@ Public Class frmAdjustStockWarehouse
         Dim _Message As String
 
         If _New_Document Then
-            If rGroupPermission.Created <> 1 Then
+            If rGroupPermission.Created <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Function
             End If
         Else
-            If rGroupPermission.Modified <> 1 Then
+            If rGroupPermission.Modified <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Function
             End If
@@ -426,14 +426,14 @@ Public Class frmAdjustStockWarehouse
 
                 btnUpdateStk.Enabled = False
                 With rGroupPermission
-                    If .Approved = 1 Then
+                    If .Approved = RecordPermission.Allow Then
                         btnApproved.Enabled = True
                         btnApproved.Visible = True
                     Else
                         btnApproved.Enabled = False
                         btnApproved.Visible = False
                     End If
-                    If .Created = 1 Or .Modified = 1 Then
+                    If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Then
                         btnAddItem.Enabled = True
                         btnEditItem.Enabled = True
                         gbStockStatus.Enabled = True
@@ -442,7 +442,7 @@ Public Class frmAdjustStockWarehouse
                         btnEditItem.Enabled = False
                         gbStockStatus.Enabled = True
                     End If
-                    If .Deleted = 1 Then
+                    If .Deleted = RecordPermission.Allow Then
                         btnDeleteItem.Enabled = True
                     Else
                         btnDeleteItem.Enabled = False
@@ -469,7 +469,7 @@ Public Class frmAdjustStockWarehouse
     Friend Function Cancel_Document() As Boolean
         ' Return Nothing gives False for a Boolean function.
         If IsLoading = True Then Return Nothing
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Function
         End If

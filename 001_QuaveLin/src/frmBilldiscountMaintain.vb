@@ -154,7 +154,7 @@ Public Class frmBillDiscountMaintain
         Try
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
             With rGroupPermission
-                If .Approved = 1 Then
+                If .Approved = RecordPermission.Allow Then
                     ' These group names get no lock. All other approvers see an existing discount
                     ' read-only, with only the approve button usable.
                     Select Case mDeclaration.Login_Account.GroupID.ToLower().Trim()
@@ -191,13 +191,13 @@ Public Class frmBillDiscountMaintain
 
                     ' Users without the approve right get the add and remove step buttons
                     ' according to their create, modify and delete flags.
-                    If .Created = 1 OrElse .Modified = 1 Then
+                    If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                         btnAddToStep.Enabled = True
                     Else
                         btnAddToStep.Enabled = False
                     End If
 
-                    If .Deleted = 1 Then
+                    If .Deleted = RecordPermission.Allow Then
                         btnRemoveStep.Enabled = True
                     Else
                         btnRemoveStep.Enabled = False
@@ -254,7 +254,7 @@ Public Class frmBillDiscountMaintain
     Public Sub Create_NewDiscount()
 
         ' Without the create right nothing is cleared, and the current data stay on screen.
-        If (rGroupPermission.Created <> 1) Then
+        If (rGroupPermission.Created <> RecordPermission.Allow) Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -287,7 +287,7 @@ Public Class frmBillDiscountMaintain
     ''' </summary>
     Public Function Update_Discount() As Boolean
         With rGroupPermission
-        If (.Created <> 1 And .Modified <> 1) Then
+        If (.Created <> RecordPermission.Allow And .Modified <> RecordPermission.Allow) Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If
@@ -423,7 +423,7 @@ Public Class frmBillDiscountMaintain
 
                 ' Approvers see the approve button for the saved discount while its header is not
                 ' approved.
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     If rHeader.Approved = 1 Then   'Not showing Approved button.
                         btnApproved.Enabled = False
                         btnApproved.Visible = False
@@ -452,7 +452,7 @@ Public Class frmBillDiscountMaintain
 
     Public Sub Delete_Discount()
 
-        If (rGroupPermission.Deleted <> 1) Then
+        If (rGroupPermission.Deleted <> RecordPermission.Allow) Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -581,7 +581,7 @@ Public Class frmBillDiscountMaintain
             ' discount without steps never shows it.
             If dsDetail.Tables("DiscSeqDetail").Rows.Count > 0 Then
                 With rGroupPermission
-                    If .Approved = 1 Then
+                    If .Approved = RecordPermission.Allow Then
                         If rHeader.Approved = 1 Then   'Not showing Approved button.
                             btnApproved.Enabled = False
                             btnApproved.Visible = False
@@ -596,7 +596,7 @@ Public Class frmBillDiscountMaintain
                         btnApproved.Visible = False
                         ' Users without the approve right can edit only with the create or modify
                         ' right.
-                        If .Created = 1 OrElse .Modified = 1 Then
+                        If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                             gbDiscountHeader.Enabled = True
                             gbDiscountDetail.Enabled = True
                         Else
@@ -1097,7 +1097,7 @@ Public Class frmBillDiscountMaintain
     ''' the database afterwards.
     ''' </summary>
     Private Sub btnApproved_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApproved.Click
-        If rGroupPermission.Approved <> 1 Then
+        If rGroupPermission.Approved <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

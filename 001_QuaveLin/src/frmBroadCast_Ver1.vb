@@ -49,7 +49,7 @@ Public Class frmBroadCast_Ver1
         End If
 
 
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Sub
         End If
@@ -121,7 +121,7 @@ Public Class frmBroadCast_Ver1
         With rGroupPermission
             ' Either create or modify rights allow a save. Without both, the function returns
             ' False.
-            If .Created <> 1 And .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow And .Modified <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Function
             End If
@@ -191,7 +191,7 @@ Public Class frmBroadCast_Ver1
 
     
 
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Function
         End If

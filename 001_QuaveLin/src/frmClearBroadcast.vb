@@ -53,7 +53,7 @@ Public Class frmClearBroadcast
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         ' Only Deleted = 1 enables clearing; any other value disables it.
-        If rGroupPermission.Deleted = 1 Then
+        If rGroupPermission.Deleted = RecordPermission.Allow Then
             btnClear.Enabled = True
         Else
             btnClear.Enabled = False

@@ -127,7 +127,7 @@ Public Class frmComboSet
                             Me.btnApproved.Visible = True
                         End If
                     Case Else
-                        If .Created = 1 Then
+                        If .Created = RecordPermission.Allow Then
                             Me.btnSave.Enabled = True
                             Me.btnNewGroup.Enabled = True
                         Else
@@ -137,17 +137,17 @@ Public Class frmComboSet
 
                         ' Without Modified, btnSave stays enabled only for a new promotion that
                         ' Created allows.
-                        If .Modified = 1 Then
+                        If .Modified = RecordPermission.Allow Then
                             Me.btnSave.Enabled = True
                             Me.btnEditGroup.Enabled = True
                         Else
-                            Me.btnSave.Enabled = (.Created = 1 AndAlso _NewRecord)
+                            Me.btnSave.Enabled = (.Created = RecordPermission.Allow AndAlso _NewRecord)
                             Me.btnEditGroup.Enabled = False
                         End If
 
                         ' The approve button appears only for approvers and only when an
                         ' unapproved promotion number is already shown.
-                        If .Approved = 1 Then
+                        If .Approved = RecordPermission.Allow Then
                             If Me.txtCSetNo.Text.Trim = "" OrElse rHeader.Approved = 1 Then
                                 Me.btnApproved.Enabled = False
                                 Me.btnApproved.Visible = False
@@ -409,7 +409,7 @@ Public Class frmComboSet
         End Try
     End Sub
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If rGroupPermission.Created = 1 Then
+        If rGroupPermission.Created = RecordPermission.Allow Then
             Try
                 Call Clear_Screen()
                 txtCSetNo.Enabled = True
@@ -419,7 +419,7 @@ Public Class frmComboSet
         End If
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If rGroupPermission.Modified = 1 Then
+        If rGroupPermission.Modified = RecordPermission.Allow Then
             Try
                 txtCSetNo.Enabled = False
                 txtCSetDesc.Enabled = True
@@ -499,7 +499,7 @@ Public Class frmComboSet
                             Me.btnApproved.Enabled = True
                             Me.btnApproved.Visible = True
                         Case Else
-                            If .Approved = 1 Then
+                            If .Approved = RecordPermission.Allow Then
                                 Me.btnApproved.Enabled = True
                                 Me.btnApproved.Visible = True
                             Else

@@ -22,9 +22,9 @@ Public Class frmComboSetListView
             Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                 Case "melvero", "admin", "administrator", "administrators"
                 Case Else
-                    btnNew.Enabled = (rGroupPermission.Created = 1)
-                    btnEdit.Enabled = (rGroupPermission.Viewed = 1)
-                    btnDelete.Enabled = (rGroupPermission.Deleted = 1)
+                    btnNew.Enabled = (rGroupPermission.Created = RecordPermission.Allow)
+                    btnEdit.Enabled = (rGroupPermission.Viewed = RecordPermission.Allow)
+                    btnDelete.Enabled = (rGroupPermission.Deleted = RecordPermission.Allow)
             End Select
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Set_Permission", MessageBoxButtons.OK, MessageBoxIcon.Error)

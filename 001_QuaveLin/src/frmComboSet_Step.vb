@@ -24,7 +24,7 @@ Public Class frmComboSet_Step
             Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                 Case "melvero", "admin", "administrator", "administrators"
                 Case Else
-                    btnSave.Enabled = (_rGroupPermission.Created = 1 OrElse _rGroupPermission.Modified = 1)
+                    btnSave.Enabled = (_rGroupPermission.Created = RecordPermission.Allow OrElse _rGroupPermission.Modified = RecordPermission.Allow)
             End Select
 
             rDetail = New ComboSet.Detail

@@ -83,11 +83,11 @@ Partial Public Class frmComboSet_Wizard
                 Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                     Case Else
-                        btnFinish.Enabled = (.Created = 1)
-                        btnNewGroup.Enabled = (.Created = 1)
-                        btnNewGroupFree.Enabled = (.Created = 1)
-                        btnEditGroup.Enabled = (.Modified = 1)
-                        btnEditGroupFree.Enabled = (.Modified = 1)
+                        btnFinish.Enabled = (.Created = RecordPermission.Allow)
+                        btnNewGroup.Enabled = (.Created = RecordPermission.Allow)
+                        btnNewGroupFree.Enabled = (.Created = RecordPermission.Allow)
+                        btnEditGroup.Enabled = (.Modified = RecordPermission.Allow)
+                        btnEditGroupFree.Enabled = (.Modified = RecordPermission.Allow)
                 End Select
             End With
         Catch ex As Exception
@@ -273,7 +273,7 @@ Partial Public Class frmComboSet_Wizard
                 Case "melvero", "admin", "administrator", "administrators"
                     btnApproved.Enabled = True : btnApproved.Visible = True
                 Case Else
-                    btnApproved.Enabled = (rGroupPermission.Approved = 1) : btnApproved.Visible = (rGroupPermission.Approved = 1)
+                    btnApproved.Enabled = (rGroupPermission.Approved = RecordPermission.Allow) : btnApproved.Visible = (rGroupPermission.Approved = RecordPermission.Allow)
             End Select
         End If
     End Sub

@@ -124,7 +124,7 @@ Partial Public Class frmCreateFromCN
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
 
             '' ตรวจสอบ Task ถูกบังคับให้ Request SMS Approved ก่อน ถึงใช้งาน Save ได้
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                     Case Else
@@ -192,7 +192,7 @@ Partial Public Class frmCreateFromCN
 
         '*** Permission
         ' Without create permission, nothing is cleared and the current document stays as it was.
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Sub
         End If

@@ -19,12 +19,12 @@ Partial Public Class frmCreateFromCN
         ' Without it, the function returns False.
         With rGroupPermission
             If NewDocument Then
-                If .Created <> 1 Then
+                If .Created <> RecordPermission.Allow Then
                     Show_MSG_Permission()
                     Exit Function
                 End If
             Else
-                If .Modified <> 1 Then
+                If .Modified <> RecordPermission.Allow Then
                     Show_MSG_Permission()
                     Exit Function
                 End If
@@ -645,7 +645,7 @@ Partial Public Class frmCreateFromCN
                 pnlSales.Enabled = False
 
                 ' The approve button is shown only to users with approve permission.
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     Me.btnApproved.Enabled = (True)
                     Me.btnApproved.Visible = (True)
                 Else

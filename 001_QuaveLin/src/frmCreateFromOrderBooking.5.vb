@@ -20,13 +20,13 @@ Partial Public Class frmCreateFromOrderBooking
             ' New documents need the Created right and existing ones need Modified. Only the value
             ' 1 grants either.
             If NewDocument Then
-                If .Created <> 1 Then
+                If .Created <> RecordPermission.Allow Then
                     Call LANRERO.Show_MSG_Permission()
                     Exit Function
                 End If
 
             Else
-                If .Modified <> 1 Then
+                If .Modified <> RecordPermission.Allow Then
                     Call LANRERO.Show_MSG_Permission()
                     Exit Function
                 End If
@@ -416,7 +416,7 @@ Partial Public Class frmCreateFromOrderBooking
                         pnlSales.Enabled = False
 
                         ' The approve button is shown only to groups whose Approved right is 1.
-                        If rGroupPermission.Approved = 1 Then
+                        If rGroupPermission.Approved = RecordPermission.Allow Then
                             btnApproved.Enabled = True
                             btnApproved.Visible = True
                         Else

@@ -95,7 +95,7 @@ Partial Public Class frmCreateInvoice
             Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
 
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
                 End Select
@@ -276,7 +276,7 @@ Partial Public Class frmCreateInvoice
     ''' </summary>
     Friend Sub Create_NewDoc()
 
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Call LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

@@ -241,7 +241,7 @@ Partial Public Class frmCreateInvoice
             ' The approve button is only set up for documents not yet approved; for approved ones
             ' it keeps its current state.
             If CV.Bit(DR_Transac_Header.Item("Approved")) = 0 Then
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     btnApproved.Enabled = True
                     btnApproved.Visible = True
                 Else

@@ -15,13 +15,13 @@ Partial Public Class frmCreateInvoice
         Dim bIsComplete As Boolean = False
         If NewDocument = False Then
             'check Permission
-            If rGroupPermission.Modified <> 1 Then
+            If rGroupPermission.Modified <> RecordPermission.Allow Then
                 Call LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
         Else
             'check Permission
-            If rGroupPermission.Created <> 1 Then
+            If rGroupPermission.Created <> RecordPermission.Allow Then
                 Call LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -452,7 +452,7 @@ Partial Public Class frmCreateInvoice
                 Me.pnlWarehouse.Enabled = False
                 Me.pnlSales.Enabled = False
 
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     Me.btnApproved.Enabled = True
                     Me.btnApproved.Visible = True
                 Else

@@ -11,7 +11,7 @@ Partial Public Class frmCreateInvoice
         If IsLoading Then Exit Function
 
         ' Only a group whose Deleted permission is exactly 1 may cancel.
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If

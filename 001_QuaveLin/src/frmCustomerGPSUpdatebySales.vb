@@ -174,7 +174,7 @@ Public Class frmCustomerGPSUpdatebySales
         ' Rejects the update unless the permission record has Modified or Created equal to 1. A
         ' default record from a failed Set_Permission fails this check.
         With rGroupPermission
-            If .Modified <> 1 And .Created <> 1 Then
+            If .Modified <> RecordPermission.Allow And .Created <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Sub
             End If

@@ -249,7 +249,7 @@ Public Class frmEntryProduct
             With _GroupPermission
                 ' The Approved button appears only for users with the Approved right, and only for
                 ' a saved product that is not yet approved.
-                If .Approved = 1 Then
+                If .Approved = RecordPermission.Allow Then
                     If _newrow Then
                         btnApproved.Enabled = False : btnApproved.Visible = False
                     ElseIf ProductObj.Get_Approved(DataModule.gCriteria) Then
@@ -262,7 +262,7 @@ Public Class frmEntryProduct
                 End If
 
                 ' Save is available with either the Created or the Modified right.
-                If .Created = 1 Or .Modified = 1 Then
+                If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Then
                     btnSave.Enabled = True
                 Else
                     btnSave.Enabled = False
@@ -448,7 +448,7 @@ Public Class frmEntryProduct
                 IsModified = False
                 ' Users who can approve stay on the form so they can press Approved. Everyone else
                 ' gets DialogResult OK, which closes the dialog.
-                If _GroupPermission.Approved = 1 Then
+                If _GroupPermission.Approved = RecordPermission.Allow Then
                     If ProductObj.Get_Approved(txtCode.Text) = True Then
                         btnApproved.Enabled = False : btnApproved.Visible = False
                     Else

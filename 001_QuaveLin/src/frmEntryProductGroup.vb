@@ -70,7 +70,7 @@ Public Class frmEntryProductGroup
             With _GroupPermission
                 ' Either create or modify rights enable saving and editing the product list.
                 ' Without both, the form is view-only.
-                If .Created = 1 OrElse .Modified = 1 Then
+                If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                     btnSave.Enabled = True
                     btnSelectProduct.Enabled = True
                     btnRemoveProduct.Enabled = True
@@ -79,7 +79,7 @@ Public Class frmEntryProductGroup
                     btnSelectProduct.Enabled = False
                     btnRemoveProduct.Enabled = False
                 End If
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
 
                 End If
             End With

@@ -76,7 +76,7 @@ Public Class frmEntrySuperSKU
                     Case Else
                         ' Created or Modified equal to 1 grants save and add. Deleted equal to 1
                         ' grants remove.
-                        If Not (.Created = 1 OrElse .Modified = 1) Then
+                        If Not (.Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow) Then
                             btnSave.Enabled = False
                             btnAddProduct.Enabled = False
                         Else
@@ -84,7 +84,7 @@ Public Class frmEntrySuperSKU
                             btnAddProduct.Enabled = True
                         End If
 
-                        If .Deleted = 1 Then
+                        If .Deleted = RecordPermission.Allow Then
                             btnRemoveProduct.Enabled = True
                         Else
                             btnRemoveProduct.Enabled = False

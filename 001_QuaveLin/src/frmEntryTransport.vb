@@ -69,19 +69,19 @@ Public Class frmEntryTransport
     Private Sub Set_Permission()
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnNew.Enabled = True
                 btnSave.Enabled = True
             Else
                 btnNew.Enabled = False
                 btnSave.Enabled = False
             End If
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
             End If
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False
@@ -247,7 +247,7 @@ Public Class frmEntryTransport
         With rGroupPermission
             ' Save is refused only when the group has neither create nor modify rights. Having
             ' either one is enough to pass.
-            If .Created <> 1 AndAlso .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow AndAlso .Modified <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Sub
             End If
@@ -324,7 +324,7 @@ Public Class frmEntryTransport
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' Delete is checked against the group rights again here, not only through the button's
         ' enabled state.
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

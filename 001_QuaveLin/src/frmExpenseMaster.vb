@@ -89,7 +89,7 @@ Public Class frmExpenseMaster
         'โหลดค่า สิทธิตามกลุ่มผู้ใช้
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnNew.Enabled = True
                 btnSave.Enabled = True
             Else
@@ -98,12 +98,12 @@ Public Class frmExpenseMaster
             End If
             ' This runs after the Created check, so Save ends up enabled when either Created or
             ' Modified is 1, matching the save handler.
-            If .Modified = 1 OrElse .Created = 1 Then
+            If .Modified = RecordPermission.Allow OrElse .Created = RecordPermission.Allow Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
             End If
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False
@@ -147,7 +147,7 @@ Public Class frmExpenseMaster
     End Function
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Sub
         End If
@@ -169,7 +169,7 @@ Public Class frmExpenseMaster
         With rGroupPermission
             ' Either Created or Modified permission is enough to save, whether the row is new or
             ' existing.
-            If .Created <> 1 AndAlso .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow AndAlso .Modified <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Sub
             End If
@@ -233,7 +233,7 @@ Public Class frmExpenseMaster
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Sub
         End If

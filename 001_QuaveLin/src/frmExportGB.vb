@@ -62,7 +62,7 @@ Public Class frmExportGB
         With rGroupPermission
             ' Export stays enabled only when the group has the Created or Modified right for this
             ' task.
-            If .Created = 1 Or .Modified = 1 Then
+            If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False

@@ -66,7 +66,7 @@ Public Class frmExportTextEpicor
         ' _GroupID has to be set by the caller before the form loads. Export stays enabled only
         ' when the group may create or modify this task.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
-        If rGroupPermission.Created = 1 OrElse rGroupPermission.Modified = 1 Then
+        If rGroupPermission.Created = RecordPermission.Allow OrElse rGroupPermission.Modified = RecordPermission.Allow Then
             btnExport.Enabled = True
         Else
             btnExport.Enabled = False

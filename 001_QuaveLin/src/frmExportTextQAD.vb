@@ -66,7 +66,7 @@ Public Class frmExportTextQAD
         ' This runs after Clear_Screen, which always enables Export, so the permission result is
         ' what finally applies.
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False

@@ -67,8 +67,8 @@ Public Class frmExport_SQL
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
 
             With rGroupPermission
-                If .Created = 1 OrElse _
-                       .Modified = 1 Then
+                If .Created = RecordPermission.Allow OrElse _
+                       .Modified = RecordPermission.Allow Then
                     btnExport.Enabled = True
                 Else
                     btnExport.Enabled = False

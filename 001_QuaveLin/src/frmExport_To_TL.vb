@@ -28,7 +28,7 @@ Public Class frmExport_To_TL
         ' the other order, users without Created or Modified rights would get an enabled button.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False

@@ -85,19 +85,19 @@ Public Class frmFreeSPTarget
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnAddTarget.Enabled = True
             Else
                 btnAddTarget.Enabled = False
             End If
-            If .Modified = 1 Then
+            If .Modified = RecordPermission.Allow Then
                 btnAddTarget.Enabled = True
                 btnEditTarget.Enabled = True
             Else
-                btnAddTarget.Enabled = (.Created = 1)
+                btnAddTarget.Enabled = (.Created = RecordPermission.Allow)
                 btnEditTarget.Enabled = False
             End If
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDeleteTarget.Enabled = True
             Else
                 btnDeleteTarget.Enabled = False
@@ -557,7 +557,7 @@ Public Class frmFreeSPTarget
     End Sub
 #Region "Approved_Click"
     Private Sub btnApproved_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApproved.Click
-        If rGroupPermission.Approved <> 1 Then
+        If rGroupPermission.Approved <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -673,7 +673,7 @@ Public Class frmFreeSPTarget
 #Region "Cancel_FreeSPTarget"
     Friend Function Cancel_FreeSPTarget() As Boolean
         Dim boo As Boolean = False
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
         ElseIf txtPromTargetCode.Text.Trim = "" OrElse txtPromTargetDesc.Text.Trim = "" Then
             MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData("Invalid data."), "Code Description", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

@@ -98,7 +98,7 @@ Public Class frmGPSApproved
 
     Private Sub btnApproved_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApproved.Click
         ' Any one of Modified, Created or Approved equal to 1 is enough to approve.
-        If Not (rGroupPermission.Modified = 1 Or rGroupPermission.Created = 1 Or rGroupPermission.Approved = 1) Then
+        If Not (rGroupPermission.Modified = RecordPermission.Allow Or rGroupPermission.Created = RecordPermission.Allow Or rGroupPermission.Approved = RecordPermission.Allow) Then
             Call Show_MSG_Permission()
             Exit Sub
         End If
@@ -111,7 +111,7 @@ Public Class frmGPSApproved
     End Sub
 
     Private Sub btnApprovedAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApprovedAll.Click
-        If Not (rGroupPermission.Modified = 1 Or rGroupPermission.Created = 1 Or rGroupPermission.Approved = 1) Then
+        If Not (rGroupPermission.Modified = RecordPermission.Allow Or rGroupPermission.Created = RecordPermission.Allow Or rGroupPermission.Approved = RecordPermission.Allow) Then
             Call Show_MSG_Permission()
             Exit Sub
         End If

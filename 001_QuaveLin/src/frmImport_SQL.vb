@@ -42,7 +42,7 @@ Public Class frmImport_SQL
             ' Import is allowed when the group may either create or modify. This runs after
             ' Clear_Screen, which enables the button, so the permission result is what the user
             ' sees.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnImport.Enabled = True
             Else
                 btnImport.Enabled = False

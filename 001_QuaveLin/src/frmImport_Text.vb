@@ -34,7 +34,7 @@ Public Class frmImport_Text
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnImport.Enabled = True
             Else
                 btnImport.Enabled = False

@@ -170,7 +170,7 @@ Public Class frmMaintainOutstanding
         ' property. This lookup must come after that assignment.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 Me.btnNew.Enabled = True
                 Me.btnSave.Enabled = True
             Else
@@ -179,14 +179,14 @@ Public Class frmMaintainOutstanding
             End If
             ' This block runs after the Created check, so Save stays enabled when either the
             ' create or the modify right is granted.
-            If .Modified = 1 Then
+            If .Modified = RecordPermission.Allow Then
                 Me.btnEdit.Enabled = True
                 Me.btnSave.Enabled = True
             Else
                 Me.btnEdit.Enabled = False
-                Me.btnSave.Enabled = (.Created = 1)
+                Me.btnSave.Enabled = (.Created = RecordPermission.Allow)
             End If
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 Me.btnDelete.Enabled = True
             Else
                 Me.btnDelete.Enabled = False

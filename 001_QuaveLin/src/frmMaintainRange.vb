@@ -132,19 +132,19 @@ Public Class frmMaintainRange
 
         ' Only the value 1 enables a button; any other value disables it.
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnAddRange.Enabled = True
             Else
                 btnAddRange.Enabled = False
             End If
 
-            If .Modified = 1 Then
+            If .Modified = RecordPermission.Allow Then
                 btnEdit.Enabled = True
             Else
                 btnEdit.Enabled = False
             End If
 
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDeleteRange.Enabled = True
             Else
                 btnDeleteRange.Enabled = False
@@ -469,7 +469,7 @@ Public Class frmMaintainRange
     End Sub
 
     Public Sub New_RangeSet()
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             Call Show_MSG_Permission()
             Exit Sub
         End If
@@ -483,7 +483,7 @@ Public Class frmMaintainRange
     ''' </summary>
     Public Function Save_RangeSet() As Boolean
         With rGroupPermission
-            If (.Created <> 1 AndAlso .Modified <> 1) Then
+            If (.Created <> RecordPermission.Allow AndAlso .Modified <> RecordPermission.Allow) Then
                 Call Show_MSG_Permission()
                 Exit Function
             End If
@@ -533,7 +533,7 @@ Public Class frmMaintainRange
                 Next
 
                 RangeObj.COMMIT_TRANS()
-                btnAddRange.Enabled = (.Created = 1)
+                btnAddRange.Enabled = (.Created = RecordPermission.Allow)
                 _newset = False
                 msg = "The data have been successfully saved."
                 MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -558,7 +558,7 @@ Public Class frmMaintainRange
     ''' </summary>
     Public Function Delete_RangeSet() As Boolean
         With rGroupPermission
-            If .Deleted <> 1 Then
+            If .Deleted <> RecordPermission.Allow Then
                 Call Show_MSG_Permission()
                 Exit Function
             End If

@@ -87,14 +87,14 @@ Public Class frmMaintainReserveOrder
                     Case "melvero", "admin", "administrator", "administrators"
                     Case Else
                         If Me._New_Document Then
-                            If .Created <> 1 Then
+                            If .Created <> RecordPermission.Allow Then
                                 Me.gbDocument.Enabled = False
                                 Me.gbProduct.Enabled = False
                                 Me.btnEditItem.Enabled = False
                                 Me.btnDeleteItem.Enabled = False
                             End If
                         Else
-                            If .Modified <> 1 Then
+                            If .Modified <> RecordPermission.Allow Then
                                 Me.gbDocument.Enabled = False
                                 Me.gbProduct.Enabled = False
                                 Me.btnEditItem.Enabled = False
@@ -152,7 +152,7 @@ Public Class frmMaintainReserveOrder
             Select Case Login_Account.GroupID.ToLower.Trim
                 Case "melvero", "admin", "administrator", "administrators"
                 Case Else
-                    If .Created <> 1 Then
+                    If .Created <> RecordPermission.Allow Then
                         Call Show_MSG_Permission()
                         Exit Sub
                     End If
@@ -206,13 +206,13 @@ Public Class frmMaintainReserveOrder
                 Case "melvero", "admin", "administrator", "administrators"
                 Case Else
                     If Me._New_Document Then
-                        If .Created = 1 Then
+                        If .Created = RecordPermission.Allow Then
                         Else
                             Call Show_MSG_Permission()
                             Exit Function
                         End If
                     Else
-                        If .Modified = 1 Then
+                        If .Modified = RecordPermission.Allow Then
                         Else
                             Call Show_MSG_Permission()
                             Exit Function
@@ -462,7 +462,7 @@ Public Class frmMaintainReserveOrder
         With Me.rGroupPermission
             ' Cancelling needs Deleted permission. Unlike save, the admin group names get no
             ' bypass here.
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
             Else
                 Call Show_MSG_Permission()
                 Exit Function

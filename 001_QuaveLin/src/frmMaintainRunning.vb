@@ -128,7 +128,7 @@ Public Class frmMaintainRunning
         With rGroupPermission
             ' Save is available if the group may create, modify or delete in this task. Any one of
             ' the three flags equal to 1 is enough.
-            If .Created = 1 Or .Modified = 1 Or .Deleted = 1 Then
+            If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Or .Deleted = RecordPermission.Allow Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -485,7 +485,7 @@ Public Class frmMaintainRunning
     End Sub
 
     Private Sub SetStateSaveButton()
-        If btnSave.Enabled = False AndAlso Loaded AndAlso (rGroupPermission.Created = 1 Or rGroupPermission.Modified = 1 Or rGroupPermission.Deleted = 1) Then btnSave.Enabled = True
+        If btnSave.Enabled = False AndAlso Loaded AndAlso (rGroupPermission.Created = RecordPermission.Allow Or rGroupPermission.Modified = RecordPermission.Allow Or rGroupPermission.Deleted = RecordPermission.Allow) Then btnSave.Enabled = True
     End Sub
 
     ''' <summary>

@@ -105,7 +105,7 @@ Public Class frmMaintainSurveyMaster
             End If
         End If
 
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -179,7 +179,7 @@ Public Class frmMaintainSurveyMaster
 
         With rGroupPermission
             ' Either right is enough to save. Exit Function here returns the default False.
-            If .Created <> 1 And .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow And .Modified <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -347,7 +347,7 @@ Public Class frmMaintainSurveyMaster
     ''' </summary>
     Public Function DeleteQuestionSet() As Boolean
 
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Function
         End If
@@ -480,19 +480,19 @@ Public Class frmMaintainSurveyMaster
 
         ' A flag counts only when it equals 1. Save and Delete check the same flags again.
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnAdd.Enabled = True
             Else
                 btnAdd.Enabled = False
             End If
 
-            If .Modified = 1 Then
+            If .Modified = RecordPermission.Allow Then
                 btnEdit.Enabled = True
             Else
                 btnEdit.Enabled = False
             End If
 
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False

@@ -56,7 +56,7 @@ Public Class frmMaintainTripScheduleNew
         ' than reading it again.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnAddVisitDate.Enabled = True
             Else
                 btnAddVisitDate.Enabled = False
@@ -289,8 +289,8 @@ Public Class frmMaintainTripScheduleNew
         Dim Msg As String
         IsComplete = True
         With rGroupPermission
-            If .Created <> 1 AndAlso _
-            .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow AndAlso _
+            .Modified <> RecordPermission.Allow Then
                 Call LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -441,7 +441,7 @@ Public Class frmMaintainTripScheduleNew
         Dim Index As Integer
         Dim GroupCode, Msg As String
         ' Deleting a group requires the Deleted permission, unlike adding or editing.
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Call LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -473,7 +473,7 @@ Public Class frmMaintainTripScheduleNew
         Dim GroupCode, Msg As String
         With rGroupPermission
             ' Editing needs the same permission as adding dates.
-            If Not (.Modified = 1 Or .Created = 1) Then
+            If Not (.Modified = RecordPermission.Allow Or .Created = RecordPermission.Allow) Then
                 Call LANRERO.Show_MSG_Permission()
                 Exit Sub
             End If
@@ -498,7 +498,7 @@ Public Class frmMaintainTripScheduleNew
 
     Private Sub btnClear_All_Trip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear_All_Trip.Click
         Dim Msg As String
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             Call LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

@@ -59,7 +59,7 @@ Public Class frmPersonMasterEntry
     Private Sub Set_Permission()
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If rGroupPermission.Created = 1 Then
+            If rGroupPermission.Created = RecordPermission.Allow Then
                 btnNew.Enabled = True
                 btnSave.Enabled = True
             Else
@@ -67,13 +67,13 @@ Public Class frmPersonMasterEntry
                 btnSave.Enabled = False
             End If
 
-            If rGroupPermission.Modified = 1 OrElse rGroupPermission.Created = 1 Then
+            If rGroupPermission.Modified = RecordPermission.Allow OrElse rGroupPermission.Created = RecordPermission.Allow Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
             End If
 
-            If rGroupPermission.Deleted = 1 Then
+            If rGroupPermission.Deleted = RecordPermission.Allow Then
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False

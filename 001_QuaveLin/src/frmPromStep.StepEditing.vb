@@ -348,7 +348,7 @@ Partial Public Class frmPromStep
         Select Case mDeclaration.Login_Account.GroupID.ToLower.Trim
             Case "melvero", "admin", "administrator", "administrators"
             Case Else
-                btnSave.Enabled = (_rGroupPermission.Created = 1 OrElse _rGroupPermission.Modified = 1)
+                btnSave.Enabled = (_rGroupPermission.Created = RecordPermission.Allow OrElse _rGroupPermission.Modified = RecordPermission.Allow)
                 btnAddToStep.Enabled = btnSave.Enabled
                 btnRemoveStep.Enabled = btnSave.Enabled
         End Select

@@ -314,7 +314,7 @@ Partial Public Class frmPurchaseOrder
 
     Friend Function Cancel_Document() As Boolean
         ' Cancelling needs the Deleted permission set to 1 for the user's group.
-        If rGroupPermission.Deleted <> 1 Then
+        If rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Return False
         End If

@@ -94,7 +94,7 @@ Partial Public Class frmPurchaseOrder
 
                 '' get permission
                 rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     Select Case Login_Account.GroupID.ToLower.Trim
                         Case "melvero", "admin", "administrator", "administrators"
                         Case Else

@@ -277,12 +277,12 @@ Partial Public Class frmPurchaseOrder
         If NewDocument Then
             ' New orders need the Created right and existing ones the Modified right. Each must
             ' equal 1.
-            If rGroupPermission.Created <> 1 Then
+            If rGroupPermission.Created <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
         Else
-            If rGroupPermission.Modified <> 1 Then
+            If rGroupPermission.Modified <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -441,7 +441,7 @@ Partial Public Class frmPurchaseOrder
                 btnApproved.Enabled = True
                 btnApproved.Visible = True
                 btnCopyForm.Visible = False
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
                     btnDeleteItem.Enabled = True
                 Else
                     btnDeleteItem.Enabled = False

@@ -105,7 +105,7 @@ Public Class frmRewardPromotion
             ' depend on this call having run.
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
             With rGroupPermission
-                If .Created = 1 Then
+                If .Created = RecordPermission.Allow Then
                     btnAdd.Enabled = True
                 Else
                     btnAdd.Enabled = False
@@ -113,16 +113,16 @@ Public Class frmRewardPromotion
 
                 ' This block runs after the Created check, so the btnAdd setting made here is the
                 ' one that stays. Add stays enabled when either Created or Modified is granted.
-                If .Modified = 1 Then
+                If .Modified = RecordPermission.Allow Then
                     btnAdd.Enabled = True
                     btnEdit.Enabled = True
                 Else
-                    btnAdd.Enabled = (.Created = 1)
+                    btnAdd.Enabled = (.Created = RecordPermission.Allow)
                     btnEdit.Enabled = False
                 End If
 
 
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
                     btnDelete.Enabled = True
                 Else
                     btnDelete.Enabled = False
@@ -262,12 +262,12 @@ Public Class frmRewardPromotion
 
         ' New documents need Created rights and existing ones need Modified rights. _New_Document
         ' becomes False once a header is loaded or saved.
-        If (_New_Document = True) AndAlso (rGroupPermission.Created <> 1) Then
+        If (_New_Document = True) AndAlso (rGroupPermission.Created <> RecordPermission.Allow) Then
             'ตรวจสอบสิทธิ์ในการแก้ไขข้อมูล
             Call LANRERO.Show_MSG_Permission()
             Exit Function
         End If
-        If (_New_Document = False) AndAlso (rGroupPermission.Modified <> 1) Then
+        If (_New_Document = False) AndAlso (rGroupPermission.Modified <> RecordPermission.Allow) Then
             'ตรวจสอบสิทธิ์ในการแก้ไขข้อมูล
             Call LANRERO.Show_MSG_Permission()
             Exit Function
@@ -351,7 +351,7 @@ Public Class frmRewardPromotion
             ' After a save the buttons follow the group rights again. Add and Edit need either
             ' Created or Modified rights, and Approve needs Approved rights.
             With rGroupPermission
-                If .Approved = 1 Then
+                If .Approved = RecordPermission.Allow Then
                     btnApproved.Enabled = True
                     btnApproved.Visible = True
                 Else
@@ -359,7 +359,7 @@ Public Class frmRewardPromotion
                     btnApproved.Visible = False
                 End If
 
-                If .Created = 1 OrElse .Modified = 1 Then
+                If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                     btnAdd.Enabled = True
                     btnEdit.Enabled = True
                 Else
@@ -367,7 +367,7 @@ Public Class frmRewardPromotion
                     btnEdit.Enabled = False
                 End If
 
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
                     btnDelete.Enabled = True
                 Else
                     btnDelete.Enabled = False
@@ -388,7 +388,7 @@ Public Class frmRewardPromotion
     Friend Function Delete_Reward() As Boolean
         Delete_Reward = False
 
-        If (rGroupPermission.Deleted <> 1) Then
+        If (rGroupPermission.Deleted <> RecordPermission.Allow) Then
             'ตรวจสอบสิทธิ์ในการแก้ไขข้อมูล
             Call LANRERO.Show_MSG_Permission()
             Exit Function

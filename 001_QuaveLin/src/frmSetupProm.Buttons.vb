@@ -12,7 +12,7 @@ Partial Public Class frmSetupProm
 
         ' Only users whose group has Created = 1 may start a promotion. For anyone else the click
         ' does nothing.
-        If rGroupPermission.Created = 1 Then
+        If rGroupPermission.Created = RecordPermission.Allow Then
             ' A pending transaction from an unsaved edit is rolled back before the new-promotion
             ' dialog opens, so those edits are discarded.
             If PromObj.Exist_Transaction Then
@@ -89,7 +89,7 @@ Partial Public Class frmSetupProm
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
 
-        If rGroupPermission.Modified = 1 Then
+        If rGroupPermission.Modified = RecordPermission.Allow Then
             EditPromotion()
             ' _Exit_Mode marks the form as being in edit mode. A successful save or approval sets
             ' it back to False.
@@ -189,7 +189,7 @@ Partial Public Class frmSetupProm
             btnPromOrdering.PerformClick()
 
             'Enabled approve
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 btnApproved.Enabled = True
                 btnApproved.Visible = True
             End If

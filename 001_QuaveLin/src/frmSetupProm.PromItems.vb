@@ -400,7 +400,7 @@ Partial Public Class frmSetupProm
                     ' user's rights.
                     btnPrint.Enabled = False
                     btnPrint.Visible = False
-                    If .Viewed = 1 Then
+                    If .Viewed = RecordPermission.Allow Then
                         ItemGrid.Enabled = True
                         btnViewStep.Enabled = True
                         ' View rights alone enable the attribute button only when this setting is
@@ -421,14 +421,14 @@ Partial Public Class frmSetupProm
                     End If
                     ' Delete and item removal need Deleted to be exactly 1. Any other value
                     ' disables both.
-                    If .Deleted = 1 Then
+                    If .Deleted = RecordPermission.Allow Then
                         btnDelete.Enabled = True
                         btnRemoveItem.Enabled = True
                     Else
                         btnDelete.Enabled = False
                         btnRemoveItem.Enabled = False
                     End If
-                    If .Approved = 1 Then
+                    If .Approved = RecordPermission.Allow Then
                         ' With an empty description the Approve button is left as it was. The
                         ' ordering button below is still shown.
                         If txtPromDesc.Text.Trim <> "" Then

@@ -311,7 +311,7 @@ Partial Public Class frmSetupProm
                         btnPromOrdering.Enabled = False
                         btnPromOrdering.Visible = False
 
-                        If rGroupPermission.Created = 1 Then
+                        If rGroupPermission.Created = RecordPermission.Allow Then
                             btnNew.Enabled = True
                             btnSave.Enabled = True
                             btnNewGroup.Enabled = True
@@ -326,18 +326,18 @@ Partial Public Class frmSetupProm
                         End If
                         ' This runs after the Created check, so Save and Step stay enabled when
                         ' either the create or the modify right is granted.
-                        If rGroupPermission.Modified = 1 Then
+                        If rGroupPermission.Modified = RecordPermission.Allow Then
                             btnEdit.Enabled = True
                             btnSave.Enabled = True
                             btnEditGroup.Enabled = True
                             btnPromStep.Enabled = True
                         Else
                             btnEdit.Enabled = False
-                            btnSave.Enabled = (rGroupPermission.Created = 1)
+                            btnSave.Enabled = (rGroupPermission.Created = RecordPermission.Allow)
                             btnEditGroup.Enabled = False
-                            btnPromStep.Enabled = (rGroupPermission.Created = 1)
+                            btnPromStep.Enabled = (rGroupPermission.Created = RecordPermission.Allow)
                         End If
-                        If rGroupPermission.Deleted = 1 Then
+                        If rGroupPermission.Deleted = RecordPermission.Allow Then
                             btnDelete.Enabled = True
                             btnRemoveItem.Enabled = True
                         Else

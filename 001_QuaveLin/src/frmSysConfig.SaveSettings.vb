@@ -104,7 +104,7 @@ Partial Public Class frmSysConfig
         With rGroupPermission
             ' Any one of the create, modify or delete rights is enough to allow saving this
             ' screen.
-            If .Created = 1 Or .Modified = 1 Or .Deleted = 1 Then
+            If .Created = RecordPermission.Allow Or .Modified = RecordPermission.Allow Or .Deleted = RecordPermission.Allow Then
                 Me.btnSave.Enabled = True
             Else
                 Me.btnSave.Enabled = False

@@ -80,7 +80,7 @@ Public Class frmTarget
     End Sub
     Public Sub NewTarget()
         ' A new target needs create rights; modify rights alone are not enough here.
-        If rGroupPermission.Created <> 1 Then
+        If rGroupPermission.Created <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
         Else
             Call ClearHeader()
@@ -201,7 +201,7 @@ Public Class frmTarget
         Me.rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
             ' Create or modify rights enable adding; delete rights are checked in DeleteTarget.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 Me.btnAddTarget.Enabled = True
             Else
                 Me.btnAddTarget.Enabled = False
@@ -689,7 +689,7 @@ Public Class frmTarget
     ''' </summary>
     Public Function SaveTarget() As Int16
         SaveTarget = 0
-        If rGroupPermission.Created = 1 OrElse rGroupPermission.Modified = 1 Then
+        If rGroupPermission.Created = RecordPermission.Allow OrElse rGroupPermission.Modified = RecordPermission.Allow Then
         Else
             LANRERO.Show_MSG_Permission()
             Exit Function
@@ -848,7 +848,7 @@ Public Class frmTarget
     ''' </summary>
     Public Function DeleteTarget() As Int16
         DeleteTarget = 0
-        If rGroupPermission.Deleted = 1 Then
+        If rGroupPermission.Deleted = RecordPermission.Allow Then
         Else
             LANRERO.Show_MSG_Permission()
             Exit Function

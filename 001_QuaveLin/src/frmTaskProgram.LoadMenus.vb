@@ -65,7 +65,7 @@ Partial Public Class frmTaskProgram
         With _LoginGroupPermission
             ' Editing is allowed if the logged-in group may either create or modify. Viewing alone
             ' leaves every update button and Save disabled.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnUpdate10.Enabled = True
                 btnUpdate01.Enabled = True
                 btnUpdate02.Enabled = True

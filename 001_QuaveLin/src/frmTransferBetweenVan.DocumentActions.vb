@@ -8,14 +8,14 @@ Partial Public Class frmTransferBetweenVan
         With rGroupPermission
             If NewDocument Then
                 ' New Document
-                If .Created <> 1 Then
+                If .Created <> RecordPermission.Allow Then
                     ' Display error (Update)
                     LANRERO.Show_MSG_Permission()
                     Return False
                 End If
             Else
                 ' Old Document
-                If .Modified <> 1 Then
+                If .Modified <> RecordPermission.Allow Then
                     ' Display error (Update)
                     LANRERO.Show_MSG_Permission()
                     Return False
@@ -326,7 +326,7 @@ Partial Public Class frmTransferBetweenVan
             ' Set Permission
             With rGroupPermission
                 ' Button access is set again from the group's rights after each successful save.
-                If .Approved = 1 Then
+                If .Approved = RecordPermission.Allow Then
                     btnApproved.Enabled = True
                     btnApproved.Visible = True
                 Else
@@ -335,7 +335,7 @@ Partial Public Class frmTransferBetweenVan
                 End If
 
                 ' Add & Edit
-                If .Created = 1 OrElse .Modified = 1 Then
+                If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                     btnAddItem.Enabled = True
                     btnEditItem.Enabled = True
                     gbStockStatus.Enabled = True
@@ -346,7 +346,7 @@ Partial Public Class frmTransferBetweenVan
                 End If
 
                 ' Delete
-                If .Deleted = 1 Then
+                If .Deleted = RecordPermission.Allow Then
                     btnDeleteItem.Enabled = True
                 Else
                     btnDeleteItem.Enabled = False
@@ -375,7 +375,7 @@ Partial Public Class frmTransferBetweenVan
         If IsLoading Then Exit Function
 
         With rGroupPermission
-            If .Deleted <> 1 Then
+            If .Deleted <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If

@@ -38,7 +38,7 @@ Partial Public Class frmTransferBetweenVan
             If Docno.Trim <> "" Then
                 ' Approval buttons are only changed for groups with approve permission; other
                 ' groups keep the current button state.
-                If rGroupPermission.Approved = 1 Then
+                If rGroupPermission.Approved = RecordPermission.Allow Then
                     ' An approved document can update stock; an unapproved one must be approved
                     ' first.
                     If TransacObj.Get_Approved(Docno, "7") Then

@@ -86,7 +86,7 @@ Partial Public Class frmTransferBetweenVan
 
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
 
-            If rGroupPermission.Approved = 1 Then
+            If rGroupPermission.Approved = RecordPermission.Allow Then
                 Select Case Login_Account.GroupID.ToLower.Trim
                     Case "melvero", "admin", "administrator", "administrators"
 
@@ -160,7 +160,7 @@ Partial Public Class frmTransferBetweenVan
     Friend Sub Create_NewDoc()
         ' Without create permission the screen is left as it was and only the permission message
         ' is shown.
-        If Me.rGroupPermission.Created <> 1 Then
+        If Me.rGroupPermission.Created <> RecordPermission.Allow Then
             Show_MSG_Permission()
             Exit Sub
         End If

@@ -40,7 +40,7 @@ Public Class frmTransportList
     Private Sub Set_Permission()
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         ' New Document is enabled only when Created is exactly 1.
-        If rGroupPermission.Created = 1 Then
+        If rGroupPermission.Created = RecordPermission.Allow Then
             buttonNew.Enabled = True
         Else
             buttonNew.Enabled = False

@@ -121,7 +121,7 @@ Partial Public Class frmTransportView
 
         With rGroupPermission
             If New_Document Then
-                If .Created = GroupPermission.enumPermission.Permitted Then
+                If .Created = RecordPermission.Allow Then
                     btnSave.Enabled = True
                     btnSave.Visible = True
                 Else
@@ -129,7 +129,7 @@ Partial Public Class frmTransportView
                     btnSave.Visible = True
                 End If
             Else
-                If .Modified = GroupPermission.enumPermission.Permitted Then
+                If .Modified = RecordPermission.Allow Then
                     btnSave.Enabled = True
                     btnSave.Visible = True
                 Else
@@ -138,7 +138,7 @@ Partial Public Class frmTransportView
                 End If
             End If
 
-            If .Deleted = GroupPermission.enumPermission.Permitted Then
+            If .Deleted = RecordPermission.Allow Then
                 btnCancel.Enabled = True
                 btnCancel.Visible = True
             Else
@@ -146,7 +146,7 @@ Partial Public Class frmTransportView
                 btnCancel.Visible = True
             End If
 
-            If .Printed = GroupPermission.enumPermission.Permitted Then
+            If .Printed = RecordPermission.Allow Then
                 btnPrint.Enabled = True
                 btnPrint.Visible = True
             Else
@@ -154,7 +154,7 @@ Partial Public Class frmTransportView
                 btnPrint.Visible = True
             End If
 
-            If .Approved = GroupPermission.enumPermission.Permitted Then
+            If .Approved = RecordPermission.Allow Then
                 pnlFinish.Enabled = True
                 pnlFinish.Visible = True
             Else

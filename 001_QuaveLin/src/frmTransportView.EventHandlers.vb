@@ -203,7 +203,7 @@ Partial Public Class frmTransportView
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Saving is refused only when the group has neither create nor modify rights; either one
         ' alone is enough.
-        If Me.rGroupPermission.Created <> GroupPermission.enumPermission.Permitted And Me.rGroupPermission.Modified <> GroupPermission.enumPermission.Permitted Then
+        If Me.rGroupPermission.Created <> RecordPermission.Allow And Me.rGroupPermission.Modified <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -298,7 +298,7 @@ Partial Public Class frmTransportView
     End Sub
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         ' Printing needs the Printed right, and the document must already exist in storage.
-        If Me.rGroupPermission.Printed <> GroupPermission.enumPermission.Permitted Then
+        If Me.rGroupPermission.Printed <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -336,7 +336,7 @@ Partial Public Class frmTransportView
     End Sub
     Private Sub btnFinished_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFinished.Click
         ' Finishing needs the Approved right and a finish time. The form closes afterwards.
-        If Me.rGroupPermission.Approved <> GroupPermission.enumPermission.Permitted Then
+        If Me.rGroupPermission.Approved <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If
@@ -358,7 +358,7 @@ Partial Public Class frmTransportView
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Cancelling needs the Deleted right.
-        If Me.rGroupPermission.Deleted <> GroupPermission.enumPermission.Permitted Then
+        If Me.rGroupPermission.Deleted <> RecordPermission.Allow Then
             LANRERO.Show_MSG_Permission()
             Exit Sub
         End If

@@ -92,7 +92,7 @@ Public Class frmTripSchedule
         ' The save prompt comes first, so a user without create rights can still save or discard
         ' before being stopped here.
         With rGroupPermission
-            If .Created <> 1 Then
+            If .Created <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Sub
             End If
@@ -130,7 +130,7 @@ Public Class frmTripSchedule
         Dim bSaved As Boolean = True
 
         With rGroupPermission
-            If Not (.Created = 1 OrElse .Modified = 1) Then
+            If Not (.Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow) Then
                 LANRERO.Show_MSG_Permission()
                 Exit Function
             End If
@@ -210,7 +210,7 @@ Public Class frmTripSchedule
 
     Public Sub DeleteSchedule()
         With rGroupPermission
-            If .Deleted <> 1 Then
+            If .Deleted <> RecordPermission.Allow Then
                 LANRERO.Show_MSG_Permission()
                 Exit Sub
             End If
@@ -447,7 +447,7 @@ Public Class frmTripSchedule
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnAddVisitDate.Enabled = True
                 btnAddCustomer.Enabled = True
 

@@ -211,13 +211,13 @@ Public Class frmUpdateCountStockOnVan
 
         With rGroupPermission
             ' Create or modify rights enable posting. Delete rights alone control removal.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnUpdate.Enabled = True
             Else
                 btnUpdate.Enabled = False
             End If
 
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnRemove.Enabled = True
             Else
                 btnRemove.Enabled = False

@@ -169,7 +169,7 @@ Public Class frmUpdateOrderHist
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
             ' Either create or modify permission is enough to allow an update.
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnUpdate.Enabled = True
             Else
                 btnUpdate.Enabled = False
@@ -200,7 +200,7 @@ Public Class frmUpdateOrderHist
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         With rGroupPermission
-            If .Created <> 1 AndAlso .Modified <> 1 Then
+            If .Created <> RecordPermission.Allow AndAlso .Modified <> RecordPermission.Allow Then
                 Show_MSG_Permission()
                 Exit Sub
             End If

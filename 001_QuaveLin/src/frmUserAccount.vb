@@ -55,19 +55,19 @@ Public Class frmUserAccount
         ' 1; any other value disables it.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If .Created = 1 Then
+            If .Created = RecordPermission.Allow Then
                 btnAdd.Enabled = True
             Else
                 btnAdd.Enabled = False
             End If
 
-            If .Modified = 1 Then
+            If .Modified = RecordPermission.Allow Then
                 btnProperties.Enabled = True
             Else
                 btnProperties.Enabled = False
             End If
 
-            If .Deleted = 1 Then
+            If .Deleted = RecordPermission.Allow Then
                 btnRemove.Enabled = True
             Else
                 btnRemove.Enabled = False

@@ -57,7 +57,7 @@ Public Class frmUserProperty
         Call Show_EmpOfBranch()
 
         With _LoginGroupPermission
-            If .Created = 1 OrElse .Modified = 1 Then
+            If .Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow Then
                 btnOK.Enabled = True
             Else
                 btnOK.Enabled = False
