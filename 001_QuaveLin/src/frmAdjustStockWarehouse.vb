@@ -100,7 +100,7 @@ Public Class frmAdjustStockWarehouse
                 .ScreenName = Me.Text
                 .ChangeData = ""
             End With
-            LANRERO.Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            LANRERO.Save_Log(CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             ' The permissions loaded here drive every check in this form.
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)

@@ -276,7 +276,7 @@ Public Class frmBroadCast_Ver1
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' Loaded after _TaskID is taken from the caption, which replaces any value set through
         ' TaskID.

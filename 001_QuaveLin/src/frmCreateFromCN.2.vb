@@ -117,7 +117,7 @@ Partial Public Class frmCreateFromCN
                 .ChangeData = ""
             End With
 
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             ' _GroupID must be set through GroupID before Load runs, because the permission lookup
             ' happens here. _TaskID comes from the window title, not from the TaskID property.

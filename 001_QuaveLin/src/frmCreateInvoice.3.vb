@@ -92,7 +92,7 @@ Partial Public Class frmCreateInvoice
 
             ' The screen-open log entry is written before permissions are read. It is written even
             ' if the permission lookup then fails.
-            Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
             If rGroupPermission.Approved = RecordPermission.Allow Then

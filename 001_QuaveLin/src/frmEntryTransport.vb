@@ -59,7 +59,7 @@ Public Class frmEntryTransport
             .ScreenName = "Expense Master"
             .ChangeData = ""
         End With
-        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         Cursor.Current = Cursors.Default
     End Sub
     ''' <summary>

@@ -117,7 +117,7 @@ Public Class frmExpenseMaster
             .ScreenName = "Expense Master"
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         'Set Property after load all
         IsModified = False

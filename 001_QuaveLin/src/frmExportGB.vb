@@ -74,7 +74,7 @@ Public Class frmExportGB
             .ScreenName = "Export GB"
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         Loaded = True
         Cursor.Current = Cursors.Default
     End Sub

@@ -61,7 +61,7 @@ Public Class frmExportTextEpicor
         _TaskID = LANRERO.CurrentTask.TaskID
         LANRERO.CurrentTask.ScreenName = Me.Text
         LANRERO.CurrentTask.ChangeData = ""
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' _GroupID has to be set by the caller before the form loads. Export stays enabled only
         ' when the group may create or modify this task.

@@ -58,7 +58,7 @@ Public Class frmExportTextQAD
         End With
 
         ' save log
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' permission
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)

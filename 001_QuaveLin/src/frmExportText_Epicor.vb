@@ -42,7 +42,7 @@ Public Class frmExportText_Epicor
         _TaskID = LANRERO.CurrentTask.TaskID
         LANRERO.CurrentTask.ScreenName = Text
         LANRERO.CurrentTask.ChangeData = ""
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         Cursor.Current = Cursors.Default
     End Sub

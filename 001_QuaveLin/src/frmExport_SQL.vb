@@ -60,7 +60,7 @@ Public Class frmExport_SQL
 
         ' The log entry is written before the permission check, so the screen is logged even when
         ' Export ends up disabled.
-        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         With Me
             ' GroupID must be set before the form loads; it is only assigned through the property.

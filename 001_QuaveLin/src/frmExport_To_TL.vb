@@ -40,7 +40,7 @@ Public Class frmExport_To_TL
             .ScreenName = "Export QAD"
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub Clear_Screen()

@@ -56,7 +56,7 @@ Public Class frmGPSApproved
                 _TaskID = .TaskID
                 .ScreenName = Me.Text
                 .ChangeData = ""
-                Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+                Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
             End With
 
             ' If anything above throws, this line is skipped and rGroupPermission keeps its

@@ -226,7 +226,7 @@ Public Class frmGenerateData
             .ChangeData = ""
         End With
 
-        Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
     End Sub
 
     Private Sub Button_Close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_Close.Click

@@ -238,7 +238,7 @@ Public Class frmGenerateData_New
             _TaskID = .TaskID
             .ScreenName = Text
             .ChangeData = ""
-            Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         End With
     End Sub
 

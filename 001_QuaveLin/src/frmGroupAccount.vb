@@ -44,7 +44,7 @@ Public Class frmGroupAccount
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' Each button is enabled only when its flag is exactly 1. Any other value disables it.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_LoginGroupID, _TaskID)

@@ -256,7 +256,7 @@ Public Class frmGroupPriceList
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         '-----------------------------------------------
         Call Verified_Permission()
 

@@ -47,7 +47,7 @@ Public Class frmImport_Excel
             .ScreenName = Me.Text
             .ChangeData = ""
 
-            Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         End With
 
         Cursor.Current = Cursors.Default

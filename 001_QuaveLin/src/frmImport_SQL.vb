@@ -55,7 +55,7 @@ Public Class frmImport_SQL
             .ChangeData = ""
         End With
         ' Writes a log entry each time the screen is opened.
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         Cursor.Current = Cursors.Default
     End Sub

@@ -46,7 +46,7 @@ Public Class frmImport_Text
             .ScreenName = "Import Text"
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         Cursor.Current = Cursors.Default
     End Sub

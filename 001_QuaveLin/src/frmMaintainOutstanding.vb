@@ -164,7 +164,7 @@ Public Class frmMaintainOutstanding
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' The title-derived _TaskID set above replaces any value given through the TaskID
         ' property. This lookup must come after that assignment.

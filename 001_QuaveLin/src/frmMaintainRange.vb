@@ -125,7 +125,7 @@ Public Class frmMaintainRange
             .ChangeData = ""
         End With
         ' The screen opening is logged here, before permissions are applied.
-        Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)

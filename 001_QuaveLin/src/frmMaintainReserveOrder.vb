@@ -76,7 +76,7 @@ Public Class frmMaintainReserveOrder
                 .ScreenName = Me.Text.Split("[")(0)
                 .ChangeData = ""
             End With
-            Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             ' Permissions come from _GroupID set by the caller, while the admin bypass below tests
             ' Login_Account.GroupID.

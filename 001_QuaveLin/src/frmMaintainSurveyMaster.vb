@@ -473,7 +473,7 @@ Public Class frmMaintainSurveyMaster
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         '======== Get Current Task =================[END]
 
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, LANRERO.CurrentTask.TaskID)

@@ -50,7 +50,7 @@ Public Class frmMaintainTripScheduleNew
             .ChangeData = ""
         End With
 
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' Permissions are read once here. Every later button handler checks this record rather
         ' than reading it again.

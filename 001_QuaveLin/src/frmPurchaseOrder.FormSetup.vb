@@ -90,7 +90,7 @@ Partial Public Class frmPurchaseOrder
 
                 ' The task open is logged before permissions are read, so it is logged even if the
                 ' lookup fails.
-                LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+                LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
                 '' get permission
                 rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)

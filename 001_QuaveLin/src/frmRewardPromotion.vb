@@ -99,7 +99,7 @@ Public Class frmRewardPromotion
                 _TaskID = .TaskID
                 .ScreenName = Text : .ChangeData = ""
             End With
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             ' rGroupPermission is used later by Save_Reward and Delete_Reward, so those also
             ' depend on this call having run.

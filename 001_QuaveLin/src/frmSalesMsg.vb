@@ -22,7 +22,7 @@ Public Class frmSalesMsg
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         Cursor.Current = Cursors.Default
     End Sub

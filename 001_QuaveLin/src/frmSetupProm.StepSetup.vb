@@ -289,7 +289,7 @@ Partial Public Class frmSetupProm
                 _TaskID = CurrentTask.TaskID
                 .ScreenName = Text
                 .ChangeData = ""
-                Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+                Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
             End With
             rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
             With rGroupPermission

@@ -180,7 +180,7 @@ Public Class frmSyncInfo
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
     End Sub
 

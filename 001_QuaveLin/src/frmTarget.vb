@@ -197,7 +197,7 @@ Public Class frmTarget
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         Me.rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
             ' Create or modify rights enable adding; delete rights are checked in DeleteTarget.

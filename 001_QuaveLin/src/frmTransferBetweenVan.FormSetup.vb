@@ -80,7 +80,7 @@ Partial Public Class frmTransferBetweenVan
             End With
             ' This log call runs before the permission lookup, so opening the screen is logged
             ' whatever permissions are returned.
-            Call Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Call Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
             'Check Permission
 

@@ -441,7 +441,7 @@ Public Class frmTripSchedule
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         '//CHECK PERMISSION ON THIS FORM//
 

@@ -38,7 +38,7 @@ Public Class frmTripScheduleSetting
             .ScreenName = Me.Text
             .ChangeData = ""
         End With
-        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Call LANRERO.Save_Log(LANRERO.CurrentTask, "", "", LANRERO.Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         ' Must run after the task ID is set above. GroupID has to be assigned before the form
         ' loads.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)

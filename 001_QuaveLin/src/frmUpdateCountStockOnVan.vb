@@ -235,7 +235,7 @@ Public Class frmUpdateCountStockOnVan
             .ChangeData = ""
         End With
 
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         IsModified = False
     End Sub

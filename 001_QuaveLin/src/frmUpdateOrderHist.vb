@@ -183,7 +183,7 @@ Public Class frmUpdateOrderHist
             .ChangeData = ""
         End With
         ' Logs that the screen was opened.
-        Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
     End Sub
 
     Private Sub frmUpdateOrderHist_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

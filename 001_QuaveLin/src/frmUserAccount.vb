@@ -48,7 +48,7 @@ Public Class frmUserAccount
             _TaskID = .TaskID
             .ScreenName = Me.Text
             .ChangeData = ""
-            Save_Log(CurrentTask, "", "", 1, 0, 0, 0, 0)
+            Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
         End With
 
         ' This needs the _TaskID set just above. A button is enabled only when its flag is exactly

@@ -200,7 +200,7 @@ Partial Public Class frmViewTransaction
         End With
 
         ' Records that this screen was opened, under the task ID taken from the title.
-        Save_Log(CurrentTask, "", "", LogTask_A.Open, 0, 0, 0, 0)
+        Save_Log(CurrentTask, "", "", Action_Log.ACTION_Open_Form, 0, 0, 0, 0)
 
         ' The cancel button for order bookings is shown only to groups with the Modified
         ' permission on this task.
