@@ -148,24 +148,24 @@ Partial Public Class frmCreateFromCN
         Dim rRequest As New Request
         Dim UOfItem As New UnitOfItem
 
-        Dim Req_Ctn As Integer
+        Dim RequestQty As Integer
         Dim ResultStr As String
         Dim dt As New DataTable
 
         Dim Result_Ctn As Integer
-        Dim _medpak As Single
+        Dim _BiggestUnitFactor As Single
         Try
 
-            Req_Ctn = rRequest.Get_OB_Request_All_Item(iWHCode, iItemCode)
+            RequestQty = rRequest.Get_OB_Request_All_Item(iWHCode, iItemCode)
 
-            _medpak = UOfItem.GetBiggestUnitFactor(iItemCode)
+            _BiggestUnitFactor = UOfItem.GetBiggestUnitFactor(iItemCode)
 
-            dt = StkBO.GetOnhandByUnit(iItemCode, Req_Ctn)
+            dt = StkBO.GetOnhandByUnit(iItemCode, RequestQty)
 
             For Each dtr As DataRow In dt.Rows
                 ' Only the first row whose factor equals the biggest unit factor is captured. Both
                 ' conditions are always evaluated because And does not short-circuit.
-                If Result_Ctn = 0 And (dtr("UnitFactor") = _medpak) Then
+                If Result_Ctn = 0 And (dtr("UnitFactor") = _BiggestUnitFactor) Then
                     Result_Ctn = CV.Integer(dtr("UnitQty"))
                 End If
                 ' Builds text such as "2 CTN 5 PCS " with a trailing space. If there are no rows
@@ -186,13 +186,13 @@ Partial Public Class frmCreateFromCN
 
         Dim _WorkingDayInOneMonth As Integer = 24 'working day for one month, (standard workload)
         Dim _TotalStock As Long, _TotalSales As Long
-        Dim _MonthlySales As Integer
+        Dim _DailySales As Integer
         Dim _CoverageDays As Integer
-        Dim _EndDate, _WildEndDate As String
+        Dim _FromDate, _ToDate As String
         Try
-            _EndDate = Today.AddMonths(-iMonth).Year.ToString("0000") & "/" & Today.AddMonths(-iMonth).Month.ToString("00")
-            _WildEndDate = Today.AddMonths(-1).Year.ToString("0000") & "/" & Today.AddMonths(-1).Month.ToString("00")
-            _TotalSales = TransacObj.Get_Coverage(iVanNo, iItemCode, _EndDate, _WildEndDate)
+            _FromDate = Today.AddMonths(-iMonth).Year.ToString("0000") & "/" & Today.AddMonths(-iMonth).Month.ToString("00")
+            _ToDate = Today.AddMonths(-1).Year.ToString("0000") & "/" & Today.AddMonths(-1).Month.ToString("00")
+            _TotalSales = TransacObj.Get_Coverage(iVanNo, iItemCode, _FromDate, _ToDate)
 
             _StockValue = New StockOnVan
             _TotalStock = _StockValue.GetOnhandQty(iVanNo, iItemCode)
@@ -210,12 +210,12 @@ Partial Public Class frmCreateFromCN
             ' This is an average per working day, e.g. 4800 / (24 × 2) = 100. With iMonth 0 the
             ' divisor is zero, and converting the infinite or NaN result to Integer throws, so N/A
             ' is returned.
-            _MonthlySales = _TotalSales / (_WorkingDayInOneMonth * iMonth)
+            _DailySales = _TotalSales / (_WorkingDayInOneMonth * iMonth)
 
             ' Guards the integer division below against DivideByZeroException.
-            If _MonthlySales > 0 Then
+            If _DailySales > 0 Then
                 ' Integer division truncates, e.g. 1250 \ 100 = 12 days.
-                _CoverageDays = _TotalStock \ _MonthlySales
+                _CoverageDays = _TotalStock \ _DailySales
             Else
                 _CoverageDays = 0
             End If

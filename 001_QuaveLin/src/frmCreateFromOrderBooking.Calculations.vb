@@ -70,7 +70,7 @@ Partial Public Class frmCreateFromOrderBooking
             Dim TotalDiscPer As Double = 0
             Dim TotalDiscBaht As Double = 0
             Dim TotalDiscCoupon As Double = 0
-            Dim VD_DISC As Double = 0
+            Dim TotalDiscComboSet As Double = 0
             Dim TotalVat_Line As Double = 0
             Dim TotalNetNoVat As Double = 0
             Dim TotalVatNotZero As Double = 0
@@ -92,7 +92,7 @@ Partial Public Class frmCreateFromOrderBooking
                         TotalFreeGroupDiscPerAmt += .Item(rowid, "ColFreeGroupDiscPerAmt")
                         TotalFreeGroupDiscBaht += .Item(rowid, "ColFreeGroupDiscBaht")
 
-                        VD_DISC += LANRERO.CRound(.Item(rowid, "ColAvgDiscComboSet"), 2)
+                        TotalDiscComboSet += LANRERO.CRound(.Item(rowid, "ColAvgDiscComboSet"), 2)
 
                         TotalShopTypeDisc += .Item(rowid, "ColAvgShopTypeDisc")
                         TotalCustDisc += .Item(rowid, "ColAvgCustDisc")
@@ -132,7 +132,7 @@ Partial Public Class frmCreateFromOrderBooking
             ' before the bill-level discounts.
             TotalBeforeDisc = TotalAmount - TotalItemDiscPerAmt - TotalItemDiscBaht - TotalGroupDiscPerAmt _
                               - TotalGroupDiscBaht - TotalFreeItemDiscPerAmt - TotalFreeItemDiscBaht _
-                              - TotalFreeGroupDiscPerAmt - TotalFreeGroupDiscBaht - VD_DISC
+                              - TotalFreeGroupDiscPerAmt - TotalFreeGroupDiscBaht - TotalDiscComboSet
             TotalAfterDisc = TotalBeforeDisc - TotalShopTypeDisc - TotalCustDisc - _
                              TotalDiscPer - TotalDiscBaht - TotalDiscCoupon
             ' Fix round
@@ -307,18 +307,18 @@ Partial Public Class frmCreateFromOrderBooking
     End Function
 
     Private Function Request_All(ByVal iWHCode As String, ByVal iItemCode As String) As String
-        Dim BJob As New Request
+        Dim RequestObj As New Request
         Dim unit As New UnitOfItem
-        Dim jobs As Integer
+        Dim RequestQty As Integer
         Dim dtUnit As DataTable = New DataTable
         Try
-            jobs = BJob.Get_OB_Request_All_Item(iWHCode, iItemCode)
+            RequestQty = RequestObj.Get_OB_Request_All_Item(iWHCode, iItemCode)
 
             Dim strOnHand As String
             Dim Item_unit As Single
             Dim resultUnit As Integer
             Item_unit = unit.GetBiggestUnitFactor(iItemCode)
-            dtUnit = StkBO.GetOnhandByUnit(iItemCode, jobs)
+            dtUnit = StkBO.GetOnhandByUnit(iItemCode, RequestQty)
             ' Builds text such as "quantity unit " for each unit row, with a trailing space.
             For Each drowUnit As DataRow In dtUnit.Rows
                 If resultUnit = 0 And drowUnit("UnitFactor") = Item_unit Then
@@ -337,9 +337,9 @@ Partial Public Class frmCreateFromOrderBooking
 
 #Region "Variable"
         Dim _TotalBasedUnit As Int64
-        Dim hours As Int32 = 24
-        Dim _coverage As Int64
-        Dim month As Integer
+        Dim WorkingDays As Int32 = 24
+        Dim _TotalSales As Int64
+        Dim DailySales As Integer
         Dim result As Integer
         Dim _FromDate As String, _ToDate As String
 #End Region
@@ -353,7 +353,7 @@ Partial Public Class frmCreateFromOrderBooking
             strDate = Today
             _ToDate = strDate.AddMonths(-1).Year.ToString("0000") & "/" & strDate.AddMonths(-1).Month.ToString("00")
 
-            _coverage = TransacObj.Get_Coverage(iVanNo, iItemCode, _FromDate, _ToDate)
+            _TotalSales = TransacObj.Get_Coverage(iVanNo, iItemCode, _FromDate, _ToDate)
 
             Dim StkOnvan As New StockOnVan
             _TotalBasedUnit = StkOnvan.GetOnhandQty(iVanNo, iItemCode)
@@ -371,12 +371,12 @@ Partial Public Class frmCreateFromOrderBooking
             ' Coverage is divided by 24 times the number of months and rounded to an Integer. For
             ' example, 7200 over 3 months gives 100. With iMonth 0 the division overflows the
             ' Integer, and the catch returns "N/A".
-            month = _coverage / (hours * iMonth)
+            DailySales = _TotalSales / (WorkingDays * iMonth)
 
-            If month > 0 Then
+            If DailySales > 0 Then
                 ' Integer division truncates, so 2500 base units at 100 gives 25 Day. A result of
                 ' 0 shows "N/A".
-                result = _TotalBasedUnit \ month
+                result = _TotalBasedUnit \ DailySales
             Else
                 result = 0
             End If
@@ -398,14 +398,14 @@ Partial Public Class frmCreateFromOrderBooking
 
         ' Alert if requestQty > onhandQty
         Dim stk As New StockOnVan
-        Dim jobs As New Request
+        Dim RequestObj As New Request
         Try
-            Dim onhand, JobQty As Integer
+            Dim onhand, RequestQty As Integer
             onhand = stk.GetOnhandQty(iVanNo, iItemCode)
-            JobQty = jobs.Get_Request_All_Item(iVanNo, iItemCode)
+            RequestQty = RequestObj.Get_Request_All_Item(iVanNo, iItemCode)
             ' True only when on-hand stock is below the total requested quantity. Equal amounts do
             ' not alert.
-            If onhand < JobQty Then
+            If onhand < RequestQty Then
                 result = True
             Else
                 result = False
