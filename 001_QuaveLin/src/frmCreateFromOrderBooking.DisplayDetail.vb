@@ -239,14 +239,14 @@ Partial Public Class frmCreateFromOrderBooking
                 DetailGrid.Cols("ColDeliveredQty").Visible = True
                 DetailGrid.Cols("ColPendingQty").Visible = True
 
-                Dim iBeforeItemDisc, iCustDisc, iManualDisc, iCoupon, iTotalCoupon As Double
-                Dim iUseDisc, iSubTotal, iItemDisc, iVatAmount, iNetTotal As Double
+                Dim iShopTypeDisc, iCustDisc, iDiscPerAmt, iDiscBaht, iTotalCoupon As Double
+                Dim iUseDisc, iSubTotal, iTotalAfterDisc, iVatAmount, iNetTotal As Double
                 ' The totals recomputed from the grid lines replace the header figures shown
                 ' earlier, so they reflect only the pending quantities.
-                SumAmount(iBeforeItemDisc, iCustDisc, iManualDisc, iCoupon, iTotalCoupon, iUseDisc, iSubTotal, iItemDisc, iVatAmount, iNetTotal)
+                SumAmount(iShopTypeDisc, iCustDisc, iDiscPerAmt, iDiscBaht, iTotalCoupon, iUseDisc, iSubTotal, iTotalAfterDisc, iVatAmount, iNetTotal)
 
                 Me.lblSubTotal.Text = iSubTotal.ToString("#,##0.00")
-                Me.lblManualDisc.Text = (iManualDisc + iCoupon + iTotalCoupon + iUseDisc).ToString("#,##0.00")
+                Me.lblManualDisc.Text = (iDiscPerAmt + iDiscBaht + iTotalCoupon + iUseDisc).ToString("#,##0.00")
                 Me.lblBillDisc.Text = iCustDisc.ToString("#,##0.00")
                 Me.lblNetTotal.Text = iNetTotal.ToString("#,##0.00")
 

@@ -111,8 +111,8 @@ Partial Public Class frmCreateFromOrderBooking
 
                 frmProgressDialog.Show()
 
-                Dim BaseDisc As Double
-                Dim UsedDisc As Double
+                Dim ShopTypeDisc As Double
+                Dim CustDisc As Double
                 Dim DiscPerAmt As Double
                 Dim DiscBaht As Double
                 Dim TotalCoupon As Double
@@ -122,7 +122,7 @@ Partial Public Class frmCreateFromOrderBooking
                 Dim VatAmount As Double
                 Dim NetAmount As Double
 
-                SumAmount(BaseDisc, UsedDisc, DiscPerAmt, DiscBaht, TotalCoupon, TotalDisc, TotalBeforeDisc, TotalAfterDisc, VatAmount, NetAmount)
+                SumAmount(ShopTypeDisc, CustDisc, DiscPerAmt, DiscBaht, TotalCoupon, TotalDisc, TotalBeforeDisc, TotalAfterDisc, VatAmount, NetAmount)
                 ds = TransacObj.GetOrderHeader_For_Create_Invoice(txtRefDocNo.Text, ds)
                 ' Header and lines are written inside this one transaction and are committed only
                 ' together.
@@ -220,8 +220,8 @@ Partial Public Class frmCreateFromOrderBooking
                         tHD.IsTemporary = 0
                     End If
 
-                    tHD.ShopTypeDisc = BaseDisc
-                    tHD.CustDisc = UsedDisc
+                    tHD.ShopTypeDisc = ShopTypeDisc
+                    tHD.CustDisc = CustDisc
                     tHD.DiscPer = CV.Double(orderRow("DiscPer"))
                     tHD.DiscPerAmt = DiscPerAmt
                     tHD.DiscBaht = DiscBaht
