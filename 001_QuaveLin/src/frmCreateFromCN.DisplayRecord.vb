@@ -22,7 +22,7 @@ Partial Public Class frmCreateFromCN
             Dim DrT As DataRow
             Dim drD As DataRow
             Dim iRow As Short
-            Dim SalesDoc As String = ""
+            Dim BranchCode As String = ""
             Dim InvNumber As String = ""
 
             Try
@@ -31,11 +31,11 @@ Partial Public Class frmCreateFromCN
                     DrT = dsT.Tables("Header").Rows(0)
                     If CV.String(DrT.Item("RefundDate")) <> "" Then dtRefDocDate.Value = RevertDateFormat(DrT.Item("RefundDate"))
                     txtSalesNo.Text = DrT.Item("SalesNo")
-                    ' This must run before the warehouse lookup, which reads SalesDoc after this
+                    ' This must run before the warehouse lookup, which reads BranchCode after this
                     ' call.
-                    Show_SalesInfo(txtSalesNo.Text, True, SalesDoc)
+                    Show_SalesInfo(txtSalesNo.Text, True, BranchCode)
                     Show_CustomerInfo(DrT.Item("CustNo"))
-                    txtWarehouse.Text = VanObj.Get_WarehouseCode_ByBranch(SalesDoc)
+                    txtWarehouse.Text = VanObj.Get_WarehouseCode_ByBranch(BranchCode)
                     lblWarehouse.Text = VanObj.Get_WarehouseName(txtWarehouse.Text)
                     txtDiscPerH.Text = CV.Double((DrT.Item("DiscPer"))).ToString("#,##0.00")
                     txtDiscBahtH.Text = CV.Double((DrT.Item("DiscBaht"))).ToString("#,##0.00")
@@ -100,17 +100,17 @@ Partial Public Class frmCreateFromCN
                         iRow = .Rows.Count - 1
                         .Rows.Insert(iRow)
 
-                        Dim QTY_iRefund As Integer = CV.Integer(drD("RefundQty"))
-                        Dim Qty_Balance As Integer = CV.Integer(drD.Item("ReturnedQty"))
-                        Dim BALANCE As Integer = QTY_iRefund - Qty_Balance
+                        Dim RefundQty As Integer = CV.Integer(drD("RefundQty"))
+                        Dim ReturnedQty As Integer = CV.Integer(drD.Item("ReturnedQty"))
+                        Dim BALANCE As Integer = RefundQty - ReturnedQty
 
                         .Item(iRow, "ColSeq") = Seq
                         .Item(iRow, "ColItemCode") = drD("ItemCode")
                         .Item(iRow, "ColDescription") = drD("ItemDesc")
                         ' The stock quantity is in base units, and "/" is floating division. For
                         ' example, 30 pieces with a factor of 12 shows 2.5, not 2.
-                        .Item(iRow, "ColReturnQty") = QTY_iRefund / drD("UnitFactor")
-                        .Item(iRow, "ColStockQty") = QTY_iRefund
+                        .Item(iRow, "ColReturnQty") = RefundQty / drD("UnitFactor")
+                        .Item(iRow, "ColStockQty") = RefundQty
                         .Item(iRow, "ColUnitName") = drD.Item("UnitName")
                         .Item(iRow, "ColUnitCode") = drD.Item("UnitCode")
                         .Item(iRow, "ColUnitFactor") = drD.Item("UnitFactor")
@@ -182,7 +182,7 @@ Partial Public Class frmCreateFromCN
             Dim DrT As DataRow
             Dim drD As DataRow
             Dim iRow As Short
-            Dim SalesDoc As String = ""
+            Dim BranchCode As String = ""
             Dim TotalBeforeDisc As Double = 0
             Dim TotalDisc As Double = 0
             Dim TotalAfterDisc As Double = 0
@@ -195,13 +195,13 @@ Partial Public Class frmCreateFromCN
                     DrT = dsT.Tables("Header").Rows(0)
                     If CV.String(DrT.Item("DocDate")) <> "" Then dtRefDocDate.Value = RevertDateFormat(DrT.Item("DocDate"))
                     txtSalesNo.Text = DrT.Item("SalesNo")
-                    Show_SalesInfo(txtSalesNo.Text, True, SalesDoc)
+                    Show_SalesInfo(txtSalesNo.Text, True, BranchCode)
                     Show_CustomerInfo(DrT.Item("CustNo"))
                     ' A value of 1 means the sale came from a warehouse, so the branch warehouse
                     ' is used. Any other value shows the van code and relabels the field for a
                     ' van.
                     If VanObj.IsWarehouse(DrT.Item("VanNo")) = 1 Then
-                        txtWarehouse.Text = VanObj.Get_WarehouseCode_ByBranch(SalesDoc)
+                        txtWarehouse.Text = VanObj.Get_WarehouseCode_ByBranch(BranchCode)
                         lblWarehouse.Text = VanObj.Get_WarehouseName(txtWarehouse.Text)
                     Else
                         txtWarehouse.Text = DrT.Item("VanNo")
@@ -382,7 +382,7 @@ Partial Public Class frmCreateFromCN
 
         ' The total is rebuilt from the current stock label, which has already been rounded to
         ' four places, plus the raw requisition sum. For example, 1.23456 becomes "1.2346", and
-        ' adding 0.5 gives 1.7346. This replaces the summed ColTotalVolume shown at 377.
+        ' adding 0.5 gives 1.7346. This replaces the summed ColTotalVolume shown above.
         TotalVolume = CV.Double(lbTotalCurrentVolume.Text) + TotalRequisVolume
         TotalWeight = CV.Double(lbTotalCurrentWeight.Text) + TotalRequisWeight
 
