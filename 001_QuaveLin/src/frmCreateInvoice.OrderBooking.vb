@@ -13,7 +13,7 @@ Partial Public Class frmCreateInvoice
             Dim dsDoc As New DataSet
             Dim dr As DataRow
             Dim drD As DataRow
-            Dim ItemCode As String = ""
+            Dim BranchCode As String = ""
             Dim TotalDisc As Double
             Dim TotalManualDisc As Double
 
@@ -36,7 +36,7 @@ Partial Public Class frmCreateInvoice
                     ' This runs before the customer and warehouse steps. Show_CustomerInfo reads
                     ' txtSalesNo for one-time customers, and Show_Warehouse_and_Van reads the
                     ' rSales this call fills. An unknown salesman blanks txtSalesNo.
-                    Show_SalesInfo(Me.txtSalesNo.Text, True, ItemCode)
+                    Show_SalesInfo(Me.txtSalesNo.Text, True, BranchCode)
                     Call Show_CustomerInfo(dr("CustNo"))
                     Me.txtNote.Text = CV.String(dr("Note"))
                     Me.Show_Warehouse_and_Van()
@@ -258,16 +258,16 @@ Partial Public Class frmCreateInvoice
 
     Private Function Request_All(ByVal iWHCode As String, ByVal iItemCode As String) As String
         Dim req As New Request
-        Dim ibs As New UnitOfItem
+        Dim UnitObj As New UnitOfItem
         Try
-            Dim UnitLev As Integer = req.Get_OB_Request_All_Item(iWHCode, iItemCode)
-            Dim UBF As Single = ibs.GetBiggestUnitFactor(iItemCode)
+            Dim RequestQty As Integer = req.Get_OB_Request_All_Item(iWHCode, iItemCode)
+            Dim BiggestUnitFactor As Single = UnitObj.GetBiggestUnitFactor(iItemCode)
             Dim dt As New DataTable
-            dt = StkBO.GetOnhandByUnit(iItemCode, UnitLev)
+            dt = StkBO.GetOnhandByUnit(iItemCode, RequestQty)
             Dim STR As String
             Dim iQty As Integer
             For Each dr As DataRow In dt.Rows
-                If iQty = 0 And dr("UnitFactor") = UBF Then
+                If iQty = 0 And dr("UnitFactor") = BiggestUnitFactor Then
                     iQty = CV.Integer(dr("UnitQty"))
                 End If
                 ' Produces text such as "2 CS 5 PC ", with one quantity and unit name per row of
@@ -287,8 +287,8 @@ Partial Public Class frmCreateInvoice
         Dim _Coverage_Day As String
         Dim AvgSellQty As Integer
         Dim CoverDays As Integer
-        Dim AvgOnVan As Int64
-        Dim ConvDate As Integer = 24
+        Dim OnVanQty As Int64
+        Dim WorkingDays As Integer = 24
         Dim FrMonth, ToMonth As String
         Dim SO As StockOnVan
         Dim UnitOfItem As UnitOfItem
@@ -305,22 +305,22 @@ Partial Public Class frmCreateInvoice
             Dim TotalCS As Long = TransacObj.Get_Coverage(iVanNo, iItemCode, FrMonth, ToMonth)
 
             SO = New StockOnVan
-            AvgOnVan = SO.GetOnhandQty(iVanNo, iItemCode)
+            OnVanQty = SO.GetOnhandQty(iVanNo, iItemCode)
 
             UnitOfItem = New UnitOfItem
             _UnitFactor = UnitOfItem.GetUnitFactor(iItemCode, iUnitCode)
             ' Adds the quantity being ordered, scaled by the unit factor. For example, 40 on hand
             ' plus 2 × 12 gives 64.
-            AvgOnVan += iQtyCS * _UnitFactor
+            OnVanQty += iQtyCS * _UnitFactor
 
             ' 24 is taken as the number of selling days per month. With TotalCS 720 over 3 months,
             ' 720 / (24 × 3) = 10 per day. A daily average under 0.5 rounds to 0 and gives "N/A".
             ' iMonth 0 makes CInt overflow, which shows an error and returns "N/A".
-            AvgSellQty = CInt(TotalCS / (ConvDate * iMonth))
+            AvgSellQty = CInt(TotalCS / (WorkingDays * iMonth))
 
             If AvgSellQty > 0 Then
                 ' Integer division truncates, so 64 on hand at 10 a day gives 6 days.
-                CoverDays = AvgOnVan \ AvgSellQty
+                CoverDays = OnVanQty \ AvgSellQty
             Else
                 CoverDays = 0
             End If
