@@ -183,7 +183,7 @@ Partial Public Class frmCreateFromCN
 
                     ' Tag records whether the reference number exists as a type "3" document; only
                     ' in that case is the View button hidden here.
-                    If TransacObj.Exist_Document(CStr(txtRefDocNo.Text.Trim()), "3") = True Then
+                    If TransacObj.Exist_Document(txtRefDocNo.Text.Trim(), "3") = True Then
                         Me.txtRefDocNo.Tag = True
                         Me.Button_OB_View.Visible = False
                         Me.Button_OB_View.Enabled = False

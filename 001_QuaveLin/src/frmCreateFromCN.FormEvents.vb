@@ -95,7 +95,7 @@ Partial Public Class frmCreateFromCN
         End Try
 
         '' Set Language
-        LanguageRM.Set_Language(CType(Me, System.Windows.Forms.Form))
+        LanguageRM.Set_Language(Me)
 
         '' CreditNote Mode และ Show_ReturnType
         CreditNote_Mode()

@@ -180,9 +180,9 @@ Partial Public Class frmCreateInvoice
                     .Rows(Seq).Cells("ColAmount").Value = CV.StringMoney(CV.Double(DR_Transac_Detail.Item("Amount")), 2)
 
                     .Rows(Seq).Cells("ColItemDisc").Value = CV.StringMoney(CV.Double(DR_Transac_Detail.Item("ItemDisc")), 2)
-                    .Rows(Seq).Cells("ColItemDiscPer1").Value = CV.Double(CV.Double(DR_Transac_Detail.Item("DiscLevel1")))
-                    .Rows(Seq).Cells("ColItemDiscPer2").Value = CV.Double(CV.Double(DR_Transac_Detail.Item("DiscLevel2")))
-                    .Rows(Seq).Cells("ColItemDiscPer3").Value = CV.Double(CV.Double(DR_Transac_Detail.Item("DiscLevel3")))
+                    .Rows(Seq).Cells("ColItemDiscPer1").Value = CV.Double(DR_Transac_Detail.Item("DiscLevel1"))
+                    .Rows(Seq).Cells("ColItemDiscPer2").Value = CV.Double(DR_Transac_Detail.Item("DiscLevel2"))
+                    .Rows(Seq).Cells("ColItemDiscPer3").Value = CV.Double(DR_Transac_Detail.Item("DiscLevel3"))
                     .Rows(Seq).Cells("ColItemDiscBaht").Value = CV.StringMoney(CV.Double(DR_Transac_Detail.Item("ItemDiscBaht")), 2)
                     Dim Other_Disc As Double = 0
                     ' Other discount adds the average group discount, free-item discount and free

@@ -229,7 +229,7 @@ Partial Public Class frmCreateInvoice
             Else
                 ' Tag must hold the branch number whenever the ship-to text is not blank. A
                 ' Nothing Tag throws here and the save is rolled back in the Catch.
-                tHD.BranchNo = CType(CV.String(txtShipTo.Tag.ToString()), String)
+                tHD.BranchNo = CV.String(txtShipTo.Tag.ToString())
             End If
 
             ' Company and branch come from the salesman when one is set, otherwise from the van.
@@ -466,7 +466,7 @@ Partial Public Class frmCreateInvoice
                     Me.pnlWarehouse.Enabled = False
                     Me.pnlSales.Enabled = False
                     ' Reloads the saved document so the grid shows the refreshed promotion rows.
-                    Call Display_Document(CType(lblDocNo.Text, String), "3")
+                    Call Display_Document(lblDocNo.Text, "3")
 
                 End If
             Else
