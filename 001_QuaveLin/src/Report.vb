@@ -1700,7 +1700,7 @@ Public Class Report
         End Try
     End Function
 
-    ' Written from the calls of frmReportTransportSummary_Month (7O2, 7O3). Values go to the
+    ' Used by frmReportTransportSummary_Month (7O2, 7O3). Values go to the
     ' database as parameters of the shared command. A trip is one transport document; its days
     ' are counted from the document date to the finish date.
 
@@ -1813,7 +1813,7 @@ Public Class Report
 
 #Region "************************** Report_YH (GenerateExcelReport) "
 
-    ' Written from the calls and DataRow reads of GenerateExcelReport. Values go to the database as
+    ' Used by GenerateExcelReport, which reads the returned rows. Values go to the database as
     ' parameters of the shared command; a class list is the caller's ready-quoted list ('2','3').
     ' Sales are type '3' documents and returns type '4', posted ('P'), netted as in the queries
     ' above: quantity and net amount of '4' lines are subtracted.

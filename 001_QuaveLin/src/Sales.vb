@@ -1755,7 +1755,7 @@ Public Class Sales
             Delete_SalesTarget_Import = False
         End Try
     End Function
-    ' Written from the calls of frmReport_YH; values go to the database as parameters.
+    ' Used by frmReport_YH; values go to the database as parameters.
 
     ''' <summary>
     ''' Supervisor combobox of the branch (SalesNo, SupervisorName), headed by the ' #0Select' row:
