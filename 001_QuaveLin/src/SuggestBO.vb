@@ -148,7 +148,7 @@ Public Class SuggestBO
         Dim RequisitionQty As Integer
         Dim TotalOnhand As Integer
         Dim Diff As Integer
-        Dim OnhandFax As Integer
+        Dim SafetyMargin As Integer
         Dim SuggestQty As Integer
 
         Dim SaftyFactor As Single = SysConfObj.GetSaftyFactor
@@ -163,7 +163,7 @@ Public Class SuggestBO
             drAverageSales = dtAverageSales.Rows.Find(drAverageSales2("ItemCode"))
             If Not drAverageSales Is Nothing Then
                 AverageSales = drAverageSales("AvgOrderQty")
-                OnhandFax = AverageSales * SaftyFactor / 100
+                SafetyMargin = AverageSales * SaftyFactor / 100
                 RequisitionQty = TransacObj.GetRequisitionQty(iSalesNo, iLastRequisitionDate, drAverageSales2("ItemCode"))
                 TotalOnhand = OnhandQty + RequisitionQty
             Else
@@ -174,11 +174,11 @@ Public Class SuggestBO
             ' requisitioned minus that average.
             Diff = TotalOnhand - AverageSales
             AverageSales2 = drAverageSales2("AvgOrderQty")
-            OnhandFax = AverageSales2 * SaftyFactor / 100
+            SafetyMargin = AverageSales2 * SaftyFactor / 100
             ' SafetyFactor is a percentage. Example: average 20 at 10 gives margin 2. With on-hand
             ' 5, requisition 10 and earlier average 8, Diff is 7 and the suggestion is 15. Nothing
             ' clamps a negative result.
-            SuggestQty = AverageSales2 + OnhandFax - Diff
+            SuggestQty = AverageSales2 + SafetyMargin - Diff
 
             dr = dtSuggest.NewRow
             dr("ItemCode") = drAverageSales2("ItemCode")
@@ -228,8 +228,8 @@ Public Class SuggestBO
         Dim dtAverageSales2 As New DataTable
         Dim OnhandQty As Integer
         Dim SuggestQty As Integer
-        Dim TotalOnhand As Integer
-        Dim OnhandFax As Integer
+        Dim AverageSales As Integer
+        Dim SafetyMargin As Integer
         Dim SaftyFactor As Single = SysConfObj.GetSaftyFactor
 
 
@@ -238,12 +238,11 @@ Public Class SuggestBO
         dtAverageSales2 = GenAvgOrderLongTime(iSalesNo, iStartDate, iEndDate)
         For Each drAverageSales2 In dtAverageSales2.Rows
             OnhandQty = StockObj.GetOnhandQty(iVanNo, drAverageSales2("ItemCode"))
-            ' TotalOnhand here holds the item's average order, not stock.
-            TotalOnhand = drAverageSales2("AvgOrderQty")
-            OnhandFax = TotalOnhand * SaftyFactor / 100
+            AverageSales = drAverageSales2("AvgOrderQty")
+            SafetyMargin = AverageSales * SaftyFactor / 100
             ' Example: average 40, safety 5 gives margin 2. With on-hand 12 the suggestion is 30.
             ' It can go negative when stock exceeds need.
-            SuggestQty = TotalOnhand + OnhandFax - OnhandQty
+            SuggestQty = AverageSales + SafetyMargin - OnhandQty
 
             dr = dtSuggest.NewRow
             dr("ItemCode") = drAverageSales2("ItemCode")
