@@ -3,13 +3,13 @@ Imports System.Data.Odbc
 Imports QuaveLin.mFunction
 Imports QuaveLin.mdlFunction
 ''' <summary>
-''' Data-access class for purchase orders. Every method builds its SQL in the inherited field d and
-''' then calls a base Database helper, so d must be complete before each Execute or Fill call. Write
+''' Data-access class for purchase orders. Every method builds its statement in the property SQL and
+''' then calls a base Database helper, so SQL must be complete before each Execute or Fill call. Write
 ''' results go into the shared fields recordAffect and f.
 ''' </summary>
 Public Class PurchaseOrder
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -125,7 +125,7 @@ Public Class PurchaseOrder
         ' 0,1,0,0,0 is the one every insert in this class uses.
         Try
             ' Save Record info Table POHeader'
-            d = " INSERT INTO POHeader( PONo, PODate, POTime, RefDocNo, RefDocDate " & _
+            SQL = " INSERT INTO POHeader( PONo, PODate, POTime, RefDocNo, RefDocDate " & _
                 " , VanNo, SuppCode, DocStatus, NetTotal,  VatTotal, AmountTotal, Note, CompanyID, BranchCode " & _
                 " , Approved, Completed, UniversalDateTime, TimeZone" & _
                 " , TotalBeforeDisc,DiscPer,DiscPerAmt,DiscBaht) VALUES ( " & _
@@ -138,7 +138,7 @@ Public Class PurchaseOrder
             ' The log is written only when a row changed, so it records only statements that took
             ' effect.
             If (recordAffect > 0) Then
-                Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             ' The error is shown to the user and swallowed. The caller sees only the return value.
@@ -158,7 +158,7 @@ Public Class PurchaseOrder
     Public Function EditPO_Header(ByVal record As PO_Header) As Short
         Try
             ' Save Record info Table POHeader'
-            d = "UPDATE POHeader SET  PODate = " & CSQ(record.PODate) & ", POTime = " & CSQ(record.POTime) & ", RefDocNo = " & CSQ(record.RefDocNo) & ", RefDocDate = " & CSQ(record.RefDocDate) & "" & _
+            SQL = "UPDATE POHeader SET  PODate = " & CSQ(record.PODate) & ", POTime = " & CSQ(record.POTime) & ", RefDocNo = " & CSQ(record.RefDocNo) & ", RefDocDate = " & CSQ(record.RefDocDate) & "" & _
                  ", VanNo = " & CSQ(record.VanNo) & ", SuppCode = " & CSQ(record.SuppCode) & ", DocStatus = " & CSQ(record.DocStatus) & ", NetTotal = " & record.NetTotal & "" & _
                  ", VatTotal = " & record.VatTotal & ", AmountTotal = " & record.AmountTotal & ", TotalBeforeDisc = " & record.TotalBeforeDisc & "" & _
                  ", DiscPer = " & record.DiscPer & ", DiscPerAmt = " & record.DiscPerAmt & ", DiscBaht = " & record.DiscBaht & "" & _
@@ -168,7 +168,7 @@ Public Class PurchaseOrder
 
             If (recordAffect > 0) Then
                 ' Edits log with the pattern 0,0,1,0,0.
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = -1
@@ -186,12 +186,12 @@ Public Class PurchaseOrder
     Public Function DeletePO_Header(ByVal iDocNo As String) As Short
         Try
             ' Delete Record info Table POHeader'
-            d = " DELETE POHeader WHERE PONo = " & CSQ(iDocNo)
+            SQL = " DELETE POHeader WHERE PONo = " & CSQ(iDocNo)
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
                 ' Deletes log with the pattern 0,0,0,1,0.
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             recordAffect = -1
@@ -210,7 +210,7 @@ Public Class PurchaseOrder
         Try
             ' The value list below must follow this column order one for one. The field ReceiveQty
             ' fills the column ReceivedQty.
-            d = " INSERT INTO  PODetail (PONo, SeqNo, ItemCode, IsFree, UnitCode, UnitFactor" & _
+            SQL = " INSERT INTO  PODetail (PONo, SeqNo, ItemCode, IsFree, UnitCode, UnitFactor" & _
                 ", Qty, Cost, Price, Amount, Discount , NetAmount, VatAmount" & _
                 ", DiscountPer1, DiscountPer2, DiscountPer3, DiscountPerAmt, DiscountBaht" & _
                 ", VatRate, ReceivedQty, AmtAfterDisc , AvgDiscPer,AvgDiscBaht) " & _
@@ -223,7 +223,7 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             recordAffect = -1
@@ -243,7 +243,7 @@ Public Class PurchaseOrder
             ' Columns that are part of the WHERE key (PONo, SeqNo, ItemCode, IsFree) cannot be
             ' changed by this statement. AmtAfterDisc, AvgDiscPer and AvgDiscBaht keep their
             ' inserted values.
-            d = "UPDATE PODetail SET  UnitCode = " & CSQ(record.UnitCode) & "" & _
+            SQL = "UPDATE PODetail SET  UnitCode = " & CSQ(record.UnitCode) & "" & _
                 ", UnitFactor = " & record.UnitFactor & ", Qty = " & CSQ(record.Qty) & ", Cost = " & CSQ(record.Cost) & "" & _
                 ", Price = " & record.Price & ", Amount = " & record.Amount & ", Discount = " & record.Discount & "" & _
                 ", NetAmount = " & CSQ(record.NetAmount) & ", VatAmount = " & CSQ(record.VatAmount) & "" & _
@@ -274,13 +274,13 @@ Public Class PurchaseOrder
         Try
             ' IsFree is part of the match, so a free line and a charged line with the same SeqNo
             ' and item are deleted separately.
-            d = "DELETE PODetail WHERE PONo = " & CSQ(iDocNo) & " AND SeqNo = " & iSeq & _
+            SQL = "DELETE PODetail WHERE PONo = " & CSQ(iDocNo) & " AND SeqNo = " & iSeq & _
                 " AND ItemCode = " & CSQ(iItemCode) & " AND IsFree = " & iIsFree
             recordAffect = Execute_NonQuery(False)
 
 
             If (recordAffect > 0) Then
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             recordAffect = -1
@@ -293,12 +293,12 @@ Public Class PurchaseOrder
         Try
             ' Removes every line of the order. If the order has no lines, 0 rows are affected and
             ' nothing is logged.
-            d = "DELETE FROM PODetail WHERE PONo = " & CSQ(iDocNo)
+            SQL = "DELETE FROM PODetail WHERE PONo = " & CSQ(iDocNo)
             recordAffect = Execute_NonQuery(False)
 
 
             If (recordAffect > 0) Then
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             recordAffect = -1
@@ -317,7 +317,7 @@ Public Class PurchaseOrder
         ' Only the three totals change; the discount totals stay as stored. The result is False
         ' both on an error and when no header has this PONo.
         Try
-            d = " UPDATE POHeader SET VatTotal = " & rHeader.VatTotal & ",NetTotal = " & rHeader.NetTotal & "" & _
+            SQL = " UPDATE POHeader SET VatTotal = " & rHeader.VatTotal & ",NetTotal = " & rHeader.NetTotal & "" & _
                 ",AmountTotal = " & rHeader.AmountTotal & " WHERE PONo = " & CSQ(rHeader.PONo)
             recordAffect = Execute_NonQuery(False)
 
@@ -347,13 +347,13 @@ Public Class PurchaseOrder
             ' The Approved = 0 guard makes approval one-time. A second call matches no row,
             ' returns False and writes no log. ApprovedDate comes from the server clock, not the
             ' client.
-            d = " UPDATE POHeader SET Approved = 1,DocStatus = 'Approved' ,ApprovedDate = GETDATE() WHERE PONo = " & CSQ(iPcNo) & " AND Approved = 0"
+            SQL = " UPDATE POHeader SET Approved = 1,DocStatus = 'Approved' ,ApprovedDate = GETDATE() WHERE PONo = " & CSQ(iPcNo) & " AND Approved = 0"
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect > 0 Then
                 f = True
                 ' Approval logs with the pattern 0,0,1,0,1: the edit flag plus the last flag.
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 1)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 1)
             Else
                 f = False
             End If
@@ -367,7 +367,7 @@ Public Class PurchaseOrder
 
     Friend Function Get_Approved(ByVal iDocNo As String) As Boolean
         Try
-            d = " SELECT Approved FROM POHeader WHERE PONo = " & CSQ(iDocNo)
+            SQL = " SELECT Approved FROM POHeader WHERE PONo = " & CSQ(iDocNo)
             ' The value passes through CV.Bit before the > 0 test.
             recordAffect = CV.Bit(Execute_Scalar_Integer(False))
 
@@ -390,7 +390,7 @@ Public Class PurchaseOrder
         ' Preset so that the caller gets an empty string when the query throws.
         Get_DocStatus = ""
         Try
-            d = " SELECT DocStatus FROM POHeader WHERE PONo = " & CSQ(iDocNo)
+            SQL = " SELECT DocStatus FROM POHeader WHERE PONo = " & CSQ(iDocNo)
             Get_DocStatus = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Get_DocStatus", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -401,13 +401,13 @@ Public Class PurchaseOrder
         Try
             ' Only a document whose status is currently Approved or Pending can move to
             ' strDocStatus. Any other status gives 0 rows and False.
-            d = " UPDATE POHeader SET DocStatus = " & CSQ(strDocStatus) & " WHERE PONo = " & CSQ(iDocno) & _
+            SQL = " UPDATE POHeader SET DocStatus = " & CSQ(strDocStatus) & " WHERE PONo = " & CSQ(iDocno) & _
                 " AND (DocStatus <> 'C' OR DocStatus <> 'Cancel' OR DocStatus <> 'Completed') AND (DocStatus = 'Approved' OR DocStatus = 'Pending') "
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -423,12 +423,12 @@ Public Class PurchaseOrder
         Try
             ' No status guard here: any existing document is set to Finish, whatever its current
             ' status.
-            d = "UPDATE POHeader SET DocStatus = 'Finish' WHERE PONo = " & CSQ(iDocno)
+            SQL = "UPDATE POHeader SET DocStatus = 'Finish' WHERE PONo = " & CSQ(iDocno)
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -443,12 +443,12 @@ Public Class PurchaseOrder
     Friend Function Update_PendingDocumentStatus(ByVal iDocno As String) As Boolean
         Try
             ' No status guard here: any existing document is set to Pending.
-            d = "UPDATE POHeader SET DocStatus = 'Pending' WHERE PONo = " & CSQ(iDocno)
+            SQL = "UPDATE POHeader SET DocStatus = 'Pending' WHERE PONo = " & CSQ(iDocno)
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -465,12 +465,12 @@ Public Class PurchaseOrder
         Try
             ' Only a document in status 'Normal' can be canceled. An Approved, Pending or Finish
             ' document returns False.
-            d = " UPDATE POHeader SET DocStatus = 'Canceled' WHERE PONo = " & CSQ(iDocno) & " AND DocStatus = 'Normal'"
+            SQL = " UPDATE POHeader SET DocStatus = 'Canceled' WHERE PONo = " & CSQ(iDocno) & " AND DocStatus = 'Normal'"
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -487,7 +487,7 @@ Public Class PurchaseOrder
             ' Sets an absolute quantity, not an increment. Lines are matched by item, unit and
             ' free flag rather than SeqNo, so every matching line of the order gets the same
             ' ReceivedQty.
-            d = " UPDATE PODetail SET ReceivedQty = " & rDetail.ReceiveQty & " WHERE PONo = " & CSQ(rDetail.PONo) & "" & _
+            SQL = " UPDATE PODetail SET ReceivedQty = " & rDetail.ReceiveQty & " WHERE PONo = " & CSQ(rDetail.PONo) & "" & _
                 " AND ItemCode = " & CSQ(rDetail.ItemCode) & " AND UnitCode = " & CSQ(rDetail.UnitCode) & _
                 " AND IsFree = " & rDetail.IsFree
             recordAffect = Execute_NonQuery(False)
@@ -518,7 +518,7 @@ Public Class PurchaseOrder
             ' branches differ only in the display expression. MySQL '%d/%m/%Y' and SQL Server
             ' style 103 both give day/month/four-digit year in DocDateDisplay.
             If DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT PONo, PODate, DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DocDateDisplay, POTime, RefDocNo " & _
+                SQL = " SELECT PONo, PODate, DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DocDateDisplay, POTime, RefDocNo " & _
                      ", RefDocDate, VanNo, SuppCode, DocStatus, NetTotal,  VatTotal, AmountTotal, Note, CompanyID, BranchCode" & _
                      ", Approved, Completed  " & _
                      ", TotalBeforeDisc,DiscPer,DiscPerAmt,DiscBaht" & _
@@ -526,7 +526,7 @@ Public Class PurchaseOrder
                      "WHERE PONo = " & CSQ(iPoNo)
 
             Else
-                d = " SELECT PONo, PODate, CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DocDateDisplay, POTime, RefDocNo " & _
+                SQL = " SELECT PONo, PODate, CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DocDateDisplay, POTime, RefDocNo " & _
                       ", RefDocDate, VanNo, SuppCode, DocStatus, NetTotal,  VatTotal, AmountTotal, Note, CompanyID, BranchCode" & _
                       ", Approved, Completed  " & _
                       ", TotalBeforeDisc,DiscPer,DiscPerAmt,DiscBaht" & _
@@ -550,12 +550,12 @@ Public Class PurchaseOrder
                 ' The parameter is compared with Transac_Header.DocNo, the receiving document's
                 ' number, not with PONo. Because of the inner join, a PO that no Transac_Header
                 ' row references gives an empty table.
-                d = "SELECT TH.DocNo, TH.DocDate, TH.RefInvNo, TH.RefInvDate, PH.PONo, PH.PODate, DATE_FORMAT(CAST(PH.PODate AS DATETIME), '%d/%m/%Y') As DocDateDisplay, PH.POTime, PH.RefDocNo " & _
+                SQL = "SELECT TH.DocNo, TH.DocDate, TH.RefInvNo, TH.RefInvDate, PH.PONo, PH.PODate, DATE_FORMAT(CAST(PH.PODate AS DATETIME), '%d/%m/%Y') As DocDateDisplay, PH.POTime, PH.RefDocNo " & _
                     ", PH.RefDocDate, PH.VanNo, PH.SuppCode, PH.DocStatus, PH.NetTotal,  PH.VatTotal, PH.AmountTotal, PH.Note, PH.CompanyID, PH.BranchCode" & _
                     ", PH.Approved, PH.Completed  " & _
                     "FROM POHeader PH  INNER JOIN Transac_Header TH ON PH.PONo = TH.RefNo WHERE TH.DocNo = " & CSQ(iPoNo)
             Else
-                d = "SELECT TH.DocNo, TH.DocDate, TH.RefInvNo, TH.RefInvDate, PH.PONo, PH.PODate, CONVERT(VARCHAR(10), CAST(PH.PODate AS DATETIME), 103) As DocDateDisplay" & _
+                SQL = "SELECT TH.DocNo, TH.DocDate, TH.RefInvNo, TH.RefInvDate, PH.PONo, PH.PODate, CONVERT(VARCHAR(10), CAST(PH.PODate AS DATETIME), 103) As DocDateDisplay" & _
                     ", PH.POTime, PH.RefDocNo , PH.RefDocDate, PH.VanNo, PH.SuppCode, PH.DocStatus, PH.NetTotal,  PH.VatTotal, PH.AmountTotal, PH.Note, PH.CompanyID, PH.BranchCode" & _
                     ", PH.Approved, PH.Completed  " & _
                     "FROM POHeader PH  INNER JOIN Transac_Header TH ON PH.PONo = TH.RefNo WHERE TH.DocNo = " & CSQ(iPoNo)
@@ -572,7 +572,7 @@ Public Class PurchaseOrder
         Try
             ' The inner joins drop any line whose ItemCode or UnitCode has no matching Item or
             ' Unit row. Lines come back in SeqNo order.
-            d = "SELECT td.PONo, td.SeqNo, td.ItemCode, i.ItemDesc, td.IsFree, td.Qty, td.UnitCode, td.UnitFactor, u.UnitName" & _
+            SQL = "SELECT td.PONo, td.SeqNo, td.ItemCode, i.ItemDesc, td.IsFree, td.Qty, td.UnitCode, td.UnitFactor, u.UnitName" & _
                 ", td.Cost, td.Price, td.Amount, td.Discount, td.DiscountPer1, td.DiscountPer2, td.DiscountPer3, td.DiscountPerAmt" & _
                 ", td.DiscountBaht, td.VatRate, td.ReceivedQty, " & _
                 " td.NetAmount, td.VatAmount, td.AmtAfterDisc , td.AvgDiscPer,td.AvgDiscBaht" & _
@@ -596,14 +596,14 @@ Public Class PurchaseOrder
     Function GetReceivedQty(ByVal iPcNo As String, ByVal iItemCode As String, ByVal iUnitCode As String, ByVal xIsFree As Boolean) As Integer
         Dim r As Integer = 0
         Try
-            d = " SELECT  ReceivedQty " & _
+            SQL = " SELECT  ReceivedQty " & _
                 " FROM PODetail " & _
                 " WHERE PONo = " & CSQ(iPcNo) & " AND ItemCode = " & CSQ(iItemCode) & _
                 " AND UnitCode = " & CSQ(iUnitCode)
             If xIsFree Then
-                d &= " AND IsFree = 1"
+                SQL &= " AND IsFree = 1"
             Else
-                d &= " AND IsFree = 0"
+                SQL &= " AND IsFree = 0"
             End If
             r = Execute_Scalar_Integer(False)
         Catch ex As Exception
@@ -620,14 +620,14 @@ Public Class PurchaseOrder
     Function GetPOQty(ByVal iPcNo As String, ByVal iItemCode As String, ByVal iUnitCode As String, ByVal xIsFree As Boolean) As Integer
         Dim r As Integer = 0
         Try
-            d = " SELECT  Qty " & _
+            SQL = " SELECT  Qty " & _
                 " FROM PODetail " & _
                 " WHERE PONo = " & CSQ(iPcNo) & " AND ItemCode = " & CSQ(iItemCode) & _
                 " AND UnitCode = " & CSQ(iUnitCode)
             If xIsFree Then
-                d &= " AND IsFree = 1"
+                SQL &= " AND IsFree = 1"
             Else
-                d &= " AND IsFree = 0"
+                SQL &= " AND IsFree = 0"
             End If
             r = Execute_Scalar_Integer(False)
         Catch ex As Exception
@@ -646,11 +646,11 @@ Public Class PurchaseOrder
 
         Try
             If DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
+                SQL = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
                     " FROM POHeader" & _
                     " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & " ORDER BY PODate,PoNo"
             Else
-                d = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
+                SQL = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
                     " FROM POHeader" & _
                     " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & " ORDER BY PODate,PoNo"
             End If
@@ -666,19 +666,19 @@ Public Class PurchaseOrder
         Try
             ' List All'
             If DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
+                SQL = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
             Else
-                d = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
+                SQL = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
             End If
-            d &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
+            SQL &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
                  " FROM POHeader" & _
                  " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate)
             ' The sales-rep filter is appended only when the branch filter returns True. Both
             ' append to d, so they must run before ORDER BY is added.
-            If Filter_Security_Branch(d, False, "") = True Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") = True Then
+                Filter_Security_Sales(SQL, False, "")
             End If
-            d &= " ORDER BY PODate,PoNo"
+            SQL &= " ORDER BY PODate,PoNo"
             Fill_DataSet(dsData, "POHeader")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Lookup_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -692,17 +692,17 @@ Public Class PurchaseOrder
         Try
             ' List All'
             If DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
+                SQL = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
             Else
-                d = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
+                SQL = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
             End If
-            d &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
+            SQL &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
                 " FROM POHeader" & _
                 " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & " AND DocStatus IN ('Approved','Pending') "
-            If Filter_Security_Branch(d, False, "") = True Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") = True Then
+                Filter_Security_Sales(SQL, False, "")
             End If
-            d &= " ORDER BY PODate,PoNo"
+            SQL &= " ORDER BY PODate,PoNo"
             Fill_DataSet(dsData, "POHeader")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Lookup_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -715,17 +715,17 @@ Public Class PurchaseOrder
         Try
             ' List All'
             If DB_DRIVER = "MySQL ODBC" Then
-                d = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
+                SQL = " SELECT DATE_FORMAT(CAST(PODate AS DATETIME), '%d/%m/%Y') As DateDisplay"
             Else
-                d = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
+                SQL = " SELECT CONVERT(VARCHAR(10), CAST(PODate AS DATETIME), 103) As DateDisplay"
             End If
-            d &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
+            SQL &= " ,PoNo,SuppCode,VanNo,DocStatus ,Approved" & _
                 " FROM POHeader" & _
                 " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & " AND DocStatus IN ('Pending','Canceled','Finish') "
-            If Filter_Security_Branch(d, False, "") = True Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") = True Then
+                Filter_Security_Sales(SQL, False, "")
             End If
-            d &= " ORDER BY PODate,PoNo"
+            SQL &= " ORDER BY PODate,PoNo"
             Fill_DataSet(dsData, "POHeader")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Lookup_ViewDocument", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -739,7 +739,7 @@ Public Class PurchaseOrder
         Try
             ' COUNT returns 0 for a missing PONo, so the test below does not depend on a null
             ' result.
-            d = "SELECT Count(PoNo)As CountDoc FROM  POHeader " & _
+            SQL = "SELECT Count(PoNo)As CountDoc FROM  POHeader " & _
                 "WHERE PONo = " & CSQ(DocNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
@@ -757,7 +757,7 @@ Public Class PurchaseOrder
 
     Function GetGoodsReceivedPODetailByDocNo(ByVal iPcNo As String) As DataSet
         Try
-            d = "SELECT td.PONo, td.SeqNo, td.ItemCode, i.ItemDesc, td.IsFree, td.Qty, td.UnitCode, td.UnitFactor, u.UnitName" & _
+            SQL = "SELECT td.PONo, td.SeqNo, td.ItemCode, i.ItemDesc, td.IsFree, td.Qty, td.UnitCode, td.UnitFactor, u.UnitName" & _
                 ", td.Price, td.Amount, td.Discount, td.DiscountPer1, td.DiscountPer2, td.DiscountPer3, td.DiscountPerAmt" & _
                 ", td.DiscountBaht, td.VatRate, td.ReceivedQty, " & _
                 " td.NetAmount, td.VatAmount, td.AmtAfterDisc " & _

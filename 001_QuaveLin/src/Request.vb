@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class Request
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -21,7 +21,7 @@ Public Class Request
 
     Friend Function Exist_Request(ByVal xBranchCode As String) As Short
         Try
-            d = " SELECT COUNT(ReqNo) FROM ReqHeader" & _
+            SQL = " SELECT COUNT(ReqNo) FROM ReqHeader" & _
                 " WHERE ReqStatus = 'N'" & _
                 " AND BranchCode = " & CSQ(xBranchCode)
 
@@ -43,7 +43,7 @@ Public Class Request
 
             If DB_DRIVER = "MySQL ODBC" Then
 
-                d = " SELECT ReqNo, SalesNo, VanNo, ReqDate, " & _
+                SQL = " SELECT ReqNo, SalesNo, VanNo, ReqDate, " & _
                     " DATE_FORMAT(CAST(ReqDate AS DATETIME), '%d/%m/%Y') As ReqDateDisplay, " & _
                     " ShipDate, " & _
                     " DATE_FORMAT(CAST(ShipDate AS DATETIME), '%d/%m/%Y') As ShipDateDisplay, " & _
@@ -51,7 +51,7 @@ Public Class Request
 
             Else
 
-                d = " SELECT ReqNo, SalesNo, VanNo, ReqDate, " & _
+                SQL = " SELECT ReqNo, SalesNo, VanNo, ReqDate, " & _
                     " CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As ReqDateDisplay, " & _
                     " ShipDate, " & _
                     " CONVERT(VARCHAR(10), CAST(ShipDate AS DATETIME), 103) As ShipDateDisplay, " & _
@@ -60,7 +60,7 @@ Public Class Request
             End If
 
 
-            d &= " FROM ReqHeader WHERE ReqNo = " & CSQ(iReqNo)
+            SQL &= " FROM ReqHeader WHERE ReqNo = " & CSQ(iReqNo)
             Dim ds1 As New DataSet
             Fill_DataSet(ds1, "ReqHeader")
             ds = ds1
@@ -77,20 +77,20 @@ Public Class Request
         Dim ds As DataSet
         Try
 
-            d = "SELECT rh.ReqNo, rh.ReqDate, rh.SalesNo, rh.VanNo, rh.ShipDate, rh.ShipTo, rh.ReqStatus"
+            SQL = "SELECT rh.ReqNo, rh.ReqDate, rh.SalesNo, rh.VanNo, rh.ShipDate, rh.ShipTo, rh.ReqStatus"
 
-            d &= " FROM ReqHeader rh"
+            SQL &= " FROM ReqHeader rh"
             ' The inner join drops headers whose SalesNo has no Sales row.
-            d &= " INNER JOIN Sales s ON rh.SalesNo = s.SalesNo"
-            d &= " WHERE (rh.ReqDate Between " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & ")"
+            SQL &= " INNER JOIN Sales s ON rh.SalesNo = s.SalesNo"
+            SQL &= " WHERE (rh.ReqDate Between " & CSQ(iFromDate) & " AND " & CSQ(iToDate) & ")"
             ' iReqStatus is a comma-separated list of codes, quoted or bare. For example, "N, 'T'"
             ' becomes two values in the IN list.
-            d &= " AND rh.ReqStatus In (" & Quote_Status_List(iReqStatus) & ")"
+            SQL &= " AND rh.ReqStatus In (" & Quote_Status_List(iReqStatus) & ")"
             If iModifiedOnly Then
                 ' "Modified only" means not yet exported: Export is 0 or NULL.
-                d &= " AND (Export = 0 Or Export IS NULL)"
+                SQL &= " AND (Export = 0 Or Export IS NULL)"
             End If
-            d &= " ORDER BY rh.ReqNo"
+            SQL &= " ORDER BY rh.ReqNo"
 
             Dim ds1 As New DataSet
             Fill_DataSet(ds1, "ReqHeader")
@@ -125,47 +125,47 @@ Public Class Request
         Dim ds As DataSet
         Try
 
-            d = " SELECT  h.SalesNo, h.ReqNo, h.ReqDate, h.ShipDate, h.ShipTo, h.ReqStatus"
+            SQL = " SELECT  h.SalesNo, h.ReqNo, h.ReqDate, h.ShipDate, h.ShipTo, h.ReqStatus"
 
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " , date_format(STR_TO_DATE(ReqDate,'%Y/%m/%d'),'%d/%m/%Y') AS ReqDateDisplay"
+                    SQL &= " , date_format(STR_TO_DATE(ReqDate,'%Y/%m/%d'),'%d/%m/%Y') AS ReqDateDisplay"
                     ' ShipDate may be an empty string. The CASE returns '' for it instead of
                     ' trying to convert it.
-                    d &= " , (CASE ShipDate WHEN '' then '' ELSE date_format(STR_TO_DATE(ShipDate,'%Y/%m/%d'),'%d/%m/%Y') END ) AS ShipDateDisplay"
+                    SQL &= " , (CASE ShipDate WHEN '' then '' ELSE date_format(STR_TO_DATE(ShipDate,'%Y/%m/%d'),'%d/%m/%Y') END ) AS ShipDateDisplay"
                 Case Else
-                    d &= ", CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As ReqDateDisplay"
-                    d &= ", (CASE ShipDate WHEN '' then '' ELSE CONVERT(VARCHAR(10), CAST(ShipDate AS DATETIME), 103) END ) AS ShipDateDisplay"
+                    SQL &= ", CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As ReqDateDisplay"
+                    SQL &= ", (CASE ShipDate WHEN '' then '' ELSE CONVERT(VARCHAR(10), CAST(ShipDate AS DATETIME), 103) END ) AS ShipDateDisplay"
             End Select
 
-            d &= " FROM ReqHeader h"
+            SQL &= " FROM ReqHeader h"
 
 
             If xByDocument Then
                 ' ReqDate is compared as stored text in yyyy/MM/dd form, the same form the display
                 ' columns parse with '%Y/%m/%d'.
-                d &= " WHERE h.ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                SQL &= " WHERE h.ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             Else
                 Select Case DB_DRIVER
                     Case "MySQL ODBC"
                         ' last_modified is rendered as yyyy/mm/dd text and compared as text.
                         ' iFromDate and iToDate must therefore be zero-padded yyyy/MM/dd, and both
                         ' end days are included whole.
-                        d &= " WHERE date_format(h.last_modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        SQL &= " WHERE date_format(h.last_modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                     Case Else
                         ' Style 111 gives the same yyyy/mm/dd text as the MySQL branch, so one
                         ' pair of bounds serves both drivers.
-                        d &= " WHERE CONVERT(VARCHAR(10), h.last_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        SQL &= " WHERE CONVERT(VARCHAR(10), h.last_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                 End Select
             End If
 
             ' The sales filter runs only when Filter_Security_Branch returns True. Both filters
             ' append to the statement, so they must run before ORDER BY is added.
-            If Filter_Security_Branch(d, False, "h.") Then
-                Filter_Security_Sales(d, False, "h.")
+            If Filter_Security_Branch(SQL, False, "h.") Then
+                Filter_Security_Sales(SQL, False, "h.")
             End If
 
-            d &= " ORDER BY h.SalesNo, h.ReqDate, h.ReqNo"
+            SQL &= " ORDER BY h.SalesNo, h.ReqDate, h.ReqNo"
 
             Dim ds1 As New DataSet
             Fill_DataSet(ds1, "ReqHeader")
@@ -184,32 +184,32 @@ Public Class Request
         Dim ds As DataSet
         Try
 
-            d = "SELECT  h.SalesNo, h.ReqNo, h.ReqDate, h.ShipDate, h.ShipTo, h.ReqStatus"
+            SQL = "SELECT  h.SalesNo, h.ReqNo, h.ReqDate, h.ShipDate, h.ShipTo, h.ReqStatus"
 
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " , date_format(STR_TO_DATE(ReqDate,'%Y/%m/%d'),'%d/%m/%Y') AS ReqDateDisplay"
-                    d &= " , (CASE ShipDate WHEN '' then '' ELSE date_format(STR_TO_DATE(ShipDate,'%Y/%m/%d'),'%d/%m/%Y') END ) AS ShipDateDisplay"
+                    SQL &= " , date_format(STR_TO_DATE(ReqDate,'%Y/%m/%d'),'%d/%m/%Y') AS ReqDateDisplay"
+                    SQL &= " , (CASE ShipDate WHEN '' then '' ELSE date_format(STR_TO_DATE(ShipDate,'%Y/%m/%d'),'%d/%m/%Y') END ) AS ShipDateDisplay"
                 Case Else
-                    d &= ", CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As ReqDateDisplay"
-                    d &= ", (CASE ShipDate WHEN '' then '' ELSE CONVERT(VARCHAR(10), CAST(ShipDate AS DATETIME), 103) END ) AS ShipDateDisplay"
+                    SQL &= ", CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As ReqDateDisplay"
+                    SQL &= ", (CASE ShipDate WHEN '' then '' ELSE CONVERT(VARCHAR(10), CAST(ShipDate AS DATETIME), 103) END ) AS ShipDateDisplay"
             End Select
 
-            d &= " FROM ReqHeader h" & _
+            SQL &= " FROM ReqHeader h" & _
                  " WHERE h.SalesNo = " & CSQ(iSalesNo)
 
             If xByDocument Then
-                d &= " AND h.ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                SQL &= " AND h.ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
             Else
                 Select Case DB_DRIVER
                     Case "MySQL ODBC"
-                        d &= " AND date_format(h.last_modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        SQL &= " AND date_format(h.last_modified,'%Y/%m/%d') Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                     Case Else
-                        d &= " AND CONVERT(VARCHAR(10), h.last_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+                        SQL &= " AND CONVERT(VARCHAR(10), h.last_modified, 111) Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
                 End Select
             End If
 
-            d &= " ORDER BY h.ReqDate, h.ReqNo"
+            SQL &= " ORDER BY h.ReqDate, h.ReqNo"
 
             Dim ds1 As New DataSet
             Fill_DataSet(ds1, "ReqHeader")
@@ -228,18 +228,18 @@ Public Class Request
         Dim ds As DataSet
         Try
 
-            d = "SELECT rd.ReqNo, rd.Seq, rd.ItemCode, i.ItemDesc, rd.PackSize, rd.OnhandQty, rd.RequestQty, rd.RequestUnitCode, rd.RequestUnitFactor, u.UnitName"
+            SQL = "SELECT rd.ReqNo, rd.Seq, rd.ItemCode, i.ItemDesc, rd.PackSize, rd.OnhandQty, rd.RequestQty, rd.RequestUnitCode, rd.RequestUnitFactor, u.UnitName"
 
-            d &= " ,i.Factor4,i.Weight"
+            SQL &= " ,i.Factor4,i.Weight"
 
-            d &= " FROM ReqDetail rd"
-            d &= " INNER JOIN Item i On rd.ItemCode = i.ItemCode"
+            SQL &= " FROM ReqDetail rd"
+            SQL &= " INNER JOIN Item i On rd.ItemCode = i.ItemCode"
             ' Inner joins drop lines whose item or unit has no row in Item or Unit.
-            d &= " INNER JOIN Unit u On rd.RequestUnitCode = u.UnitCode"
+            SQL &= " INNER JOIN Unit u On rd.RequestUnitCode = u.UnitCode"
 
-            d &= " WHERE rd.ReqNo = " & CSQ(iReqNo)
+            SQL &= " WHERE rd.ReqNo = " & CSQ(iReqNo)
 
-            d &= " ORDER BY rd.Seq"
+            SQL &= " ORDER BY rd.Seq"
             Dim ds1 As New DataSet
             Fill_DataSet(ds1, "ReqDetail")
             ds = ds1
@@ -259,7 +259,7 @@ Public Class Request
             ' RequestQtyDisplay turns base units into request units. For example, RequestQty 24
             ' with RequestUnitFactor 12 shows 2. The ReqNo test sits in the Unit join condition;
             ' with inner joins it still limits the rows to that request.
-            d = "SELECT d.ReqNo, d.Seq, d.ItemCode, i.ItemDesc, d.RequestQty, (d.RequestQty / d.RequestUnitFactor) as RequestQtyDisplay, d.RequestUnitCode, u.UnitName" & _
+            SQL = "SELECT d.ReqNo, d.Seq, d.ItemCode, i.ItemDesc, d.RequestQty, (d.RequestQty / d.RequestUnitFactor) as RequestQtyDisplay, d.RequestUnitCode, u.UnitName" & _
                 " FROM ReqDetail d" & _
                 " INNER JOIN Item i ON (d.ItemCode = i.ItemCode)" & _
                 " INNER JOIN Unit u ON (d.RequestUnitCode = u.UnitCode)" & _
@@ -280,12 +280,12 @@ Public Class Request
 
     Public Function UpdateExportFlag(ByVal iFromDate As String, ByVal iToDate As String, ByVal iExport As Short) As Short
         Try
-            d = "UPDATE ReqHeader SET Export = " & iExport
+            SQL = "UPDATE ReqHeader SET Export = " & iExport
             ' Assigning last_modified to itself stops MySQL's on-update timestamp from advancing,
             ' so marking rows exported does not pull them into the by-modification-date ranges of
             ' GetRequestHeaderByTime.
-            d &= ", last_modified = last_modified"
-            d &= " WHERE ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
+            SQL &= ", last_modified = last_modified"
+            SQL &= " WHERE ReqDate Between " & CSQ(iFromDate) & " And " & CSQ(iToDate)
 
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
@@ -301,7 +301,7 @@ Public Class Request
     ''' </summary>
     Friend Function Update_RequestStatus_Cancel(ByVal iReqNo As String, ByVal iReqStatus As String) As Boolean
         Try
-            d = " UPDATE ReqHeader" & _
+            SQL = " UPDATE ReqHeader" & _
                 " SET ReqStatus = " & CSQ(iReqStatus) & _
                 " WHERE ReqNo = " & CSQ(iReqNo) & _
                 " AND ReqStatus = 'T'"
@@ -311,7 +311,7 @@ Public Class Request
             ' request already moved on, returns False and writes no log.
             If recordAffect > 0 Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -325,7 +325,7 @@ Public Class Request
 
     Friend Function Update_RequestStatus(ByVal iReqNo As String, ByVal iReqStatus As String) As Boolean
         Try
-            d = " UPDATE ReqHeader" & _
+            SQL = " UPDATE ReqHeader" & _
                 " SET ReqStatus = " & CSQ(iReqStatus) & _
                 " WHERE ReqNo = " & CSQ(iReqNo) & _
                 " AND ReqStatus = 'N'"
@@ -333,7 +333,7 @@ Public Class Request
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -351,14 +351,14 @@ Public Class Request
     ''' </summary>
     Friend Function Select_RequestHeader(ByRef dsData As DataSet, ByVal iModifiedOnly As Boolean) As DataSet
         Try
-            d = " SELECT ReqNo, ReqDate, SalesNo, VanNo, ShipDate, ShipTo, ReqStatus, Export" & _
+            SQL = " SELECT ReqNo, ReqDate, SalesNo, VanNo, ShipDate, ShipTo, ReqStatus, Export" & _
                 " FROM ReqHeader"
 
             ' With iModifiedOnly, only headers not yet exported (Export 0 or NULL) are read.
             If iModifiedOnly Then
-                d &= " WHERE (Export = 0 Or Export IS NULL)"
+                SQL &= " WHERE (Export = 0 Or Export IS NULL)"
             End If
-            d &= " ORDER BY ReqNo"
+            SQL &= " ORDER BY ReqNo"
 
             Fill_DataSet(dsData, "ReqHeader")
         Catch ex As Exception
@@ -369,7 +369,7 @@ Public Class Request
 
     Friend Function Select_RequestDetail(ByRef dsData As DataSet, ByVal iReqNo As String) As DataSet
         Try
-            d = " SELECT ReqNo, Seq, ItemCode, PackSize, OnhandQty, RequestQty, RequestUnitCode, RequestUnitFactor" & _
+            SQL = " SELECT ReqNo, Seq, ItemCode, PackSize, OnhandQty, RequestQty, RequestUnitCode, RequestUnitFactor" & _
                 " FROM ReqDetail" & _
                 " WHERE RTRIM(ReqNo) = " & CSQ(iReqNo.Trim) & _
                 " ORDER BY ReqNo,Seq"
@@ -385,7 +385,7 @@ Public Class Request
         Try
             ' Sums RequestQty on still-open ('N') requests from non-warehouse vans of iWHCode. It
             ' returns 0 on any error, which looks the same as no demand.
-            d = " SELECT ISNULL(SUM(RequestQty),0) FROM ReqDetail" & _
+            SQL = " SELECT ISNULL(SUM(RequestQty),0) FROM ReqDetail" & _
                 " WHERE ItemCode = " & CSQ(iItemCode) & _
                 " AND ReqNo IN (SELECT DISTINCT ReqNo FROM ReqHeader WHERE ReqStatus = 'N' AND VanNo IN (SELECT DISTINCT VanNo FROM Van WHERE WHCode = " & CSQ(iWHCode) & " AND IsWarehouse = 0))"
             Return Execute_Scalar_Integer(False)
@@ -398,7 +398,7 @@ Public Class Request
         Try
             ' Pending ('P') order quantity not yet transferred. For example, 50 ordered and 20
             ' transferred gives 30. Any error also yields 0.
-            d = " SELECT ISNULL(SUM(OrderQty),0) - ISNULL(SUM(TransferQty),0) FROM OrderDetail D INNER JOIN OrderHeader H ON D.OrderNo = H.OrderNo " & _
+            SQL = " SELECT ISNULL(SUM(OrderQty),0) - ISNULL(SUM(TransferQty),0) FROM OrderDetail D INNER JOIN OrderHeader H ON D.OrderNo = H.OrderNo " & _
                 " WHERE OrderStatus = 'P'" & _
                 " AND ItemCode = " & CSQ(iItemCode) & _
                 " AND VanNo IN (SELECT DISTINCT VanNo FROM Van WHERE WHCode = " & CSQ(iWHCode) & " AND IsWarehouse = 0)"
@@ -414,7 +414,7 @@ Public Class Request
     Friend Function Update_Export_ReqHeader(ByVal iExport As Short) As Boolean
         Try
             ' last_modified is kept unchanged here for the same reason as in UpdateExportFlag.
-            d = " UPDATE ReqHeader" & _
+            SQL = " UPDATE ReqHeader" & _
                 " SET Export = " & iExport & _
                 ", last_modified = last_modified" & _
                 " WHERE (Export = 0" & _
@@ -434,7 +434,7 @@ Public Class Request
     ''' </summary>
     Friend Function Update_Export_ReqHeader(ByVal iDocNo As String, ByVal iExport As Short) As Boolean
         Try
-            d = " UPDATE ReqHeader" & _
+            SQL = " UPDATE ReqHeader" & _
                 " SET Export = " & iExport & _
                 ", last_modified = last_modified" & _
                 " WHERE DocNo = " & CSQ(iDocNo) & _
@@ -458,19 +458,19 @@ Public Class Request
                     ' ReqDate is stored as 'YYYY/MM/DD' text. Characters 9-10 are the day, 6-7 the
                     ' month and 1-4 the year, so the result is 'DD/MM/YYYY', matching SQL Server
                     ' style 103 in the other branch.
-                    d = " SELECT concat(substring(ReqDate,9,2) ,'/' , substring(ReqDate,6,2) ,'/', substring(ReqDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(ReqDate,9,2) ,'/' , substring(ReqDate,6,2) ,'/', substring(ReqDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(ReqDate AS DATETIME), 103) As DateDisplay"
             End Select
-            d &= " ,ReqNo,VanNo,BranchCode,SalesNo" & _
+            SQL &= " ,ReqNo,VanNo,BranchCode,SalesNo" & _
                 " FROM ReqHeader" & _
                 " WHERE ReqStatus IN ('N')"
 
-            If Filter_Security_Branch(d, False, "") Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") Then
+                Filter_Security_Sales(SQL, False, "")
             End If
 
-            d &= " ORDER BY ReqDate, ReqNo"
+            SQL &= " ORDER BY ReqDate, ReqNo"
 
             Fill_DataSet(dsData, "ReqHeader")
         Catch ex As Exception
@@ -484,37 +484,37 @@ Public Class Request
             If bInvoice = True Then
                 Select Case DB_DRIVER
                     Case "MySQL ODBC"
-                        d = " SELECT concat(substring(h.DocDate,9,2) ,'/' , substring(h.DocDate,6,2) ,'/', substring(h.DocDate,1,4)) AS DateDisplay"
+                        SQL = " SELECT concat(substring(h.DocDate,9,2) ,'/' , substring(h.DocDate,6,2) ,'/', substring(h.DocDate,1,4)) AS DateDisplay"
                     Case Else
-                        d = " SELECT CONVERT(VARCHAR(10), CAST(h.DocDate AS DATETIME), 103) As DateDisplay"
+                        SQL = " SELECT CONVERT(VARCHAR(10), CAST(h.DocDate AS DATETIME), 103) As DateDisplay"
                 End Select
                 ' DocNo is aliased to ReqNo, so every lookup fills a "ReqHeader" table with the
                 ' same key column.
-                d &= " ,h.DocNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname FROM Transac_Header h" & _
+                SQL &= " ,h.DocNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname FROM Transac_Header h" & _
                " left join customer c on h.custno=c.custno" & _
                " WHERE h.DocStatus IN ('P') AND h.UpdateStk = 1 AND h.TransacType = '3' AND h.Flag1 = 'PC' AND h.DocNo NOT IN (SELECT DISTINCT RefNo FROM transac_header WHERE TransacType = '4' AND DocStatus <> 'C')"
 
-                If Filter_Security_Branch(d, False, "h.") Then
-                    Filter_Security_Sales(d, False, "h.")
+                If Filter_Security_Branch(SQL, False, "h.") Then
+                    Filter_Security_Sales(SQL, False, "h.")
                 End If
 
-                d &= " ORDER BY h.DocDate, h.DocNo"
+                SQL &= " ORDER BY h.DocDate, h.DocNo"
             Else
                 Select Case DB_DRIVER
                     Case "MySQL ODBC"
-                        d = " SELECT concat(substring(h.RefundDate,9,2) ,'/' , substring(h.RefundDate,6,2) ,'/', substring(h.RefundDate,1,4)) AS DateDisplay"
+                        SQL = " SELECT concat(substring(h.RefundDate,9,2) ,'/' , substring(h.RefundDate,6,2) ,'/', substring(h.RefundDate,1,4)) AS DateDisplay"
                     Case Else
-                        d = " SELECT CONVERT(VARCHAR(10), CAST(h.RefundDate AS DATETIME), 103) As DateDisplay"
+                        SQL = " SELECT CONVERT(VARCHAR(10), CAST(h.RefundDate AS DATETIME), 103) As DateDisplay"
                 End Select
-                d &= " ,h.RefundNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo, c.custname" & _
+                SQL &= " ,h.RefundNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo, c.custname" & _
                    " FROM RefundHeader h left join customer c on h.custno=c.custno" & _
                    " WHERE h.RefundStatus IN ('P')"
 
-                If Filter_Security_Branch(d, False, "h.") Then
-                    Filter_Security_Sales(d, False, "h.")
+                If Filter_Security_Branch(SQL, False, "h.") Then
+                    Filter_Security_Sales(SQL, False, "h.")
                 End If
 
-                d &= " ORDER BY h.RefundDate, h.RefundNo"
+                SQL &= " ORDER BY h.RefundDate, h.RefundNo"
 
             End If
 
@@ -529,19 +529,19 @@ Public Class Request
 
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d = " SELECT concat(substring(h.OrderDate,9,2) ,'/' , substring(h.OrderDate,6,2) ,'/', substring(h.OrderDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(h.OrderDate,9,2) ,'/' , substring(h.OrderDate,6,2) ,'/', substring(h.OrderDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(h.OrderDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(h.OrderDate AS DATETIME), 103) As DateDisplay"
             End Select
-            d &= " ,h.OrderNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname" & _
+            SQL &= " ,h.OrderNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname" & _
                " FROM OrderHeader h left join customer c on h.custno=c.custno" & _
                " WHERE h.OrderStatus IN ('P')"
 
-            If Filter_Security_Branch(d, False, "h.") Then
-                Filter_Security_Sales(d, False, "h.")
+            If Filter_Security_Branch(SQL, False, "h.") Then
+                Filter_Security_Sales(SQL, False, "h.")
             End If
 
-            d &= " ORDER BY h.OrderDate, h.OrderNo"
+            SQL &= " ORDER BY h.OrderDate, h.OrderNo"
 
             Fill_DataSet(dsData, "ReqHeader")
         Catch ex As Exception
@@ -555,19 +555,19 @@ Public Class Request
 
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d = " SELECT concat(substring(h.OrderDate,9,2) ,'/' , substring(h.OrderDate,6,2) ,'/', substring(h.OrderDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(h.OrderDate,9,2) ,'/' , substring(h.OrderDate,6,2) ,'/', substring(h.OrderDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(h.OrderDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(h.OrderDate AS DATETIME), 103) As DateDisplay"
             End Select
-            d &= " ,h.OrderNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname" & _
+            SQL &= " ,h.OrderNo AS ReqNo,h.VanNo,h.BranchCode,h.SalesNo,h.CustNo, c.custname" & _
                " FROM OrderHeader h left join customer c on h.custno=c.custno" & _
                " WHERE OrderStatus IN ('P') AND h.OrderNo NOT IN (select distinct refno from transac_header where transactype='3' and flag1='PC' and docstatus<>'C')"
 
-            If Filter_Security_Branch(d, False, "h.") Then
-                Filter_Security_Sales(d, False, "h.")
+            If Filter_Security_Branch(SQL, False, "h.") Then
+                Filter_Security_Sales(SQL, False, "h.")
             End If
 
-            d &= " ORDER BY h.OrderDate, h.OrderNo"
+            SQL &= " ORDER BY h.OrderDate, h.OrderNo"
 
             Fill_DataSet(dsData, "ReqHeader")
         Catch ex As Exception
@@ -582,20 +582,20 @@ Public Class Request
 
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d = " SELECT concat(substring(OrderDate,9,2) ,'/' , substring(OrderDate,6,2) ,'/', substring(OrderDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(OrderDate,9,2) ,'/' , substring(OrderDate,6,2) ,'/', substring(OrderDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(OrderDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(OrderDate AS DATETIME), 103) As DateDisplay"
             End Select
-            d &= " ,OrderNo AS ReqNo,VanNo,BranchCode,SalesNo" & _
+            SQL &= " ,OrderNo AS ReqNo,VanNo,BranchCode,SalesNo" & _
                " FROM OrderHeader" & _
                " WHERE OrderStatus IN ('P') AND OrderNo IN " & _
                "(SELECT OrderNo FROM irdetail_refdoc WHERE OrderStatus= 'P')"
 
-            If Filter_Security_Branch(d, False, "") Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") Then
+                Filter_Security_Sales(SQL, False, "")
             End If
 
-            d &= " ORDER BY OrderDate, OrderNo"
+            SQL &= " ORDER BY OrderDate, OrderNo"
 
             Fill_DataSet(dsData, "ReqHeader")
         Catch ex As Exception
@@ -608,34 +608,34 @@ Public Class Request
         Try
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d = " SELECT concat(substring(TH.DocDate,9,2) ,'/' , substring(TH.DocDate,6,2) ,'/', substring(TH.DocDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(TH.DocDate,9,2) ,'/' , substring(TH.DocDate,6,2) ,'/', substring(TH.DocDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(TH.DocDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(TH.DocDate AS DATETIME), 103) As DateDisplay"
             End Select
 
-            d &= ",TH.DocNo,NetAmount, U.UnitName,TH.DocDate,TD.Qty AS InvoiceQty"
+            SQL &= ",TH.DocNo,NetAmount, U.UnitName,TH.DocDate,TD.Qty AS InvoiceQty"
             ' ReturnedQty sums non-cancelled type '4' lines for the same item, invoice number and
             ' unit. It is NULL when nothing was returned, which the expression column treats as 0.
-            d &= " ,(SELECT SUM(td1.Qty) FROM Transac_Detail td1 INNER JOIN Transac_Header th1 ON td1.DocNo = th1.DocNo AND td1.TransacType = th1.TransacType "
-            d &= " WHERE th1.TransacType = '4' AND th1.DocStatus <> 'C'" & _
+            SQL &= " ,(SELECT SUM(td1.Qty) FROM Transac_Detail td1 INNER JOIN Transac_Header th1 ON td1.DocNo = th1.DocNo AND td1.TransacType = th1.TransacType "
+            SQL &= " WHERE th1.TransacType = '4' AND th1.DocStatus <> 'C'" & _
                  " AND td1.ItemCode = TD.ItemCode AND td1.InvNumber = TH.DocNo "
-            d &= " AND td1.UnitCode = TD.UnitCode) AS ReturnedQty  "
-            d &= " ,SalesNo,TD.UnitFactor,TD.UnitCode"
+            SQL &= " AND td1.UnitCode = TD.UnitCode) AS ReturnedQty  "
+            SQL &= " ,SalesNo,TD.UnitFactor,TD.UnitCode"
 
-            d &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD ON TH.DocNo = TD.DocNO AND TH.Transactype = TD.TransacType"
-            d &= " INNER JOIN Unit U ON TD.UnitCode = U.UnitCode"
-            d &= " WHERE TH.DocStatus IN ('P') AND TH.TransacType = '3'"
+            SQL &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD ON TH.DocNo = TD.DocNO AND TH.Transactype = TD.TransacType"
+            SQL &= " INNER JOIN Unit U ON TD.UnitCode = U.UnitCode"
+            SQL &= " WHERE TH.DocStatus IN ('P') AND TH.TransacType = '3'"
 
-            d &= " AND TD.ItemCode =" & CSQ(_itemCode)
-            d &= " AND TD.IsFree = 0"
-            d &= " AND TH.CustNo =" & CSQ(_CustNo)
-            d &= " AND TH.VanNo  IN (SELECT VanNo FROM Van WHERE WHCode =" & CSQ(_WarehouseNo) & ")"
+            SQL &= " AND TD.ItemCode =" & CSQ(_itemCode)
+            SQL &= " AND TD.IsFree = 0"
+            SQL &= " AND TH.CustNo =" & CSQ(_CustNo)
+            SQL &= " AND TH.VanNo  IN (SELECT VanNo FROM Van WHERE WHCode =" & CSQ(_WarehouseNo) & ")"
 
-            If Filter_Security_Branch(d, False, "") Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") Then
+                Filter_Security_Sales(SQL, False, "")
             End If
 
-            d &= " ORDER BY DocDate DESC, TH.DocNo DESC"
+            SQL &= " ORDER BY DocDate DESC, TH.DocNo DESC"
 
             Fill_DataSet(dsData, "ReqHeader")
 
@@ -678,35 +678,35 @@ Public Class Request
         Try
             Select Case DB_DRIVER
                 Case "MySQL ODBC"
-                    d = " SELECT concat(substring(TH.DocDate,9,2) ,'/' , substring(TH.DocDate,6,2) ,'/', substring(TH.DocDate,1,4)) AS DateDisplay"
+                    SQL = " SELECT concat(substring(TH.DocDate,9,2) ,'/' , substring(TH.DocDate,6,2) ,'/', substring(TH.DocDate,1,4)) AS DateDisplay"
                 Case Else
-                    d = " SELECT CONVERT(VARCHAR(10), CAST(TH.DocDate AS DATETIME), 103) As DateDisplay"
+                    SQL = " SELECT CONVERT(VARCHAR(10), CAST(TH.DocDate AS DATETIME), 103) As DateDisplay"
             End Select
 
-            d &= " ,TD.Qty AS InvoiceQty, TD.UnitFactor, U.UnitName "
-            d &= " ,(SELECT SUM(td1.Qty) FROM Transac_Detail td1 INNER JOIN Transac_Header th1 ON td1.DocNo = th1.DocNo AND td1.TransacType = th1.TransacType "
+            SQL &= " ,TD.Qty AS InvoiceQty, TD.UnitFactor, U.UnitName "
+            SQL &= " ,(SELECT SUM(td1.Qty) FROM Transac_Detail td1 INNER JOIN Transac_Header th1 ON td1.DocNo = th1.DocNo AND td1.TransacType = th1.TransacType "
             ' Unlike Select_INVOICE_Lookup, returns are matched on item and invoice only, not on
             ' unit.
-            d &= " WHERE th1.TransacType = '4' AND th1.DocStatus <> 'C'" & _
+            SQL &= " WHERE th1.TransacType = '4' AND th1.DocStatus <> 'C'" & _
                  " AND td1.ItemCode = TD.ItemCode AND td1.InvNumber = TH.DocNo) AS ReturnedQty  "
-            d &= " ,TH.DocNo,TH.DocDate,VanNo,BranchCode,SalesNo,Amount,NetAmount,TD.Qty,TD.UnitFactor"
+            SQL &= " ,TH.DocNo,TH.DocDate,VanNo,BranchCode,SalesNo,Amount,NetAmount,TD.Qty,TD.UnitFactor"
 
-            d &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD ON TH.DocNo = TD.DocNO AND TH.Transactype = TD.TransacType"
-            d &= " INNER JOIN Unit U ON TD.UnitCode = U.UnitCode"
-            d &= " WHERE TH.DocStatus IN ('P') AND TH.TransacType = '3'"
+            SQL &= " FROM Transac_Header TH INNER JOIN Transac_Detail TD ON TH.DocNo = TD.DocNO AND TH.Transactype = TD.TransacType"
+            SQL &= " INNER JOIN Unit U ON TD.UnitCode = U.UnitCode"
+            SQL &= " WHERE TH.DocStatus IN ('P') AND TH.TransacType = '3'"
 
-            d &= " AND TD.ItemCode =" & CSQ(_itemCode)
-            d &= " AND TD.IsFree = 0"
-            d &= " AND TH.CustNo =" & CSQ(_CustNo)
+            SQL &= " AND TD.ItemCode =" & CSQ(_itemCode)
+            SQL &= " AND TD.IsFree = 0"
+            SQL &= " AND TH.CustNo =" & CSQ(_CustNo)
             ' Only vans with IsWarehouse = 0 count here. Select_INVOICE_Lookup accepts every van
             ' of the warehouse.
-            d &= " AND TH.VanNo  IN (SELECT VanNo FROM Van WHERE IsWarehouse = 0 AND WHCode =" & CSQ(_WarehouseNo) & ")"
+            SQL &= " AND TH.VanNo  IN (SELECT VanNo FROM Van WHERE IsWarehouse = 0 AND WHCode =" & CSQ(_WarehouseNo) & ")"
 
-            If Filter_Security_Branch(d, False, "") Then
-                Filter_Security_Sales(d, False, "")
+            If Filter_Security_Branch(SQL, False, "") Then
+                Filter_Security_Sales(SQL, False, "")
             End If
 
-            d &= " ORDER BY DocDate DESC, TH.DocNo DESC"
+            SQL &= " ORDER BY DocDate DESC, TH.DocNo DESC"
 
             Fill_DataSet(dsData, "ReqHeader")
 

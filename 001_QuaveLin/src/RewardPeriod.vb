@@ -6,7 +6,7 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RewardPeriod
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -28,7 +28,7 @@ Public Class RewardPeriod
     ''' </summary>
     Public Function AddRewardPeriod(ByVal record As RewardPeriodType) As Int16
         Try
-            d = "INSERT INTO RewardPeriod(StartDate, EndDate, PromotionNo) " & _
+            SQL = "INSERT INTO RewardPeriod(StartDate, EndDate, PromotionNo) " & _
                 "VALUES(" & CSQ(record.StartDate) & ", " & _
                           CSQ(record.EndDate) & "," & _
                           CSQ(record.PromotionNo) & ")"
@@ -48,7 +48,7 @@ Public Class RewardPeriod
     ''' </summary>
     Public Function EditRewardPeriod(ByVal record As RewardPeriodType) As Int16
         Try
-            d = "UPDATE RewardPeriod SET " & _
+            SQL = "UPDATE RewardPeriod SET " & _
                      "PromotionNo = " & CSQ(record.PromotionNo) & _
                            " WHERE StartDate = " & CSQ(record.StartDate) & _
                           " AND EndDate = " & CSQ(record.EndDate)
@@ -65,7 +65,7 @@ Public Class RewardPeriod
 
     Public Function DeleteRewardPeriod(ByVal iStartDate As String, ByVal iEndDate As String) As Int16
         Try
-            d = "DELETE FROM RewardPeriod" & _
+            SQL = "DELETE FROM RewardPeriod" & _
                           " WHERE StartDate = " & CSQ(iStartDate) & _
                           " AND EndDate = " & CSQ(iEndDate)
 
@@ -84,7 +84,7 @@ Public Class RewardPeriod
             ' Style 103 renders the dates as dd/mm/yyyy. The stored strings must cast to
             ' DATETIME, or the whole query fails. ORDER BY uses the raw strings, so it sorts
             ' by text, which is chronological only when they are stored year first.
-            d = "SELECT rp.StartDate, CONVERT(VARCHAR(10), CAST(rp.StartDate AS DATETIME), 103) As StartDateDisplay," & _
+            SQL = "SELECT rp.StartDate, CONVERT(VARCHAR(10), CAST(rp.StartDate AS DATETIME), 103) As StartDateDisplay," & _
                         " rp.EndDate, CONVERT(VARCHAR(10), CAST(rp.EndDate AS DATETIME), 103) As EndDateDisplay," & _
                         " rp.PromotionNo, p.PromotionDesc" & _
                          " FROM RewardPeriod rp INNER JOIN RewardPromHeader p ON rp.PromotionNo = p.PromotionNo" & _
@@ -110,7 +110,7 @@ Public Class RewardPeriod
     ''' </summary>
     Public Function GetRewardPeriod(ByVal iStartDate As String, ByVal iEndDate As String) As DataTable
         Try
-            d = "SELECT StartDate, EndDate, PromotionNo" & _
+            SQL = "SELECT StartDate, EndDate, PromotionNo" & _
                          " FROM RewardPeriod" & _
                           " WHERE StartDate = " & CSQ(iStartDate) & _
                           " AND EndDate = " & CSQ(iEndDate)

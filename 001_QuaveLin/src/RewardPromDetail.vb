@@ -5,7 +5,7 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RewardPromDetail
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -27,7 +27,7 @@ Public Class RewardPromDetail
         Try
             ' Point and Qty are integers joined in without quotes; only the string fields go
             ' through CSQ.
-            d = "INSERT INTO RewardPromDetail(PromotionNo, RewardCode, Point, Qty, UnitName) " & _
+            SQL = "INSERT INTO RewardPromDetail(PromotionNo, RewardCode, Point, Qty, UnitName) " & _
                 "VALUES(" & CSQ(record.PromotionNo) & ", " & _
                             CSQ(record.RewardCode) & ", " & _
                           record.Point & ", " & _
@@ -49,7 +49,7 @@ Public Class RewardPromDetail
     ''' </summary>
     Public Function EditRewardPromDetail(ByVal record As RewardPromDetailType) As Int16
         Try
-            d = "UPDATE RewardPromDetail SET " & _
+            SQL = "UPDATE RewardPromDetail SET " & _
                         "Point = " & record.Point & ", " & _
                            "Qty = " & record.Qty & ", " & _
                       "UnitName = " & CSQ(record.UnitName) & _
@@ -70,7 +70,7 @@ Public Class RewardPromDetail
     ''' </summary>
     Public Function DeleteRewardPromDetail(ByVal iPromotionNo As String) As Int16
         Try
-            d = "DELETE FROM RewardPromDetail" & _
+            SQL = "DELETE FROM RewardPromDetail" & _
                 " WHERE PromotionNo = " & CSQ(iPromotionNo)
 
             recordAffect = Execute_NonQuery(False)
@@ -85,7 +85,7 @@ Public Class RewardPromDetail
 
     Public Function DeleteRewardPromDetail(ByVal iPromotionNo As String, ByVal iRewardCode As String) As Int16
         Try
-            d = "DELETE FROM RewardPromDetail" & _
+            SQL = "DELETE FROM RewardPromDetail" & _
                 " WHERE PromotionNo = " & CSQ(iPromotionNo) & _
                  " AND RewardCode = " & CSQ(iRewardCode)
 
@@ -102,7 +102,7 @@ Public Class RewardPromDetail
         Try
             ' The INNER JOIN hides lines whose RewardCode is missing from Reward. Those rows
             ' still exist and are still removed by DeleteRewardPromDetail.
-            d = "SELECT pd.PromotionNo, pd.RewardCode, r.RewardName, pd.Point, pd.Qty, pd.UnitName" & _
+            SQL = "SELECT pd.PromotionNo, pd.RewardCode, r.RewardName, pd.Point, pd.Qty, pd.UnitName" & _
                          " FROM RewardPromDetail pd INNER JOIN Reward r ON pd.RewardCode = r.RewardCode" & _
                          " WHERE pd.PromotionNo = " & CSQ(iPromotionNo) & _
                 " ORDER BY pd.RewardCode"
@@ -126,7 +126,7 @@ Public Class RewardPromDetail
         Try
             ' Reads the table without the join, so a line is found even if its RewardCode has
             ' no Reward row.
-            d = "SELECT PromotionNo, RewardCode, Point, Qty, UnitName" & _
+            SQL = "SELECT PromotionNo, RewardCode, Point, Qty, UnitName" & _
                          " FROM RewardPromDetail" & _
                         " WHERE PromotionNo = " & CSQ(iPromotionNo) & _
                           " AND RewardCode = " & CSQ(iRewardCode)

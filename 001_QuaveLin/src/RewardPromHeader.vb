@@ -6,7 +6,7 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RewardPromHeader
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -27,7 +27,7 @@ Public Class RewardPromHeader
     ''' </summary>
     Public Function AddRewardPromHeader(ByVal record As RewardPromHeaderType) As Int16
         Try
-            d = "INSERT INTO RewardPromHeader(PromotionNo, PromotionDesc) " & _
+            SQL = "INSERT INTO RewardPromHeader(PromotionNo, PromotionDesc) " & _
                 "VALUES(" & CSQ(record.PromotionNo) & ", " & _
                            CSQ(record.PromotionDesc) & ")"
 
@@ -46,7 +46,7 @@ Public Class RewardPromHeader
     ''' </summary>
     Public Function EditRewardPromHeader(ByVal record As RewardPromHeaderType) As Int16
         Try
-            d = "UPDATE RewardPromHeader SET " & _
+            SQL = "UPDATE RewardPromHeader SET " & _
                      "PromotionDesc = " & CSQ(record.PromotionDesc) & _
                      " WHERE PromotionNo = " & CSQ(record.PromotionNo)
 
@@ -65,7 +65,7 @@ Public Class RewardPromHeader
     ''' </summary>
     Public Function DeleteRewardPromHeader(ByVal iPromotionNo As String) As Int16
         Try
-            d = "DELETE FROM RewardPromHeader" & _
+            SQL = "DELETE FROM RewardPromHeader" & _
                 " WHERE PromotionNo = " & CSQ(iPromotionNo)
 
             recordAffect = Execute_NonQuery(False)
@@ -79,7 +79,7 @@ Public Class RewardPromHeader
 
     Public Function GetRewardPromHeader() As DataTable
         Try
-            d = "SELECT PromotionNo, PromotionDesc" & _
+            SQL = "SELECT PromotionNo, PromotionDesc" & _
                          " FROM RewardPromHeader" & _
                 " ORDER BY PromotionNo"
 
@@ -98,7 +98,7 @@ Public Class RewardPromHeader
 
     Public Function GetRewardPromHeader(ByVal iPromotionNo As String) As DataTable
         Try
-            d = "SELECT PromotionNo, PromotionDesc" & _
+            SQL = "SELECT PromotionNo, PromotionDesc" & _
                          " FROM RewardPromHeader" & _
                         " WHERE PromotionNo = " & CSQ(iPromotionNo)
 
@@ -121,7 +121,7 @@ Public Class RewardPromHeader
     ''' </summary>
     Public Function GetPromotionDesc(ByVal iPromotionNo As String) As String
         Try
-            d = "SELECT PromotionDesc" & _
+            SQL = "SELECT PromotionDesc" & _
                          " FROM RewardPromHeader" & _
                         " WHERE PromotionNo = " & CSQ(iPromotionNo)
 

@@ -6,7 +6,7 @@ Imports System.Data.Odbc
 ''' </summary>
 Public Class RouteProduct
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -26,12 +26,12 @@ Public Class RouteProduct
         Try
             ' Built piece by piece. Each added fragment starts with its own space or comma
             ' separator, and dropping one breaks the statement.
-            d = "INSERT INTO RouteProduct(RouteNo, ClassCode, CategoryCode)"
-            d += " VALUES("
-            d += CSQ(record.RouteNo)
-            d += ", " & CSQ(record.ClassCode)
-            d += ", " & CSQ(record.CategoryCode)
-            d += ")"
+            SQL = "INSERT INTO RouteProduct(RouteNo, ClassCode, CategoryCode)"
+            SQL += " VALUES("
+            SQL += CSQ(record.RouteNo)
+            SQL += ", " & CSQ(record.ClassCode)
+            SQL += ", " & CSQ(record.CategoryCode)
+            SQL += ")"
 
             recordAffect = Execute_NonQuery(False)
 
@@ -47,8 +47,8 @@ Public Class RouteProduct
             ' "DELETE RouteProduct" omits FROM, which the SQL Server dialect accepts; this
             ' file already uses SQL Server's CONVERT style 103. Removes every class and
             ' category for the route.
-            d = "DELETE RouteProduct"
-            d += " WHERE RouteNo = " & CSQ(iRouteNo)
+            SQL = "DELETE RouteProduct"
+            SQL += " WHERE RouteNo = " & CSQ(iRouteNo)
 
             recordAffect = Execute_NonQuery(False)
 
@@ -64,8 +64,8 @@ Public Class RouteProduct
     ''' </summary>
     Public Function DeleteRouteProductByClass(ByVal iClassCode As String) As Int16
         Try
-            d = "DELETE RouteProduct"
-            d += " WHERE ClassCode = " & CSQ(iClassCode)
+            SQL = "DELETE RouteProduct"
+            SQL += " WHERE ClassCode = " & CSQ(iClassCode)
 
             recordAffect = Execute_NonQuery(False)
 
@@ -81,9 +81,9 @@ Public Class RouteProduct
     ''' </summary>
     Public Function DeleteRouteProductByClassByCategory(ByVal iClassCode As String, ByVal iCategoryCode As String) As Int16
         Try
-            d = "DELETE RouteProduct"
-            d += " WHERE ClassCode = " & CSQ(iClassCode)
-            d += " AND CategoryCode = " & CSQ(iCategoryCode)
+            SQL = "DELETE RouteProduct"
+            SQL += " WHERE ClassCode = " & CSQ(iClassCode)
+            SQL += " AND CategoryCode = " & CSQ(iCategoryCode)
 
             recordAffect = Execute_NonQuery(False)
 
@@ -99,8 +99,8 @@ Public Class RouteProduct
     ''' </summary>
     Public Function GetRouteProduct() As DataSet
         Try
-            d = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
-            d += " ORDER BY RouteNo, ClassCode, CategoryCode"
+            SQL = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
+            SQL += " ORDER BY RouteNo, ClassCode, CategoryCode"
 
             Dim ds As New DataSet
 
@@ -117,10 +117,10 @@ Public Class RouteProduct
 
     Public Function GetRouteProduct(ByVal iRouteNo As String) As DataSet
         Try
-            d = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
-            d += " WHERE RouteNo = " & CSQ(iRouteNo)
+            SQL = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
+            SQL += " WHERE RouteNo = " & CSQ(iRouteNo)
             ' RouteNo is fixed by the filter, so it is left out of the sort.
-            d += " ORDER BY ClassCode, CategoryCode"
+            SQL += " ORDER BY ClassCode, CategoryCode"
 
             Dim ds As New DataSet
 
@@ -137,10 +137,10 @@ Public Class RouteProduct
 
     Public Function GetRouteProduct(ByVal iRouteNo As String, ByVal iClassCode As String) As DataSet
         Try
-            d = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
-            d += " WHERE RouteNo = " & CSQ(iRouteNo)
-            d += " AND ClassCode = " & CSQ(iClassCode)
-            d += " ORDER BY CategoryCode"
+            SQL = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
+            SQL += " WHERE RouteNo = " & CSQ(iRouteNo)
+            SQL += " AND ClassCode = " & CSQ(iClassCode)
+            SQL += " ORDER BY CategoryCode"
 
             Dim ds As New DataSet
 
@@ -160,10 +160,10 @@ Public Class RouteProduct
     ''' </summary>
     Public Function GetRouteProduct(ByVal iRouteNo As String, ByVal iClassCode As String, ByVal iCategoryCode As String) As DataSet
         Try
-            d = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
-            d += " WHERE RouteNo = " & CSQ(iRouteNo)
-            d += " AND ClassCode = " & CSQ(iClassCode)
-            d += " AND CategoryCode = " & CSQ(iCategoryCode)
+            SQL = "SELECT RouteNo, ClassCode, CategoryCode FROM RouteProduct"
+            SQL += " WHERE RouteNo = " & CSQ(iRouteNo)
+            SQL += " AND ClassCode = " & CSQ(iClassCode)
+            SQL += " AND CategoryCode = " & CSQ(iCategoryCode)
 
             Dim ds As New DataSet
 

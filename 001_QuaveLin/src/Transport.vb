@@ -4,13 +4,13 @@ Imports System.Globalization
 
 ''' <summary>
 ''' Data access for the shared transport master table and for transport documents. Each method
-''' builds its SQL into d before the execute call, which takes no statement argument. Errors are
+''' builds its statement into SQL before the execute call, which takes no statement argument. Errors are
 ''' caught, shown in a message box and reported as a False return, so callers must check the result
 ''' rather than expect exceptions.
 ''' </summary>
 Public Class Transport
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -126,7 +126,7 @@ Public Class Transport
         f = False
         Try    'เก็บ Transport
             If record.IsRecord = True Then
-                d = " update transport set description = " & CSQ(record.Description) _
+                SQL = " update transport set description = " & CSQ(record.Description) _
                 & ",addr1 = " & CSQ(record.Addr1) _
                 & ",addr2 = " & CSQ(record.Addr2) _
                 & ",contact1 = " & CSQ(record.Contact1) _
@@ -137,7 +137,7 @@ Public Class Transport
                 & " where type = " & CSQ(record.Type) _
                 & " and code = " & CSQ(record.Code)
             Else
-                d = " insert into transport(type,code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid)" _
+                SQL = " insert into transport(type,code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid)" _
                 & " values( " & CSQ(record.Type) & "," & CSQ(record.Code) _
                 & "," & CSQ(record.Description) _
                 & "," & CSQ(record.Addr1) _
@@ -155,9 +155,9 @@ Public Class Transport
                 ' an insert, the sixth for an update and the seventh for a delete. Every method
                 ' here uses the same positions.
                 If record.IsRecord = True Then
-                    Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
-                    Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
                 End If
             End If
         Catch ex As Exception
@@ -169,12 +169,12 @@ Public Class Transport
     Friend Function Delete_Transport(ByVal xType As String, ByVal xCode As String) As Boolean
         f = False
         Try
-            d = " delete from transport where type = " & CSQ(xType) _
+            SQL = " delete from transport where type = " & CSQ(xType) _
             & " and code = " & CSQ(xCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
-                Call Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Call Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Delete_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -188,7 +188,7 @@ Public Class Transport
     Friend Function Exist_Transport(ByVal xType As String, ByVal xCode As String) As Boolean
         f = False
         Try
-            d = " select count(code) from transport where type = " & CSQ(xType) _
+            SQL = " select count(code) from transport where type = " & CSQ(xType) _
                 & " and code = " & CSQ(xCode)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
@@ -208,7 +208,7 @@ Public Class Transport
             ' Lists only provinces of documents already placed on a transport document. It uses
             ' the customer's province, or the salesman's when the document has no customer. The
             ' '-1' row is the '== All ==' choice, and UNION also removes duplicate provinces.
-            d = " select '-1' as provcode, '== All ==' as provdesc" _
+            SQL = " select '-1' as provcode, '== All ==' as provdesc" _
             & vbCrLf & "union" _
             & vbCrLf & "select distinct (case when th.custno='' then p1.provcode else p.provcode end) as provcode" _
             & vbCrLf & ", (case when th.custno='' then p1.provdesc else p.provdesc end) as provdesc " _
@@ -232,7 +232,7 @@ Public Class Transport
         f = False
         Try
             ' The '-1' row is a placeholder that Select_Header treats as no carrier filter.
-            d = " SELECT '-1' AS code, '== All ==' AS description " _
+            SQL = " SELECT '-1' AS code, '== All ==' AS description " _
             & "UNION " _
             & "select code,description " _
             & "from transport where type = 'T' order by code"
@@ -247,7 +247,7 @@ Public Class Transport
     Friend Function Select_Transport(ByRef dsData As DataSet) As Boolean
         f = False
         Try
-            d = " SELECT '-1' AS code, '== Select Transport ==' AS description " _
+            SQL = " SELECT '-1' AS code, '== Select Transport ==' AS description " _
             & "UNION " _
             & "select code,description " _
             & "from transport where type = 'T' order by code"
@@ -262,7 +262,7 @@ Public Class Transport
     Friend Function Select_Factory(ByRef dsData As DataSet) As Boolean
         f = False
         Try
-            d = " SELECT '-1' AS code, '== Select Factory ==' AS description " _
+            SQL = " SELECT '-1' AS code, '== Select Factory ==' AS description " _
             & "UNION " _
             & "select code,description " _
             & "from transport where type = 'F' order by code"
@@ -277,7 +277,7 @@ Public Class Transport
     Friend Function Select_CarType(ByRef dsData As DataSet, ByVal xCarType As String) As Boolean
         f = False
         Try
-            d = " SELECT '-1' AS code, '== Select Car ==' AS description " _
+            SQL = " SELECT '-1' AS code, '== Select Car ==' AS description " _
             & "UNION select code,description " _
             & "from transport where type = 'C' order by code"
             ' The table name carries the slot suffix, for example "CarType2". Each of the three
@@ -293,7 +293,7 @@ Public Class Transport
     Friend Function Get_Transport(ByRef rTransport As Record, ByVal xType As String, ByVal xCode As String) As Boolean
         f = False
         Try
-            d = " select * from transport where type = " & CSQ(xType) _
+            SQL = " select * from transport where type = " & CSQ(xType) _
             & " and code = " & CSQ(xCode)
             Execute_Reader()
             ' Only the ODBC connection type is read. For any other type, rTransport is left as
@@ -331,7 +331,7 @@ Public Class Transport
     Friend Function Get_Transport_Desc(ByVal xType As String, ByVal xCode As String) As String
         Dim rStr As String = ""
         Try
-            d = " select description from transport" _
+            SQL = " select description from transport" _
             & " where type = " & CSQ(xType) _
             & " and code = " & CSQ(xCode)
             rStr = Execute_Scalar_String()
@@ -346,7 +346,7 @@ Public Class Transport
     Friend Function Get_Province_Desc(ByVal xCode As String) As String
         Dim rStr As String = ""
         Try
-            d = " select provdesc from province" _
+            SQL = " select provdesc from province" _
             & " where provcode = " & CSQ(xCode)
             rStr = Execute_Scalar_String()
         Catch ex As Exception
@@ -358,7 +358,7 @@ Public Class Transport
     Friend Function Select_Transport_Data(ByRef dsData As DataSet) As Boolean
         f = False
         Try
-            d = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
+            SQL = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
             & " from transport where type = 'T' order by code"
             Fill_DataSet(dsData, "Transport")
             f = True
@@ -371,7 +371,7 @@ Public Class Transport
     Friend Function Select_Factory_Data(ByRef dsData As DataSet) As Boolean
         f = False
         Try
-            d = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
+            SQL = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
             & " from transport where type = 'F' order by code"
             Fill_DataSet(dsData, "Factory")
             f = True
@@ -384,7 +384,7 @@ Public Class Transport
     Friend Function Select_CarType_Data(ByRef dsData As DataSet) As Boolean
         f = False
         Try
-            d = " select code,description" _
+            SQL = " select code,description" _
             & " from transport where type = 'C' order by code"
             Fill_DataSet(dsData, "CarType")
             f = True
@@ -405,7 +405,7 @@ Public Class Transport
             ' An update leaves docno, docdate, doctime, docstatus, companyid and branchcode
             ' unchanged. Status changes go through Update_Header_Status.
             If record.IsRecord = True Then
-                d = " update transportheader set transportcode = " & CSQ(record.TransportCode) _
+                SQL = " update transportheader set transportcode = " & CSQ(record.TransportCode) _
                 & ",cartype1 = " & CSQ(record.CarType1) _
                 & ",qty1 = " & SQL_Number(record.Qty1) _
                 & ",price1 = " & SQL_Number(record.Price1) _
@@ -428,7 +428,7 @@ Public Class Transport
                 & ",finishtime = " & CSQ(record.FinishTime) _
                 & " where docno = " & CSQ(record.DocNo)
             Else
-                d = " insert into transportheader(docno,docdate,doctime,docstatus" _
+                SQL = " insert into transportheader(docno,docdate,doctime,docstatus" _
                 & ",transportcode,cartype1,qty1,price1,amount1,cartype2,qty2,price2,amount2,cartype3,qty3,price3,amount3" _
                 & ",driver,porter,factorycode,pickupdate,pickuptime,note,finishdate,finishtime" _
                 & ",companyid,branchcode)" _
@@ -465,9 +465,9 @@ Public Class Transport
             If recordAffect > 0 Then
                 f = True
                 If record.IsRecord = True Then
-                    Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
-                    Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
                 End If
             End If
         Catch ex As Exception
@@ -480,13 +480,13 @@ Public Class Transport
         f = False
         Try    'เก็บ TransportDetail
             If record.IsRecord = True Then
-                d = " update transportdetail set shipdate = " & CSQ(record.ShipDate) _
+                SQL = " update transportdetail set shipdate = " & CSQ(record.ShipDate) _
                 & ",shiptime = " & CSQ(record.ShipTime) _
                 & ",note = " & CSQ(record.Note) _
                 & " where docno = " & CSQ(record.DocNo) _
                 & " And refdocno = " & CSQ(record.RefDocNo)
             Else
-                d = " insert into transportdetail(docno,refdocno,shipdate,shiptime,note)" _
+                SQL = " insert into transportdetail(docno,refdocno,shipdate,shiptime,note)" _
                 & " values( " & CSQ(record.DocNo) _
                 & "," & CSQ(record.RefDocNo) _
                 & "," & CSQ(record.ShipDate) _
@@ -498,9 +498,9 @@ Public Class Transport
             If recordAffect > 0 Then
                 f = True
                 If record.IsRecord = True Then
-                    Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
-                    Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
                 End If
             End If
         Catch ex As Exception
@@ -516,12 +516,12 @@ Public Class Transport
     Friend Function Delete_Detail(ByVal xDocNo As String) As Boolean
         f = False
         Try
-            d = " delete from transportdetail" _
+            SQL = " delete from transportdetail" _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
                 f = True
-                Call Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Call Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             f = False
@@ -536,12 +536,12 @@ Public Class Transport
     Friend Function Update_Header_Status(ByVal xDocNo As String, ByVal xDocStatus As String) As Boolean
         f = False
         Try
-            d = " update transportheader set docstatus = " & CSQ(xDocStatus) _
+            SQL = " update transportheader set docstatus = " & CSQ(xDocStatus) _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
-                Call Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Call Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Update_Header_Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -556,13 +556,13 @@ Public Class Transport
     Friend Function Update_Header_Finish(ByVal xDocNo As String, ByVal xFinishDate As String, ByVal xFinishTime As String) As Boolean
         f = False
         Try
-            d = " update transportheader set finishdate = " & CSQ(xFinishDate) _
+            SQL = " update transportheader set finishdate = " & CSQ(xFinishDate) _
             & ",finishtime = " & CSQ(xFinishTime) _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
-                Call Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Call Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Update_Header_Finish", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -576,7 +576,7 @@ Public Class Transport
             ' Finish date and time are joined into one column that keeps the name finishdate. The
             ' inner joins drop any header whose carrier or factory code has no matching 'T' or 'F'
             ' row in transport. The date range includes both ends.
-            d = " select h.pickupdate,h.pickuptime,h.docno,h.docdate,h.docstatus,concat(h.finishdate,' ',h.finishtime) as finishdate,h.note " _
+            SQL = " select h.pickupdate,h.pickuptime,h.docno,h.docdate,h.docstatus,concat(h.finishdate,' ',h.finishtime) as finishdate,h.note " _
             & vbCrLf & ",h.transportcode,t.description as transport_desc " _
             & vbCrLf & ",h.factorycode,f.description as factory_desc " _
             & vbCrLf & "from transportheader h " _
@@ -586,14 +586,14 @@ Public Class Transport
             ' The status combo's text is passed in. Anything but '== All ==' is cut to its first
             ' character, so that character must be the status code.
             If Not xDocStatus.Equals("== All ==") Then
-                d &= " and h.docstatus = " & CSQ(xDocStatus.Substring(0, 1).Trim)
+                SQL &= " and h.docstatus = " & CSQ(xDocStatus.Substring(0, 1).Trim)
             End If
             ' '-1' is the placeholder row added by Select_Transport_All and Select_Transport and
             ' means no carrier filter.
             If Not xTransportCode.Equals("-1") Then
-                d &= " and h.transportcode = " & CSQ(xTransportCode)
+                SQL &= " and h.transportcode = " & CSQ(xTransportCode)
             End If
-            d &= " order by h.docdate,h.docno"
+            SQL &= " order by h.docdate,h.docno"
             Fill_DataSet(dsData, "TransportHeader")
             f = True
         Catch ex As Exception
@@ -605,7 +605,7 @@ Public Class Transport
     Friend Function Get_Header(ByRef rHeader As Header, ByVal xDocNo As String) As Boolean
         f = False
         Try
-            d = " select * from transportheader where docno = " & CSQ(xDocNo)
+            SQL = " select * from transportheader where docno = " & CSQ(xDocNo)
             Execute_Reader()
             ' Only the ODBC connection type is read. For any other type, rHeader is left as passed
             ' and True is still returned.
@@ -674,7 +674,7 @@ Public Class Transport
             ' can be on only one such transport document at a time. Once all its headers are 'C'
             ' it becomes selectable again. shiptime is returned empty so the columns match
             ' Select_Detail.
-            d = " select h.shipdate,'' as shiptime, h.docno,h.docdate,h.refno,h.salesno,h.note,h.shipaddr " _
+            SQL = " select h.shipdate,'' as shiptime, h.docno,h.docdate,h.refno,h.salesno,h.note,h.shipaddr " _
            & vbCrLf & ", (case when h.salesno='WH' then b.branchcode else (case when h.custno='' then h.salesno else h.custno end) end) as custno " _
            & vbCrLf & ", (case when h.salesno='WH' then b.branchname else (case when h.custno='' then e.empname else c.custname end) end) as custname " _
            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.tumbol else c.tumbol end) else ca.tumbol end) as tumbol " _
@@ -719,7 +719,7 @@ Public Class Transport
             ' transport line, not the transaction document. No approval or status filter applies
             ' here. Lines whose referenced document is missing from transac_header are dropped by
             ' the inner join.
-            d = " select d.shipdate,d.shiptime, h.docno,h.docdate,h.refno,h.salesno,d.note,h.shipaddr " _
+            SQL = " select d.shipdate,d.shiptime, h.docno,h.docdate,h.refno,h.salesno,d.note,h.shipaddr " _
            & vbCrLf & ", (case when h.salesno='WH' then b.branchcode else (case when h.custno='' then h.salesno else h.custno end) end) as custno " _
            & vbCrLf & ", (case when h.salesno='WH' then b.branchname else (case when h.custno='' then e.empname else c.custname end) end) as custname " _
            & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.tumbol else c.tumbol end) else ca.tumbol end) as tumbol " _
@@ -763,7 +763,7 @@ Public Class Transport
             ' a whole number before summing, and credit notes (transactype '4') come out negative.
             ' For example, two lines of 24 and 36 with UnitFactor 12 give 2 + 3 = 5, or -5 on a
             ' credit note.
-            d = " select d.seq,d.isfree,d.itemcode,i.itemdesc" _
+            SQL = " select d.seq,d.isfree,d.itemcode,i.itemdesc" _
             & vbCrLf & ", (case when d.transactype='4' then -sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) else sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) end) as qtycs, u.unitname " _
             & vbCrLf & "from transac_detail d " _
             & vbCrLf & "inner join item i on d.itemcode=i.itemcode " _
@@ -786,7 +786,7 @@ Public Class Transport
             ' kinds instead of netting them. An item with 5 cases on an invoice and 2 cases on a
             ' credit note gives two rows, 5 and -2. Seq is fixed at 0 because lines from several
             ' documents are merged.
-            d = " select 0 as seq,d.isfree,d.itemcode,i.itemdesc" _
+            SQL = " select 0 as seq,d.isfree,d.itemcode,i.itemdesc" _
             & vbCrLf & ", (case when d.transactype='4' then -sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) else sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) end) as qtycs, u.unitname " _
             & vbCrLf & ", (case when d.transactype='4' then d.transactype else '0' end) as transactype2" _
             & vbCrLf & "from transac_detail d " _
@@ -807,7 +807,7 @@ Public Class Transport
         Try
             ' Same summary as the lookup version, but over the documents already linked to one
             ' transport document.
-            d = " select 0 as seq,d.isfree,d.itemcode,i.itemdesc" _
+            SQL = " select 0 as seq,d.isfree,d.itemcode,i.itemdesc" _
             & vbCrLf & ", (case when d.transactype='4' then -sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) else sum(CAST((d.Qty/d.UnitFactor) AS SIGNED)) end) as qtycs, u.unitname " _
             & vbCrLf & ", (case when d.transactype='4' then d.transactype else '0' end) as transactype2" _
             & vbCrLf & "from transac_detail d " _
@@ -833,7 +833,7 @@ Public Class Transport
         f = False
         Try
             'หัว Invoice Service
-            d = " select h.transactype,h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
+            SQL = " select h.transactype,h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
                 & vbCrLf & ", (case when h.custno='' then h.salesno else h.custno end) as custno " _
                 & vbCrLf & ", (case when h.custno='' then e.empname else c.custname end) as custname " _
                 & vbCrLf & ", (case when h.custno='' then e.tumbol else c.tumbol end) as tumbol " _
@@ -866,7 +866,7 @@ Public Class Transport
             ' A document belongs to the branch when its own branchcode matches, or when its van or
             ' from-van is a warehouse van of that branch. Direct-ship documents are excluded. The
             ' same approved, open and not-yet-shipped filter as Select_Detail_Lookup applies.
-            d = " select h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
+            SQL = " select h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
             & vbCrLf & ", (case when h.salesno='WH' then b.branchcode else (case when h.custno='' then h.salesno else h.custno end) end) as custno " _
             & vbCrLf & ", (case when h.salesno='WH' then b.branchname else (case when h.custno='' then e.empname else c.custname end) end) as custname " _
             & vbCrLf & ", (case when (h.branchno is null or h.branchno='' or h.branchno ='0') then (case when h.custno='' then e.tumbol else c.tumbol end) else ca.tumbol end) as tumbol " _
@@ -909,7 +909,7 @@ Public Class Transport
     Friend Function Exist_Document(ByVal xDocNo As String) As Boolean
         f = False
         Try
-            d = " select count(docno) from transportheader" _
+            SQL = " select count(docno) from transportheader" _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then f = True

@@ -1,6 +1,6 @@
 Public Class TripGroupMember
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -36,13 +36,13 @@ Public Class TripGroupMember
 
     Function AddTripGroupMember(ByVal record As TripGroupMemberType) As Short
         Try
-            d = " INSERT INTO TripGroupMember(GroupCode, CustNo,SeqNo,last_modified) " & _
+            SQL = " INSERT INTO TripGroupMember(GroupCode, CustNo,SeqNo,last_modified) " & _
                 "VALUES(" & CSQ(record.GroupCode) & ", " & CSQ(record.CustNo) & ", " & _
                 record.SeqNo & ", Now())"
             RecordAffect = Execute_NonQuery(False)
             ' The fifth Save_Log argument marks an add. The sixth marks an edit and the seventh a
             ' delete, as in the other methods.
-            If (RecordAffect > 0) Then Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+            If (RecordAffect > 0) Then Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
         Catch ex As Exception
             RecordAffect = 0
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "AddTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -57,7 +57,7 @@ Public Class TripGroupMember
     ''' </summary>
     Function AddTripGroupMember_Import(ByVal record As TripGroupMemberType) As Boolean
         Try
-            d = "INSERT INTO TripGroupMember(GroupCode, CustNo, SeqNo) VALUES(" & CSQ(record.GroupCode) & ", " & CSQ(record.CustNo) & ", " & record.SeqNo & ")"
+            SQL = "INSERT INTO TripGroupMember(GroupCode, CustNo, SeqNo) VALUES(" & CSQ(record.GroupCode) & ", " & CSQ(record.CustNo) & ", " & record.SeqNo & ")"
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect > 0) Then
                 f = True
@@ -78,10 +78,10 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function EditTripGroupMember(ByVal record As TripGroupMemberType) As Boolean
         Try
-            d = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & ", last_modified = Now() " & _
+            SQL = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & ", last_modified = Now() " & _
                 "WHERE GroupCode = " & CSQ(record.GroupCode) & " AND CustNo = " & CSQ(record.CustNo)
             RecordAffect = Execute_NonQuery(False)
-            If (RecordAffect > 0) Then f = True : Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0) Else f = False
+            If (RecordAffect > 0) Then f = True : Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0) Else f = False
         Catch ex As Exception
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "EditTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
             f = False
@@ -95,7 +95,7 @@ Public Class TripGroupMember
     ''' </summary>
     Function DeleteTripGroupMember(ByVal iGroupCode As String) As Short
         Try
-            d = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             RecordAffect = 0
@@ -110,11 +110,11 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Delete_TripGroupMember_ByCustNo(ByVal iCustNo As String) As Boolean
         Try
-            d = "DELETE FROM TripGroupMember WHERE CustNo = " & CSQ(iCustNo)
+            SQL = "DELETE FROM TripGroupMember WHERE CustNo = " & CSQ(iCustNo)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -128,11 +128,11 @@ Public Class TripGroupMember
 
     Friend Function Delete_TripGroupMember(ByVal iGroupCode As String, ByVal iCustNo As String) As Boolean
         Try
-            d = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode) & " AND CustNo = " & CSQ(iCustNo)
+            SQL = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode) & " AND CustNo = " & CSQ(iCustNo)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -149,11 +149,11 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Delete_TripGroupMember(ByVal iGroupCode As String) As Boolean
         Try
-            d = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
-                Save_Log(CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
                 f = False
             End If
@@ -168,7 +168,7 @@ Public Class TripGroupMember
         Dim dt As New DataTable
 
         Try
-            d = " SELECT GroupCode, CustNo, SeqNo FROM TripGroupMember " & _
+            SQL = " SELECT GroupCode, CustNo, SeqNo FROM TripGroupMember " & _
                 "ORDER BY GroupCode, CustNo,SeqNo"
             Fill_DataTable(dt, "TripGroupMember")
         Catch ex As Exception
@@ -184,7 +184,7 @@ Public Class TripGroupMember
         Try
             ' The inner join drops members whose CustNo has no Customer row. Rows are sorted by
             ' CustNo, not by visiting order.
-            d = "SELECT m.GroupCode, m.CustNo, c.CustName, m.SeqNo FROM TripGroupMember m INNER JOIN Customer c ON m.CustNo = c.CustNo WHERE m.GroupCode = " & CSQ(iGroupCode) & " ORDER BY m.CustNo,m.SeqNo"
+            SQL = "SELECT m.GroupCode, m.CustNo, c.CustName, m.SeqNo FROM TripGroupMember m INNER JOIN Customer c ON m.CustNo = c.CustNo WHERE m.GroupCode = " & CSQ(iGroupCode) & " ORDER BY m.CustNo,m.SeqNo"
             Fill_DataTable(dt, "TripGroupMember")
         Catch ex As Exception
             MessageBox.Show("Could not read TripGroupMember data!" & vbCrLf & ex.Message, "GetTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -198,7 +198,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Exist_TripGroupMember(ByVal xGroupCode As String, ByVal xCustNo As String) As Boolean
         Try
-            d = " SELECT COUNT(GroupCode) FROM TripGroupMember WHERE GroupCode = " & CSQ(xGroupCode) & " AND CustNo = " & CSQ(xCustNo)
+            SQL = " SELECT COUNT(GroupCode) FROM TripGroupMember WHERE GroupCode = " & CSQ(xGroupCode) & " AND CustNo = " & CSQ(xCustNo)
             RecordAffect = Execute_Scalar_Integer(False)
 
             If (RecordAffect > 0) Then f = True Else f = False
@@ -218,7 +218,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Select_Customer(ByRef dsData As DataSet, ByVal iGroupCode As String) As DataSet
         Try
-            d = " SELECT tm.SeqNo, tm.CustNo, c.CustName, c.Addr1, tm.GroupCode FROM TripGroupMember tm INNER JOIN Customer c ON tm.CustNo = c.CustNo WHERE tm.GroupCode = " & CSQ(iGroupCode) & " ORDER BY tm.SeqNo,tm.CustNo"
+            SQL = " SELECT tm.SeqNo, tm.CustNo, c.CustName, c.Addr1, tm.GroupCode FROM TripGroupMember tm INNER JOIN Customer c ON tm.CustNo = c.CustNo WHERE tm.GroupCode = " & CSQ(iGroupCode) & " ORDER BY tm.SeqNo,tm.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show("Could not read TripGroupMember data!" & vbCrLf & ex.Message, "Select_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -228,7 +228,7 @@ Public Class TripGroupMember
 
     Friend Function Has_Customer(ByVal iGroupCode As String) As Boolean
         Try
-            d = " SELECT COUNT(CustNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = " SELECT COUNT(CustNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_Scalar_Integer(False)
 
             If (RecordAffect > 0) Then f = True Else f = False
@@ -244,7 +244,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Get_Count_TripGroupMember(ByVal iGroupCode As String) As Integer
         Try
-            d = " SELECT COUNT(CustNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = " SELECT COUNT(CustNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_Scalar_Integer(False)
         Catch ex As Exception
             RecordAffect = 0
@@ -258,7 +258,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Get_Count_Customer(ByVal iGroupCode As String) As Integer
         Try
-            d = " SELECT COUNT(CustNo) FROM Customer WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = " SELECT COUNT(CustNo) FROM Customer WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_Scalar_Integer(False)
         Catch ex As Exception
             RecordAffect = 0
@@ -272,7 +272,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Get_Max_Member(ByVal iGroupCode As String) As Integer
         Try
-            d = " SELECT MAX(SeqNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
+            SQL = " SELECT MAX(SeqNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_Scalar_Integer(False)
         Catch ex As Exception
             RecordAffect = 0
@@ -287,10 +287,10 @@ Public Class TripGroupMember
     Friend Function Save_TripGroupMember_Import(ByVal record As TripGroupMemberType) As Boolean
         Try
             If (record.IsRecord) Then
-                d = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & " WHERE GroupCode = " & CSQ(record.GroupCode) & " " & _
+                SQL = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & " WHERE GroupCode = " & CSQ(record.GroupCode) & " " & _
                     "AND CustNo = " & CSQ(record.CustNo)
             Else
-                d = " INSERT INTO TripGroupMember(GroupCode,CustNo,SeqNo) VALUES(" & CSQ(record.GroupCode) & "," & _
+                SQL = " INSERT INTO TripGroupMember(GroupCode,CustNo,SeqNo) VALUES(" & CSQ(record.GroupCode) & "," & _
                     CSQ(record.CustNo) & "," & record.SeqNo & ")"
             End If
 
@@ -314,19 +314,19 @@ Public Class TripGroupMember
     Friend Function Save_TripGroupMember(ByVal record As TripGroupMemberType) As Boolean
         Try
             If (record.IsRecord) Then
-                d = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & " WHERE GroupCode = " & CSQ(record.GroupCode) & " " & _
+                SQL = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & " WHERE GroupCode = " & CSQ(record.GroupCode) & " " & _
                     "AND CustNo = " & CSQ(record.CustNo)
             Else
-                d = " INSERT INTO TripGroupMember(GroupCode,CustNo,SeqNo) VALUES(" & CSQ(record.GroupCode) & "," & CSQ(record.CustNo) & "," & record.SeqNo & ")"
+                SQL = " INSERT INTO TripGroupMember(GroupCode,CustNo,SeqNo) VALUES(" & CSQ(record.GroupCode) & "," & CSQ(record.CustNo) & "," & record.SeqNo & ")"
             End If
 
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
                 f = True
                 If record.IsRecord Then
-                    Save_Log(CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
-                    Save_Log(CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    Save_Log(CurrentTask, "", SQL, 0, 1, 0, 0, 0)
                 End If
 
             Else
@@ -346,7 +346,7 @@ Public Class TripGroupMember
     ''' </summary>
     Friend Function Get_TripGroupMember(ByRef rTripMember As TripGroupMemberType, ByVal iGroupCode As String, ByVal iCustNo As String) As Boolean
         Try
-            d = " SELECT GroupCode,CustNo,SeqNo FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode) & " AND CustNo = " & CSQ(iCustNo)
+            SQL = " SELECT GroupCode,CustNo,SeqNo FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode) & " AND CustNo = " & CSQ(iCustNo)
             Execute_Reader()
             ' Only an ODBC connection type fills rTripMember. Any other type leaves it as passed
             ' in and still returns True.

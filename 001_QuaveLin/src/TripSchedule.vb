@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class TripSchedule
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -38,14 +38,14 @@ Public Class TripSchedule
     Public Function AddTripSchedule(ByVal record As TripScheduleType) As Boolean
         Try
             ' Execute_NonQuery turns GETDATE() into NOW() for MySQL.
-            d = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ", GETDATE() )"
+            SQL = " INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate, last_modified) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ", GETDATE() )"
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
                 f = True
                 ' The Save_Log flag position follows the action in every call here: insert sets
                 ' the second flag, update the third and delete the fourth.
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 1, 0, 0, 0)
             Else
                 f = False
             End If
@@ -61,7 +61,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function AddTripSchedule_Import(ByVal record As TripScheduleType) As Boolean
         Try
-            d = "INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ")"
+            SQL = "INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
@@ -81,10 +81,10 @@ Public Class TripSchedule
     ''' </summary>
     Public Function DeleteTripSchedule_TripGroup(ByVal iSalesNo As String, ByVal iGroupCode As String) As Int16
         Try
-            d = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode)
+            SQL = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of TripSchedule!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -97,10 +97,10 @@ Public Class TripSchedule
     ''' </summary>
     Public Function DeleteTripSchedule(ByVal iSalesNo As String) As Int16
         Try
-            d = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo)
+            SQL = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of TripSchedule!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -113,7 +113,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function DeleteTripSchedule(ByVal iSalesNo As String, ByVal iVisitDate As String) As Int16
         Try
-            d = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND VisitDate = " & CSQ(iVisitDate)
+            SQL = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND VisitDate = " & CSQ(iVisitDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             recordAffect = 0
@@ -127,7 +127,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function DeleteTripSchedule(ByVal iSalesNo As String, ByVal iGroupCode As String, ByVal iVisitDate As String) As Int16
         Try
-            d = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " AND VisitDate = " & CSQ(iVisitDate)
+            SQL = "DELETE FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " AND VisitDate = " & CSQ(iVisitDate)
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not delete record out of TripSchedule!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -142,22 +142,22 @@ Public Class TripSchedule
     ''' </summary>
     Public Function GetVisitDate(ByVal iSalesNo As String, Optional ByVal iGroupCode As String = "") As DataTable
         Try
-            d = " SELECT VisitDate"
+            SQL = " SELECT VisitDate"
             ' MySQL treats + as numeric addition, so it needs concat(). The other branch uses +
             ' for string joining. Both take characters 9-10, 6-7 and 1-4, so yyyy-mm-dd comes out
             ' as dd/mm/yyyy.
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " ,concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
+                    SQL &= " ,concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
                 Case Else
-                    d &= ",(substring(VisitDate,9,2) +'/' + substring(VisitDate,6,2) +'/'+ substring(VisitDate,1,4)) As VisitDateDisplay"
+                    SQL &= ",(substring(VisitDate,9,2) +'/' + substring(VisitDate,6,2) +'/'+ substring(VisitDate,1,4)) As VisitDateDisplay"
             End Select
-            d &= " FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo)
+            SQL &= " FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo)
             If iGroupCode.Length > 0 Then
-                d = d & " AND GroupCode =" & CSQ(iGroupCode)
+                SQL = SQL & " AND GroupCode =" & CSQ(iGroupCode)
             End If
             ' GROUP BY folds a date listed under several groups into one row.
-            d &= " GROUP BY VisitDate ORDER BY VisitDate DESC"
+            SQL &= " GROUP BY VisitDate ORDER BY VisitDate DESC"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -168,7 +168,7 @@ Public Class TripSchedule
     End Function
     Public Function GetTripSchedule(ByVal iSalesNo As String) As DataTable
         Try
-            d = "SELECT SalesNo, GroupCode , VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " ORDER BY GroupCode, VisitDate"
+            SQL = "SELECT SalesNo, GroupCode , VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " ORDER BY GroupCode, VisitDate"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -182,14 +182,14 @@ Public Class TripSchedule
             ' Outside MySQL, CONVERT style 103 gives dd/mm/yyyy. The CAST to DATETIME needs every matched
             ' VisitDate to parse as a date; otherwise the whole query fails, a dialog shows and
             ' Nothing is returned.
-            d = "SELECT SalesNo, GroupCode , VisitDate"
+            SQL = "SELECT SalesNo, GroupCode , VisitDate"
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= ", concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
+                    SQL &= ", concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
                 Case Else
-                    d &= ", CONVERT(VARCHAR(10), CAST(VisitDate AS DATETIME), 103) As VisitDateDisplay"
+                    SQL &= ", CONVERT(VARCHAR(10), CAST(VisitDate AS DATETIME), 103) As VisitDateDisplay"
             End Select
-            d &= " FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " ORDER BY VisitDate"
+            SQL &= " FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " ORDER BY VisitDate"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -200,7 +200,7 @@ Public Class TripSchedule
     End Function
     Public Function GetTripScheduleByVisitDate(ByVal iSalesNo As String, ByVal iVisitDate As String) As DataTable
         Try
-            d = "SELECT SalesNo, GroupCode, VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND VisitDate = " & CSQ(iVisitDate) & " ORDER BY GroupCode"
+            SQL = "SELECT SalesNo, GroupCode, VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND VisitDate = " & CSQ(iVisitDate) & " ORDER BY GroupCode"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -215,7 +215,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function GetTripScheduleBySalesNo(ByVal iSalesNo As String) As DataTable
         Try
-            d = "SELECT s.SalesNo, s.GroupCode, g.GroupName, s.VisitDate FROM TripSchedule s " & _
+            SQL = "SELECT s.SalesNo, s.GroupCode, g.GroupName, s.VisitDate FROM TripSchedule s " & _
                  "INNER JOIN TripGroup g " & _
                  "ON s.GroupCode = g.GroupCode " & _
                  "WHERE s.SalesNo = " & CSQ(iSalesNo) & " ORDER BY s.GroupCode, s.VisitDate"
@@ -233,7 +233,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function GetTripScheduleBySalesNo_GroupBy_TripGroup(ByVal iSalesNo As String) As DataTable
         Try
-            d = "SELECT s.SalesNo, s.GroupCode, g.GroupName FROM TripSchedule s " & _
+            SQL = "SELECT s.SalesNo, s.GroupCode, g.GroupName FROM TripSchedule s " & _
                  "INNER JOIN TripGroup g " & _
                  "ON s.GroupCode = g.GroupCode " & _
                  "WHERE s.SalesNo = " & CSQ(iSalesNo) & " Group by s.SalesNo, s.GroupCode, g.GroupName" & _
@@ -248,14 +248,14 @@ Public Class TripSchedule
     End Function
     Public Function GetTripSchedule_GroupBy_Date(ByVal iSalesNo As String) As DataTable
         Try
-            d = "SELECT s.SalesNo, s.GroupCode, g.GroupName, s.VisitDate "
+            SQL = "SELECT s.SalesNo, s.GroupCode, g.GroupName, s.VisitDate "
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " ,concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
+                    SQL &= " ,concat(substring(VisitDate,9,2) ,'/' , substring(VisitDate,6,2) ,'/', substring(VisitDate,1,4)) AS VisitDateDisplay"
                 Case Else
-                    d &= ",(substring(VisitDate,9,2) +'/' + substring(VisitDate,6,2) +'/'+ substring(VisitDate,1,4)) As VisitDateDisplay"
+                    SQL &= ",(substring(VisitDate,9,2) +'/' + substring(VisitDate,6,2) +'/'+ substring(VisitDate,1,4)) As VisitDateDisplay"
             End Select
-            d &= " FROM TripSchedule s " & _
+            SQL &= " FROM TripSchedule s " & _
                   " INNER JOIN TripGroup g" & _
                   " ON s.GroupCode = g.GroupCode" & _
                   " WHERE SalesNo = " & CSQ(iSalesNo) & _
@@ -273,7 +273,7 @@ Public Class TripSchedule
         Try
             ' BETWEEN includes both ends and compares text here, so both bounds must use the same
             ' yyyy-mm-dd layout as the stored values.
-            d = "SELECT SalesNo, GroupCode, VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND (VisitDate Between " & CSQ(iStartVisitDate) & " AND " & CSQ(iEndVisitDate) & ") ORDER BY GroupCode"
+            SQL = "SELECT SalesNo, GroupCode, VisitDate FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND (VisitDate Between " & CSQ(iStartVisitDate) & " AND " & CSQ(iEndVisitDate) & ") ORDER BY GroupCode"
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             Return dt
@@ -287,7 +287,7 @@ Public Class TripSchedule
     ''' </summary>
     Public Function IsExistTripSchedule(ByVal iSalesNo As String, ByVal iGroupCode As String, ByVal iVisitDate As String) As Boolean
         Try
-            d = "SELECT * FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " AND VisitDate = " & CSQ(iVisitDate)
+            SQL = "SELECT * FROM TripSchedule WHERE SalesNo = " & CSQ(iSalesNo) & " AND GroupCode = " & CSQ(iGroupCode) & " AND VisitDate = " & CSQ(iVisitDate)
             Dim dt As New DataTable("TripSchedule")
             Fill_DataTable(dt, "TripSchedule")
             If dt.Rows.Count > 0 Then
@@ -306,19 +306,19 @@ Public Class TripSchedule
     ''' </summary>
     Friend Function Update_TripGroupMember_last_modified(ByVal xGroupCode As String) As Boolean
         Try
-            d = " UPDATE TripGroupMember SET"
+            SQL = " UPDATE TripGroupMember SET"
             ' GETDATE() is the non-MySQL form of Now().
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " last_modified = Now()"
+                    SQL &= " last_modified = Now()"
                 Case Else
-                    d &= " last_modified = GETDATE()"
+                    SQL &= " last_modified = GETDATE()"
             End Select
-            d &= " WHERE GroupCode = " & CSQ(xGroupCode)
+            SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
                 f = True
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -334,18 +334,18 @@ Public Class TripSchedule
     ''' </summary>
     Friend Function Update_TripGroup_last_modified(ByVal xGroupCode As String) As Boolean
         Try
-            d = " UPDATE TripGroup SET"
+            SQL = " UPDATE TripGroup SET"
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " last_modified = Now()"
+                    SQL &= " last_modified = Now()"
                 Case Else
-                    d &= " last_modified = GETDATE()"
+                    SQL &= " last_modified = GETDATE()"
             End Select
-            d &= " WHERE GroupCode = " & CSQ(xGroupCode)
+            SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
                 f = True
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -361,18 +361,18 @@ Public Class TripSchedule
     ''' </summary>
     Friend Function Update_TripSchedule_last_modified(ByVal xGroupCode As String) As Boolean
         Try
-            d = " UPDATE TripSchedule SET"
+            SQL = " UPDATE TripSchedule SET"
             Select Case LANRERO.DB_DRIVER
                 Case "MySQL ODBC"
-                    d &= " last_modified = Now()"
+                    SQL &= " last_modified = Now()"
                 Case Else
-                    d &= " last_modified = GETDATE()"
+                    SQL &= " last_modified = GETDATE()"
             End Select
-            d &= " WHERE GroupCode = " & CSQ(xGroupCode)
+            SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
                 f = True
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
                 f = False
             End If
@@ -385,7 +385,7 @@ Public Class TripSchedule
 
     Friend Function Select_TripSchedule(ByRef dsData As DataSet, ByVal xSalesNo As String) As Boolean
         Try
-            d = " SELECT distinct SalesNo, GroupCode, count(*)  FROM TripSchedule WHERE SalesNo = " & CSQ(xSalesNo) & " GROUP BY SalesNo, GroupCode ORDER BY SalesNo, GroupCode"
+            SQL = " SELECT distinct SalesNo, GroupCode, count(*)  FROM TripSchedule WHERE SalesNo = " & CSQ(xSalesNo) & " GROUP BY SalesNo, GroupCode ORDER BY SalesNo, GroupCode"
             f = Fill_DataSet(dsData, "TripSchedule")
         Catch ex As Exception
             f = False
@@ -396,7 +396,7 @@ Public Class TripSchedule
 
     Friend Function Select_VisitDate(ByRef dsData As DataSet, ByVal xSalesNo As String, ByVal xTripGroupCode As String) As Boolean
         Try
-            d = "  "
+            SQL = "  "
             f = Fill_DataSet(dsData, "VisitDate")
         Catch ex As Exception
             f = False

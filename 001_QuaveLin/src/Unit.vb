@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Unit
     Inherits Database
-    Private Property d() As String
+    Private Property SQL() As String
         Get
             Return sSqlCmdText
         End Get
@@ -31,7 +31,7 @@ Public Class Unit
     ''' </summary>
     Public Function IsExist(ByVal id As String) As Int16
         Try
-            d = "select count(*) from Unit where UnitCode =" & CSQ(id)
+            SQL = "select count(*) from Unit where UnitCode =" & CSQ(id)
             IsExist = Execute_Scalar_Integer(False)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -43,11 +43,11 @@ Public Class Unit
     ''' </summary>
     Public Function AddUnit(ByVal record As UnitType) As Int16
         Try
-            d = "INSERT INTO Unit(UnitCode, UnitName) VALUES(" & CSQ(record.UnitCode) & ", " & CSQ(record.UnitName) & ")"
+            SQL = "INSERT INTO Unit(UnitCode, UnitName) VALUES(" & CSQ(record.UnitCode) & ", " & CSQ(record.UnitName) & ")"
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 1, 0, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not add new record to Unit table!" & vbCrLf & ex.Message, "AddUnit", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -59,7 +59,7 @@ Public Class Unit
     ''' </summary>
     Public Function AddUnit_Import(ByVal record As UnitType) As Boolean
         Try
-            d = "INSERT INTO Unit(UnitCode, UnitName) VALUES(" & CSQ(record.UnitCode) & ", " & CSQ(record.UnitName) & ")"
+            SQL = "INSERT INTO Unit(UnitCode, UnitName) VALUES(" & CSQ(record.UnitCode) & ", " & CSQ(record.UnitName) & ")"
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
@@ -80,10 +80,10 @@ Public Class Unit
     ''' </summary>
     Public Function EditUnit(ByVal record As UnitType) As Int16
         Try
-            d = "UPDATE Unit SET UnitName = " & CSQ(record.UnitName) & " WHERE UnitCode = " & CSQ(record.UnitCode)
+            SQL = "UPDATE Unit SET UnitName = " & CSQ(record.UnitName) & " WHERE UnitCode = " & CSQ(record.UnitCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not edit record to Unit table!" & vbCrLf & ex.Message, "EditUnit", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -93,7 +93,7 @@ Public Class Unit
 
     Public Function EditUnit_Import(ByVal record As UnitType) As Boolean
         Try
-            d = "UPDATE Unit SET UnitName = " & CSQ(record.UnitName) & " WHERE UnitCode = " & CSQ(record.UnitCode)
+            SQL = "UPDATE Unit SET UnitName = " & CSQ(record.UnitName) & " WHERE UnitCode = " & CSQ(record.UnitCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
                 f = True
@@ -113,7 +113,7 @@ Public Class Unit
     ''' </summary>
     Public Function DeleteUnit_Import(ByVal iUnitCode As String) As Boolean
         Try
-            d = "DELETE FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
+            SQL = "DELETE FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
             recordAffect = Execute_NonQuery(False)
             f = True
         Catch ex As Exception
@@ -124,10 +124,10 @@ Public Class Unit
     End Function
     Public Function DeleteUnit(ByVal iUnitCode As String) As Int16
         Try
-            d = "DELETE FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
+            SQL = "DELETE FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 0, 1, 0)
+                Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("Could not delete out of record from Unit table!" & vbCrLf & ex.Message, "DeleteUnit", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -139,7 +139,7 @@ Public Class Unit
         ' Nothing. Check for the Unit table before reading it.
         Dim ds As New DataSet
         Try
-            d = "SELECT UnitCode, UnitName FROM Unit ORDER BY UnitCode"
+            SQL = "SELECT UnitCode, UnitName FROM Unit ORDER BY UnitCode"
             Fill_DataSet(ds, "Unit")
         Catch ex As Exception
             MessageBox.Show("Could not read Unit data!" & vbCrLf & ex.Message, "GetUnit", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -149,7 +149,7 @@ Public Class Unit
     Public Function GetUnit(ByVal iUnitCode As String) As DataSet
         Dim ds As New DataSet
         Try
-            d = "SELECT UnitCode, UnitName FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
+            SQL = "SELECT UnitCode, UnitName FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
             Fill_DataSet(ds, "Unit")
         Catch ex As Exception
             MessageBox.Show("Could not read Unit data!" & vbCrLf & ex.Message, "GetUnit", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -161,7 +161,7 @@ Public Class Unit
         ' Set first so that a failed read returns an empty string.
         GetUnitName = ""
         Try
-            d = "SELECT UnitName FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
+            SQL = "SELECT UnitName FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
             GetUnitName = Execute_Scalar_String()
         Catch ex As Exception
             MessageBox.Show("Could not read Unit data!" & vbCrLf & ex.Message, "GetUnitName", MessageBoxButtons.OK, MessageBoxIcon.Error)
