@@ -138,7 +138,7 @@ Partial Public Class frmCreateInvoice
     ''' only when the row was written.
     ''' </summary>
     Private Function AddItem() As Boolean
-        Dim _NumCodeRecord As Integer
+        Dim _UnitFactor As Integer
         Dim _AmountAll As Double
         Dim _VatAmount As Double
 
@@ -149,15 +149,15 @@ Partial Public Class frmCreateInvoice
 
         Dim _UnitName As String
         Dim _Price As Double
-        Dim _Price2 As Double
+        Dim _UnitCost As Double
 
         Dim _UnitCode As String = ComboUnit.SelectedValue.ToString
         _UnitName = ComboUnit.Text.ToString
-        ' _NumCodeRecord comes back as the unit factor for the chosen unit. Zero means no unit
-        ' record exists, and the line is refused.
-        UnitBO_Obj.GetItemUnitInfo(Invoice.Use_PriceList_No, _UnitCode, txtItemCode.Text, _UnitName, _NumCodeRecord, _Price, _Price2)
+        ' _UnitFactor comes back as zero when the chosen unit has no unit record, and the line is
+        ' refused.
+        UnitBO_Obj.GetItemUnitInfo(Invoice.Use_PriceList_No, _UnitCode, txtItemCode.Text, _UnitName, _UnitFactor, _Price, _UnitCost)
 
-        If _NumCodeRecord = 0 Then
+        If _UnitFactor = 0 Then
             Beep()
             txtItemCode.Focus()
             Return False
@@ -172,7 +172,7 @@ Partial Public Class frmCreateInvoice
         ' 3 with factor 12 gives 36. A free line has no amount.
         If chbIsFree.Checked = True Then
             _Qty = CV.Integer(txtQtyCS.Text)
-            _QtyAll = _Qty * _NumCodeRecord
+            _QtyAll = _Qty * _UnitFactor
             _AmountAll = 0
         Else
             If txtQtyCS.Text = "" Then
@@ -181,7 +181,7 @@ Partial Public Class frmCreateInvoice
                 Return False
             Else
                 _Qty = CV.Integer(txtQtyCS.Text)
-                _QtyAll = _Qty * _NumCodeRecord
+                _QtyAll = _Qty * _UnitFactor
                 ' Amount uses the entered unit and that unit's price. For example, 3 × 150.00
                 ' gives 450.00.
                 _AmountAll = _Price * _Qty
@@ -275,7 +275,7 @@ Partial Public Class frmCreateInvoice
                 .Rows(_Seq).Cells("ColIsFree").Value = chbIsFree.Checked
                 .Rows(_Seq).Cells("ColQty").Value = _QtyAll
                 .Rows(_Seq).Cells("ColUnitCode").Value = _UnitCode
-                .Rows(_Seq).Cells("ColUnitFactor").Value = _NumCodeRecord
+                .Rows(_Seq).Cells("ColUnitFactor").Value = _UnitFactor
 
                 ' The cell text is formatted to 4 decimals. The Tag holds the same VAT as a number
                 ' rounded to 4 places.

@@ -16,7 +16,7 @@ Partial Public Class frmCreateInvoice
         If LoadedForm = False Then Exit Sub
         If IsLoading = True Then Exit Sub
 
-        Dim strCheck As String = ""
+        Dim BillHeaderTitle As String = ""
         If TransacObj.DocumentExist(lblDocNo.Text, _
          "3") = False Then
             Dim msg As String = "Please save the data before printing."
@@ -55,20 +55,20 @@ Partial Public Class frmCreateInvoice
                 Exit Sub
             Else
                 'add 27/09/2012
-                strCheck = Bill_Header_Original
+                BillHeaderTitle = Bill_Header_Original
                 '------------------------
             End If
         Else
-            strCheck = Bill_Header_Copy
+            BillHeaderTitle = Bill_Header_Copy
         End If
 
         ' A nonzero UseRePrint always prints the original header, whatever the stock flag decided.
         If rSales.UseRePrint <> 0 Then
-            strCheck = Bill_Header_Original
+            BillHeaderTitle = Bill_Header_Original
         End If
         ' If the header setting is empty, a fixed title is used so the header is never blank.
-        If strCheck.Length = 0 Then
-            strCheck = "ใบกำกับภาษี / ใบส่งสินค้า"
+        If BillHeaderTitle.Length = 0 Then
+            BillHeaderTitle = "ใบกำกับภาษี / ใบส่งสินค้า"
         End If
 
         Dim bPrintForm As Boolean = False
@@ -91,9 +91,9 @@ Partial Public Class frmCreateInvoice
             If bPrintForm = False Then
                 If MessageBox.Show("Yes = พิมพ์ต้นฉบับ" & vbCrLf & " No = พิมพ์สำเนา", "พิมพ์", _
                                     MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                    strCheck = Bill_Header_Original
+                    BillHeaderTitle = Bill_Header_Original
                 Else
-                    strCheck = Bill_Header_Copy
+                    BillHeaderTitle = Bill_Header_Copy
                 End If
             End If
 
@@ -152,7 +152,7 @@ Partial Public Class frmCreateInvoice
                 DataModule.ThaiBaht(CV.Double(lblNetTotal.Text)) + ")")
 
             'NEW
-            ReportObj.Report.DataDefinition.FormulaFields("Bill_Header_Title").Text = CSQ(strCheck)
+            ReportObj.Report.DataDefinition.FormulaFields("Bill_Header_Title").Text = CSQ(BillHeaderTitle)
 
             ' The connection is set after all parameters and just before the preview.
             ReportObj.SetConnection(LANRERO.Use_ReportServerName, LANRERO.Use_ReportDatabaseName, _
