@@ -85,9 +85,9 @@ Partial Public Class frmCreateFromCN
         Dim strNewDocNo As String
         Dim TransacHeader As Transac.TransacHeaderType
         Dim TransacDetail As Transac.TransacDetailType
-        Dim nIndirect As Double
-        Dim nIndirectAfter As Double
-        Dim nValue As Double
+        Dim nTotalBeforeDisc As Double
+        Dim nTotalAfterDisc As Double
+        Dim nVatTotal As Double
         Dim nNetTotal As Double
 
 
@@ -175,7 +175,7 @@ Partial Public Class frmCreateFromCN
                     If dsOrderData.Tables("Header").Rows.Count > 0 Then
                         Dim drOrderRow As DataRow = dsOrderData.Tables("Header").Rows(0)
 
-                        nIndirect = CV.Double(drOrderRow("TotalBeforeDisc"))
+                        nTotalBeforeDisc = CV.Double(drOrderRow("TotalBeforeDisc"))
                         If CV.Double(lblTotalBillDiscount.Text) > 0 Then
                             CustDisc = CV.Double(drOrderRow("CustDisc"))
                             ShopTypeDisc = CV.Double(drOrderRow("ShopTypeDisc"))
@@ -190,8 +190,8 @@ Partial Public Class frmCreateFromCN
                             DiscBaht = CV.Double(drOrderRow("DiscBaht"))
                         End If
                         DiscComboSet = CV.Double(drOrderRow("DiscComboSet"))
-                        nIndirectAfter = CV.Double(drOrderRow("TotalAfterDisc"))
-                        nValue = CV.Double(drOrderRow("VatTotal"))
+                        nTotalAfterDisc = CV.Double(drOrderRow("TotalAfterDisc"))
+                        nVatTotal = CV.Double(drOrderRow("VatTotal"))
                         nNetTotal = CV.Double(drOrderRow("NetTotal"))
 
 
@@ -231,9 +231,9 @@ Partial Public Class frmCreateFromCN
                         TransacHeader.DiscBaht = DiscBaht
                         TransacHeader.DiscComboSet = DiscComboSet
 
-                        TransacHeader.TotalBeforeDisc = nIndirect
-                        TransacHeader.TotalAfterDisc = nIndirectAfter
-                        TransacHeader.VatTotal = nValue
+                        TransacHeader.TotalBeforeDisc = nTotalBeforeDisc
+                        TransacHeader.TotalAfterDisc = nTotalAfterDisc
+                        TransacHeader.VatTotal = nVatTotal
 
                         TransacHeader.NetTotal = nNetTotal
                         TransacHeader.SumNetTotal = nNetTotal
