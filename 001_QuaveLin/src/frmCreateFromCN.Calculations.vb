@@ -127,11 +127,7 @@ Partial Public Class frmCreateFromCN
                     Me.txtWarehouse.Text = ""
                     iBranchCode = ""
                     If (iShowMSG) Then
-                        Dim _strMessage As String
-
-                        _strMessage = LanguageRM.Get_Language("Invalid data.")
-
-                        MessageAlert.Show_NoHeader(_strMessage, LanguageRM.Get_Language("Salesman Code"), Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, Windows.Forms.MessageBoxDefaultButton.Button1)
+                        MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Invalid data."), LanguageRM.Get_Language("Salesman Code"), Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, Windows.Forms.MessageBoxDefaultButton.Button1)
                     End If
                 End If
             End With
@@ -199,12 +195,10 @@ Partial Public Class frmCreateFromCN
 
             _UnitFactor = New UnitOfItem
             'stock in pcs
-            Dim _QtyOB As Integer
             Dim _UnitFactValue As Double = _UnitFactor.GetUnitFactor(iItemCode, iUnitCode)
-            _QtyOB = iQtyCS
             ' The requested quantity is converted to base units before it is added, e.g. 5 ×
             ' factor 24 = 120.
-            _TotalStock = _TotalStock + (_QtyOB * _UnitFactValue)
+            _TotalStock = _TotalStock + (iQtyCS * _UnitFactValue)
 
 
             ' This is an average per working day, e.g. 4800 / (24 × 2) = 100. With iMonth 0 the

@@ -22,8 +22,7 @@ Partial Public Class frmCreateFromCN
     ''' </summary>
     Private Sub frmCreateFromCN_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If mDeclaration.Use_Exit_Message_Approved = True And Me.IsModified = True Then
-            Dim new_message0 As String = "Do you want to save the changes?"
-            Dim ans As DialogResult = MessageAlert.Show_NoHeader(LanguageRM.Get_Language(new_message0), Me.Text, Windows.Forms.MessageBoxButtons.YesNoCancel, _
+            Dim ans As DialogResult = MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Do you want to save the changes?"), Me.Text, Windows.Forms.MessageBoxButtons.YesNoCancel, _
                                                                Windows.Forms.MessageBoxIcon.Exclamation, Windows.Forms.MessageBoxDefaultButton.Button1)
             '// Cancel
             If ans = System.Windows.Forms.DialogResult.Cancel Then
@@ -383,15 +382,13 @@ Partial Public Class frmCreateFromCN
     End Sub
 
     Private Sub btnLookupRefDocNo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles btnLookupRefDocNo.KeyPress
-        Dim keyAscii As Integer = Asc(e.KeyChar)
-        Select Case keyAscii
+        Select Case Asc(e.KeyChar)
             ' Enter on the button loads the typed reference directly, without the dialog, and only
             ' for a new document. If loading fails, focus goes back to the reference box with its
             ' text selected for retyping.
             Case 13
                 If Me.NewDocument AndAlso Me.txtRefDocNo.Text.Trim <> ("") Then
-                    Dim isPass As Boolean = DisplayRequestProduct(Me.txtRefDocNo.Text)
-                    If isPass = False Then
+                    If DisplayRequestProduct(Me.txtRefDocNo.Text) = False Then
                         Me.txtRefDocNo.Focus()
                         Me.txtRefDocNo.SelectAll()
                         Exit Sub

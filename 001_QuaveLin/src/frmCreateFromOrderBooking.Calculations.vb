@@ -360,13 +360,11 @@ Partial Public Class frmCreateFromOrderBooking
 
             Dim unit As New UnitOfItem
             Dim one_to_base As Double = 0
-            Dim Qty_by_Base As Integer
 
             one_to_base = unit.GetUnitFactor(iItemCode, iUnitCode)      ' base unit
-            Qty_by_Base = iQtyCS
             ' The quantity being entered is converted to base units with the unit factor and added
             ' to stock on the van.
-            _TotalBasedUnit += Qty_by_Base * one_to_base
+            _TotalBasedUnit += iQtyCS * one_to_base
 
             ' Coverage is divided by 24 times the number of months and rounded to an Integer. For
             ' example, 7200 over 3 months gives 100. With iMonth 0 the division overflows the
