@@ -178,8 +178,7 @@ Partial Public Class frmCreateInvoice
 
         If NewDocument = True Then Exit Sub
 
-        Dim msg As String = "Do you want to change the stock quantity ?"
-        If MessageAlert.Show_NoHeader(LanguageRM.Get_Language(msg), "Confirm", _
+        If MessageAlert.Show_NoHeader(LanguageRM.Get_Language("Do you want to change the stock quantity ?"), "Confirm", _
             MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
