@@ -1,6 +1,6 @@
 Public Class RunningNo
     Inherits Database
-    Private Property d() As String
+    Private Property cmdText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -17,7 +17,7 @@ Public Class RunningNo
     Public Function GetRunningNo()
         Try
 
-            d = "Select * From RunningNumber"
+            cmdText = "Select * From RunningNumber"
             Execute_Reader()
             Select Case LANRERO.Use_Connection_Type.ToUpper
                 Case "ODBC"
@@ -37,7 +37,7 @@ Public Class RunningNo
     Public Function GetRunningNo_DT(ByVal xBranchCode As String) As DataTable
         Dim dt As New DataTable
         Try
-            d = "Select * From RunningNumber WHERE TransacNo = " & mFunction.CSQ(xBranchCode)
+            cmdText = "Select * From RunningNumber WHERE TransacNo = " & mFunction.CSQ(xBranchCode)
 
             Fill_DataTable(dt, "RunningNumber")
         Catch ex As Exception
@@ -51,7 +51,7 @@ Public Class RunningNo
     ''' </summary>
     Public Function SaveData(ByVal sql As String, ByVal NewRecord As Boolean) As Boolean
         Try
-            d = sql
+            cmdText = sql
 
             Dim iRst As Int32 = Execute_NonQuery(False)
 
@@ -59,9 +59,9 @@ Public Class RunningNo
             ' Save_Log argument to 1 for an insert, or the sixth for an update.
             If iRst > 0 Then
                 If NewRecord = True Then
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 1, 0, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 1, 0, 0, 0)
                 Else
-                    LANRERO.Save_Log(LANRERO.CurrentTask, "", d, 0, 0, 1, 0, 0)
+                    LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
                 End If
                 Return True
             Else
