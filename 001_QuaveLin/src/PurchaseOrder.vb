@@ -5,7 +5,7 @@ Imports QuaveLin.mdlFunction
 ''' <summary>
 ''' Data-access class for purchase orders. Every method builds its statement in the property SQL and
 ''' then calls a base Database helper, so SQL must be complete before each Execute or Fill call. Write
-''' results go into the shared fields recordAffect and f.
+''' results go into the shared fields recordAffect and rResult.
 ''' </summary>
 Public Class PurchaseOrder
     Inherits Database
@@ -17,7 +17,7 @@ Public Class PurchaseOrder
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
 
     ''' <summary>
     ''' No method in this file assigns _ERR.
@@ -322,16 +322,16 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Update_Summary", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
 
@@ -351,18 +351,18 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 ' Approval logs with the pattern 0,0,1,0,1: the edit flag plus the last flag.
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 1)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Approved_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Approved_Document = f
+        Approved_Document = rResult
     End Function
 
     Friend Function Get_Approved(ByVal iDocNo As String) As Boolean
@@ -372,17 +372,17 @@ Public Class PurchaseOrder
             recordAffect = CV.Bit(Execute_Scalar_Integer(False))
 
             If recordAffect > 0 Then
-                f = True
+                rResult = True
 
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             ' Any error returns False without a message, unlike the other readers here.
-            f = False
+            rResult = False
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Friend Function Get_DocStatus(ByVal iDocNo As String) As String
@@ -406,17 +406,17 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Update_DocumentStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Friend Function Update_FinishDocumentStatus(ByVal iDocno As String) As Boolean
@@ -427,17 +427,17 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Update_FinishDocumentStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Friend Function Update_PendingDocumentStatus(ByVal iDocno As String) As Boolean
@@ -447,17 +447,17 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Update_PendingDocumentStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
 
@@ -469,17 +469,17 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Cancel_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Friend Function Update_ReceivedQty(ByVal rDetail As PO_Detail) As Short
@@ -493,16 +493,16 @@ Public Class PurchaseOrder
             recordAffect = Execute_NonQuery(False)
 
             If (recordAffect > 0) Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Update_ReceivedQty", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return If(f, CShort(1), CShort(0))
+        Return If(rResult, CShort(1), CShort(0))
     End Function
 
 
@@ -743,16 +743,16 @@ Public Class PurchaseOrder
                 "WHERE PONo = " & CSQ(DocNo)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Exist_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Function GetGoodsReceivedPODetailByDocNo(ByVal iPcNo As String) As DataSet

@@ -13,7 +13,7 @@ Public Class Request
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -310,17 +310,17 @@ Public Class Request
             ' The status guard means only a request still at 'N' changes. A repeat call, or a
             ' request already moved on, returns False and writes no log.
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Update_RequestStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            rResult = False
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     Friend Function Update_RequestStatus(ByVal iReqNo As String, ByVal iReqStatus As String) As Boolean
@@ -332,17 +332,17 @@ Public Class Request
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Update_RequestStatus", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            rResult = False
         End Try
 
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -421,12 +421,12 @@ Public Class Request
                 " OR Export IS NULL)"
 
             recordAffect = Execute_NonQuery(False)
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag!" & vbCrLf & ex.Message, "Update_Export_ReqHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -442,12 +442,12 @@ Public Class Request
                 " OR Export IS NULL)"
 
             recordAffect = Execute_NonQuery(False)
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag!" & vbCrLf & ex.Message, "Update_Export_ReqHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Request_Lookup(ByRef dsData As DataSet) As DataSet
@@ -745,7 +745,7 @@ Public Class Request
             ' return False; every other group is limited to its EmpOfBranch branches.
             Select Case Login_Account.GroupID.ToLower.Trim
                 Case "melvero", "admin", "administrator", "administrators"
-                    f = False
+                    rResult = False
                 Case Else
                     ' When EmpCode is blank, UserID is looked up in EmpOfBranch instead.
                     If Login_Account.EmpCode.Trim = "" Then
@@ -765,14 +765,14 @@ Public Class Request
                         End If
                         icmdtext &= " " & iPrefix_Table & " BranchCode IN (SELECT DISTINCT BranchCode FROM EmpOfBranch WHERE EmpCode = " & CSQ(Login_Account.EmpCode) & ")"
                     End If
-                    f = True
+                    rResult = True
             End Select
 
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Filter_Security_Branch", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Filter_Security_Sales(ByRef icmdtext As String, ByVal WHERE_Condition As Boolean, ByVal iPrefix_Table As String) As Boolean
@@ -780,7 +780,7 @@ Public Class Request
 
             Select Case Login_Account.GroupID.ToLower.Trim
                 Case "melvero", "admin", "administrator", "administrators"
-                    f = False
+                    rResult = False
                 Case Else
                     ' A blank EmpCode adds no sales clause but still returns True.
                     If Login_Account.EmpCode.Trim <> "" Then
@@ -800,14 +800,14 @@ Public Class Request
                                     " OR ManagerNo =ANY(SELECT DISTINCT EmpCode FROM Employee WHERE ManagerNo =ANY(SELECT EmpCode FROM Employee WHERE ManagerNo =ANY(SELECT EmpCode FROM Employee WHERE ManagerNo = " & CSQ(Login_Account.EmpCode) & ")))" & _
                                     " )"
                     End If
-                    f = True
+                    rResult = True
             End Select
 
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Filter_Security_Sales", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
 

@@ -18,7 +18,7 @@ Public Class Transport
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
 
     Dim _ERR As String
     'COMMON DATA
@@ -123,7 +123,7 @@ Public Class Transport
     End Function
 
     Friend Function Save_Transport(ByVal record As Record) As Boolean
-        f = False
+        rResult = False
         Try    'เก็บ Transport
             If record.IsRecord = True Then
                 SQL = " update transport set description = " & CSQ(record.Description) _
@@ -150,7 +150,7 @@ Public Class Transport
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 ' The single 1 tells the log what kind of change this was: the fifth argument for
                 ' an insert, the sixth for an update and the seventh for a delete. Every method
                 ' here uses the same positions.
@@ -163,47 +163,47 @@ Public Class Transport
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Save_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Delete_Transport(ByVal xType As String, ByVal xCode As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " delete from transport where type = " & CSQ(xType) _
             & " and code = " & CSQ(xCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 Call Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Delete_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
     ''' Any error returns False without a message, so False does not prove the code is unused.
     ''' </summary>
     Friend Function Exist_Transport(ByVal xType As String, ByVal xCode As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select count(code) from transport where type = " & CSQ(xType) _
                 & " and code = " & CSQ(xCode)
             recordAffect = Execute_Scalar_Integer(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Province_All(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             ' Lists only provinces of documents already placed on a transport document. It uses
             ' the customer's province, or the salesman's when the document has no customer. The
@@ -221,15 +221,15 @@ Public Class Transport
             & vbCrLf & "where (p1.provdesc is not null or p.provdesc is not null) " _
             & vbCrLf & "order by provcode"
             Fill_DataSet(dsData, "Province")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Province_All", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Transport_All(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             ' The '-1' row is a placeholder that Select_Header treats as no carrier filter.
             SQL = " SELECT '-1' AS code, '== All ==' AS description " _
@@ -237,45 +237,45 @@ Public Class Transport
             & "select code,description " _
             & "from transport where type = 'T' order by code"
             Fill_DataSet(dsData, "Transport")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Transport(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " SELECT '-1' AS code, '== Select Transport ==' AS description " _
             & "UNION " _
             & "select code,description " _
             & "from transport where type = 'T' order by code"
             Fill_DataSet(dsData, "Transport")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Factory(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " SELECT '-1' AS code, '== Select Factory ==' AS description " _
             & "UNION " _
             & "select code,description " _
             & "from transport where type = 'F' order by code"
             Fill_DataSet(dsData, "Factory")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Factory", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_CarType(ByRef dsData As DataSet, ByVal xCarType As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " SELECT '-1' AS code, '== Select Car ==' AS description " _
             & "UNION select code,description " _
@@ -283,15 +283,15 @@ Public Class Transport
             ' The table name carries the slot suffix, for example "CarType2". Each of the three
             ' car-type slots can then fill its own table in one DataSet.
             Fill_DataSet(dsData, "CarType" & xCarType)
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_CarType", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Get_Transport(ByRef rTransport As Record, ByVal xType As String, ByVal xCode As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select * from transport where type = " & CSQ(xType) _
             & " and code = " & CSQ(xCode)
@@ -319,11 +319,11 @@ Public Class Transport
                     End If
                     Odbc_Dr.Close()
             End Select
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Get_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
     ''' <summary>
     ''' Errors give an empty string, the same as a blank description, and show no message.
@@ -356,42 +356,42 @@ Public Class Transport
     End Function
 
     Friend Function Select_Transport_Data(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
             & " from transport where type = 'T' order by code"
             Fill_DataSet(dsData, "Transport")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Transport_Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Factory_Data(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select code,description,addr1,addr2,contact1,contact2,tel,taxid,taxbranchid" _
             & " from transport where type = 'F' order by code"
             Fill_DataSet(dsData, "Factory")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Factory_Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_CarType_Data(ByRef dsData As DataSet) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select code,description" _
             & " from transport where type = 'C' order by code"
             Fill_DataSet(dsData, "CarType")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_CarType_Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -400,7 +400,7 @@ Public Class Transport
     ''' nothing is written and False is returned.
     ''' </summary>
     Friend Function Save_Header(ByVal record As Header) As Boolean
-        f = False
+        rResult = False
         Try    'เก็บ TransportHeader
             ' An update leaves docno, docdate, doctime, docstatus, companyid and branchcode
             ' unchanged. Status changes go through Update_Header_Status.
@@ -463,7 +463,7 @@ Public Class Transport
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 If record.IsRecord = True Then
                     Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
@@ -473,11 +473,11 @@ Public Class Transport
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Save_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Save_Detail(ByVal record As Detail) As Boolean
-        f = False
+        rResult = False
         Try    'เก็บ TransportDetail
             If record.IsRecord = True Then
                 SQL = " update transportdetail set shipdate = " & CSQ(record.ShipDate) _
@@ -496,7 +496,7 @@ Public Class Transport
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 If record.IsRecord = True Then
                     Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
@@ -506,7 +506,7 @@ Public Class Transport
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Save_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -514,39 +514,39 @@ Public Class Transport
     ''' caught exception shows a message.
     ''' </summary>
     Friend Function Delete_Detail(ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " delete from transportdetail" _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                f = True
+                rResult = True
                 Call Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("ERROR : " & ex.Message, "Delete_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
     ''' Only the status changes. Returns False when no document has that number.
     ''' </summary>
     Friend Function Update_Header_Status(ByVal xDocNo As String, ByVal xDocStatus As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " update transportheader set docstatus = " & CSQ(xDocStatus) _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 Call Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Update_Header_Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -554,24 +554,24 @@ Public Class Transport
     ''' leaves the rest of the header alone.
     ''' </summary>
     Friend Function Update_Header_Finish(ByVal xDocNo As String, ByVal xFinishDate As String, ByVal xFinishTime As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " update transportheader set finishdate = " & CSQ(xFinishDate) _
             & ",finishtime = " & CSQ(xFinishTime) _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
                 Call Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Update_Header_Finish", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_Header(ByRef dsData As DataSet, ByVal xDocStatus As String, ByVal xTransportCode As String, ByVal xFromDate As String, ByVal xToDate As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Finish date and time are joined into one column that keeps the name finishdate. The
             ' inner joins drop any header whose carrier or factory code has no matching 'T' or 'F'
@@ -595,15 +595,15 @@ Public Class Transport
             End If
             SQL &= " order by h.docdate,h.docno"
             Fill_DataSet(dsData, "TransportHeader")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Header", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Get_Header(ByRef rHeader As Header, ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select * from transportheader where docno = " & CSQ(xDocNo)
             Execute_Reader()
@@ -652,11 +652,11 @@ Public Class Transport
                     Odbc_Dr.Close()
 
             End Select
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Get_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
 
@@ -667,7 +667,7 @@ Public Class Transport
     ''' that customer branch address.
     ''' </summary>
     Friend Function Select_Detail_Lookup(ByRef dsData As DataSet, ByVal xTransacType As String, ByVal xSelected_DocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Only approved documents with docstatus 'N' and updatestk false qualify. A document
             ' already referenced by a transport header whose status is not 'C' is left out, so it
@@ -706,14 +706,14 @@ Public Class Transport
            & vbCrLf & "and h.docno not in (select refdocno from transportdetail where docno in (select docno from transportheader where docstatus <>'C')) " _
            & vbCrLf & "order by transactype, h.docdate,h.docno "
             Fill_DataSet(dsData, "TransportDetail")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Detail_Lookup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
     Friend Function Select_Detail(ByRef dsData As DataSet, ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Reads back a saved transport document. Ship date, time and note come from the
             ' transport line, not the transaction document. No approval or status filter applies
@@ -750,14 +750,14 @@ Public Class Transport
            & vbCrLf & "where d.docno = " & CSQ(xDocNo) & " " _
            & vbCrLf & "order by transactype, h.docdate,h.docno "
             Fill_DataSet(dsData, "TransportDetail")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_Detail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
     Friend Function Select_InvoiceDetail(ByRef dsData As DataSet, ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Quantity is shown in cases. Each line's Qty is divided by its UnitFactor and cast to
             ' a whole number before summing, and credit notes (transactype '4') come out negative.
@@ -772,15 +772,15 @@ Public Class Transport
             & vbCrLf & "group by d.seq,d.isfree,d.itemcode,i.itemdesc, u.unitname " _
             & vbCrLf & "order by d.seq,d.isfree,d.itemcode "
             Fill_DataSet(dsData, "InvoiceDetail")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_InvoiceDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_InvoiceDetail_Summary_Lookup(ByRef dsData As DataSet, ByVal xSelected_DocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Grouping on transactype2 keeps credit-note quantities apart from the other document
             ' kinds instead of netting them. An item with 5 cases on an invoice and 2 cases on a
@@ -796,14 +796,14 @@ Public Class Transport
             & vbCrLf & "group by transactype2,d.isfree,d.itemcode,i.itemdesc, u.unitname " _
             & vbCrLf & "order by d.isfree,d.itemcode "
             Fill_DataSet(dsData, "InvoiceDetail_Summary")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_InvoiceDetail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
     Friend Function Select_InvoiceDetail_Summary(ByRef dsData As DataSet, ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' Same summary as the lookup version, but over the documents already linked to one
             ' transport document.
@@ -817,11 +817,11 @@ Public Class Transport
             & vbCrLf & "group by transactype2,d.isfree,d.itemcode,i.itemdesc, u.unitname " _
             & vbCrLf & "order by d.isfree,d.itemcode "
             Fill_DataSet(dsData, "InvoiceDetail_Summary")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Select_InvoiceDetail_Summary", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -830,7 +830,7 @@ Public Class Transport
     ''' look at warehouse vans.
     ''' </summary>
     Friend Function Lookup_Transport(ByRef dsData As DataSet, ByVal xBranchCode As String) As Boolean
-        f = False
+        rResult = False
         Try
             'หัว Invoice Service
             SQL = " select h.transactype,h.docno,h.docdate,h.shipdate,h.salesno,h.refno " _
@@ -853,15 +853,15 @@ Public Class Transport
                 & vbCrLf & "order by h.docdate,h.docno "
 
             Fill_DataSet(dsData, "Lookup_Transport")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Lookup_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Lookup_Transport(ByRef dsData As DataSet, ByVal xSelect_TransacType As String, ByVal xBranchCode As String) As Boolean
-        f = False
+        rResult = False
         Try
             ' A document belongs to the branch when its own branchcode matches, or when its van or
             ' from-van is a warehouse van of that branch. Direct-ship documents are excluded. The
@@ -895,11 +895,11 @@ Public Class Transport
             & vbCrLf & "and h.docno not in (select refdocno from transportdetail where docno in (select docno from transportheader where docstatus <>'C')) " _
             & vbCrLf & "order by transactype, h.docdate,h.docno "
             Fill_DataSet(dsData, "Lookup_Transport")
-            f = True
+            rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Lookup_Transport", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -907,16 +907,16 @@ Public Class Transport
     ''' returned.
     ''' </summary>
     Friend Function Exist_Document(ByVal xDocNo As String) As Boolean
-        f = False
+        rResult = False
         Try
             SQL = " select count(docno) from transportheader" _
             & " where docno = " & CSQ(xDocNo)
             recordAffect = Execute_Scalar_Integer(False)
-            If recordAffect > 0 Then f = True
+            If recordAffect > 0 Then rResult = True
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Exist_Document", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
 

@@ -8,7 +8,7 @@ Public Class TripGroupMember
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
     ''' <summary>
     ''' Holds the message of the latest failed import call. Successful calls leave it unchanged.
     ''' </summary>
@@ -60,16 +60,16 @@ Public Class TripGroupMember
             SQL = "INSERT INTO TripGroupMember(GroupCode, CustNo, SeqNo) VALUES(" & CSQ(record.GroupCode) & ", " & CSQ(record.CustNo) & ", " & record.SeqNo & ")"
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect > 0) Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
 
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -81,12 +81,12 @@ Public Class TripGroupMember
             SQL = " UPDATE TripGroupMember SET SeqNo = " & record.SeqNo & ", last_modified = Now() " & _
                 "WHERE GroupCode = " & CSQ(record.GroupCode) & " AND CustNo = " & CSQ(record.CustNo)
             RecordAffect = Execute_NonQuery(False)
-            If (RecordAffect > 0) Then f = True : Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0) Else f = False
+            If (RecordAffect > 0) Then rResult = True : Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0) Else rResult = False
         Catch ex As Exception
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "EditTripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -113,17 +113,17 @@ Public Class TripGroupMember
             SQL = "DELETE FROM TripGroupMember WHERE CustNo = " & CSQ(iCustNo)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
-                f = False
+                rResult = False
             End If
 
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not delete record out of TripGroupMember!" & vbCrLf & ex.Message, "Delete_TripGroupMember_ByCustNo", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Delete_TripGroupMember(ByVal iGroupCode As String, ByVal iCustNo As String) As Boolean
@@ -131,16 +131,16 @@ Public Class TripGroupMember
             SQL = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode) & " AND CustNo = " & CSQ(iCustNo)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not delete record out of TripGroupMember!" & vbCrLf & ex.Message, "Delete_TripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -152,16 +152,16 @@ Public Class TripGroupMember
             SQL = "DELETE FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
-                f = True
+                rResult = True
                 Save_Log(CurrentTask, "", SQL, 0, 0, 0, 1, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not delete record out of TripGroupMember!" & vbCrLf & ex.Message, "Delete_TripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Function GetTripGroupMember() As DataTable
@@ -201,11 +201,11 @@ Public Class TripGroupMember
             SQL = " SELECT COUNT(GroupCode) FROM TripGroupMember WHERE GroupCode = " & CSQ(xGroupCode) & " AND CustNo = " & CSQ(xCustNo)
             RecordAffect = Execute_Scalar_Integer(False)
 
-            If (RecordAffect > 0) Then f = True Else f = False
+            If (RecordAffect > 0) Then rResult = True Else rResult = False
         Catch ex As Exception
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     Function SaveMember_OLD() As Short
@@ -231,12 +231,12 @@ Public Class TripGroupMember
             SQL = " SELECT COUNT(CustNo) FROM TripGroupMember WHERE GroupCode = " & CSQ(iGroupCode)
             RecordAffect = Execute_Scalar_Integer(False)
 
-            If (RecordAffect > 0) Then f = True Else f = False
+            If (RecordAffect > 0) Then rResult = True Else rResult = False
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not read TripGroupMember data!" & vbCrLf & ex.Message, "Has_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -296,15 +296,15 @@ Public Class TripGroupMember
 
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -322,7 +322,7 @@ Public Class TripGroupMember
 
             RecordAffect = Execute_NonQuery(False)
             If (RecordAffect >= 1) Then
-                f = True
+                rResult = True
                 If record.IsRecord Then
                     Save_Log(CurrentTask, "", SQL, 0, 0, 1, 0, 0)
                 Else
@@ -330,13 +330,13 @@ Public Class TripGroupMember
                 End If
 
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not add new record to TripGroupMember!" & vbCrLf & ex.Message, "Save_TripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -365,12 +365,12 @@ Public Class TripGroupMember
                     End If
                     Odbc_Dr.Close()
             End Select
-            f = True
+            rResult = True
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message, "Get_TripGroupMember", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
 End Class

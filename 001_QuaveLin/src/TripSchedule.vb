@@ -13,7 +13,7 @@ Public Class TripSchedule
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
     Public Structure TripScheduleType
         Friend IsRecord As Boolean
         Friend SalesNo As String
@@ -42,18 +42,18 @@ Public Class TripSchedule
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                f = True
+                rResult = True
                 ' The Save_Log flag position follows the action in every call here: insert sets
                 ' the second flag, update the third and delete the fourth.
                 Save_Log(LANRERO.CurrentTask, "", SQL, 0, 1, 0, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show("Could not add new record to TripSchedule!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
     ''' <summary>
     ''' Import insert with no dialog and no log entry, so a batch of rows runs without stopping.
@@ -64,15 +64,15 @@ Public Class TripSchedule
             SQL = "INSERT INTO TripSchedule(SalesNo, GroupCode, VisitDate) VALUES(" & CSQ(record.SalesNo) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.VisitDate) & ")"
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -317,16 +317,16 @@ Public Class TripSchedule
             SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                f = True
+                rResult = True
                 Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message(), "Update_TripGroupMember_last_modified", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -344,16 +344,16 @@ Public Class TripSchedule
             SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                f = True
+                rResult = True
                 Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message(), "Update_TripGroup_last_modified", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -371,38 +371,38 @@ Public Class TripSchedule
             SQL &= " WHERE GroupCode = " & CSQ(xGroupCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect >= 1 Then
-                f = True
+                rResult = True
                 Save_Log(LANRERO.CurrentTask, "", SQL, 0, 0, 1, 0, 0)
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message(), "Update_TripSchedule_last_modified", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_TripSchedule(ByRef dsData As DataSet, ByVal xSalesNo As String) As Boolean
         Try
             SQL = " SELECT distinct SalesNo, GroupCode, count(*)  FROM TripSchedule WHERE SalesNo = " & CSQ(xSalesNo) & " GROUP BY SalesNo, GroupCode ORDER BY SalesNo, GroupCode"
-            f = Fill_DataSet(dsData, "TripSchedule")
+            rResult = Fill_DataSet(dsData, "TripSchedule")
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message(), "Select_TripSchedule", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
     Friend Function Select_VisitDate(ByRef dsData As DataSet, ByVal xSalesNo As String, ByVal xTripGroupCode As String) As Boolean
         Try
             SQL = "  "
-            f = Fill_DataSet(dsData, "VisitDate")
+            rResult = Fill_DataSet(dsData, "VisitDate")
         Catch ex As Exception
-            f = False
+            rResult = False
             MessageBox.Show(ex.Message(), "Select_VisitDate", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return f
+        Return rResult
     End Function
 
 End Class

@@ -12,7 +12,7 @@ Public Class Unit
             sSqlCmdText = value
         End Set
     End Property
-    Private f As Boolean
+    Private rResult As Boolean
     Public Structure UnitType
         Dim UnitCode As String
         Dim UnitName As String
@@ -63,15 +63,15 @@ Public Class Unit
 
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -96,15 +96,15 @@ Public Class Unit
             SQL = "UPDATE Unit SET UnitName = " & CSQ(record.UnitName) & " WHERE UnitCode = " & CSQ(record.UnitCode)
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then
-                f = True
+                rResult = True
             Else
-                f = False
+                rResult = False
             End If
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
 
     ''' <summary>
@@ -115,12 +115,12 @@ Public Class Unit
         Try
             SQL = "DELETE FROM Unit WHERE UnitCode = " & CSQ(iUnitCode)
             recordAffect = Execute_NonQuery(False)
-            f = True
+            rResult = True
         Catch ex As Exception
             _ERR = ex.Message
-            f = False
+            rResult = False
         End Try
-        Return f
+        Return rResult
     End Function
     Public Function DeleteUnit(ByVal iUnitCode As String) As Int16
         Try
