@@ -22,7 +22,7 @@ Partial Public Class frmCreateFromOrderBooking
             Dim prodData, itemData As New DataSet
 
             Dim PrdRow, Row As DataRow
-            Dim ShowPriceRule As String = ""
+            Dim BranchCode As String = ""
             Dim lastRow As Short
             Dim PLNo_byPromotion As String
             Dim FreeByPromType As String
@@ -38,7 +38,7 @@ Partial Public Class frmCreateFromOrderBooking
                     Me.txtSalesNo.Text = PrdRow("SalesNo")
 
                     Me.lbShipDate.Text = DataModule.FormatDateToDDMMYY(PrdRow("ShipDate"))
-                    Me.Show_SalesInfo(txtSalesNo.Text, True, ShowPriceRule)
+                    Me.Show_SalesInfo(txtSalesNo.Text, True, BranchCode)
                     Me.Show_CustomerInfo(PrdRow("CustNo"))
                     ' This runs after Show_SalesInfo and Show_CustomerInfo, so it uses whatever
                     ' txtWarehouse holds by then.
