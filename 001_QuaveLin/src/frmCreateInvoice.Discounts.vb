@@ -505,7 +505,7 @@ Partial Public Class frmCreateInvoice
         frmProgressDialog.Show()
         Dim SubTotal As Double = 0.0
         Dim BillDiscount As Double = 0.0
-        Dim MAnualDiscount As Double = 0.0
+        Dim ManualDiscount As Double = 0.0
         Dim BeforeVatTotal As Double = 0.0
         Dim VatTotal As Double = 0.0
         Dim NetTotal As Double = 0.0
@@ -522,7 +522,7 @@ Partial Public Class frmCreateInvoice
             BillDiscount = CV.Double(txtBillDiscount.Text)
             ' BillDiscount is passed ByRef and is overwritten with the value from txtBillDiscount.
             ' It becomes 0 if the header calculation fails.
-            Calculate_Discount_Header(BillDiscount, MAnualDiscount, CRound(SubTotal, 2))
+            Calculate_Discount_Header(BillDiscount, ManualDiscount, CRound(SubTotal, 2))
             With dgvDetail
                 For Each xRow As DataGridViewRow In .Rows
                     If CV.Bit(xRow.Cells("ColIsFree").Value) = 0 Then
@@ -538,7 +538,7 @@ Partial Public Class frmCreateInvoice
             ' For example, subtotal 1000, bill 100 and manual 65 give 835. With VatTotal 54.63, IV
             ' gives 780.37 before VAT and a net of 835, while EV gives 835 before VAT and a net of
             ' 889.63.
-            BeforeVatTotal = (CRound(SubTotal, 2) - CRound(BillDiscount, 2)) - CRound(MAnualDiscount, 2)
+            BeforeVatTotal = (CRound(SubTotal, 2) - CRound(BillDiscount, 2)) - CRound(ManualDiscount, 2)
             NetTotal = CRound(BeforeVatTotal, 2)
             VatTotal = CRound(VatTotal, 2)
 
@@ -557,7 +557,7 @@ Partial Public Class frmCreateInvoice
             ' These labels replace the ones set in Calculate_Discount_Header with the final
             ' totals, even when an error was shown.
             lblSubTotal.Text = SubTotal.ToString("#,##0.00")
-            lblTotalBillDiscount.Text = (BillDiscount + MAnualDiscount).ToString("#,##0.00")
+            lblTotalBillDiscount.Text = (BillDiscount + ManualDiscount).ToString("#,##0.00")
             lblBeforeVatTotal.Text = BeforeVatTotal.ToString("#,##0.00")
             lblVatTotal.Text = VatTotal.ToString("#,##0.00")
             lblNetTotal.Text = NetTotal.ToString("#,##0.00")
