@@ -152,7 +152,7 @@ Partial Public Class frmCreateInvoice
         Dim _UnitCost As Double
 
         Dim _UnitCode As String = ComboUnit.SelectedValue.ToString
-        _UnitName = ComboUnit.Text.ToString
+        _UnitName = ComboUnit.Text
         ' _UnitFactor comes back as zero when the chosen unit has no unit record, and the line is
         ' refused.
         UnitBO_Obj.GetItemUnitInfo(Invoice.Use_PriceList_No, _UnitCode, txtItemCode.Text, _UnitName, _UnitFactor, _Price, _UnitCost)
@@ -198,7 +198,7 @@ Partial Public Class frmCreateInvoice
                 ' A duplicate means the same item, unit and free flag. The same item in another
                 ' unit, or as a free line, is allowed.
                 For Each _row In dgvDetail.Rows
-                    If txtItemCode.Text.ToString.Equals(_row.Cells("ColItemCode").Value.ToString) AndAlso _
+                    If txtItemCode.Text.Equals(_row.Cells("ColItemCode").Value.ToString) AndAlso _
                         _UnitCode.Equals(_row.Cells("ColUnitCode").Value.ToString) AndAlso _
                         chbIsFree.Checked = CV.Boolean(_row.Cells("ColIsFree").Value) Then
 
