@@ -229,7 +229,7 @@ Partial Public Class frmCreateInvoice
             Else
                 ' Tag must hold the branch number whenever the ship-to text is not blank. A
                 ' Nothing Tag throws here and the save is rolled back in the Catch.
-                tHD.BranchNo = CV.String(txtShipTo.Tag.ToString())
+                tHD.BranchNo = txtShipTo.Tag.ToString()
             End If
 
             ' Company and branch come from the salesman when one is set, otherwise from the van.
