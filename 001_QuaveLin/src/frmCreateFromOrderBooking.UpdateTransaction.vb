@@ -196,10 +196,10 @@ Partial Public Class frmCreateFromOrderBooking
                     tHD.Date2 = ""
                     tHD.OneDay = 0
                     tHD.ShipDate = CV.StringYYYYMMDD(lbShipDate.Text.Trim)
-                    tHD.Note = CV.String(txtNote.Text)
-                    tHD.ShipAddr = CV.String(txtShipTo.Text)
+                    tHD.Note = txtNote.Text
+                    tHD.ShipAddr = txtShipTo.Text
                     ' txtShipTo.Tag must be set. Nothing here throws, and the Catch rolls back.
-                    tHD.BranchNo = CV.String(txtShipTo.Tag.ToString)
+                    tHD.BranchNo = txtShipTo.Tag.ToString
 
                     tHD.CompanyID = CompanyID_OB
                     tHD.BranchCode = BranchCode_OB

@@ -223,7 +223,7 @@ Partial Public Class frmCreateInvoice
             tHD.OneDay = 0
             tHD.ShipDate = CV.StringDateEN(dtShipDate.Value)
             tHD.Note = txtNote.Text
-            tHD.ShipAddr = CV.String(txtShipTo.Text)
+            tHD.ShipAddr = txtShipTo.Text
             If tHD.ShipAddr.Trim.Length = 0 Then
                 tHD.BranchNo = ""
             Else
