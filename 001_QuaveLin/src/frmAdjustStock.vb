@@ -717,7 +717,7 @@ Public Class frmAdjustStock
             frm.Close()
             frm = Nothing
             '------------------------------------------------------------------------------
-            If DocNumberSelected.Trim <> "" AndAlso rGroupPermission.Approved = 1 Then
+            If DocNumberSelected.Trim <> "" AndAlso rGroupPermission.Approved = RecordPermission.Allow Then
                 ' An approved document can have its stock posted but cannot be approved again; an
                 ' unapproved one can be approved but not posted.
                 If TransacObj.Get_Approved(DocNumberSelected) Then

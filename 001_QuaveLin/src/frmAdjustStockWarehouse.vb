@@ -634,7 +634,7 @@ Public Class frmAdjustStockWarehouse
 
             ' Only users with approve rights get these buttons. An approved document can be
             ' posted; an unapproved one can be approved.
-            If DocNumber.Trim() <> "" And rGroupPermission.Approved = 1 Then
+            If DocNumber.Trim() <> "" And rGroupPermission.Approved = RecordPermission.Allow Then
                 If TransacObj.Get_Approved(DocNumber, varTransacType) = True Then
                     btnApproved.Enabled = False
                     btnApproved.Visible = False

@@ -30,7 +30,7 @@ Public Class frmExportText_Express
         With rGroupPermission
             ' This check runs after Read_InterfaceINI, so btnExport is enabled only when the user
             ' has permission and an interface path was read.
-            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI.Trim() <> "" Then
+            If (.Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow) AndAlso _InterfaceINI.Trim() <> "" Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False

@@ -32,7 +32,7 @@ Public Class frmInterface_Express
         ' enough to allow export.
         rGroupPermission = GroupPermissionObj.Get_GroupPermission(_GroupID, _TaskID)
         With rGroupPermission
-            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI_Export.Trim <> "" Then
+            If (.Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow) AndAlso _InterfaceINI_Export.Trim <> "" Then
                 btnExport.Enabled = True
             Else
                 btnExport.Enabled = False

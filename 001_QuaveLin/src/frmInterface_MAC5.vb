@@ -43,7 +43,7 @@ Public Class frmInterface_MAC5
         With rGroupPermission
             ' A value of 1 in either Created or Modified grants both import and export. There is
             ' no separate right for each.
-            If (.Created = 1 OrElse .Modified = 1) AndAlso _InterfaceINI_Export.Trim <> "" Then
+            If (.Created = RecordPermission.Allow OrElse .Modified = RecordPermission.Allow) AndAlso _InterfaceINI_Export.Trim <> "" Then
                 btnImport.Enabled = True
                 btnExport.Enabled = True
             Else

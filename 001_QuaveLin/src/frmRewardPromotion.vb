@@ -177,7 +177,7 @@ Public Class frmRewardPromotion
                     btnApproved.Enabled = False
                     btnApproved.Visible = False
                 Else
-                    If .RewardNo <> "" AndAlso rGroupPermission.Approved = 1 Then
+                    If .RewardNo <> "" AndAlso rGroupPermission.Approved = RecordPermission.Allow Then
                         btnApproved.Enabled = True
                         btnApproved.Visible = True
                     Else
