@@ -1,6 +1,6 @@
 ''' <summary>
-''' Keeps the Customer list of frmListView in step with the database. Used by frmListView and
-''' frmListView_DeleteEntry; the queries are those of Customer.
+''' Keeps the Customer list of frmListView in step with the database. Used by frmListView, its
+''' DeleteEntry included; the queries are those of Customer.
 ''' </summary>
 Public Class CustomerBO
     Private ds As New DataSet

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Keeps the CustomerGroup list of frmListView in step with the database. Used by frmListView
-''' and frmListView_DeleteEntry; reads and writes through CustomerGroup.
+''' Keeps the CustomerGroup list of frmListView in step with the database. Used by frmListView,
+''' its DeleteEntry included; reads and writes through CustomerGroup.
 ''' </summary>
 Public Class CustomerGroupBO
     Private ds As New DataSet

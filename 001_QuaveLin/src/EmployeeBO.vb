@@ -1,6 +1,6 @@
 ''' <summary>
-''' Keeps the Employee list of frmListView in step with the database. Used by frmListView and
-''' frmListView_DeleteEntry; reads and writes through Employee.
+''' Keeps the Employee list of frmListView in step with the database. Used by frmListView, its
+''' DeleteEntry included; reads and writes through Employee.
 ''' </summary>
 Public Class EmployeeBO
     Private ds As New DataSet
