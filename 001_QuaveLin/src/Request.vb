@@ -307,7 +307,7 @@ Public Class Request
                 " AND ReqStatus = 'T'"
 
             recordAffect = Execute_NonQuery(False)
-            ' The status guard means only a request still at 'N' changes. A repeat call, or a
+            ' The status guard means only a request still at 'T' changes. A repeat call, or a
             ' request already moved on, returns False and writes no log.
             If recordAffect > 0 Then
                 rResult = True

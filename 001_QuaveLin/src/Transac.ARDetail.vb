@@ -95,7 +95,7 @@ Partial Public Class Transac
 			recordAffect = Execute_NonQuery(False)
 			If recordAffect > 0 Then
 				UpdateStock_Document = True
-				' Logged only after a row has changed, and before d is reused, so the log holds
+				' Logged only after a row has changed, and before sqlText is reused, so the log holds
 				' the exact statement that ran.
 				LANRERO.Save_Log(LANRERO.CurrentTask, "", sqlText, 0, 0, 1, 0, 0)
 			Else
