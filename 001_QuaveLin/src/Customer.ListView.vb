@@ -8,7 +8,7 @@ Imports System.Math
 
 Partial Public Class Customer
     Inherits Database
-    Private Property SqlText() As String
+    Private Property sqlText() As String
         Get
             Return sSqlCmdText
         End Get
@@ -25,47 +25,47 @@ Partial Public Class Customer
     Friend Function Select_Customer_ListView(ByRef dsData As DataSet, ByVal _IsDisplayHolding As Boolean) As DataSet
         Try
 
-            ' SqlText is assigned here, not appended to, so no text from an earlier query is left in
+            ' sqlText is assigned here, not appended to, so no text from an earlier query is left in
             ' front of this one.
-            SqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.TaxID, c.TaxBranchID"
-            SqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.TaxID, c.TaxBranchID"
+            sqlText += " , c.RegionCode, r.RegionDesc"
             ' This subquery must find at most one Area row per code. A second row with the same
             ' areacode makes the query fail, and the Catch below turns that into a message.
-            SqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
-            SqlText += " FROM Customer c"
+            sqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
+            sqlText += " FROM Customer c"
             ' Only the promotion row with DiscPromByItem1 'PRL' supplies PriceListNo. A customer
             ' with two such rows appears twice in the list, and one with none still appears with a
             ' null price list.
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
             ' Amphur must match on both amphur and province code. Province is joined through
             ' a.ProvCode, not c.ProvCode, so when the amphur is not found ProvDesc is null even
             ' though c.ProvCode has a value.
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p ON a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p ON a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
             ' Without holding customers, only status 1 and 2 are kept. With them, no status
             ' condition is added, so every status value is listed.
             If _IsDisplayHolding = False Then
-                SqlText += " WHERE c.status IN (1,2) "
-                Filter_Security_Branch(SqlText, False, "c.")
+                sqlText += " WHERE c.status IN (1,2) "
+                Filter_Security_Branch(sqlText, False, "c.")
             Else
                 ' True is passed only here, where no WHERE clause has been written yet. Every
-                ' other call follows a WHERE already in SqlText, so keep this argument matched to
+                ' other call follows a WHERE already in sqlText, so keep this argument matched to
                 ' whether a WHERE comes before it.
-                Filter_Security_Branch(SqlText, True, "c.")
+                Filter_Security_Branch(sqlText, True, "c.")
             End If
-            ' Fill_DataSet is given no query, so SqlText must hold the whole statement, ORDER BY
+            ' Fill_DataSet is given no query, so sqlText must hold the whole statement, ORDER BY
             ' included, before this call.
-            SqlText += " ORDER BY c.CustNo"
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             ' The error is shown and not rethrown. The caller receives dsData as it stood when the
@@ -84,31 +84,31 @@ Partial Public Class Customer
     ''' </summary>
     Friend Function Select_Customer_ListView(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal _IsDisplayHolding As Boolean) As DataSet
         Try
-            SqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.TaxID, c.TaxBranchID"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.TaxID, c.TaxBranchID"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
             ' The security filter is still added after this branch condition, so a row must
             ' satisfy both to be listed.
-            SqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
+            sqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
             If _IsDisplayHolding = False Then
-                SqlText += " AND c.status  IN (1,2) "
+                sqlText += " AND c.status  IN (1,2) "
             End If
-            Filter_Security_Branch(SqlText, False, "c.")
-            SqlText += " ORDER BY c.CustNo"
+            Filter_Security_Branch(sqlText, False, "c.")
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -125,22 +125,22 @@ Partial Public Class Customer
     Friend Function Select_Customer_ListView_Holding(ByRef dsData As DataSet) As DataSet
         Try
 
-            SqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
-            SqlText += " ORDER BY c.CustNo"
+            sqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -155,23 +155,23 @@ Partial Public Class Customer
     Friend Function Select_Customer_ListView_Holding(ByRef dsData As DataSet, ByVal xBranchCode As String) As DataSet
         Try
 
-            SqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
-            SqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
-            SqlText += " ORDER BY c.CustNo"
+            sqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance"
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL' "
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -187,24 +187,24 @@ Partial Public Class Customer
     ''' </summary>
     Friend Function Select_Customer_ListView_ByShopTypeByTripGroup(ByRef dsData As DataSet, ByVal iShopType As String, ByVal iTripGroupCode As String) As DataSet
         Try
-            SqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
+            sqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
 
 
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
 
             ' " #1ALL", with its leading space, is the value meaning every shop type. This test
             ' runs first, so when both arguments are " #1ALL" the trip group is still matched
@@ -213,24 +213,24 @@ Partial Public Class Customer
                 ' Choosing every shop type through IN on ShopType still drops customers whose
                 ' ShopTypeCode is null or not in ShopType, so it is not the same as having no
                 ' shop-type condition.
-                SqlText += " WHERE c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
+                sqlText += " WHERE c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
                 ' Trim is applied to the trip group only in this branch, and the other branches
                 ' pass the codes as given. A null trip group throws here and ends in the message
                 ' box.
-                SqlText += "  AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
-                SqlText += " AND c.status  = 1 "
+                sqlText += "  AND  c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                sqlText += " AND c.status  = 1 "
             ElseIf iTripGroupCode = " #1ALL" Then
-                SqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
                 ' In the same way, choosing every trip group keeps only customers whose GroupCode
                 ' exists in TripGroup.
-                SqlText += " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
-                SqlText += " AND c.status  = 1 "
+                sqlText += " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
+                sqlText += " AND c.status  = 1 "
             Else
-                SqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
-                SqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode)
-                SqlText += " AND c.status  = 1 "
+                sqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode)
+                sqlText += " AND c.status  = 1 "
             End If
-            SqlText += " ORDER BY c.CustNo"
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -248,37 +248,37 @@ Partial Public Class Customer
     Friend Function Select_Customer_ListView_ByShopType(ByRef dsData As DataSet, ByVal iShopType As String, ByVal _IsDisplayHolding As Boolean) As DataSet
         Try
 
-            SqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.TaxID, c.TaxBranchID"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText = " SELECT c.CustNo, c.CustName, c.Addr1,c.Addr2, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.TaxID, c.TaxBranchID"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
             ' The same " #1ALL" value, leading space included, selects every shop type.
             If iShopType = " #1ALL" Then 'เลือกทุก shop
-                SqlText += " WHERE c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
+                sqlText += " WHERE c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
             Else
-                SqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += "  WHERE c.ShopTypeCode = " & CSQ(iShopType)
             End If
             If _IsDisplayHolding = False Then 'ไม่เอา holding ก็ต้อง ระบุ status น้อยกว่า 3
-                SqlText += " AND c.status IN (1,2) "
+                sqlText += " AND c.status IN (1,2) "
 
             End If
             ' False here because the shop-type WHERE above always comes first.
-            Filter_Security_Branch(SqlText, False, "c.")
-            SqlText += " ORDER BY c.CustNo"
+            Filter_Security_Branch(sqlText, False, "c.")
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -294,39 +294,39 @@ Partial Public Class Customer
     ''' </summary>
     Friend Function Select_Customer_ListView_ByShopTypeByTripGroup(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal iShopType As String, ByVal iTripGroupCode As String) As DataSet
         Try
-            SqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
-            SqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
+            sqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
             ' Shop type, trip group and status are joined with AND after the branch WHERE, and no
             ' security filter is added.
             If iShopType = " #1ALL" Then ' เลือกทุก shoptype
-                SqlText += " AND c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
-                SqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode.Trim)
-                SqlText += " AND c.status  = 1 "
+                sqlText += " AND c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
+                sqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode.Trim)
+                sqlText += " AND c.status  = 1 "
             ElseIf iTripGroupCode = " #1ALL" Then 'เลือกทุก trip group
-                SqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
-                SqlText += " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
-                SqlText += " AND c.status  = 1 "
+                sqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += " AND c.GroupCode IN  (SELECT  GroupCode  FROM  TripGroup )"
+                sqlText += " AND c.status  = 1 "
             Else
-                SqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
-                SqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode)
-                SqlText += " AND c.status  = 1 "
+                sqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += " AND c.GroupCode = " & CSQ(iTripGroupCode)
+                sqlText += " AND c.status  = 1 "
             End If
-            SqlText += " ORDER BY c.CustNo"
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -342,35 +342,35 @@ Partial Public Class Customer
     Friend Function Select_Customer_ListView_ByShopType(ByRef dsData As DataSet, ByVal xBranchCode As String, ByVal iShopType As String, ByVal _IsDisplayHolding As Boolean) As DataSet
         Try
 
-            SqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
-            SqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
+            sqlText = " SELECT c.CustNo, c.CustName, c.GroupCode, c.ShopTypeCode, c.Tumbol, c.AmphurCode, a.AmphurDesc, c.ProvCode, p.ProvDesc"
+            sqlText += " , c.PayType, c.Term, c.Limit, c.Balance "
 
-            SqlText += " , c.OneTime, c.Status"
-            SqlText += " , cp.PriceListNo"
-            SqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
-            SqlText += " , c.Addr1"
-            SqlText += " , c.TemporaryBill"
-            SqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
-            SqlText += " , c.TaxID, c.TaxBranchID"
-            SqlText += " , c.RegionCode, r.RegionDesc"
-            SqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
-            SqlText += " FROM Customer c"
-            SqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
-            SqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
-            SqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
-            SqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
-            SqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
-            SqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
-            SqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
+            sqlText += " , c.OneTime, c.Status"
+            sqlText += " , cp.PriceListNo"
+            sqlText += " , c.BusinessType, c.status, c.Value1, c.Value2, c.Value3"
+            sqlText += " , c.Addr1"
+            sqlText += " , c.TemporaryBill"
+            sqlText += " , c.CompanyID, c.BranchCode, b.BranchName"
+            sqlText += " , c.TaxID, c.TaxBranchID"
+            sqlText += " , c.RegionCode, r.RegionDesc"
+            sqlText += " , (select AreaDesc from area where areacode = c.areacode) as areaDesc"
+            sqlText += " FROM Customer c"
+            sqlText += " LEFT OUTER JOIN CustomerPromotion cp ON c.CustNo = cp.CustNo AND cp.DiscPromByItem1 = 'PRL'"
+            sqlText += " LEFT OUTER JOIN Amphur a ON c.AmphurCode = a.AmphurCode AND c.ProvCode = a.ProvCode"
+            sqlText += " LEFT OUTER JOIN Province p On a.ProvCode = p.ProvCode"
+            sqlText += " LEFT OUTER JOIN ShopType st On c.ShopTypeCode = st.ShopTypeCode"
+            sqlText += " LEFT OUTER JOIN Branch b ON c.BranchCode = b.BranchCode"
+            sqlText += " LEFT OUTER JOIN Region r ON c.RegionCode = r.RegionCode"
+            sqlText += " WHERE c.BranchCode = " & CSQ(xBranchCode)
             If iShopType = " #1ALL" Then 'เลือกทุก shop
-                SqlText += " AND c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
+                sqlText += " AND c.ShopTypeCode IN  (SELECT  ShopTypeCode  FROM  ShopType )"
             Else
-                SqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
+                sqlText += " AND c.ShopTypeCode = " & CSQ(iShopType)
             End If
             If _IsDisplayHolding = False Then ' ไม่เอา holding ก็ต้อง ระบุ status น้อยกว่า 3
-                SqlText += " AND c.status  IN (1,2) "
+                sqlText += " AND c.status  IN (1,2) "
             End If
-            SqlText += " ORDER BY c.CustNo"
+            sqlText += " ORDER BY c.CustNo"
             Fill_DataSet(dsData, "Customer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_Customer_ListView", MessageBoxButtons.OK, MessageBoxIcon.Error)
