@@ -155,7 +155,7 @@ Public Class Person
                 "select '8' as id,'Manager' as position ) as p on m.position = p.position " & _
                 " where m.branchcode = " & CSQ(xBranchCode)
 
-            ' This is called before the order by is appended, so anything it adds to d stays in
+            ' This is called before the order by is appended, so anything it adds to sqlText stays in
             ' the where part.
             Filter_Security_Branch(sqlText, False, "")
 

@@ -674,7 +674,7 @@ Public Class PurchaseOrder
                  " FROM POHeader" & _
                  " WHERE PODate BETWEEN " & CSQ(iFromDate) & " AND " & CSQ(iToDate)
             ' The sales-rep filter is appended only when the branch filter returns True. Both
-            ' append to d, so they must run before ORDER BY is added.
+            ' append to SQL, so they must run before ORDER BY is added.
             If Filter_Security_Branch(SQL, False, "") = True Then
                 Filter_Security_Sales(SQL, False, "")
             End If

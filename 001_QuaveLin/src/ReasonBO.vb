@@ -37,7 +37,8 @@ Public Class ReasonBO
 
     Public Sub DeleteReasonData(ByRef dsRef As DataSet, ByVal xReasonType As String, ByVal xReasonCode As String)
         ' The type goes only to the database delete; the cached row is still found by code.
-        If ReasonObj.Delete_Reason(xReasonType, xReasonCode) <> 0 Then
+        Dim i As Integer = ReasonObj.Delete_Reason(xReasonType, xReasonCode)
+        If i <> 0 Then
             dsRef.Tables("Reason").Rows.Find(xReasonCode).Delete()
         End If
     End Sub
