@@ -153,8 +153,8 @@ Partial Public Class frmCreateInvoice
 
         Dim _UnitCode As String = ComboUnit.SelectedValue.ToString
         _UnitName = ComboUnit.Text
-        ' _UnitFactor comes back as zero when the chosen unit has no unit record, and the line is
-        ' refused.
+        ' _UnitFactor stays zero when the unit lookup fails or the stored factor is zero (no unit
+        ' record gives 1), and the line is refused.
         UnitBO_Obj.GetItemUnitInfo(Invoice.Use_PriceList_No, _UnitCode, txtItemCode.Text, _UnitName, _UnitFactor, _Price, _UnitCost)
 
         If _UnitFactor = 0 Then
