@@ -228,13 +228,7 @@ Public Class PdaTests
         AddInvoice("I1", "C1", 250, "A", 5, 250)
         Exec("UPDATE Transac_Header SET UpdateStk = 1, EndPeriod = 0, FromVanNo = '', Document_Modified = '2020-11-05' WHERE DocNo = 'I1'")
         Using boxes As New MessageBoxes
-            Dim frm = Open(New frmGenerateData With {.GroupID = "ADMIN", .TaskID = "61"}, "61.Day-end Data Processing")
-            frm.chbEndStock.Checked = True
-            frm.chkCalledCard.Checked = True
-            frm.chkAccumulatePurchase.Checked = False
-            frm.chkSpecialFreeItem.Checked = True
-            Click(frm.Button_Ok)
-            frm.Close()
+            RunDayEnd(endStock:=True, specialFreeItem:=True)
             Assert.Equal({"Finished"}, boxes.Texts)
         End Using
         ' The period: October's balance brought forward less the invoice.
@@ -251,13 +245,7 @@ Public Class PdaTests
         AddInvoice("I1", "C1", 250, "A", 5, 250)
         Exec("INSERT INTO CustStockHeader (CountNo, CountDate, SalesNo, CustNo) VALUES ('K1', '2020/11/04', 'S1', 'C1')")
         Using boxes As New MessageBoxes
-            Dim frm = Open(New frmGenerateData With {.GroupID = "ADMIN", .TaskID = "61"}, "61.Day-end Data Processing")
-            frm.chbEndStock.Checked = False
-            frm.chkCalledCard.Checked = True
-            frm.chkAccumulatePurchase.Checked = False
-            frm.chkSpecialFreeItem.Checked = False
-            Click(frm.Button_Ok)
-            frm.Close()
+            RunDayEnd(endStock:=False, specialFreeItem:=False)
             Assert.Equal({"Finished"}, boxes.Texts)
         End Using
         Assert.Equal("1 250.0000", Scalar("SELECT CONCAT(AvgItem, ' ', AvgSale) FROM Customer WHERE CustNo = 'C1'"))
@@ -488,6 +476,17 @@ Public Class PdaTests
         Application.DoEvents()
         Return frm
     End Function
+
+    ''' <summary>Menu 61 with the call card ticked and accumulate purchase not: its other jobs as given, then OK.</summary>
+    Private Shared Sub RunDayEnd(ByVal endStock As Boolean, ByVal specialFreeItem As Boolean)
+        Dim frm = Open(New frmGenerateData With {.GroupID = "ADMIN", .TaskID = "61"}, "61.Day-end Data Processing")
+        frm.chbEndStock.Checked = endStock
+        frm.chkCalledCard.Checked = True
+        frm.chkAccumulatePurchase.Checked = False
+        frm.chkSpecialFreeItem.Checked = specialFreeItem
+        Click(frm.Button_Ok)
+        frm.Close()
+    End Sub
 
     Private Shared Function Run(ByVal frm As Form, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
