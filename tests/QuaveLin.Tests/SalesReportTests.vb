@@ -389,19 +389,23 @@ Public Class SalesReportTests
         End Using
     End Sub
 
+    ''' <summary>The Sales By ShopType report of the 1st and 2nd as PDF only, through Run: its message boxes.</summary>
+    Private Shared Function SalesByShopTypePdf() As List(Of String)
+        Dim frm As New frmReport With {.RptName = "Sales By ShopType"}
+        Return Run(frm, Sub()
+                            frm.dtFromDate.Value = Day(1)
+                            frm.dtToDate.Value = Day(2)
+                            frm.chkExcelRpt.Checked = False
+                            frm.chkPDFRpt.Checked = True
+                        End Sub)
+    End Function
+
     <Fact>
     Public Sub Sales_by_shop_type_pdf_is_written_again_in_the_same_session()
         Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "SalesByShopType.PDF")
         If File.Exists(pdf) Then File.Delete(pdf)
         For i As Integer = 1 To 2
-            Dim frm As New frmReport With {.RptName = "Sales By ShopType"}
-            Dim boxes = Run(frm, Sub()
-                                     frm.dtFromDate.Value = Day(1)
-                                     frm.dtToDate.Value = Day(2)
-                                     frm.chkExcelRpt.Checked = False
-                                     frm.chkPDFRpt.Checked = True
-                                 End Sub)
-            Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+            Assert.Contains(SalesByShopTypePdf(), Function(t) t.Contains("successfully generated"))
         Next
     End Sub
 
@@ -409,14 +413,7 @@ Public Class SalesReportTests
     Public Sub Sales_by_shop_type_pdf_holds_each_salesmans_orders_and_amount()
         Dim pdf As String = Path.Combine(Application.StartupPath, "REPORT_PDF", "SalesByShopType.PDF")
         If File.Exists(pdf) Then File.Delete(pdf)
-        Dim frm As New frmReport With {.RptName = "Sales By ShopType"}
-        Dim boxes = Run(frm, Sub()
-                                 frm.dtFromDate.Value = Day(1)
-                                 frm.dtToDate.Value = Day(2)
-                                 frm.chkExcelRpt.Checked = False
-                                 frm.chkPDFRpt.Checked = True
-                             End Sub)
-        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Assert.Contains(SalesByShopTypePdf(), Function(t) t.Contains("successfully generated"))
         Dim lines = PdfText(pdf).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Trim()).ToList()
         ' A page per salesman: S01's two orders of 150, S02's one of 70 (not the draft).
         Assert.Contains("SalesNo. : S01 Somchai", lines)
