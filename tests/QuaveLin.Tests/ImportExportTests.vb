@@ -26,6 +26,29 @@ Public Class ImportExportTests
         Return path
     End Function
 
+    ''' <summary>
+    ''' 85 from the logged-in main window's menu on the workbook, Import pressed: the message boxes
+    ''' of the import (as they stand when it returns). The screen is closed and the window disposed.
+    ''' </summary>
+    Private Shared Function Menu85Import(ByVal path As String) As List(Of String)
+        Using boxes As New MessageBoxes
+            Dim main = LoggedInMainWindow()
+            Try
+                main.Show()
+                main.menuImportExcel.PerformClick()
+                Dim frm = main.MdiChildren.OfType(Of frmImport_Excel)().Single()
+                frm.txtImportPath.Text = path
+                boxes.Texts.Clear()
+                Click(frm.btnImport)
+                Dim texts = boxes.Texts.ToList()
+                frm.Close()
+                Return texts
+            Finally
+                main.Dispose()
+            End Try
+        End Using
+    End Function
+
     <Fact>
     Public Sub Vans_of_an_xlsx_sheet_are_imported()
         _Db.Run("DELETE FROM Van")
@@ -69,21 +92,7 @@ Public Class ImportExportTests
             wb.SaveAs(path)
         End Using
         Try
-            Using boxes As New MessageBoxes
-                Dim main = LoggedInMainWindow()
-                Try
-                    main.Show()
-                    main.menuImportExcel.PerformClick()
-                    Dim frm = main.MdiChildren.OfType(Of frmImport_Excel)().Single()
-                    frm.txtImportPath.Text = path
-                    boxes.Texts.Clear()
-                    Click(frm.btnImport)
-                    Assert.Equal({"The master data have been successfully imported."}, boxes.Texts)
-                    frm.Close()
-                Finally
-                    main.Dispose()
-                End Try
-            End Using
+            Assert.Equal({"The master data have been successfully imported."}, Menu85Import(path))
             Dim van As New Van
             Assert.True(van.Exist_Van("V85"))
             Assert.True(van.Exist_Van("V86"))
@@ -111,21 +120,7 @@ Public Class ImportExportTests
             wb.SaveAs(path)
         End Using
         Try
-            Using boxes As New MessageBoxes
-                Dim main = LoggedInMainWindow()
-                Try
-                    main.Show()
-                    main.menuImportExcel.PerformClick()
-                    Dim frm = main.MdiChildren.OfType(Of frmImport_Excel)().Single()
-                    frm.txtImportPath.Text = path
-                    boxes.Texts.Clear()
-                    Click(frm.btnImport)
-                    Assert.Equal("Cannot import the master data.", boxes.Texts.Last())
-                    frm.Close()
-                Finally
-                    main.Dispose()
-                End Try
-            End Using
+            Assert.Equal("Cannot import the master data.", Menu85Import(path).Last())
             Assert.True(New Van().Exist_Van("V87"))
         Finally
             IO.File.Delete(path)
