@@ -127,32 +127,32 @@ Public Class ReportTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Full_sales_tax_report_refuses_dates_of_two_months()
+    ''' <summary>The full sales tax report's screen shown, the dates set and Preview pressed: the
+    ''' message boxes after it showed.</summary>
+    Private Shared Function Preview_SalesTaxFull(ByVal fromDate As Date, ByVal toDate As Date) As List(Of String)
         Using boxes As New MessageBoxes
             Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
             frm.Show()
             boxes.Texts.Clear()
-            frm.DTPFromDate.Value = New Date(2026, 11, 30)
-            frm.DTPToDate.Value = New Date(2026, 12, 1)
+            frm.DTPFromDate.Value = fromDate
+            frm.DTPToDate.Value = toDate
             Click(frm.btnPreview)
             frm.Close()
-            Assert.Equal(1, boxes.Texts.Count)
-            Assert.Contains("Invalid date range", boxes.Texts(0))
+            Return boxes.Texts.ToList()
         End Using
+    End Function
+
+    <Fact>
+    Public Sub Full_sales_tax_report_refuses_dates_of_two_months()
+        Dim texts = Preview_SalesTaxFull(New Date(2026, 11, 30), New Date(2026, 12, 1))
+        Assert.Equal(1, texts.Count)
+        Assert.Contains("Invalid date range", texts(0))
     End Sub
 
     <Fact>
     Public Sub Full_sales_tax_report_refuses_the_same_month_of_two_years()
-        Using boxes As New MessageBoxes, previews As New Previews
-            Dim frm As New frmRptSale_New With {.RptName = "SALES_TAX_FULL"}
-            frm.Show()
-            boxes.Texts.Clear()
-            frm.DTPFromDate.Value = New Date(2025, 12, 1)
-            frm.DTPToDate.Value = New Date(2026, 12, 31)
-            Click(frm.btnPreview)
-            frm.Close()
-            Assert.Contains("Invalid date range", boxes.Texts.Single())
+        Using previews As New Previews
+            Assert.Contains("Invalid date range", Preview_SalesTaxFull(New Date(2025, 12, 1), New Date(2026, 12, 31)).Single())
             Assert.Empty(previews.Reports)
         End Using
     End Sub
