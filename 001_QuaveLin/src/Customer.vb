@@ -273,7 +273,7 @@ Partial Public Class Customer
     Public Function Exist_CustomerAttribute(ByVal xCustNo As String) As Boolean
         Try
             SQL = " SELECT Count(CustNo) FROM CustomerAttribute WHERE CustNo = " & CSQ(xCustNo)
-            Execute_Scalar_Integer(False)
+            Return Execute_Scalar_Integer(False) > 0
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Exist_CustomerAttribute")
         End Try
@@ -323,7 +323,8 @@ Partial Public Class Customer
 
                 xCheck = Exist_CustomerAttribute(xCustNo)
                 If xCheck Then
-                    xCondition &= " AND CustNo IN (SELECT DISTINCT CustNo FROM CustomerAttribute WHERE CustNo = " & CSQ(xCustNo) & " AND concat(TableCode , DataCode) IN concat(SELECT DISTINCT (TableCode , DataCode) FROM PromProperty WHERE PromType = " & CSQ(xPromType) & " AND PromNo = " & CSQ(xPromNo) & "))"
+                    xCondition &= " AND (NOT EXISTS (SELECT 1 FROM PromProperty WHERE PromType = ? AND PromNo = ? AND TableCode IN (SELECT TableCode FROM AttributeTable)) OR CustNo IN (SELECT DISTINCT CustNo FROM CustomerAttribute WHERE CustNo = " & CSQ(xCustNo) & " AND concat(TableCode , DataCode) IN (SELECT DISTINCT concat(TableCode , DataCode) FROM PromProperty WHERE PromType = " & CSQ(xPromType) & " AND PromNo = " & CSQ(xPromNo) & ")))"
+                    Set_Parameters(xPromType, xPromNo)
                 End If
                 xCondition &= " AND CustNo NOT IN (SELECT DISTINCT CustNo FROM PromExclude WHERE PromType = " & CSQ(xPromType) & " AND PromNo = " & CSQ(xPromNo) & ")"
             End If
@@ -338,6 +339,8 @@ Partial Public Class Customer
             ' Any query error reports the customer as not qualifying.
             Exist_Customer = False
             MessageBox.Show(ex.Message, "Exist_Customer")
+        Finally
+            ODBC_Command.Parameters.Clear()
         End Try
     End Function
     ''' <summary>

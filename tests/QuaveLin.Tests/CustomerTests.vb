@@ -258,4 +258,23 @@ Public Class CustomerTests
         Assert.True(cust.UpdateCustomerPromotion_Import(cmp))
         Assert.Equal("DSC/D01/,PRL/PriceList/P02", CStr(_Db.Value("SELECT group_concat(concat(DiscPromByItem1,'/',DiscSeq,'/',PriceListNo) ORDER BY DiscPromByItem1) FROM CustomerPromotion WHERE CustNo = 'C008'")))
     End Sub
+
+    <Fact>
+    Public Sub Price_list_by_attribute_takes_a_customer_only_with_a_listed_attribute()
+        _Db.Clear("AttributeTable", "CustomerAttribute", "PromExclude")
+        _Db.Run("DELETE FROM PromProperty WHERE PromType = 'GPL'")
+        _Db.Run("INSERT INTO AttributeTable(TableCode,TableDesc) VALUES('A1','Size')")
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,BranchCode) VALUES('C009','Shop nine','00')")
+        _Db.Run("INSERT INTO CustomerAttribute(CustNo,TableCode,DataCode) VALUES('C009','A1','X1')")
+        _Db.Run("INSERT INTO PromProperty(PromType,PromNo,TableCode,DataCode) VALUES('GPL','P01','A1','X2'),('GPL','P02','A1','X1'),('GPL','P03','BR','00')")
+        Using boxes As New MessageBoxes
+            ' As the entry screen picks the customer's price list.
+            Dim cust As New Customer
+            Assert.False(cust.Exist_Customer("GPL", "P01", "C009"))
+            Assert.True(cust.Exist_Customer("GPL", "P02", "C009"))
+            ' A list that names a branch alone takes the customer whatever its attributes.
+            Assert.True(cust.Exist_Customer("GPL", "P03", "C009"))
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
 End Class
