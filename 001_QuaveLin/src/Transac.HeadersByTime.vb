@@ -393,12 +393,14 @@ Partial Public Class Transac
     End Function
 
     ''' <summary>
-    ''' Like UpdateDocStatus_ToCancel, this changes only a document still in status 'N'.
+    ''' Like UpdateDocStatus_ToCancel, this changes only a document still in the old status xOldStatus.
     ''' </summary>
     Public Function UpdateDocStatus1(ByVal iDocNo As String, ByVal iDocType As String, ByVal iStatus As String, ByVal xOldStatus As String) As Short
         Try
-            SQL = "UPDATE Transac_Header SET DocStatus = " & CSQ(iStatus) & " WHERE DocNo = " & CSQ(iDocNo) & " AND TransacType = " & CSQ(iDocType) & " AND DocStatus = 'N'"
+            SQL = "UPDATE Transac_Header SET DocStatus = " & CSQ(iStatus) & " WHERE DocNo = " & CSQ(iDocNo) & " AND TransacType = " & CSQ(iDocType) & " AND DocStatus = ?"
+            Set_Parameters(xOldStatus)
             recordAffect = Me.Execute_NonQuery(False)
+            Set_Parameters()
             If recordAffect > 0 Then LANRERO.Save_Log(LANRERO.CurrentTask, "", Me.SQL, 0, 0, 1, 0, 0)
         Catch ex As Exception
             recordAffect = 0
