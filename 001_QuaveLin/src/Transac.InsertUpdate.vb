@@ -365,10 +365,10 @@ Partial Public Class Transac : Inherits Database
             dc = New DataColumn
             dc.ColumnName = "QtyCSPC"
             dc.DataType = Type.GetType("System.String")
-            ' The text before the slash is Qty divided by CS, the largest active unit factor. The
-            ' text after it is the remainder of Qty over PC, the smallest active unit factor. For
-            ' example, Qty 30 with PC 12 shows 6 after the slash.
-            dc.Expression = "(Qty/CS)+' / '+(Convert(Qty,System.Int64)% Convert(PC,System.Int16))"
+            ' The text before the slash is the whole cases in Qty, CS being the largest active unit
+            ' factor. The text after it is the pieces left over, the remainder of Qty over CS. For
+            ' example, Qty 30 with CS 12 shows 2 / 6.
+            dc.Expression = "((Qty-Convert(Qty,System.Int64)% Convert(CS,System.Int16))/CS)+' / '+(Convert(Qty,System.Int64)% Convert(CS,System.Int16))"
             rd.Columns.Add(dc)
 
         Catch ex As Exception
@@ -450,7 +450,7 @@ Partial Public Class Transac : Inherits Database
             dc.DataType = Type.GetType("System.String")
             ' This uses the same cases / pieces expression as Select_Detail_To_IR, so both tables
             ' show QtyCSPC the same way.
-            dc.Expression = "(Qty/CS)+' / '+(Convert(Qty,System.Int64)% Convert(PC,System.Int16))"
+            dc.Expression = "((Qty-Convert(Qty,System.Int64)% Convert(CS,System.Int16))/CS)+' / '+(Convert(Qty,System.Int64)% Convert(CS,System.Int16))"
             rd.Columns.Add(dc)
 
         Catch ex As Exception
