@@ -27,8 +27,8 @@ Partial Public Class Transac : Inherits Database
     End Function
 
     ''' <summary>
-    ''' This overload changes the status only while the current status is 'N', so a document already
-    ''' moved on is left as it is and 0 is returned.
+    ''' This overload changes the status only while the current status is xOldStatus, so a document
+    ''' already moved on is left as it is and 0 is returned.
     ''' </summary>
     Public Function UpdateDocStatus1(ByVal iDocNo As String, ByVal iDocType As String, ByVal iStatus As String, _
                                     ByVal xOldStatus As String) As Short
@@ -36,8 +36,10 @@ Partial Public Class Transac : Inherits Database
 
         Try
             cmdText = "UPDATE Transac_Header SET DocStatus = " & CSQ(iStatus) _
-                & " WHERE DocNo = " & CSQ(iDocNo) & " AND TransacType = " & CSQ(iDocType) & " AND DocStatus = 'N'"
+                & " WHERE DocNo = " & CSQ(iDocNo) & " AND TransacType = " & CSQ(iDocType) & " AND DocStatus = ?"
+            ODBC_Command.Parameters.AddWithValue("?", xOldStatus)
             recordAffect = Execute_NonQuery()
+            ODBC_Command.Parameters.Clear()
             If recordAffect > 0 Then
                 LANRERO.Save_Log(LANRERO.CurrentTask, "", cmdText, 0, 0, 1, 0, 0)
             End If
