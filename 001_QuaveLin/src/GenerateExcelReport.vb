@@ -1799,6 +1799,7 @@ QuitExcel:
                 IO.Directory.CreateDirectory(Application.StartupPath & "\REPORT_EXCEL")
             End If
             excelWorkbook.SaveAs(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
+            result = True
 
 DeletePath:
             releaseObject(excelWorksheet_W)
@@ -1807,8 +1808,6 @@ DeletePath:
 QuitExcel:
             excelApp.Quit()
             releaseObject(excelApp)
-
-            result = True
         Catch ex As Exception
             result = False
             MessageBox.Show(ex.Message, "generate_Incentive_template_excel")
@@ -1969,6 +1968,7 @@ QuitExcel:
             ' As above, alerts off lets SaveAs replace an existing file of the same name without
             ' asking.
             excelWorkbook.SaveAs(IO.Path.Combine(Application.StartupPath & "\REPORT_EXCEL", TargetFileName))
+            result = True
 
 DeletePath:
             releaseObject(excelWorksheet_W)
@@ -1977,8 +1977,6 @@ DeletePath:
 QuitExcel:
             excelApp.Quit()
             releaseObject(excelApp)
-
-            result = True
         Catch ex As Exception
             result = False
             MessageBox.Show(ex.Message, "generate_Incentive_OB_DS_template_excel")

@@ -3,8 +3,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' The screen of reports 72N to 72R (frmReport_YH) through its own Preview button: the Excel
-''' template report 72N over seeded invoices, read back with ClosedXML, and the choices its
-''' Preview refuses.
+''' template report 72N over seeded invoices, read back with ClosedXML, 72R without its template,
+''' and the choices its Preview refuses.
 ''' </summary>
 <Collection("Database")>
 Public Class ExcelReportTests
@@ -62,6 +62,23 @@ Public Class ExcelReportTests
             Assert.Equal({"1", "W1", "Water 600", "10", "7", "70"}, ws.Range(7, 1, 7, 6).Cells().Select(Function(c) c.GetString()).ToArray())
             Assert.Equal({"2", "W2", "Soda", "20", "2", "40"}, ws.Range(8, 1, 8, 6).Cells().Select(Function(c) c.GetString()).ToArray())
             Assert.True(ws.Row(9).IsEmpty())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Incentive_workbook_whose_template_cannot_be_opened_is_reported_as_not_generated()
+        Seed_Branches()
+        ' B01's incentive template is not beside the running exe, so Excel cannot open it.
+        Dim tpl As String = Path.Combine(Application.StartupPath, "Template", "Incentive_VS.xlsx")
+        If File.Exists(tpl) Then File.Delete(tpl)
+        Using boxes As New MessageBoxes
+            Dim frm As New frmReport_YH With {.RptName = "72R"}
+            frm.Show()
+            frm.cboBranch.SelectedValue = "B01"
+            frm.cboSupervisor.SelectedValue = "SP1"
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Equal("Generate report not success.", boxes.Texts.Last())
         End Using
     End Sub
 
