@@ -139,7 +139,7 @@ Partial Public Class frmCustomSalesReportVisitting
                         For Months As Integer = 1 To 12
                             ' This runs one query per product per month, 12 calls per row. Format
                             ' gives "01" to "12".
-                            ws.Cells(CurrentRow, 1 + Months).Value = SalesObj.RPT_GetFreeItem_byItemCode(itm.Replace("'", ""), Format(Months, "00"), _Year, _ItemsCode)
+                            ws.Cells(CurrentRow, 1 + Months).Value = SalesObj.RPT_GetFreeItem_byItemCode_Branch(itm.Replace("'", ""), Format(Months, "00"), _Year, _ItemsCode)
                         Next
                         ' Column/ Rows style
                         ws.Cells.GetSubrangeRelative(CurrentRow, 1, 12 + 1, 1).Style = style_Normal_QTY

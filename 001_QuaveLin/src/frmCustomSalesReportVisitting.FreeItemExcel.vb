@@ -129,7 +129,7 @@ Partial Public Class frmCustomSalesReportVisitting
                         MySheet.Cells(Row, 0).Value = FreeProduct_ItemCode & ":" & FreeProduct_ItemDesc
                         For j = 1 To 12
                             ' Format(j, "00") gives the two-digit month "01" to "12".
-                            Dim CS_PC As Double = SalesObj.RPT_GetFreeItem_byItemCode(Branch_Str.Replace("'", ""), Format(j, "00"), _Year, FreeProduct_ItemCode)
+                            Dim CS_PC As Double = SalesObj.RPT_GetFreeItem_byItemCode_Branch(Branch_Str.Replace("'", ""), Format(j, "00"), _Year, FreeProduct_ItemCode)
                             ' VB integer division on Doubles rounds both operands to whole numbers
                             ' first, then splits the smallest-unit quantity into large and small
                             ' units: 27 with a factor of 12 gives 2 / 3. A factor that rounds to 0

@@ -191,6 +191,18 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Free_items_by_branch_workbook_holds_each_branchs_free_cases_and_pieces()
+        Dim frm As New frmCustomSalesReportVisitting With {.OptionSelected = 4}
+        Dim boxes = Run(frm, Sub() frm.cmbYear.SelectedItem = Y)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", frm.xpcReportName.Text & ".xlsx"))
+            ' December (N): B01's 6 soda free = 1 case of 6, on the item's row and the total.
+            Dim b01 = wb.Worksheet("B01")
+            Assert.Equal({"W2:Soda", "1 / 0", "1 / 0"}, {b01.Cell(7, 1).GetString(), b01.Cell(7, 14).GetString(), b01.Cell(8, 14).GetString()})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Free_items_workbooks_show_an_item_without_a_default_unit_in_pieces()
         ' S01 also gives C01 5 ice free; ice has no unit of status 2, so its factor reads 0.
         _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,Approved) VALUES('W3','Ice',1)")
