@@ -1186,7 +1186,7 @@ Public Class GBReport
                 ' _DocInv holds a comma-separated list of quoted document numbers. The trailing
                 ' comma is dropped before the list is passed to Get_Ex_DocNo_For_ExportGB.
                 If _DocInv.EndsWith(",") Then _DocInv = _DocInv.Substring(0, _DocInv.Length - 1)
-                _DocNoEx = cTransac.Get_Ex_DocNo_For_ExportGB(_CustNo, _DocDate, _DocInv)
+                _DocNoEx = If(_TransacType.Equals("6"), _DocNo, cTransac.Get_Ex_DocNo_For_ExportGB(_CustNo, _DocDate, _DocInv))
                 _DocTimeEx = cTransac.Get_Ex_DocTime_For_ExportGB(_DocNoEx)
 
                 If _DocNoEx.Equals("") Then
@@ -1263,9 +1263,8 @@ Public Class GBReport
                         _Qty = CV.Integer(dr2("Qty"))
                         _Amount = CV.Double(dr2("Amount"))
 
-                        ' Only transaction type "6" looks up an exchanged quantity, using the
-                        ' exchange document found for this customer and date. All other types
-                        ' write 0 in the Exchange column.
+                        ' Only transaction type "6" looks up an exchanged quantity, from its own
+                        ' exchange document. All other types write 0 in the Exchange column.
                         If _TransacType.Equals("6") Then
                             _QtyItemExchange = cTransac.Get_Ex_Qty(_CustNo, _DocNoEx, _DocDate, _ItemCode)
                         Else
@@ -1273,8 +1272,8 @@ Public Class GBReport
                         End If
 
                         ' A row with zero quantity is written with no invoice number, the exchange
-                        ' document's time and an amount of 0. Its time therefore depends on the
-                        ' _DocTimeEx found for this customer and date.
+                        ' document's time and an amount of 0: an exchange row's own time, or for an
+                        ' invoice the time of the exchange found for this customer and date.
                         If _Qty = 0 Then
                             _InvNo = ""
                             _DocTime = _DocTimeEx
