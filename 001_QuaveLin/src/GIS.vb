@@ -25,7 +25,7 @@ Public Class GIS
 
     Friend Function Select_View(ByRef dsData As DataSet, ByVal iAreaCode As String, ByVal DTPFromDate As String, ByVal DTPToDate As String, ByVal FromNetSales As Double, ByVal ToNetSales As Double) As DataSet
         Try
-            sSQL = "SELECT c.AreaCode,a.AreaDesc,c.CustNo,c.CustName,SUM(h.NetTotal)AS NetTotal,c.Latitude,c.Longtitude,'Transac_Header' AS ByHeader FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN Transac_Header h  ON c.CustNo = h.CustNo WHERE c.AreaCode IN (" & iAreaCode & ") and h.DocDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude,h.NetTotal HAVING SUM(h.NetTotal) between " & FromNetSales & " and " & ToNetSales & " UNION SELECT c.AreaCode,a.AreaDesc,c.CustNo,c.CustName,SUM(h.NetTotal)AS NetTotal,c.Latitude,c.Longtitude ,'OrderHeader' AS ByHeader FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN OrderHeader h  ON c.CustNo = h.CustNo  WHERE c.AreaCode IN (" & iAreaCode & ") and h.OrderDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude,h.NetTotal HAVING SUM(h.NetTotal) between " & FromNetSales & " and " & ToNetSales & " ORDER BY AreaCode,CustNo"
+            sSQL = "SELECT c.AreaCode,a.AreaDesc,c.CustNo,c.CustName,SUM(h.NetTotal)AS NetTotal,c.Latitude,c.Longtitude,'Transac_Header' AS ByHeader FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN Transac_Header h  ON c.CustNo = h.CustNo WHERE c.AreaCode IN (" & iAreaCode & ") and h.DocDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude HAVING SUM(h.NetTotal) between " & FromNetSales & " and " & ToNetSales & " UNION SELECT c.AreaCode,a.AreaDesc,c.CustNo,c.CustName,SUM(h.NetTotal)AS NetTotal,c.Latitude,c.Longtitude ,'OrderHeader' AS ByHeader FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN OrderHeader h  ON c.CustNo = h.CustNo  WHERE c.AreaCode IN (" & iAreaCode & ") and h.OrderDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude HAVING SUM(h.NetTotal) between " & FromNetSales & " and " & ToNetSales & " ORDER BY AreaCode,CustNo"
             Fill_DataSet(dsData, "vGISCustomer")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Select_GIS_Customer", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -55,7 +55,7 @@ Public Class GIS
             If iAreaCode.Length > 0 Then
                 strQuery &= " AND c.AreaCode IN (" & iAreaCode & ")"
             End If
-            strQuery &= " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude,h.NetTotal"
+            strQuery &= " GROUP BY c.AreaCode,c.CustNo,c.CustName,a.AreaDesc,c.Latitude,c.Longtitude"
 
         Catch ex As Exception
             MessageBox.Show("Could not read company data!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -482,9 +482,9 @@ Public Class GIS
 
     Friend Function Get_MaxNetTotal_Invoice(ByVal iAreaCode As String, ByVal DTPFromDate As String, ByVal DTPToDate As String) As Double
         Try
-            sSQL = " SELECT isnull(MAX(h.NetTotal),0) AS SUMNetTotal"
+            sSQL = " SELECT isnull(MAX(t.NetTotal),0) AS SUMNetTotal FROM (SELECT SUM(h.NetTotal) AS NetTotal"
             sSQL &= " FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN Transac_Header h  ON c.CustNo = h.CustNo "
-            sSQL &= " WHERE c.AreaCode IN (" & iAreaCode & ") and h.DocDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate)
+            sSQL &= " WHERE c.AreaCode IN (" & iAreaCode & ") and h.DocDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.CustNo) t"
 
             Return Execute_Scalar_Double()
         Catch ex As Exception
@@ -508,9 +508,9 @@ Public Class GIS
 
     Friend Function Get_MaxNetTotal_Order(ByVal iAreaCode As String, ByVal DTPFromDate As String, ByVal DTPToDate As String) As Double
         Try
-            sSQL = " SELECT isnull(MAX(h.NetTotal),0) AS SUMNetTotal"
+            sSQL = " SELECT isnull(MAX(t.NetTotal),0) AS SUMNetTotal FROM (SELECT SUM(h.NetTotal) AS NetTotal"
             sSQL &= " FROM Customer c INNER JOIN Area a ON c.AreaCode = a.AreaCode INNER JOIN OrderHeader h  ON c.CustNo = h.CustNo "
-            sSQL &= " WHERE c.AreaCode IN (" & iAreaCode & ") and h.OrderDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate)
+            sSQL &= " WHERE c.AreaCode IN (" & iAreaCode & ") and h.OrderDate between " & CSQ(DTPFromDate) & " and " & CSQ(DTPToDate) & " GROUP BY c.CustNo) t"
 
             Return Execute_Scalar_Double()
         Catch ex As Exception

@@ -111,10 +111,10 @@ Public Class StockReportTests
         Assert.Equal(3, Child(routes(0), "coordinates").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length)
     End Sub
 
-    ''' <summary>Adds invoices of 900.30 (C01) and 2400.80 (C02): bands of 300.10, so 900.30 is an edge.</summary>
+    ''' <summary>Adds invoices that bring C01 to 900.30 and C02 to 2400.80: bands of 300.10, so 900.30 is an edge.</summary>
     Private Shared Sub Seed_Edge()
         _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,VanNo,CustNo,BranchCode,DocDate,DocTime,NetTotal) VALUES" &
-                "('IV5','3','P','S01','V01','C01','B01','2026/12/01','11:00:00',900.30),('IV6','3','P','S01','V01','C02','B01','2026/12/01','12:00:00',2400.80)")
+                "('IV5','3','P','S01','V01','C01','B01','2026/12/01','11:00:00',720.30),('IV6','3','P','S01','V01','C02','B01','2026/12/01','12:00:00',2150.80)")
     End Sub
 
     ''' <summary>The names of the bands that list the customer entry (CustNo:NetTotal).</summary>
@@ -139,10 +139,11 @@ Public Class StockReportTests
     <Fact>
     Public Sub Customer_location_kml_puts_invoices_and_orders_in_eight_bands_up_to_the_largest()
         Seed_Visits()
-        ' The largest document (order OR1, 300) cuts 0-300 into bands of 37.5, the last one ending at it.
+        ' A customer's invoices make one total (C01: 100 + 80); the largest (order OR1, 300) cuts
+        ' 0-300 into bands of 37.5, the last one ending at it.
         Dim b = LocationBands()
         Assert.Equal(8, b.Count)
-        Assert.Equal({"C01:100.00", "C01:80.00"}, b("75.00 - 112.50"))
+        Assert.Equal({"C01:180.00"}, b("150.00 - 187.50"))
         Assert.Equal({"C02:250.00"}, b("225.00 - 262.50"))
         Assert.Equal({"C02:300.00"}, b("262.50 - 300.00"))
         Assert.Empty(b("0.00 - 37.50"))
@@ -171,11 +172,11 @@ Public Class StockReportTests
     <Fact>
     Public Sub Sales_volume_kml_reads_the_invoices_of_each_company_database_through_its_view()
         Seed_Visits()
-        ' The view of the invoices (largest 250) gives bands of 31.25, the last one ending at it.
+        ' The view totals each customer's invoices (C01: 100 + 80); the largest (250) gives bands
+        ' of 31.25, the last one ending at it.
         Dim b = VolumeBands()
         Assert.Equal(8, b.Count)
-        Assert.Equal({"C01:80.00"}, b("62.50 - 93.75"))
-        Assert.Equal({"C01:100.00"}, b("93.75 - 125.00"))
+        Assert.Equal({"C01:180.00"}, b("156.25 - 187.50"))
         Assert.Equal({"C02:250.00"}, b("218.75 - 250.00"))
         ' A value on an edge is in the upper band only.
         Seed_Edge()
