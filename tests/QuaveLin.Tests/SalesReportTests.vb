@@ -336,6 +336,35 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Daily_sales_and_free_workbook_by_province_counts_a_customer_once_where_its_district_code_is_in_two_provinces()
+        ' C01 is in district 01 of Bangkok; Nonthaburi has a district 01 too.
+        _Db.Clear("Province", "Amphur")
+        _Db.Run("INSERT INTO Province(ProvCode,ProvDesc) VALUES('10','Bangkok'),('20','Nonthaburi')")
+        _Db.Run("INSERT INTO Amphur(ProvCode,AmphurCode,AmphurDesc) VALUES('10','01','Phra Nakhon'),('20','01','Mueang Nonthaburi')")
+        _Db.Run("UPDATE Customer SET ProvCode='10',AmphurCode='01' WHERE CustNo='C01'")
+        _Db.Run("UPDATE Transac_Detail SET ItemDisc=0,AvgGroupDisc=0,FreeItemDisc=0,FreeAvgGroupDisc=0")
+        Try
+            Dim frm As New frmRptSaleOrderByItem_New With {.RptName = "72L"}
+            Dim boxes = Run(frm, Sub()
+                                     frm.DTPFromDate.Value = Day(1)
+                                     frm.DTPToDate.Value = Day(2)
+                                     frm.chbGroupByAmphurByProvince.Checked = True
+                                 End Sub)
+            Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+            Using wb As New XLWorkbook(Output("REPORT_EXCEL", "Summary Sales Order Report_*.xlsx"))
+                Dim ws = wb.Worksheet("Bangkok")
+                ' One block for C01, in its own district; the province's total amount: 100 + 70.
+                Assert.Equal({"Customer : C01 - Shop one     Phra Nakhon     Bangkok"}, ws.Column(1).CellsUsed(Function(c) c.GetString().StartsWith("Customer : C01")).Select(Function(c) c.GetString()).ToArray())
+                Dim sumRow As Integer = ws.Column(1).CellsUsed(Function(c) c.GetString() = "Summary of Item  Bangkok").Single().Address.RowNumber
+                Dim totalRow As Integer = ws.Column(1).CellsUsed(Function(c) c.GetString() = "Summary of bill net amount" AndAlso c.Address.RowNumber > sumRow).First().Address.RowNumber
+                Assert.Equal(170.0, ws.Cell(totalRow, 6).GetValue(Of Double)())
+            End Using
+        Finally
+            _Db.Clear("Province", "Amphur")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Summary_by_branch_workbook_holds_each_salesmans_bills_sales_and_complete_customers()
         ' C01 has a name, address, 10-digit phone and picture; C02 lacks the address. Both are on both salesmen's trips.
         _Db.Run("UPDATE Customer SET Addr1='1 Road',Phone='0812345678',IsImage=1 WHERE CustNo='C01'")

@@ -276,7 +276,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
             SQL &= " inner join Item i on d.ItemCode = i.ItemCode"
             SQL &= " inner join customer c on h.custno = c.custno"
             SQL &= " left Join province p on c.provcode=p.provcode"
-            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode"
+            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode and c.provcode=a.provcode"
             SQL &= " where h.salesno in (" & iSalesNo & ") and c.provcode = " & CSQ(iProvCode)
             If iAmphurCode.Length > 0 Then
                 SQL &= " and c.amphurcode = " & CSQ(iAmphurCode)
@@ -315,7 +315,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
             SQL &= " inner join Item i on d.ItemCode = i.ItemCode"
             SQL &= " inner join customer c on h.custno = c.custno"
             SQL &= " left Join province p on c.provcode=p.provcode"
-            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode"
+            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode and c.provcode=a.provcode"
             SQL &= " where h.salesno in (" & iSalesNo & ") and c.provcode = " & CSQ(iProvCode) & " And c.amphurcode = " & CSQ(iAmphurCode)
             If iStatus_CN Then
                 SQL &= " And d.TransacType in ('3','4')"
@@ -347,7 +347,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
             SQL &= "from Transac_header h"
             SQL &= " inner join customer c on h.custno = c.custno"
             SQL &= " left Join province p on c.provcode=p.provcode"
-            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode"
+            SQL &= " left Join amphur a on c.amphurcode=a.amphurcode and c.provcode=a.provcode"
             SQL &= " where h.salesno in (" & iSalesNo & ") and c.provcode = " & CSQ(iProvCode)
             If iAmphurCode.Length > 0 Then
                 SQL &= " and c.AmphurCode = " & CSQ(iAmphurCode)
@@ -593,7 +593,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
                   & ", c.provcode,c.amphurcode, p.provdesc,a.amphurdesc" _
                   & " from transac_header th inner join Customer c on th.custNo = c.custNo " _
                   & " left join province p on c.provcode=p.provcode " _
-                  & " left join amphur a on c.amphurcode=a.amphurcode " _
+                  & " left join amphur a on c.amphurcode=a.amphurcode and c.provcode=a.provcode " _
                   & " inner join transac_detail td on th.docno = td.docno and th.transactype = td.transactype " _
                   & " where th.SalesNo in (" & iSales & ") AND (th.DocDate>=" & CSQ(iFromDate) & " AND th.DocDate<=" & CSQ(iToDate) & ") "
 
