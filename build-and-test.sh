@@ -24,6 +24,11 @@ count() { grep -o "<Counters [^>]*" "$TRX" | grep -o " $1=\"[0-9]*\"" | grep -o 
 total=$(count total); passed=$(count passed); failed=$(count failed)
 notrun=$((total - passed - failed))
 [ "$notrun" -gt 0 ] && line_end=", $notrun skipped" || line_end=""
+# The failed tests and their messages, last, where a log's tail shows them.
+if [ "$failed" -gt 0 ]; then
+    echo
+    sed -n '/outcome="Failed"/,/<\/Message>/p' "$TRX" | sed -e 's/.*testName="\([^"]*\)".*/Failed: \1/' -e 's/<[^>]*>//g' | grep -v '^\s*$' | head -60
+fi
 echo
 echo "${passed} passed, ${failed} failed${line_end}"
 if [ "$total" -eq 0 ]; then

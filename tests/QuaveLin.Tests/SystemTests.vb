@@ -233,7 +233,9 @@ Public Class SystemTests
 
     ''' <summary>
     ''' A lost connection: the next read opens the reconnect login (DataModule.Re_Connect_Login),
-    ''' the logged-in user gives the password again, and the read goes on.
+    ''' the logged-in user gives the password again, and the read goes on. The password is given
+    ''' once the form's Load has locked the user ID to the logged-in user: a tick can come while
+    ''' the Load still runs, and a login then would be without a user.
     ''' </summary>
     <Fact>
     Public Sub Closed_connection_logs_in_again_and_reads_on()
@@ -243,7 +245,7 @@ Public Class SystemTests
             AddHandler reconnect.Tick,
                 Sub()
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                        If f.Modal AndAlso f.GetType() Is GetType(frmLogin_ReConnection) Then
+                        If f.Modal AndAlso f.GetType() Is GetType(frmLogin_ReConnection) AndAlso Not CType(f, frmLogin_ReConnection).txtUserID.Enabled Then
                             Dim frm As frmLogin_ReConnection = CType(f, frmLogin_ReConnection)
                             asked += 1
                             frm.txtPassword.Text = "admin"
