@@ -27,7 +27,8 @@ notrun=$((total - passed - failed))
 # The failed tests and their messages, last, where a log's tail shows them.
 if [ "$failed" -gt 0 ]; then
     echo
-    sed -n '/outcome="Failed"/,/<\/Message>/p' "$TRX" | sed -e 's/.*testName="\([^"]*\)".*/Failed: \1/' -e 's/<[^>]*>//g' | grep -v '^\s*$' | head -60
+    grep -o '<UnitTestResult [^>]*outcome="Failed"' "$TRX" | sed 's/.*testName="\([^"]*\)".*/Failed: \1/' || true
+    sed -n '/<Message>/,/<\/Message>/p' "$TRX" | sed 's/<[^>]*>//g' | head -60 || true
 fi
 echo
 echo "${passed} passed, ${failed} failed${line_end}"
