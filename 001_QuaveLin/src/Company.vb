@@ -115,7 +115,9 @@ Public Class Company
         Try
             sqlCmd = " SELECT CompanyID, CompanyName, Addr1, Addr2, Tel, Fax, Website, TaxID, BranchCode, BranchName"
             sqlCmd += " FROM Company"
+            sqlCmd += " WHERE CompanyID = ?"
             sqlCmd += " ORDER BY CompanyID"
+            Set_Parameters(iCompanyID)
             Execute_Reader()
             ' Only the ODBC connection type fills the record; for any other type the caller gets
             ' the empty CompanyType, with IsRecord False.
@@ -124,8 +126,8 @@ Public Class Company
                     'OdbcDataReader
                     If Odbc_Dr.Read Then
                         GetCompany.IsRecord = True
-                        ' Only the first row of the CompanyID-ordered result is read, and
-                        ' CompanyID is taken from the argument rather than from that row.
+                        ' The row of the requested CompanyID is read; CompanyID is taken from
+                        ' the argument.
                         GetCompany.CompanyID = iCompanyID
                         GetCompany.CompanyName = Convert.ToString(Odbc_Dr("CompanyName"))
                         GetCompany.Addr1 = Convert.ToString(Odbc_Dr("Addr1"))
@@ -144,6 +146,8 @@ Public Class Company
             End Select
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            Set_Parameters()
         End Try
     End Function
 

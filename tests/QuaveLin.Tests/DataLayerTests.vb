@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The data layer the screens stand on, against the database that DatabaseFixture makes: document
-''' numbering, a stock document saved, posted and read back, a customer saved and found, group
-''' permissions, and the date and number conversions of CV and mFunction.
+''' numbering, a stock document saved, posted and read back, a customer saved and found, a company
+''' read by its ID, group permissions, and the date and number conversions of CV and mFunction.
 ''' </summary>
 <Collection("Database")>
 Public Class DataLayerTests
@@ -89,6 +89,21 @@ Public Class DataLayerTests
             ds = New CustomerBO().Get_CustomerData_Filter("Limit")
             Assert.Equal("C0003", CStr(ds.Tables("Customer").Rows(0)("CustNo")))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Company_is_read_by_its_ID()
+        _Db.Run("DELETE FROM Company WHERE CompanyID IN ('A1','A2')")
+        _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('A1','First'),('A2','Second')")
+        Try
+            Using boxes As New MessageBoxes
+                Dim r As Company.CompanyType = New Company().GetCompany("A2")
+                Assert.True(r.IsRecord)
+                Assert.Equal("Second", r.CompanyName)
+            End Using
+        Finally
+            _Db.Run("DELETE FROM Company WHERE CompanyID IN ('A1','A2')")
+        End Try
     End Sub
 
     <Fact>
