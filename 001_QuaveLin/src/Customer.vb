@@ -379,11 +379,13 @@ Partial Public Class Customer
     End Function
     Friend Function Save_Customer_OneTime(ByVal record As CustomerType) As Boolean
         Try
-            ' Inserts only for a new record (IsRecord False). Columns such as Term, Limit and
-            ' Balance take their table defaults.
+            ' Inserts only for a new record (IsRecord False); an existing one is left as stored and
+            ' False comes back. Columns such as Term, Limit and Balance take their table defaults.
             If record.IsRecord = False Then
                 'INSERT
                 SQL = " INSERT INTO Customer(CustNo, CustName, GroupCode, ShopTypeCode, Contact1, Contact2, Addr1, Addr2, Postcode, Tumbol, AmphurCode, ProvCode, Phone, Status, PayType, OneTime, BusinessType, Value1, Value2, Value3, AreaCode,RegionCode, CompanyID, BranchCode, Latitude,Longtitude,TaxID,TaxBranchID) VALUES(" & CSQ(record.CustNo.Trim) & ", " & CSQ(record.CustName) & ", " & CSQ(record.GroupCode) & ", " & CSQ(record.ShopTypeCode) & ", " & CSQ(record.Contact1) & ", " & CSQ(record.Contact2) & ", " & CSQ(record.Addr1) & ", " & CSQ(record.Addr2) & ", " & CSQ(record.Postcode) & ", " & CSQ(record.Tumbol) & ", " & CSQ(record.AmphurCode) & ", " & CSQ(record.ProvCode) & ", " & CSQ(record.Phone) & ", " & CSQ(record.Status) & ", " & CSQ(record.PayType) & ", " & record.OneTime & ", " & CSQ(record.BusinessType) & ", " & CSQ(record.Value1) & ", " & CSQ(record.Value2) & ", " & CSQ(record.Value3) & "," & CSQ(record.AreaCode) & "," & CSQ(record.RegionCode) & "," & CSQ(record.CompanyID) & "," & CSQ(record.BranchCode) & "," & CSQ(record.Latitude) & "," & CSQ(record.Longtitude) & "," & CSQ(record.TaxID) & "," & CSQ(record.TaxBranchID) & ")"
+            Else
+                Return False
             End If
             recordAffect = Execute_NonQuery(False)
             If recordAffect > 0 Then

@@ -92,6 +92,22 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
+    Public Sub One_time_customer_already_on_file_is_not_saved_over_it()
+        _Db.Run("DELETE FROM Customer")
+        Using boxes As New MessageBoxes
+            Dim c As New Customer
+            Dim r As New Customer.CustomerType
+            r.CustNo = "C0001" : r.CustName = "Shop" : r.Status = 1
+            Assert.Equal(1S, c.AddCustomer(r))
+            r.CustName = "Shop two"
+            Assert.Equal(1S, c.EditCustomer(r))
+            r.CustName = "Shop three" : r.IsRecord = True
+            Assert.False(c.Save_Customer_OneTime(r))
+            Assert.Equal("Shop two", c.GetCustomerName("C0001"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Company_is_read_by_its_ID()
         _Db.Run("DELETE FROM Company WHERE CompanyID IN ('A1','A2')")
         _Db.Run("INSERT INTO Company(CompanyID,CompanyName) VALUES('A1','First'),('A2','Second')")
