@@ -90,10 +90,9 @@ Partial Public Class frmSetupProm
                 ' "Quantity" is stored as Q. Any text not starting with Q, such as "Amount", is
                 ' stored as A.
                 prom.BreakBy = IIf(cmbBreakBy.Text.StartsWith("Q"), "Q", "A")
-                ' Only the first letter is stored, and anything other than P becomes B. Both
-                ' "Preset Number" and "Percent" from Show_BreakBy_DiscFor start with P, so both
-                ' are saved as P.
-                prom.DiscFor = IIf(cmbDiscFor.Text.StartsWith("P"), "P", "B")
+                ' "Percent" is stored as P and anything else as B, so "Preset Number" from
+                ' Show_BreakBy_DiscFor, which also starts with P, is stored as B.
+                prom.DiscFor = IIf(cmbDiscFor.Text = "Percent", "P", "B")
                 If chkPerPC.Checked Then
                     prom.PerPC = 1
                 Else
@@ -218,7 +217,7 @@ Partial Public Class frmSetupProm
                 prom.PromNo = txtPromNo.Text
                 prom.PromCode = txtItemCode.Text
                 prom.BreakBy = IIf(cmbBreakBy.Text.StartsWith("Q"), "Q", "A")
-                prom.DiscFor = IIf(cmbDiscFor.Text.StartsWith("P"), "P", "B")
+                prom.DiscFor = IIf(cmbDiscFor.Text = "Percent", "P", "B")
                 If chkPerPC.Checked Then
                     prom.PerPC = 1
                 Else
@@ -236,10 +235,10 @@ Partial Public Class frmSetupProm
                     .Item(i, "colPromCode") = txtItemCode.Text
                     .Item(i, "colDesc") = lbItemDesc.Text
                     ' The edit path writes fixed words, while the add path writes the combo text.
-                    ' The double-click handler only reads the first letter, so either form loads
-                    ' back correctly.
+                    ' The double-click handler reads "Percent" as Percent and any other text as
+                    ' the first choice, so either form loads back correctly.
                     .Item(i, "colBreakBy") = IIf(cmbBreakBy.Text.StartsWith("Q"), "Quantity", "Amount")
-                    .Item(i, "colDiscFor") = IIf(cmbDiscFor.Text.StartsWith("P"), "Percent", "Baht")
+                    .Item(i, "colDiscFor") = IIf(cmbDiscFor.Text = "Percent", "Percent", "Baht")
                     .Item(i, "colPerPC") = chkPerPC.Checked
                 End With
                 If SetPromStep() = Windows.Forms.DialogResult.OK Then
@@ -318,11 +317,11 @@ Partial Public Class frmSetupProm
             If .Item(i, "colPromCode") <> "" Then
                 txtItemCode.Text = .Item(i, "colPromCode")
                 lbItemDesc.Text = .Item(i, "colDesc")
-                ' The row is read back by first letter: a break-by starting with A selects index
-                ' 1, otherwise index 0. A disc-for starting with P selects index 1, otherwise
-                ' index 0. The combo item order must match this.
+                ' The row is read back by its text: a break-by starting with A selects index
+                ' 1, otherwise index 0. A disc-for of Percent selects index 1, otherwise index 0
+                ' (Baht, or Preset Number for POI and POG). The combo item order must match this.
                 cmbBreakBy.SelectedIndex = If(.Item(i, "colBreakBy").ToString.ToUpper.StartsWith("A"), 1, 0)
-                cmbDiscFor.SelectedIndex = If(.Item(i, "colDiscFor").ToString.ToUpper.StartsWith("P"), 1, 0)
+                cmbDiscFor.SelectedIndex = If(.Item(i, "colDiscFor").ToString.ToUpper = "PERCENT", 1, 0)
                 chkPerPC.Checked = .Item(i, "colPerPC")
 
                 cmbBreakBy.Focus()

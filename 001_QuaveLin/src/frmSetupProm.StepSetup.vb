@@ -11,14 +11,14 @@ Partial Public Class frmSetupProm
             .lbItemDesc.Text = lbItemDesc.Text
             .lbBreakBy.Text = cmbBreakBy.Text
             .lbDiscFor.Text = cmbDiscFor.Text
-            ' Any Break By text not starting with "Q" is tagged "A". Likewise any Disc For text
-            ' not starting with "P" is tagged "B".
+            ' Any Break By text not starting with "Q" is tagged "A". Any Disc For text other than
+            ' "Percent", such as "Preset Number", is tagged "B".
             If cmbBreakBy.Text.StartsWith("Q") Then
                 .lbBreakBy.Tag = "Q"
             Else
                 .lbBreakBy.Tag = "A"
             End If
-            If cmbDiscFor.Text.StartsWith("P") Then
+            If cmbDiscFor.Text = "Percent" Then
                 .lbDiscFor.Tag = "P"
             Else
                 .lbDiscFor.Tag = "B"
