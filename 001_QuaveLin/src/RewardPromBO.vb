@@ -62,12 +62,28 @@ Public Class RewardPromBO
                 rewardPromInfo.PromotionNo = iPromNo
                 rewardPromInfo.PromotionDesc = iPromName
 
+                ' The header and detail methods show their own error and return the rows written,
+                ' -1 on failure. A header or line left unwritten throws, so the Catch rolls back.
                 If _newdoc Then ' New Document
-                    .AddRewardPromHeader(rewardPromInfo)
+                    If .AddRewardPromHeader(rewardPromInfo) <= 0 Then Throw New Exception("Could not add new record to RewardPromHeader!")
                 Else 'Edit Document
-                    .EditRewardPromHeader(rewardPromInfo)
+                    If .EditRewardPromHeader(rewardPromInfo) <= 0 Then Throw New Exception("Could not edit record to RewardPromHeader!")
                 End If
             End With
+            ' The stored lines are removed and written again from dtDetail, so lines removed from
+            ' the table are removed from the database too.
+            If RewardDetailObj.DeleteRewardPromDetail(iPromNo) < 0 Then Throw New Exception("Could not delete record out of RewardPromDetail!")
+            For Each dr As DataRow In dtDetail.Rows
+                If dr.RowState <> DataRowState.Deleted Then
+                    Dim rewardDetailInfo As RewardPromDetail.RewardPromDetailType
+                    rewardDetailInfo.PromotionNo = iPromNo
+                    rewardDetailInfo.RewardCode = CV.String(dr("RewardCode"))
+                    rewardDetailInfo.Point = CV.Integer(dr("Point"))
+                    rewardDetailInfo.Qty = CV.Integer(dr("Qty"))
+                    rewardDetailInfo.UnitName = CV.String(dr("UnitName"))
+                    If RewardDetailObj.AddRewardPromDetail(rewardDetailInfo) <= 0 Then Throw New Exception("Could not add new record to RewardPromDetail!")
+                End If
+            Next
             RewardHeaderObj.COMMIT_TRANS()
         Catch ex As Exception
             RewardHeaderObj.ROLLBACK_TRANS()
