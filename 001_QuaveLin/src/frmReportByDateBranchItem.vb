@@ -970,7 +970,7 @@ Cancel:
                             DateAmount_List += ReportObj.Get_SumNetAmount(salesNo, _DateValid, ItemCode)
 
                             _SumQty = ReportObj.Get_SumQtyNew(salesNo, _DateValid, ItemCode)
-                            _SumBoxQty = CInt(_SumQty / _UnitFac)
+                            _SumBoxQty = _SumQty \ _UnitFac
                             _BoxSumQty = _SumQty - (_SumBoxQty * _UnitFac)
 
                             ' The smallest-unit figure is a sum of per-salesman remainders, so it

@@ -153,6 +153,26 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Month_to_date_branch_sheet_splits_pieces_into_whole_cases_and_the_pieces_left()
+        ' S01 sells 20 water (12 to the case) on the 3rd: 1 case and 8 pieces.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,BranchCode,DocDate) VALUES('IV7','3','P','S01','B01','" & Y & "/12/03')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,NetAmount,IsFree) VALUES('IV7','3',1,'W1',20,90,0)")
+        Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.chkExcelRpt.Checked = True
+                                 frm.chkPDFRpt.Checked = False
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "MonthToDateSalesReportByBranch_Item.xlsx"))
+            ' Water's row; day 3's default and smallest units are in K and L.
+            Dim ws = wb.Worksheet("Branch B01")
+            Assert.Equal("Water", ws.Cell(8, 3).GetString())
+            Assert.Equal({1, 8}, {ws.Cell(8, 11).GetValue(Of Integer)(), ws.Cell(8, 12).GetValue(Of Integer)()})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sales_and_stock_on_van_workbook_lists_each_salesmans_orders_and_returns()
         Dim frm As New frmSalesReportByStock With {.RptName = "Sales By Stock"}
         Dim boxes = Run(frm, Sub()
