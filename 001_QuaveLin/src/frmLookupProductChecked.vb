@@ -248,14 +248,12 @@ Public Class frmLookupProductChecked
             _selected_itemcode = ""
             _count_itemcode = 0
             Dim i As Integer = 0
-            ' RowCount covers only rows passing the keyword RowFilter. A ticked row hidden by the
-            ' keyword is not returned.
-            For i = 0 To ProductGrid.RowCount - 1
-                ' Column 0 is ColChecked and column 2 is ColItemCode, following the AddRange order
-                ' in the designer, where the hidden SuperSKU column sits at 1. Reordering the
-                ' columns breaks this loop.
-                If CV.Boolean(ProductGrid.Item(0, i).Value) Then
-                    _selected_itemcode &= mFunction.CSQ(CStr(ProductGrid.Item(2, i).Value))
+            ' The ticks are read from the loaded table, not the grid, so a ticked row hidden by
+            ' the keyword RowFilter is still returned. ColChecked and ColItemCode are bound to
+            ' its UseChecked and ItemCode columns.
+            For i = 0 To dsProduct.Tables("Product").Rows.Count - 1
+                If CV.Boolean(dsProduct.Tables("Product").Rows(i)("UseChecked")) Then
+                    _selected_itemcode &= mFunction.CSQ(CStr(dsProduct.Tables("Product").Rows(i)("ItemCode")))
                     _selected_itemcode &= ","
                     _count_itemcode += 1
                 End If

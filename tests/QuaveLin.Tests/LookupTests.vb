@@ -179,4 +179,24 @@ Public Class LookupTests
             Assert.Empty(boxes.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Checked_product_lookup_keeps_a_tick_that_a_later_keyword_hides()
+        _Db.Run("DELETE FROM Item")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc,ClassCode) VALUES('W1','Water','C1'),('S1','Chips','C2')")
+        Using boxes As New MessageBoxes, frm As New frmLookupProductChecked
+            frm.Show()
+            frm.chbAllClass.Checked = True
+            Dim dgv = Grid(frm, "ProductGrid")
+            ' Tick Water (the second row by code), then find Chips and tick it.
+            Raise(dgv, "OnCellClick", New DataGridViewCellEventArgs(3, 1))
+            frm.txtKeyword.Text = "Chips"
+            Assert.Equal(1, dgv.RowCount)
+            Raise(dgv, "OnCellClick", New DataGridViewCellEventArgs(3, 0))
+            Click(frm.btnSelect)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal(2, frm.Count_Itemcode)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
 End Class
