@@ -51,7 +51,7 @@ Partial Public Class frmViewTransaction
             ' and [2] are latitude and longitude, [3] is the zIndex, [5] is the second line of the
             ' info window, and [6] is compared with categorys[j][3]. New rows must keep this order
             ' and end with a comma.
-            content &= "['CustNo: xname1','8.87116983627955','98.35108215301942',x1,x2,'CustName: xCustName','xshoptype xregion '],"
+            content &= "['CustNo: xname1','8.87116983627955','98.35108215301942',1,1,'CustName: xCustName','xshoptype xregion '],"
 
             JsonText = ""
             JsonText &= "<html xmlns='http://www.w3.org/1999/xhtml'>" & vbCrLf
@@ -88,6 +88,10 @@ Partial Public Class frmViewTransaction
                 content = content.Substring(0, content.Length - 1)
             End If
 
+            ' sales rows are [index, region] and categorys rows [index, shop type, region, key]; the
+            ' sidebar lists a region's shop types, and a shop type's key is compared with [6].
+            JsonText &= " var sales = [[1,'xregion']];" & vbCrLf
+            JsonText &= " var categorys = [[1,'xshoptype','xregion','xshoptype xregion ']];" & vbCrLf
             JsonText &= " var locations = ["
             JsonText &= content
             JsonText &= "];" & vbCrLf

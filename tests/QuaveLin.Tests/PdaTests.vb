@@ -71,6 +71,21 @@ Public Class PdaTests
     End Sub
 
     <Fact>
+    Public Sub ViewTransaction_MapPageDeclaresTheRegionAndShopTypeItsCustomerIsListedUnder()
+        Using boxes As New MessageBoxes
+            Dim frm = Open(New frmViewTransaction With {.GroupID = "ADMIN", .TaskID = "51"}, "51.View PDA Transaction")
+            Run(frm, "Create_File_GoogleMaps")
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+        End Using
+        ' The sidebar loops read sales and categorys; the customer's row ends with its shop type and region key.
+        Dim page As String = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "GIS", "customerlocation.html"))
+        Assert.Contains("var sales = [[1,'xregion']];", page)
+        Assert.Contains("var categorys = [[1,'xshoptype','xregion','xshoptype xregion ']];", page)
+        Assert.Contains("var locations = [['CustNo: xname1','8.87116983627955','98.35108215301942',1,1,'CustName: xCustName','xshoptype xregion ']];", page)
+    End Sub
+
+    <Fact>
     Public Sub ViewTransaction_SaveAllAddsNoCustomerWhenNoNumberCanBeIssued()
         ' Branch B01 numbers its customers from 7, and no customer number starts with 7 yet.
         AddInvoice("I1", "C1", 250, "A", 5, 250)
