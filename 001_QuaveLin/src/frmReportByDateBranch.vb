@@ -21,12 +21,12 @@ Public Class frmReportByDateBranch
         ' The list is rebuilt from the current ticks on every preview.
         _Select_BranchCode = ""
         Select_BranchCode()
-        Print_Report(False)
+        Print_Report(True)
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Select_BranchCode()
-        Print_Report(True)
+        Print_Report(False)
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
@@ -111,7 +111,12 @@ Public Class frmReportByDateBranch
                     ReportObj.Report.DataDefinition.FormulaFields("FromBranch").Text = CSQ(_Select_BranchCode)
             End Select
             ReportObj.SetConnection(LANRERO.Use_ReportServerName, LANRERO.Use_ReportDatabaseName, LANRERO.DB_UID, LANRERO.DB_PWD)
-            ReportObj.PreviewReport()
+            ' Print writes the report to the PDF at _filepath instead of previewing it.
+            If iPreview Then
+                ReportObj.PreviewReport()
+            Else
+                ReportObj.Export_PDF(_filepath)
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Print_Report", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False

@@ -58,6 +58,26 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Synchronize_report_print_writes_its_pdf()
+        SignIn()
+        For Each f As String In Directory.GetFiles(Path.Combine(Application.StartupPath, "REPORT_PDF"), "SyncReport_*")
+            File.Delete(f)
+        Next
+        Using boxes As New MessageBoxes, previews As New Previews
+            Dim frm As New frmReportByDateBranch With {.RptName = "synchronize"}
+            frm.Show()
+            ' Print writes the PDF and shows no preview; Preview still shows one.
+            Click(frm.btnPrint)
+            Assert.Empty(previews.Reports)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Empty(boxes.Texts)
+            Assert.Single(previews.Reports)
+        End Using
+        Assert.Contains("SyncReport", PdfText(Output("REPORT_PDF", "SyncReport_*.PDF")))
+    End Sub
+
+    <Fact>
     Public Sub User_log_shows_the_range_and_refuses_a_from_date_after_the_to_date()
         Using boxes As New MessageBoxes
             _Db.Run("DELETE FROM UserLOG")
