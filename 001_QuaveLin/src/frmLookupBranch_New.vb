@@ -103,7 +103,8 @@ Public Class frmLookupBranch_New
         End If
 
         ' Setting DialogResult closes the modal dialog. The caller then reads Lp_BranchCode and
-        ' BranchCode.
+        ' BranchCode, which the report screens read as the shared _BrancCode.
+        mDeclaration._BrancCode = _branchcode
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
 

@@ -570,6 +570,28 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Cheque_collection_shows_the_branch_picked_in_the_lookup()
+        ' Its label's text is the report's p_branch.
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B09','Far')")
+        Try
+            Using boxes As New MessageBoxes, frm As New frmRptCollect_Pellavo With {.RptName = "CHEQUE_COLLECT_SALES"}
+                frm.Show()
+                Using pick = Driver(Of frmLookupBranch_New)(Sub(l)
+                                                                For Each r As DataGridViewRow In l.dgvLookUp.Rows
+                                                                    r.Cells("ColSeq").Value = (r.Cells("ColBranchCode").Value.ToString = "B01")
+                                                                Next
+                                                                Click(l.btnSelect)
+                                                            End Sub)
+                    Click(frm.btnSearchBranch)
+                End Using
+                Assert.Equal("B01", frm.lbBranchCode.Text)
+            End Using
+        Finally
+            _Db.Run("DELETE FROM Branch WHERE BranchCode='B09'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Outstanding_menu_756_writes_the_outstanding_workbook_by_customer_and_invoice()
         ' IV1 of C01 (branch B01), 100 less 40 paid, ten days ago and due then.
         Dim d As Date = Today.AddDays(-10)
