@@ -327,7 +327,9 @@ Public Class frmSmartGenerate
         '2014/09
         TargetID = Now.Year.ToString("0000") & "/" & Now.Month.ToString("00")
         TargetBOObj = New JALNOREX.Generate.TargetBO(TargetID)
-        For Each RowTarget As DataRow In tblTarget.Rows
+        ' One pass when this month has targets.
+        tblTarget = New Target().GetTargetPeriod().Tables(0)
+        For Each RowTarget As DataRow In tblTarget.Select("YearMonth = " & CSQ(TargetID))
             TargetBOObj.Generate(pgbWorking)
         Next
     End Sub
