@@ -328,7 +328,7 @@ Public Class CV
         End Try
     End Function
 
-    Public Shared Function StringMoney_(ByVal Money As Single) As String
+    Public Shared Function StringMoney_(ByVal Money As Double) As String
         Dim Words As String    ' ตัวเลขที่ใช้แสดง
         Dim Number As String
         Dim BackUpNumber As String
