@@ -137,13 +137,17 @@ Partial Public Class Transac
             Return Nothing
         End Try
     End Function
-    Friend Function Update_ExportFlag(ByVal iExport As Int16) As Boolean
+    Friend Function Update_ExportFlag(ByVal dsData As DataSet, ByVal iExport As Int16) As Boolean
         Try
-            ' Marks every unexported TransMoneyHeader row, whatever its DocStatus or date, not
-            ' only the rows read by Select_TransMoneyHeader. A row added after the read is flagged
-            ' too. last_modified is set to its own value, so the stored value does not change.
-            cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE (Export = 0 OR Export IS NULL)"
-            recordAffect = Execute_NonQuery()
+            ' Marks only the rows Select_TransMoneyHeader read into dsData, each by its DocNo and
+            ' while still unexported. last_modified is set to its own value, so the stored value
+            ' does not change.
+            cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE DocNo = ? AND (Export = 0 OR Export IS NULL)"
+            For Each Row As DataRow In dsData.Tables("TransMoneyHeader").Rows
+                ODBC_Command.Parameters.AddWithValue("?", Row("DocNo"))
+                recordAffect = Execute_NonQuery()
+                ODBC_Command.Parameters.Clear()
+            Next
 
             Return True
         Catch ex As Exception
