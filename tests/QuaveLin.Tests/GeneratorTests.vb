@@ -4,8 +4,9 @@ Imports Gen = SmartGenerateDATA_EndPeriod
 
 ''' <summary>
 ''' The day-end generator's jobs (002) as frmSmartGenerate runs them, on the test database: its
-''' own login, then end of period, call card and special free item, each through the form's own
-''' step. Each test starts from empty generator tables.
+''' own login, then end of period, call card, special free item and target, each through the form's
+''' own step, and the amount in words and transfer export flag of its classes. Each test starts from
+''' empty generator tables.
 ''' </summary>
 <Collection("Database")>
 Public Class GeneratorTests
@@ -15,7 +16,7 @@ Public Class GeneratorTests
         Exec("DELETE FROM Transac_Header; DELETE FROM Transac_Detail; DELETE FROM MonthlyStkBal; DELETE FROM OrderHistory;" &
              " DELETE FROM CustStockHeader; DELETE FROM Customer WHERE CustNo IN ('C1', 'C2'); DELETE FROM RefundType;" &
              " DELETE FROM PromTargetHeader; DELETE FROM PromTargetDetail; DELETE FROM PromTargetSales;" &
-             " DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'; DELETE FROM Target WHERE SalesNo = 'S1'; DELETE FROM Sales WHERE SalesNo = 'S1'")
+             " DELETE FROM SystemConf WHERE PropertyName = 'LastEndPeriod'; DELETE FROM Target WHERE SalesNo = 'S1'; DELETE FROM Sales WHERE SalesNo = 'S1'; DELETE FROM TransMoneyHeader")
         ' As Read_DBConnection leaves them after decrypting DBConnect.ini.
         Gen.LANRERO.ConnectionString = DatabaseFixture.ConnectionString
         Gen.LANRERO.DB_DRIVER = "MySQL ODBC"
@@ -130,6 +131,43 @@ Public Class GeneratorTests
         ' The salesman's own row is rebuilt from the class row.
         Assert.Equal("10 0 0", Scalar("SELECT CONCAT_WS(' ', TargetQty, ActualQty, ActualAmt) FROM Target WHERE TargetType = '00' AND TargetCode = 'S1'"))
     End Sub
+
+    <Fact>
+    Public Sub Target_StepOfTheRunGeneratesThisMonthsTargets()
+        Exec("INSERT INTO Sales (SalesNo) VALUES ('S1');" &
+             " INSERT INTO Target (SalesNo, YearMonth, TargetType, TargetCode, TargetQty) VALUES ('S1', '" & Now.ToString("yyyy\/MM") & "', 'Class', 'CL1', 10)")
+
+        Using boxes As New MessageBoxes
+            Run("GenTarget")
+            Assert.Empty(boxes.Texts)
+        End Using
+
+        ' The salesman's own row is built from this month's class row.
+        Assert.Equal("10 0", Scalar("SELECT CONCAT_WS(' ', TargetQty, ActualQty) FROM Target WHERE TargetType = '00' AND TargetCode = 'S1'"))
+    End Sub
+
+    <Fact>
+    Public Sub StringMoney_SpellsTheSatangOfSeveralHundredThousandBaht()
+        Assert.Equal("สามแสนบาทหนึ่งสตางค์", Gen.CV.StringMoney_(300000.01))
+    End Sub
+
+    <Fact>
+    Public Sub TransferExportFlag_MarksOnlyTheTransfersRead()
+        ' TM2 has another status; TM3 comes in after the read.
+        Exec("INSERT INTO TransMoneyHeader (DocNo, DocStatus, Export) VALUES ('TM1', 'N', 0), ('TM2', 'P', 0)")
+        Dim trans As New Gen.Transac
+        Dim ds As New DataSet
+        Invoke(trans, "Select_TransMoneyHeader", ds, "N", True)
+        Exec("INSERT INTO TransMoneyHeader (DocNo, DocStatus, Export) VALUES ('TM3', 'N', 0)")
+
+        Assert.True(CBool(Invoke(trans, "Update_ExportFlag", ds, CShort(1))))
+
+        Assert.Equal("TM1", Scalar("SELECT GROUP_CONCAT(DocNo) FROM TransMoneyHeader WHERE Export = 1"))
+    End Sub
+
+    Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType().InvokeMember(name, BindingFlags.InvokeMethod Or BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, target, args)
+    End Function
 
     Private Function Run(ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return GetType(Gen.frmSmartGenerate).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Form, args)
