@@ -95,14 +95,17 @@ Partial Public Class Transac
 
 
 
-    Friend Function Update_ExportFlag(ByVal iExport As Short) As Boolean
+    Friend Function Update_ExportFlag(ByVal dsData As DataSet, ByVal iExport As Short) As Boolean
         Try
-            ' Applies to every TransMoneyHeader row not yet exported, whatever its DocStatus, not
-            ' just the rows one Select_TransMoneyHeader call returned. last_modified is assigned
-            ' its own value, so the column is in the SET list while its stored value stays the
-            ' same.
-            cmdtext = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE (Export = 0 OR Export IS NULL)"
-            recordAffect = Execute_NonQuery(False)
+            ' Applies only to the rows Select_TransMoneyHeader read into dsData, each by its DocNo
+            ' while not yet exported. last_modified is assigned its own value, so the column is in
+            ' the SET list while its stored value stays the same.
+            cmdtext = " UPDATE TransMoneyHeader SET Export = " & iExport & " ,last_modified = last_modified WHERE DocNo = ? AND (Export = 0 OR Export IS NULL)"
+            For Each Row As DataRow In dsData.Tables("TransMoneyHeader").Rows
+                Set_Parameters(Row("DocNo"))
+                recordAffect = Execute_NonQuery(False)
+            Next
+            Set_Parameters()
             Result = True
         Catch ex As Exception
             MessageBox.Show("Could not update Export Flag!" + vbCrLf + ex.Message, "Update_Export_TransMoneyHeader", MessageBoxButtons.OK, MessageBoxIcon.Error)

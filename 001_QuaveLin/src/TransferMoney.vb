@@ -221,14 +221,19 @@ Public Class TransferMoney : Inherits Database
         End Try
     End Function
 
-    Friend Function Update_ExportFlag(ByVal iExport As Short) As Boolean
+    Friend Function Update_ExportFlag(ByVal dsData As DataSet, ByVal iExport As Short) As Boolean
         Try
             ' Assigning last_modified to itself keeps the update from moving that timestamp.
             ' Otherwise marking a transfer as exported would make it show up in the change-date
             ' listing.
-            cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & ", last_modified = last_modified WHERE (Export = 0 OR Export IS NULL)"
-            ' Returns True even when no row matched. Rows already flagged keep their Export value.
-            recordAffect = Execute_NonQuery(False)
+            cmdText = " UPDATE TransMoneyHeader SET Export = " & iExport & ", last_modified = last_modified WHERE DocNo = ? AND (Export = 0 OR Export IS NULL)"
+            ' Marks only the rows Select_TransMoneyHeader read into dsData. Returns True even when
+            ' no row matched. Rows already flagged keep their Export value.
+            For Each Row As DataRow In dsData.Tables("TransMoneyHeader").Rows
+                Set_Parameters(Row("DocNo"))
+                recordAffect = Execute_NonQuery(False)
+            Next
+            Set_Parameters()
 
             Update_ExportFlag = True
         Catch ex As Exception
