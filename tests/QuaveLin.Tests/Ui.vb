@@ -15,13 +15,21 @@ Public Module Ui
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                        If TypeOf f Is T AndAlso f.Visible AndAlso done Then
                                            f.Close() ' a dialog that refused to close on its own
-                                       ElseIf TypeOf f Is T AndAlso f.Visible Then
+                                       ElseIf TypeOf f Is T AndAlso f.Visible AndAlso Not LoadRunning(f) Then
                                            If seen Then done = True : fill(CType(f, T)) Else seen = True
                                        End If
                                    Next
                                End Sub
         drive.Start()
         Return drive
+    End Function
+
+    ''' <summary>
+    ''' True when a tick comes while the form's Load handler is still running: Mono can pump
+    ''' messages inside a Load, and a dialog filled then has its lists not yet loaded.
+    ''' </summary>
+    Private Function LoadRunning(ByVal f As Form) As Boolean
+        Return New Diagnostics.StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().DeclaringType Is f.GetType() AndAlso fr.GetMethod().Name.EndsWith("_Load"))
     End Function
 
     ''' <summary>Raises a control's event through its On... method, as the user's key or press does.</summary>
@@ -52,7 +60,7 @@ Public Module Ui
                                            If TypeOf f Is frmPromStep AndAlso f.Visible AndAlso Not stepSeen Then
                                                ' Filled on the tick after it shows, once its Load has run.
                                                stepSeen = True
-                                           ElseIf TypeOf f Is frmPromStep AndAlso f.Visible AndAlso Not stepDone Then
+                                           ElseIf TypeOf f Is frmPromStep AndAlso f.Visible AndAlso Not stepDone AndAlso Not LoadRunning(f) Then
                                                stepDone = True
                                                Dim s = CType(f, frmPromStep)
                                                fill(s)
