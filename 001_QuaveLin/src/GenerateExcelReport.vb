@@ -534,8 +534,6 @@ QuitExcel:
             Dim xFilter As String = ""
             Dim xSalesNo As String
             Dim xQTY As Integer = 0
-            Dim xCTN As Integer = 0
-            Dim xEA As Integer = 0
 
             ' Start Sales Detail
             For Each dr As DataRow In ds.Tables("Salesman").Rows
@@ -564,24 +562,9 @@ QuitExcel:
                     If drs_salesData.Length > 0 Then
 
                         xQTY = CV.Integer(drs_salesData(0)("qty"))
-                        ' The quantity cell shows whole cartons when there is at least one,
-                        ' otherwise the loose units. The remainder beside whole cartons is not
-                        ' shown. Example with a UnitFactor_Default of 12: 30 shows 2, 7 shows 7,
-                        ' and -30 shows -2, because integer division truncates toward zero. A
-                        ' factor of 0 makes the integer division throw, and the outer Catch then
-                        ' ends the whole report.
-                        If Math.Abs(xQTY) > 0 Then
-                            xCTN = xQTY \ CV.Double(dr_All("UnitFactor_Default"))
-                            xEA = xQTY Mod CV.Double(dr_All("UnitFactor_Default"))
-
-                            If Math.Abs(xCTN) > 0 Then
-                                worksheet1.Cells(R, C).Value = xCTN
-                            Else
-                                worksheet1.Cells(R, C).Value = xEA
-                            End If
-                        Else
-                            worksheet1.Cells(R, C).Value = 0
-                        End If
+                        ' The quantity cell shows the net pieces, as 72N's quantity cells do, so
+                        ' every product's cell and the row total count in one unit.
+                        worksheet1.Cells(R, C).Value = xQTY
 
 
                         worksheet1.Cells(R, C + 1).Value = drs_salesData(0)("netamount")

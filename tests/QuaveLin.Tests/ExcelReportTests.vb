@@ -66,6 +66,34 @@ Public Class ExcelReportTests
     End Sub
 
     <Fact>
+    Public Sub Sales_by_salesman_workbook_counts_every_product_in_pieces()
+        Seed_Branches()
+        _Db.Clear("Item", "UnitOfItem", "Transac_Header", "Transac_Detail")
+        _Db.Run("INSERT INTO Item(ItemCode,ItemDesc) VALUES('W1','Water'),('W2','Soda')")
+        _Db.Run("INSERT INTO UnitOfItem(ItemCode,UnitCode,UnitFactor,UnitStatus) VALUES('W1','CS',12,'2'),('W2','CS',6,'2')")
+        ' S01 sells 30 water (2 cases of 12 and 6 pieces) and 4 soda (less than a case of 6).
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,SalesNo,BranchCode,DocDate) VALUES('IV1','3','P','S01','B01','2026/12/01')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,ItemCode,Qty,NetAmount) VALUES('IV1','3','W1',30,300),('IV1','3','W2',4,40)")
+        Using boxes As New MessageBoxes
+            Dim frm As New frmReport_YH With {.RptName = "72O"}
+            frm.Show()
+            frm.cboBranch.SelectedValue = "B01"
+            frm.cboSupervisor.SelectedValue = "SP1"
+            frm.dtFromDate.Value = New Date(2026, 12, 1)
+            frm.dtToDate.Value = New Date(2026, 12, 1)
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains("Generate report success.", boxes.Texts)
+        End Using
+        Using wb As New ClosedXML.Excel.XLWorkbook(Path.Combine(Application.StartupPath, "REPORT_EXCEL", "72O.xlsx"))
+            ' S01's row: water's and soda's quantity, then the row's total quantity.
+            Dim ws = wb.Worksheet("Total")
+            Assert.Equal("S01", ws.Cell(8, 2).GetString())
+            Assert.Equal({30, 4, 34}, {ws.Cell(8, 4).GetValue(Of Integer)(), ws.Cell(8, 6).GetValue(Of Integer)(), ws.Cell(8, 8).GetValue(Of Integer)()})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Incentive_workbook_whose_template_cannot_be_opened_is_reported_as_not_generated()
         Seed_Branches()
         ' B01's incentive template is not beside the running exe, so Excel cannot open it.
