@@ -737,9 +737,11 @@ Cancel:
                 ' Leaves one empty row between the last salesman total and the branch total.
                 RowStart += 1
 
-                If TotalDefaultUnitOfVan.EndsWith("+") Then TotalDefaultUnitOfVan = TotalDefaultUnitOfVan.Substring(0, TotalDefaultUnitOfVan.Length - 1)
-                If TotalSmallestUnitOfVan.EndsWith("+") Then TotalSmallestUnitOfVan = TotalSmallestUnitOfVan.Substring(0, TotalSmallestUnitOfVan.Length - 1)
-                If TotalAmountOfVan.EndsWith("+") Then TotalAmountOfVan = TotalAmountOfVan.Substring(0, TotalAmountOfVan.Length - 1)
+                ' A branch with no salesman who sold this month has no total row to chain: its
+                ' totals are 0.
+                If TotalDefaultUnitOfVan.EndsWith("+") Then TotalDefaultUnitOfVan = TotalDefaultUnitOfVan.Substring(0, TotalDefaultUnitOfVan.Length - 1) Else TotalDefaultUnitOfVan &= "0"
+                If TotalSmallestUnitOfVan.EndsWith("+") Then TotalSmallestUnitOfVan = TotalSmallestUnitOfVan.Substring(0, TotalSmallestUnitOfVan.Length - 1) Else TotalSmallestUnitOfVan &= "0"
+                If TotalAmountOfVan.EndsWith("+") Then TotalAmountOfVan = TotalAmountOfVan.Substring(0, TotalAmountOfVan.Length - 1) Else TotalAmountOfVan &= "0"
 
                 ws.Cells(RowStart, 3).Value = "Total " + branchCode
                 ' ColStart still holds the total column. The salesman loop sets it, or the header

@@ -173,6 +173,25 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Month_to_date_van_sheet_of_a_branch_without_salesmen_totals_0()
+        ' B02 has no salesman who sold in December.
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName) VALUES('B02','South')")
+        Dim frm As New frmReportByDateBranchItem With {.RptName = "summary sales month to date"}
+        Dim boxes = Run(frm, Sub()
+                                 frm.dtFromDate.Value = Day(1)
+                                 frm.chkExcelRpt.Checked = True
+                                 frm.chkPDFRpt.Checked = False
+                             End Sub)
+        Assert.Contains(boxes, Function(t) t.Contains("successfully generated"))
+        Using wb As New XLWorkbook(Output("REPORT_EXCEL", "MonthToDateSalesReportByBranch_Item.xlsx"))
+            ' The branch total row; its total block follows December's 31 days of three columns.
+            Dim ws = wb.Worksheet("VAN of B02")
+            Assert.Equal("Total B02", ws.Cell(9, 4).GetString())
+            Assert.Equal({"0", "0", "0"}, {ws.Cell(9, 98).FormulaA1, ws.Cell(9, 99).FormulaA1, ws.Cell(9, 100).FormulaA1})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sales_and_stock_on_van_workbook_lists_each_salesmans_orders_and_returns()
         Dim frm As New frmSalesReportByStock With {.RptName = "Sales By Stock"}
         Dim boxes = Run(frm, Sub()
