@@ -119,8 +119,8 @@ Partial Public Class Customer
 #End Region
 #Region "Update"
     ''' <summary>
-    ''' This updates every CustomerPromotion row of the customer, not only the 'PRL' row. The result
-    ''' is the number of rows changed.
+    ''' This updates only the customer's 'PRL' row, whose DiscSeq the lookups read as its price
+    ''' list; its other promotion rows keep their own. The result is the number of rows changed.
     ''' </summary>
     Public Function UpdateDiscSeq(ByVal iCustNo As String, ByVal iDiscSeq As String) As Int16
         Try
@@ -129,6 +129,7 @@ Partial Public Class Customer
             ' Stored keys are right-trimmed and the input is fully trimmed, so trailing padding on
             ' either side still matches.
             mSQLCmd &= " WHERE RTRIM(CustNo) = " & CSQ(iCustNo.Trim)
+            mSQLCmd &= " AND DiscPromByItem1 = 'PRL'"
             recordAffect = Execute_NonQuery(False)
         Catch ex As Exception
             MessageBox.Show("Could not edit record to customer!" & vbNewLine & ex.Message, "UpdateDiscSeq", MessageBoxButtons.OK, MessageBoxIcon.Error)

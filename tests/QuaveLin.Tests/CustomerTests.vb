@@ -260,6 +260,13 @@ Public Class CustomerTests
     End Sub
 
     <Fact>
+    Public Sub Customers_price_list_set_as_its_disc_seq_changes_only_its_price_list_row()
+        _Db.Run("INSERT INTO CustomerPromotion(CustNo,DiscPromByItem1,DiscSeq,PriceListNo) VALUES('C008','PRL','P01',''),('C008','BLL','B01','')")
+        Assert.Equal(1, CInt(New Customer().UpdateDiscSeq("C008", "P02")))
+        Assert.Equal("BLL/B01,PRL/P02", CStr(_Db.Value("SELECT group_concat(concat(DiscPromByItem1,'/',DiscSeq) ORDER BY DiscPromByItem1) FROM CustomerPromotion WHERE CustNo = 'C008'")))
+    End Sub
+
+    <Fact>
     Public Sub Price_list_by_attribute_takes_a_customer_only_with_a_listed_attribute()
         _Db.Clear("AttributeTable", "CustomerAttribute", "PromExclude")
         _Db.Run("DELETE FROM PromProperty WHERE PromType = 'GPL'")
