@@ -743,11 +743,10 @@ Public Class Database
     End Function
 
     ''' <summary>
-    ''' The value comes back through the Integer return type. A result outside
-    ''' -2,147,483,648..2,147,483,647 raises OverflowException at the Return, which is outside the
-    ''' Try. Any error here leads to a reconnect attempt and, if that succeeds, a retry.
+    ''' The value comes back as a Long, so a result outside the Integer range is returned whole.
+    ''' Any error here leads to a reconnect attempt and, if that succeeds, a retry.
     ''' </summary>
-    Protected Function Execute_Scalar_Long() As Integer
+    Protected Function Execute_Scalar_Long() As Long
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then
                 sSqlCmdText = sSqlCmdText.Replace("ISNULL", "IFNULL")

@@ -521,9 +521,9 @@ Public Class Database
     End Function
 
     ''' <summary>
-    ''' Declared As Integer, so the value from CV.Long is converted to Integer on return.
+    ''' Declared As Long, so the value from CV.Long is returned whole, also outside the Integer range.
     ''' </summary>
-    Protected Function Execute_Scalar_Long() As Integer
+    Protected Function Execute_Scalar_Long() As Long
 
         Try
             If LANRERO.DB_DRIVER = "MySQL ODBC" Then

@@ -68,6 +68,18 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
+    Public Sub Van_coverage_sums_quantities_beyond_the_Integer_range()
+        _Db.Run("DELETE FROM Transac_Header")
+        _Db.Run("DELETE FROM Transac_Detail")
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,VanNo,DocDate) VALUES('IV0001','3','V01','2026/12/14')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty) VALUES('IV0001','3',1,'I001',2000000000),('IV0001','3',2,'I001',2000000000)")
+        Using boxes As New MessageBoxes
+            Assert.Equal(4000000000L, New Transac().Get_Coverage("V01", "I001", "2026/12", "2026/12"))
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Customer_is_saved_and_found()
         _Db.Run("DELETE FROM Customer")
         Using boxes As New MessageBoxes
