@@ -367,7 +367,7 @@ Public Class GIS
     Friend Function Select_ShopTypeByDBName(ByVal strDBName As String) As DataSet
         Dim ret As New DataSet
         Try
-            sSQL = " SELECT ShopTypeCode,ShopTypeName FROM ShopType"
+            sSQL = " SELECT ShopTypeCode,ShopTypeName FROM " & strDBName & ".ShopType"
             sSQL &= " ORDER BY ShopTypeCode"
             Fill_DataSet(ret, "ShopType")
         Catch ex As Exception

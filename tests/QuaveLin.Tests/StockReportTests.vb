@@ -219,6 +219,19 @@ Public Class StockReportTests
     End Sub
 
     <Fact>
+    Public Sub Shop_type_list_is_read_from_the_company_database_named()
+        Dim other As String = DatabaseFixture.DBName & "_b"
+        DatabaseFixture.RunSql("", "DROP DATABASE IF EXISTS " & other & "; CREATE DATABASE " & other & "; CREATE TABLE " & other & ".ShopType LIKE " &
+                               DatabaseFixture.DBName & ".ShopType; INSERT INTO " & other & ".ShopType(ShopTypeCode,ShopTypeName) VALUES('ST9','Market');")
+        Try
+            Dim ds As DataSet = New GIS().Select_ShopTypeByDBName(other)
+            Assert.Equal({"ST9"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ShopTypeCode"))).ToArray())
+        Finally
+            DatabaseFixture.RunSql("", "DROP DATABASE " & other & ";")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Sales_volume_kml_is_refused_without_an_area()
         Seed_Visits()
         Using boxes As New MessageBoxes, dialogs As New SaveDialogs(Path.Combine(OutDir, "none.kml"))
