@@ -1348,8 +1348,9 @@ Public Class ComboSetLogic
     End Function
 
     ''' <summary>
-    ''' Compares the set's temp rows with their MinimumOrder in cases or pieces. With no rows it
-    ''' returns False.
+    ''' Compares the set's temp rows with their MinimumOrder in cases or pieces: True once any row
+    ''' reaches it, whatever its place (items below their minimum are allowed, as MinimumSKU asks
+    ''' only for some). With no rows it returns False.
     ''' </summary>
     Public Shared Function Verify_Minimum_Quantity(ByRef ComboSetObj As ComboSet, ByVal xCSetNo As String, ByVal xDefaultUnit As Int16) As Boolean
         Dim Status As Boolean = False
@@ -1370,12 +1371,14 @@ Public Class ComboSetLogic
                 If xDefaultUnit = 1 Then
                     If OrderQtyCS >= MinimumOrder Then
                         Status = True
+                        Exit For
                     Else
                         Status = False
                     End If
                 Else
                     If OrderQty >= MinimumOrder Then
                         Status = True
+                        Exit For
                     Else
                         Status = False
                     End If
@@ -1412,12 +1415,14 @@ Public Class ComboSetLogic
                 If xDefaultUnit = 1 Then
                     If OrderQtyCS >= MinimumOrder Then
                         Status = True
+                        Exit For
                     Else
                         Status = False
                     End If
                 Else
                     If OrderQty >= MinimumOrder Then
                         Status = True
+                        Exit For
                     Else
                         Status = False
                     End If
