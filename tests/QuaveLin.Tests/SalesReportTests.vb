@@ -404,6 +404,17 @@ Public Class SalesReportTests
     End Sub
 
     <Fact>
+    Public Sub Approved_sales_by_customer_lists_only_the_items_of_the_approved_orders_not_yet_invoiced()
+        ' S01's approved order AP1 for C01 holds 5 water; the approved AP2, since cancelled, holds soda only.
+        _Db.Run("INSERT INTO Transac_Header(DocNo,TransacType,DocStatus,Approved,SalesNo,CustNo,BranchCode,DocDate) VALUES" &
+                "('AP1','3','N',1,'S01','C01','B01','" & Y & "/12/01'),('AP2','3','C',1,'S01','C01','B01','" & Y & "/12/01')")
+        _Db.Run("INSERT INTO Transac_Detail(DocNo,TransacType,Seq,ItemCode,Qty,NetAmount,IsFree) VALUES('AP1','3',1,'W1',5,40,0),('AP2','3',1,'W2',6,50,0)")
+        Dim dt As DataTable = New ReportGenerateData.Rpt_SummarySalesReportByCustomerItem().GetSumQty_NetAmount(Y & "/12/01", Y & "/12/02", "S01", "C01", "'W1','W2'", False, True)
+        Assert.Equal({"W1"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("ItemCode"))).ToArray())
+        Assert.Equal(5, dt.Rows(0)("SumQty2"))
+    End Sub
+
+    <Fact>
     Public Sub Summary_by_branch_workbook_holds_each_salesmans_bills_sales_and_complete_customers()
         ' C01 has a name, address, 10-digit phone and picture; C02 lacks the address. Both are on both salesmen's trips.
         _Db.Run("UPDATE Customer SET Addr1='1 Road',Phone='0812345678',IsImage=1 WHERE CustNo='C01'")

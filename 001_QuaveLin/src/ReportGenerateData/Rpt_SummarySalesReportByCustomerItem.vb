@@ -760,7 +760,7 @@ Partial Class Rpt_SummarySalesReportByCustomerItem
             End If
 
             If iApproved Then
-                SQL &= " AND th.Approved=1 "
+                SQL &= " AND th.Approved=1 AND th.DocStatus='N' "
             Else
                 SQL &= " AND th.DocStatus='P' "
             End If
