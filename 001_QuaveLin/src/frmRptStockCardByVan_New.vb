@@ -442,13 +442,18 @@ Public Class frmRptStockCardByVan_New
         ReportObj.Report.Close()
 
         Dim Period As String
-        ' Without Current Period, only the three cost reports have a file here. The sales reports
-        ' and their VATType formula are set only in the Current branch.
+        ' Without Current Period, the cost reports load their period version; the sales reports
+        ' load the same files and VATType as in the Current branch.
         If chkCurrPeriod.Checked = False Then
             Select Case ReportName
                 Case "STKBAL_VAN_COST" : ReportObj.Report.Load(Application.StartupPath & "\Report\StkBalByVanCost.rpt")
                 Case "STKBAL_VANITEM_COST" : ReportObj.Report.Load(Application.StartupPath & "\Report\StkBalByVanItemCost.rpt")
                 Case "SUM_STKBAL_ITEM_COST" : ReportObj.Report.Load(Application.StartupPath & "\Report\SumStkBalByItemCost.rpt")
+                Case "STKBAL_VAN_SALES" : ReportObj.Report.Load(Application.StartupPath & "\Report\StkBalByVanSales.rpt") : ReportObj.Report.DataDefinition.FormulaFields("VATType").Text = CSQ(SysConfObj.GetVatType)
+                Case "STKBAL_VANITEM_SALES" : ReportObj.Report.Load(Application.StartupPath & "\Report\StkBalByVanItemSales.rpt") : ReportObj.Report.DataDefinition.FormulaFields("VATType").Text = CSQ(SysConfObj.GetVatType)
+                Case "STKBAL_VANITEM_SALES_NON_VAL" : ReportObj.Report.Load(Application.StartupPath & "\Report\StkBalByVanItemSales_NonVal.rpt") : ReportObj.Report.DataDefinition.FormulaFields("VATType").Text = CSQ(SysConfObj.GetVatType)
+                Case "SUM_STKBAL_ITEM_SALES" : ReportObj.Report.Load(Application.StartupPath & "\Report\SumStkBalByItemSales.rpt") : ReportObj.Report.DataDefinition.FormulaFields("VATType").Text = CSQ(SysConfObj.GetVatType)
+                Case "SUM_STKBAL_ITEM_SALES_NON_VAL" : ReportObj.Report.Load(Application.StartupPath & "\Report\SumStkBalByItemSales_NonVal.rpt") : ReportObj.Report.DataDefinition.FormulaFields("VATType").Text = CSQ(SysConfObj.GetVatType)
             End Select
         Else
             Select Case ReportName

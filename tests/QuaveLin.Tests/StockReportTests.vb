@@ -574,6 +574,23 @@ Public Class StockReportTests
     End Sub
 
     <Fact>
+    Public Sub Van_stock_balance_at_sales_value_takes_a_year_as_well()
+        Seed_Tax()
+        _Db.Clear("SysConf")
+        _Db.Run("INSERT INTO SysConf(VATTYPE,TaxRate) VALUES('IV',7)")
+        Using boxes As New MessageBoxes
+            Dim frm As New frmRptStockCardByVan_New With {.RptName = "STKBAL_VAN_SALES"}
+            frm.Show()
+            frm.cmbFromYear.SelectedItem = "2026"
+            frm.NumFromMonth.Value = 12
+            Dim v = Viewed(Sub() Click(frm.btnPreview))
+            frm.Dispose()
+            Assert.Empty(boxes.Texts)
+            Assert.Equal({"StkBalByVanSales", "'2026/12'", "'IV'"}, {v("report"), v("FromPeriod"), v("VATType")})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Menu_items_that_no_screen_serves_open_none()
         Using boxes As New MessageBoxes, main = LoggedInMainWindow()
             main.Show()
