@@ -331,7 +331,9 @@ Partial Public Class frmGoodsReceivedSupplier
                     End If
 
                     ';-- Get Transaction Detail from database--;
-                    TransacObj.GetTransacDetailByDocNo(lblDocNo.Text, "A")
+                    ' The lines as last saved: their quantities already count in the PO's
+                    ' received quantities.
+                    Dim dsOldDetail As DataSet = TransacObj.GetTransacDetailByDocNo(lblDocNo.Text, "A")
 
                     TransacObj.BEGIN_TRANS()
                     IsLoading = True
@@ -509,6 +511,11 @@ Partial Public Class frmGoodsReceivedSupplier
                                         Dim PendingQty As Integer = .Rows(i).Cells(17).Value
                                         Dim GoodsValue As Integer = .Rows(i).Cells(19).Value
                                         If PendingQty <> GoodsValue Then
+                                            ' A receipt saved before takes its own earlier
+                                            ' quantity of the line off before adding the new one.
+                                            For Each OldRow As DataRow In dsOldDetail.Tables(0).Rows
+                                                If OldRow("ItemCode") = TransacDetailRec.ItemCode And OldRow("UnitCode") = TransacDetailRec.UnitCode And CV.Bit(OldRow("IsFree")) = TransacDetailRec.IsFree Then RcvQty -= CV.Integer(OldRow("Qty"))
+                                            Next
                                             QtyFactor = TransacDetailRec.Qty
                                             With PODetailRec
                                                 .PONo = txtRefDocNo.Text
