@@ -124,8 +124,9 @@ Partial Public Class frmCreateInvoice
                                 Result = TransacObj.UpdateDocStatus_OB(txtRefDocNo.Text, "P", "")
                             End If
                             ' The customer's open balance for this invoice is removed inside the
-                            ' same transaction as the cancel.
-                            TransacObj.DeleteOutStanding(txtCustNo.Text, lblDocNo.Text)
+                            ' same transaction as the cancel. A failed removal fails the cancel
+                            ' unless the invoice has no balance row left to remove.
+                            If Result AndAlso Not TransacObj.DeleteOutStanding(txtCustNo.Text, lblDocNo.Text) Then Result = Not New Outstanding().IsExistOutstanding(txtCustNo.Text, lblDocNo.Text)
                         Else
                             Result = False
                         End If
