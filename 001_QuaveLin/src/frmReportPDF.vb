@@ -22,6 +22,19 @@ Public Class frmReportPDF
             _rptname = Value
         End Set
     End Property
+    ' The branch and salespeople the caller selected, in the quoted, comma-separated form
+    ' ('V001','V002') that Select_Sales_RPT receives; the header paragraphs strip the quotes for
+    ' display. No salespeople given takes every salesperson.
+    Friend WriteOnly Property StringBranchCode() As String
+        Set(ByVal Value As String)
+            _StringBranchCode = Value
+        End Set
+    End Property
+    Friend WriteOnly Property StringSalesNo() As String
+        Set(ByVal Value As String)
+            _StringSalesNo = Value
+        End Set
+    End Property
     Private Sub frmReportPDF_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         DataModule.ClearDataInForm(Me, "lb*")
@@ -54,7 +67,7 @@ Public Class frmReportPDF
             Dim BF_Tahoma As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, True)
             Dim Font_Tahoma As New Font(BF_Tahoma, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
 
-            PdfWriter.GetInstance(PDFDOC, New FileStream("E:\test_PDF.PDF", FileMode.Create))
+            PdfWriter.GetInstance(PDFDOC, New FileStream(Application.StartupPath & "\REPORT_PDF\test_PDF.PDF", FileMode.Create))
 
             PDFDOC.Open()
             PDFDOC.ResetPageCount()
@@ -87,15 +100,11 @@ Public Class frmReportPDF
             StringDateFrom = CV.StringDateEN(dtFromDate.Value)
             StringDateTo = CV.StringDateEN(dtToDate.Value)
 
-            ' FileMode.Create replaces any existing file at this path on every run.
-            PdfWriter.GetInstance(PDFDOC, New FileStream("E:\test_PDF.PDF", FileMode.Create))
+            ' Written to REPORT_PDF beside the program, named by date and time so that an earlier
+            ' run's file stays; FileMode.Create replaces only one of the same minute.
+            PdfWriter.GetInstance(PDFDOC, New FileStream(Application.StartupPath & "\REPORT_PDF\" & "SalesByShopType_" & CV.StringDateEN(Now, "-") & "_" & CV.StringTimeHHMM(Now, "-") & ".PDF", FileMode.Create))
             PDFDOC.Open()
             PDFDOC.ResetPageCount()
-
-            _StringBranchCode = "00"
-            ' The quoted, comma-separated form is what Select_Sales_RPT receives. The header
-            ' paragraphs strip the quotes for display.
-            _StringSalesNo = "'V001','V002','V003'"
 
             SalesObj.Select_Sales_RPT(DsSales, _StringSalesNo)
             ShopTypeObj.Select_ShopType_RPT(DsShopType)

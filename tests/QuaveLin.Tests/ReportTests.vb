@@ -58,6 +58,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Sales_by_shop_type_pdf_screen_writes_a_page_for_each_salesman_into_REPORT_PDF()
+        Dim started As Date = Now.AddSeconds(-1)
+        Using boxes As New MessageBoxes
+            Seed_Invoices()
+            ' No caller narrows the salesmen: every salesman gets his page.
+            Dim frm As New frmReportPDF
+            frm.Show()
+            Click(frm.btnPreview)
+            frm.Close()
+            Assert.Contains(boxes.Texts, Function(t) t.Contains("successfully generated"))
+        End Using
+        Dim pdf As String = Output("REPORT_PDF", "SalesByShopType_*.PDF")
+        Assert.True(File.GetLastWriteTime(pdf) >= started)
+        Assert.Contains("S01 Somchai", PdfText(pdf))
+        Assert.Contains("S02 Suda", PdfText(pdf))
+    End Sub
+
+    <Fact>
     Public Sub Synchronize_report_print_writes_its_pdf()
         SignIn()
         For Each f As String In Directory.GetFiles(Path.Combine(Application.StartupPath, "REPORT_PDF"), "SyncReport_*")
