@@ -61,13 +61,15 @@ Public Class frmReportPDF
         End Try
     End Function
     Private Function Test_PDF_Thai() As Boolean
+        Dim fs As FileStream = Nothing
         Try
             Dim PDFDOC As New Document
             ' Embeds Tahoma with Identity-H encoding so Thai characters render in the PDF.
             Dim BF_Tahoma As BaseFont = BaseFont.CreateFont(Environment.GetFolderPath(Environment.SpecialFolder.Fonts) & "\Tahoma.TTF", BaseFont.IDENTITY_H, True)
             Dim Font_Tahoma As New Font(BF_Tahoma, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
 
-            PdfWriter.GetInstance(PDFDOC, New FileStream(Application.StartupPath & "\REPORT_PDF\test_PDF.PDF", FileMode.Create))
+            fs = New FileStream(Application.StartupPath & "\REPORT_PDF\test_PDF.PDF", FileMode.Create)
+            PdfWriter.GetInstance(PDFDOC, fs)
 
             PDFDOC.Open()
             PDFDOC.ResetPageCount()
@@ -75,6 +77,8 @@ Public Class frmReportPDF
             PDFDOC.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Test_PDF_Thai", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
     End Function
     ''' <summary>
@@ -90,6 +94,7 @@ Public Class frmReportPDF
         Dim TotalCustomer As Double = 0, TotalOrder As Double = 0, TotalAmount As Double = 0
         Dim TotalAmount_Avg As Double, TotalOrder_Avg As Double
         Dim StringDateFrom As String, StringDateTo As String
+        Dim fs As FileStream = Nothing
         Try
             PDFDOC = New Document
             PDF_Font = FontFactory.GetFont("Tahoma", System.Text.Encoding.GetEncoding(874).ToString(), 8, iTextSharp.text.Font.NORMAL)
@@ -102,13 +107,15 @@ Public Class frmReportPDF
 
             ' Written to REPORT_PDF beside the program, named by date and time so that an earlier
             ' run's file stays; FileMode.Create replaces only one of the same minute.
-            PdfWriter.GetInstance(PDFDOC, New FileStream(Application.StartupPath & "\REPORT_PDF\" & "SalesByShopType_" & CV.StringDateEN(Now, "-") & "_" & CV.StringTimeHHMM(Now, "-") & ".PDF", FileMode.Create))
+            fs = New FileStream(Application.StartupPath & "\REPORT_PDF\" & "SalesByShopType_" & CV.StringDateEN(Now, "-") & "_" & CV.StringTimeHHMM(Now, "-") & ".PDF", FileMode.Create)
+            PdfWriter.GetInstance(PDFDOC, fs)
             PDFDOC.Open()
             PDFDOC.ResetPageCount()
 
             SalesObj.Select_Sales_RPT(DsSales, _StringSalesNo)
             ShopTypeObj.Select_ShopType_RPT(DsShopType)
-            ' With no salesperson rows, the document is opened and closed with no content added.
+            ' With no salesperson rows, no content is added and closing the document throws "The
+            ' document has no pages.".
             For Each drSales As DataRow In DsSales.Tables("Sales").Rows
 
                 SalesNo = CV.String(drSales("SalesNo"))
@@ -206,6 +213,8 @@ Public Class frmReportPDF
         Catch ex As Exception
             Generate_PDF_ShopType = False
             MessageBox.Show(ex.Message, "Generate_Excel_ShopType", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
     End Function
     Private Function Create_Header(ByRef PDFDOC As Document) As Boolean

@@ -76,6 +76,20 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Sales_by_shop_type_pdf_screen_releases_its_pdf_once_the_report_is_done()
+        Using boxes As New MessageBoxes
+            Seed_Invoices()
+            Dim frm As New frmReportPDF With {.StringBranchCode = "'B01'", .StringSalesNo = "'S01'"}
+            frm.Show()
+            Click(frm.btnPreview)
+            frm.Close()
+        End Using
+        ' Another program may open the file for writing as soon as the report is done.
+        Using fs As New FileStream(Output("REPORT_PDF", "SalesByShopType_*.PDF"), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Synchronize_report_print_writes_its_pdf()
         SignIn()
         For Each f As String In Directory.GetFiles(Path.Combine(Application.StartupPath, "REPORT_PDF"), "SyncReport_*")
