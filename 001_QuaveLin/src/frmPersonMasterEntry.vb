@@ -346,15 +346,22 @@ Public Class frmPersonMasterEntry
                 .VanNo = txtVanNo.Text.Trim
                 Result = PersonObj.Save_Person(rPerson)
             End With
+            If Not Result Then
+                strMsg = "Cannot save the data."
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(strMsg), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                txtCode.Focus()
+            End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " & ex.Message, "Save", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' This runs after success and after failure alike. The form goes back to insert mode
-            ' and the grid is reloaded either way, whatever Result holds.
-            Clear_Screen()
-            _newrow = True
-            txtCode.Enabled = _newrow
-            Show_Person_Data(cboBranch.SelectedValue.ToString)
+            ' Only after a save that stored the person does the form go back to insert mode and
+            ' reload the grid. After a failure the user's input stays on screen for another try.
+            If Result Then
+                Clear_Screen()
+                _newrow = True
+                txtCode.Enabled = _newrow
+                Show_Person_Data(cboBranch.SelectedValue.ToString)
+            End If
         End Try
 
 

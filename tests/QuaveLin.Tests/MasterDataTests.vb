@@ -200,6 +200,24 @@ Public Class MasterDataTests
         Assert.Equal(3, CV.Integer(ds.Tables("MixItem").Rows(0)("QtyCS")))
     End Sub
     <Fact>
+    Public Sub Person_whose_row_was_deleted_meanwhile_is_reported_not_saved_and_keeps_the_input()
+        _Db.Clear("Branch", "person_master")
+        _Db.Run("INSERT INTO Branch(BranchCode,BranchName,CompanyID) VALUES('B01','Head','01')")
+        _Db.Run("INSERT INTO person_master(branchcode,vcode,position,salesno,vanno,name) VALUES('B01','M01','Manager','','','Ann')")
+        ' The branch list follows the logged-in account's branch rights.
+        Login_Account.GroupID = "ADMIN"
+        Using boxes As New MessageBoxes, frm As New frmPersonMasterEntry With {.GroupID = "ADMIN", .TaskID = "11"}
+            frm.Show()
+            Raise(frm.dgvDetail, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+            ' Another user deletes the person before the change is saved.
+            _Db.Run("DELETE FROM person_master WHERE vcode = 'M01'")
+            frm.txtName.Text = "Anna"
+            Click(frm.btnSave)
+            Assert.Equal({"Cannot save the data."}, boxes.Texts)
+            Assert.Equal("Anna", frm.txtName.Text)
+        End Using
+    End Sub
+    <Fact>
     Public Sub Employee_of_position_OTHER_shows_the_rest_of_its_data()
         ' Position code OTHER, as the user property screen (frmUserProperty) saves its employee.
         _Db.Run("DELETE FROM Employee WHERE EmpCode = 'U-OT1'")
