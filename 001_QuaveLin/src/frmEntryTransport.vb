@@ -299,25 +299,32 @@ Public Class frmEntryTransport
                 .TaxBranchID = txtTaxBranchID.Text
                 Result = TransportObj.Save_Transport(rTransport)
             End With
+            If Not Result Then
+                s = "Cannot save the data."
+                MessageAlert.Show_NoHeader(LanguageRM.Get_Language_ExactData(s), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                txtCode.Focus()
+            End If
         Catch ex As Exception
             MessageBox.Show("ERROR : " + ex.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' This runs after a successful save and after a failed one. The form always returns to
-            ' new-entry mode for the current tab and reloads all three lists.
-            Clear_Screen()
-            _newrow = True
-            Me.txtCode.Enabled = _newrow
-            If Me.TabControl1.SelectedIndex = 0 Then
-                Me.txtType.Text = "T"
+            ' Only after a successful save does the form return to new-entry mode for the current
+            ' tab and reload all three lists. After a failed one the user's input stays on screen.
+            If Result Then
+                Clear_Screen()
+                _newrow = True
+                Me.txtCode.Enabled = _newrow
+                If Me.TabControl1.SelectedIndex = 0 Then
+                    Me.txtType.Text = "T"
 
-            ElseIf Me.TabControl1.SelectedIndex = 1 Then
-                Me.txtType.Text = "C"
+                ElseIf Me.TabControl1.SelectedIndex = 1 Then
+                    Me.txtType.Text = "C"
 
-            ElseIf Me.TabControl1.SelectedIndex = 2 Then
-                Me.txtType.Text = "F"
+                ElseIf Me.TabControl1.SelectedIndex = 2 Then
+                    Me.txtType.Text = "F"
 
+                End If
+                Load_Transport_Master()
             End If
-            Load_Transport_Master()
 
         End Try
     End Sub
