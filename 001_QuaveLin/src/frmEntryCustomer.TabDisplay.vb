@@ -263,6 +263,7 @@ Partial Public Class frmEntryCustomer
             Me.WebBrowser1.Visible = False
             Return
         End If
+        Me.WebBrowser1.Visible = True
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -308,14 +309,12 @@ Partial Public Class frmEntryCustomer
                                 & "<div id='map'></div>" & NewLine _
                                 & "</body>" & NewLine _
                                 & "</html>" & NewLine
-            ' Loading about:blank first gives the control a Document to write into. Without it,
-            ' Document can be Nothing.
-            WebBrowser1.Navigate("about:blank")
-            WebBrowser1.Document.Write(HTMLtext)
+            ' DocumentText loads the page once the control's blank document is ready, as navigation
+            ' is asynchronous; a Refresh after it would reload the blank page.
+            WebBrowser1.DocumentText = HTMLtext
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Show_Maps", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
-            WebBrowser1.Refresh()
             Cursor.Current = Cursors.Default
         End Try
     End Sub

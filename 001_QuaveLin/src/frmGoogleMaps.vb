@@ -40,8 +40,7 @@ Public Class frmGoogleMaps
                 WebBrowser1.Navigate(New Uri(_url_string))
             Else
                 WebBrowser1.Navigate("about:blank")  'a blank HTML file.
-                ' Write goes into the Document that the blank page gives, as in
-                ' frmEntryCustomer.Show_Maps.
+                ' Write goes into the Document that the blank page gives.
                 WebBrowser1.Document.Write(_html_script) 'insert our own html string and its script.
             End If
         Catch ex As Exception

@@ -196,6 +196,16 @@ Public Class CustomerTests
     End Sub
 
     <Fact>
+    Public Sub Customer_with_latitude_and_longitude_opens_with_no_error()
+        _Db.Run("INSERT INTO Customer(CustNo,CustName,Latitude,Longtitude) VALUES('C010','Corner shop','18.79','98.98')")
+        Using boxes As New MessageBoxes
+            Dim frm = Entry(False, "C010")
+            Assert.Equal("18.79", frm.txtLatitude.Text)
+            Assert.Empty(boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Customer_number_already_used_is_refused()
         _Db.Run("INSERT INTO Customer(CustNo,CustName) VALUES('C004','Taken')")
         Using boxes As New MessageBoxes
