@@ -6,6 +6,10 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# The test host has now and then aborted with "double free or corruption" in libgdiplus
+# (GdipDeleteFont, run by the finalizer thread while the window thread draws). With a nursery
+# that holds the whole run, collections and finalizers run only at the code's own GC.Collect.
+export MONO_GC_PARAMS="${MONO_GC_PARAMS:-nursery-size=1g}"
 RESULTS="tests/QuaveLin.Tests/TestResults"
 rm -rf "$RESULTS"
 
